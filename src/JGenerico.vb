@@ -1,0 +1,5 @@
+Partial Public Class JGenerico
+    Inherits MilaLia.Core.Web.FormBase
+
+
+End Class
