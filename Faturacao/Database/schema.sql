@@ -1,0 +1,1 @@
+-- Esquema da base de dados da faturação (PostgreSQL)

@@ -1,0 +1,1 @@
+-- Tabelas da escola (programa de gestão escolar) com alguns registos de demonstração
