@@ -1,5 +1,5 @@
 Imports Gizmox.WebGUI.Forms
-Imports InovarMais.Core.Web.Style
+Imports MilaLia.Core.Web.Style
 
 ''' <summary>
 ''' Button presets. Each private Sub sets one look, and the icon presets clear Text so only the

@@ -1,5 +1,5 @@
 Imports Gizmox.WebGUI.Forms
-Imports InovarMais.Core.Web.Style
+Imports MilaLia.Core.Web.Style
 
 Public Class CheckedListBoxStyler
     Inherits BaseStyle(Of CheckedListBox)

@@ -1,13 +1,13 @@
 Option Explicit On
 Option Strict On
 Imports Faturacao.ExternalServices.Domain
-Imports InovarMais.Core.Extensions.Data
+Imports MilaLia.Core.Extensions.Data
 ''' <summary>
 ''' Screen listing bank direct-debit collections, with filters, report import, SEPA download and
 ''' generation, receipts and Excel export.
 ''' </summary>
 Public Class CobrancasBancarias
-    Inherits InovarMais.Core.Web.UserControlBase
+    Inherits MilaLia.Core.Web.UserControlBase
 
 
     Public Event GravouDados(ByVal Msg As String, ByVal Documento As String, ByVal Total As Double, ByVal Id As String)
@@ -265,7 +265,7 @@ Public Class CobrancasBancarias
     ''' <summary>
     ''' Returns Nothing when the item is not a panel item or its panel is not of type T.
     ''' </summary>
-    Public Function TryCastObjectPanelTo(Of T As Gizmox.WebGUI.Forms.Control)(ByVal item As Gizmox.WebGUI.Forms.ListViewItem) As T
+    Public Function TryCastObjectPanelTo(Of T As {Class, Gizmox.WebGUI.Forms.Control})(ByVal item As Gizmox.WebGUI.Forms.ListViewItem) As T
         Dim objViewPanelItem = TryCast(item, Gizmox.WebGUI.Forms.ListViewPanelItem)
         If (objViewPanelItem Is Nothing) Then
             Return Nothing
@@ -342,7 +342,7 @@ Public Class CobrancasBancarias
             Exit Sub
         End If
 
-        Dim fact As New Services.FaturacaoService
+        Dim fact As New Faturacao.Services.FaturacaoService
         Dim PathBase As String = Utils.GetPhysicalWebPath(Me)
         Dim Fich = fact.GerarSepaCobranca(remessa, PathBase, ApplicationHelper.GetCnnStrIdent, SessionHelper.NIFEscola)
         Dim Validador As New Services.SEPAValidator
@@ -577,7 +577,7 @@ Public Class CobrancasBancarias
         Next
 
         Dim CepaSer As New Services.CEPAservice
-        Dim ApiFichs As New Faturacao.API.V2.FichSEPA(Faturacao.ApplicationHelper.GetCnnStrIdent)
+        Dim ApiFichs As New Faturacao.API.V2.FichSEPA(ApplicationHelper.GetCnnStrIdent)
         Try
             Dim lstIds As New List(Of Integer)
             Dim lista = CepaSer.OpenZipFileRetornoDD(OpenFileDialog1.FileName)
@@ -693,7 +693,7 @@ Public Class CobrancasBancarias
 
         ' With no access record, an empty AcessoServico is passed to the form.
         If Acc Is Nothing Then
-            Acc = New DBase.AcessoServico
+            Acc = New AcessoServico
         End If
 
         Dim frm As New JCriarRemBancaria
@@ -744,7 +744,7 @@ Public Class CobrancasBancarias
         Dim Acc = ApiAcc.Get(1)
 
         If Acc Is Nothing Then
-            Acc = New DBase.AcessoServico
+            Acc = New AcessoServico
         End If
 
         Dim frm As New JCriarRemBancariaDocs
@@ -866,11 +866,11 @@ Public Class CobrancasBancarias
 
                         txtRecibos = String.Join(",", LstNomeDoc)
                         Dim totalRecibos = ListaRecibos.Sum(Function(x) x.ValorRecebido)
-                        totalRecibos = InovarMais.Core.Utils.Arredonda(totalRecibos, 2)
+                        totalRecibos = MilaLia.Core.Utils.Arredonda(totalRecibos, 2)
                         ' Both sides are rounded to 2 decimals before comparing. Receipts of 33.33
                         ' + 33.33 + 33.34 can sum to just under 100 as doubles, and rounding makes
                         ' them match a 100.00 document.
-                        Dim DifVal = Not (totalRecibos = InovarMais.Core.Utils.Arredonda(Linha.TotalDocumento, 2))
+                        Dim DifVal = Not (totalRecibos = MilaLia.Core.Utils.Arredonda(Linha.TotalDocumento, 2))
                         If DifVal Then
                             txtRecibos = "O total do(s) recibo(s) associado(s) não corresponde(m) ao total do documento. " & txtRecibos
                         Else
@@ -887,7 +887,7 @@ Public Class CobrancasBancarias
         dt.AcceptChanges()
         Dim ms = New System.IO.MemoryStream
         dt.ToExcelStream(ms)
-        SendFile(ms.ToArray, "Cobrança bancária.xls", InovarMais.Core.Shared.DownloadContentType.Excel)
+        SendFile(ms.ToArray, "Cobrança bancária.xls", MilaLia.Core.Shared.DownloadContentType.Excel)
     End Sub
 
     Private Sub btExcel_Click(sender As Object, e As EventArgs) Handles btExcel.Click

@@ -37,7 +37,7 @@ Public Class ComunicacaoAT
         ' Without a chosen type the click does nothing and shows no message.
         If CmbTipo.SelectedItem Is Nothing Then Exit Sub
 
-        Dim webservice As New WsFaturacaoDocumentosV2(Acesso)
+        Dim webservice As New Faturacao.ExternalServices.WebServiceFaturacao.Documentos.WsFaturacaoDocumentosV2(Acesso)
         Dim byteSaft As Byte()
         Dim msgErro As String = ""
         Dim nomeFicheiro As String = ""

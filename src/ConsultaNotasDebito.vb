@@ -32,7 +32,7 @@ Public Class ConsultaNotasDebito
 
     Dim _ListaDocs As List(Of DBASE.Models.Documentos.DocumentoDeVenda) = New List(Of DBASE.Models.Documentos.DocumentoDeVenda)
 
-    Dim ListaAlunos As List(Of Faturacao.ExternalServices.Domain.DadosAluno) = New List(Of ExternalServices.Domain.DadosAluno)
+    Dim ListaAlunos As List(Of DadosAluno) = New List(Of DadosAluno)
     Dim AlunosServ As New Faturacao.Web.Services.AlunosService
     Private ApiAgenda As Faturacao.DBASE.Services.Agendas.AgendaService
 

@@ -2,7 +2,7 @@ Imports SD = System.Drawing
 Imports Gizmox.WebGUI.Forms
 Imports Gizmox.WebGUI.Common.Resources
 Imports Faturacao.ExternalServices.Domain
-Imports InovarMais.Core.Web
+Imports MilaLia.Core.Web
 Imports ServiceStack.Text
 
 ''' <summary>
@@ -440,7 +440,7 @@ Public Class ConsultaNotasPagamento
         Dim nomeDoc As String = Doc.NomeDoc & ".pdf"
         ' The PDF is downloaded before any e-mail is sent, so the user receives the file even if
         ' sending fails.
-        SendFile(PDF, nomeDoc, InovarMais.Core.Shared.DownloadContentType.Pdf)
+        SendFile(PDF, nomeDoc, MilaLia.Core.Shared.DownloadContentType.Pdf)
 
         If PDF Is Nothing Then Exit Sub
 
@@ -644,7 +644,7 @@ Public Class ConsultaNotasPagamento
             Exit Sub
         End If
 
-        SendFile(Pdf, "Documentos.pdf", InovarMais.Core.Shared.DownloadContentType.Pdf)
+        SendFile(Pdf, "Documentos.pdf", MilaLia.Core.Shared.DownloadContentType.Pdf)
 
     End Sub
 

@@ -1,5 +1,5 @@
 Public Class CtrValidacaoGeral
-    Inherits InovarMais.Core.Web.UserControlBase
+    Inherits MilaLia.Core.Web.UserControlBase
 
     Public Event GravouDados(ByVal Msg As String, ByVal Documento As String, ByVal Total As Double, ByVal Id As String)
 

@@ -11,7 +11,7 @@ Public Class CtrValidacoes
 
     Private dirtyWarning As New WarningOnDirty()
     Private _AnoLetivo As Int32
-    Private _DcAlunos As Dictionary(Of Integer, Faturacao.ExternalServices.Domain.DadosAluno)
+    Private _DcAlunos As Dictionary(Of Integer, DadosAluno)
     Private _LstValidacoes As New List(Of Validacao)
     Private _PBar As FrmProgressBar
     Private _ErroBarraProgresso As String = ""
@@ -23,7 +23,7 @@ Public Class CtrValidacoes
 
     End Sub
 
-    Public Sub PopulateForm(DcAlunos As Dictionary(Of Integer, Faturacao.ExternalServices.Domain.DadosAluno), AnoLetivo As Int32)
+    Public Sub PopulateForm(DcAlunos As Dictionary(Of Integer, DadosAluno), AnoLetivo As Int32)
         dirtyWarning.SetOriginalWarningControlTemplate()
         dirtyWarning.SetWarningsToEnableTo(False)
         _AnoLetivo = AnoLetivo

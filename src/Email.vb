@@ -10,12 +10,12 @@ Public Class Email
     Private dirtyWarning As New WarningOnDirty
     Dim APIAcesso As API.V1.AcessoAoServico
     Private Ac As AcessoServico
-    Private _DcAlunos As Dictionary(Of Integer, ExternalServices.Domain.DadosAluno)
+    Private _DcAlunos As Dictionary(Of Integer, DadosAluno)
     Private _LstAlunoEmailInstitucional As New List(Of DBASE.Models.Cliente.AlunoEmailInstitucional)
 #End Region
 
 #Region "Métodos públicos"
-    Public Sub PopulateForm(ByVal EmailDaEscola As String, ByVal DcAlunos As Dictionary(Of Integer, ExternalServices.Domain.DadosAluno))
+    Public Sub PopulateForm(ByVal EmailDaEscola As String, ByVal DcAlunos As Dictionary(Of Integer, DadosAluno))
         ' Dirty warnings stay off while the controls are filled, so loading values does not mark
         ' the form as changed. They are turned back on only after all three fill steps.
         dirtyWarning.SetOriginalWarningControlTemplate()
@@ -235,7 +235,7 @@ Public Class Email
         FrmListaAlunos.ShowDialog()
     End Sub
 
-    Private Sub AlunoSeleccionado(LstAlunos As List(Of ExternalServices.Domain.DadosAluno))
+    Private Sub AlunoSeleccionado(LstAlunos As List(Of DadosAluno))
         ' An empty selection saves nothing, reloads nothing and shows no message.
         If LstAlunos.Count = 0 Then Exit Sub
         Dim MgrClientes As New DBASE.Services.Cliente.ClienteService

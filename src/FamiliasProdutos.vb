@@ -21,8 +21,8 @@ Public Class FamiliasProdutos
         PopulateGridFamilias()
         ' Schools on Inovar SIGE or Inovar SAGE get no subfamily grid or add button; families stay
         ' fully editable.
-        If Services.FaturacaoService.UsaInovarSIGE(SessionHelper.NIFEscola) OrElse
-            Services.FaturacaoService.UsaInovar_SAGE(SessionHelper.NIFEscola) Then
+        If Faturacao.Services.FaturacaoService.UsaInovarSIGE(SessionHelper.NIFEscola) OrElse
+            Faturacao.Services.FaturacaoService.UsaInovar_SAGE(SessionHelper.NIFEscola) Then
             dgSubFamilias.Visible = False
             btnbAddSubFamilia.Visible = False
         End If

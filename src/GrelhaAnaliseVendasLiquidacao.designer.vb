@@ -1,6 +1,6 @@
-Imports InovarMais.Core
-Imports InovarMais.Core.Extensions
-Imports InovarMais.Core.Web
+Imports MilaLia.Core
+Imports MilaLia.Core.Extensions
+Imports MilaLia.Core.Web
 Imports Faturacao.ExternalServices.Domain
 Imports Gizmox.WebGUI.Common
 Imports System.Drawing

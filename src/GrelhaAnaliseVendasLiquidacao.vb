@@ -1,7 +1,7 @@
-Imports InovarMais.Core
-Imports InovarMais.Core.Extensions
-Imports InovarMais.Core.Extensions.Data
-Imports InovarMais.Core.Web
+Imports MilaLia.Core
+Imports MilaLia.Core.Extensions
+Imports MilaLia.Core.Extensions.Data
+Imports MilaLia.Core.Web
 Imports Faturacao.ExternalServices.Domain
 Imports Gizmox.WebGUI.Common
 Imports Gizmox.WebGUI.Forms
@@ -277,7 +277,7 @@ Partial Public Class GrelhaAnaliseVendasLiquidacao
                     MyMsg.W("Erro ao criar mapa")
                 End If
             Else
-                SendFile(bytes, "EstatReceitas.pdf", InovarMais.Core.Shared.DownloadContentType.Pdf)
+                SendFile(bytes, "EstatReceitas.pdf", MilaLia.Core.Shared.DownloadContentType.Pdf)
             End If
         ElseIf Mapa = JOpcoesEstatisticasVendasLiquid.TipoMapa.EstatisticaReceitasXLS Then
             Dim serv As New Faturacao.Web.Services.MapasService
@@ -291,7 +291,7 @@ Partial Public Class GrelhaAnaliseVendasLiquidacao
                     MyMsg.W("Erro ao criar mapa")
                 End If
             Else
-                SendFile(bytes, "EstatReceitas.xls", InovarMais.Core.Shared.DownloadContentType.Excel)
+                SendFile(bytes, "EstatReceitas.xls", MilaLia.Core.Shared.DownloadContentType.Excel)
             End If
         End If
     End Sub
@@ -322,7 +322,7 @@ Partial Public Class GrelhaAnaliseVendasLiquidacao
         If bytes Is Nothing Then
             MyMsg.W("Erro ao criar mapa")
         Else
-            SendFile(bytes, "VendasLiquidacao.xls", InovarMais.Core.Shared.DownloadContentType.Excel)
+            SendFile(bytes, "VendasLiquidacao.xls", MilaLia.Core.Shared.DownloadContentType.Excel)
             DTNovo.Clear()
         End If
     End Sub
@@ -392,7 +392,7 @@ Partial Public Class GrelhaAnaliseVendasLiquidacao
             bytes = CType(serv, Faturacao.ExternalServices.WebServiceFaturacao.Documentos.DocumentosBaseV2).ImprimirDocumentos(DadosDocumento, PapelA5, ComLogotipo, "", ConnIdent, IdVia, taxaCambio, errormsg)
 
             If Not bytes Is Nothing Then
-                SendFile(bytes, nomeficheiroOut, InovarMais.Core.Shared.DownloadContentType.Pdf)
+                SendFile(bytes, nomeficheiroOut, MilaLia.Core.Shared.DownloadContentType.Pdf)
             Else
                 MyMsg.W("Documento inválido ou não existente")
             End If

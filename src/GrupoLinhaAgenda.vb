@@ -65,7 +65,7 @@ Public Class GrupoLinhaAgenda
             Dim CorLinha As Color = Color.White
 
 
-            Dim Resp = InovarMais.Core.Extensions.Collections.Dictionaries.Try(Of Integer, Responsavel)(DcResponsaveis, lnAg.IdResponsavel, Nothing)
+            Dim Resp = MilaLia.Core.Extensions.Collections.Dictionaries.Try(Of Integer, Responsavel)(DcResponsaveis, lnAg.IdResponsavel, Nothing)
 
             Dim LabelResponsavel As String = ""
 
@@ -91,7 +91,7 @@ Public Class GrupoLinhaAgenda
             btApag.BackColor = CorLinha
 
             btApag.CustomTemplate = "BtApagarCaixoteGridFlatDisabled"
-            InovarMais.Core.Web.Style.Styler.ForceApply(btApag)
+            MilaLia.Core.Web.Style.Styler.ForceApply(btApag)
 
             Dim bt As New Button
             bt.Width = 23
@@ -101,7 +101,7 @@ Public Class GrupoLinhaAgenda
             bt.BackColor = CorLinha
 
             bt.CustomTemplate = "EditOnGridLapisVermelho"
-            InovarMais.Core.Web.Style.Styler.ForceApply(bt)
+            MilaLia.Core.Web.Style.Styler.ForceApply(bt)
 
             Dim btPrint As New Button
             btPrint.Text = ""
@@ -334,7 +334,7 @@ Public Class GrupoLinhaAgenda
             Dim nomeFich As String = "Fatura.pdf"
 
             If Not ArquivoDoc Is Nothing Then
-                Me.SendFile(ArquivoDoc, nomeFich, InovarMais.Core.[Shared].DownloadContentType.Edocument)
+                Me.SendFile(ArquivoDoc, nomeFich, MilaLia.Core.[Shared].DownloadContentType.Edocument)
             Else
                 MyMsg.W("Documento Inválido ou não existente")
             End If

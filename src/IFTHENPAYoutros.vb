@@ -33,7 +33,7 @@ Public Class IFTHENPAYoutros
 
         Dim Services As New ConfigMultibancoService
 
-        Dim dados As New List(Of Services.DadosMB)
+        Dim dados As New List(Of Faturacao.Services.DadosMB)
         ' With no service, the list stays empty, so the grid clears and the total shows 0.
         Dim service As ExternalServices.Multibanco.IReferenciasMultibanco = Services.GetService
         If service IsNot Nothing Then

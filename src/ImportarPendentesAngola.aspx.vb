@@ -41,7 +41,7 @@ Public Class ImportarPendentesAngola
     Public Sub PopulateForm(AnoLetivo As Integer, listaAnosLetivos As List(Of Integer))
 
         Me.ListaAnosLetivos = listaAnosLetivos
-        CnnIdent = Configuration.ConfigurationManager.ConnectionStrings("IdentificacaoCnnStr").ConnectionString
+        CnnIdent = System.Configuration.ConfigurationManager.ConnectionStrings("IdentificacaoCnnStr").ConnectionString
         Dim DadosAcessoSvc As New Faturacao.API.V1.AcessoAoServico(CnnIdent)
         DadosAcesso = DadosAcessoSvc.Get(1)
         If DadosAcesso Is Nothing Then DadosAcesso = New Faturacao.ExternalServices.Domain.AcessoServico()

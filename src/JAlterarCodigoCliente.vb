@@ -1,4 +1,4 @@
-Imports InovarMais.Core.Web
+Imports MilaLia.Core.Web
 Imports Faturacao.ExternalServices
 Imports Faturacao.ExternalServices.Domain
 Imports Faturacao.Web.Services

@@ -61,7 +61,7 @@ Public Class JAplicarPlanosProdutosAgendaAlunos
 
     Public Event MudouAnoLetivo(AnoLetivo As Integer)
 
-    Private _DcIdAlunoDadosAnoLetivo As Dictionary(Of Integer, ExternalServices.Domain.DadosAluno) = New Dictionary(Of Integer, ExternalServices.Domain.DadosAluno)
+    Private _DcIdAlunoDadosAnoLetivo As Dictionary(Of Integer, DadosAluno) = New Dictionary(Of Integer, DadosAluno)
     Private _NIFEscola As String = ""
 
     Private IDUtilizador As String = ""
@@ -79,7 +79,7 @@ Public Class JAplicarPlanosProdutosAgendaAlunos
     ''' Dirty warnings are off while the form is filled, so programmatic changes do not mark it
     ''' dirty. The plan and year combos must be set before Preenche, which reads the year.
     ''' </summary>
-    Public Sub PopulateForm(Plano As PlanoPagamento, AnoLetivo As Integer, LstPlanos As List(Of PlanoPagamento), DcIdAlunoDadosAnoLetivo As Dictionary(Of Integer, ExternalServices.Domain.DadosAluno), ListaAnosLetivos As List(Of Integer))
+    Public Sub PopulateForm(Plano As PlanoPagamento, AnoLetivo As Integer, LstPlanos As List(Of PlanoPagamento), DcIdAlunoDadosAnoLetivo As Dictionary(Of Integer, DadosAluno), ListaAnosLetivos As List(Of Integer))
         dirtyWarning.SetOriginalWarningControlTemplate()
         dirtyWarning.SetWarningsToEnableTo(False)
 
@@ -142,11 +142,11 @@ Public Class JAplicarPlanosProdutosAgendaAlunos
         ' Students in the year data without an agenda get a placeholder agenda so they can be
         ' listed. Only those whose NIF passes Utils.ValidaNIF get one.
         Dim DcIdAlunoAgenda As Dictionary(Of Integer, Integer) = LstAgendas.Select(Function(x) x.IdAluno).Distinct().ToDictionary(Function(x) x, Function(y) 0)
-        Dim DcIdAlunoFalta As Dictionary(Of Integer, ExternalServices.Domain.DadosAluno) = _DcIdAlunoDadosAnoLetivo.Where(Function(x) Not DcIdAlunoAgenda.ContainsKey(x.Key) And Utils.ValidaNIF(x.Value.Nif)).ToDictionary(Function(x) x.Key, Function(y) y.Value)
+        Dim DcIdAlunoFalta As Dictionary(Of Integer, DadosAluno) = _DcIdAlunoDadosAnoLetivo.Where(Function(x) Not DcIdAlunoAgenda.ContainsKey(x.Key) And Utils.ValidaNIF(x.Value.Nif)).ToDictionary(Function(x) x.Key, Function(y) y.Value)
 
         Dim AnoLetivo As Integer = CmbAnoLetivo.SelectedValue
         For Each Id As Integer In DcIdAlunoFalta.Keys
-            Dim Dados As ExternalServices.Domain.DadosAluno = DcIdAlunoFalta(Id)
+            Dim Dados As DadosAluno = DcIdAlunoFalta(Id)
             ' The placeholder is built with 0 as its first argument.
             Dim Novo As New Agenda(0, AnoLetivo, Id, Dados.Nif)
             LstAgendas.Add(Novo)
@@ -192,7 +192,7 @@ Public Class JAplicarPlanosProdutosAgendaAlunos
             Dim Situacao As String = ""
             Dim Nif As String = ""
             If _DcIdAlunoDadosAnoLetivo.ContainsKey(Agenda.IdAluno) Then
-                Dim OAluno As ExternalServices.Domain.DadosAluno = _DcIdAlunoDadosAnoLetivo(Agenda.IdAluno)
+                Dim OAluno As DadosAluno = _DcIdAlunoDadosAnoLetivo(Agenda.IdAluno)
                 Nome = OAluno.Nome
                 Processo = OAluno.NumProcesso.ToString()
                 Situacao = OAluno.SituacaoAbr
@@ -220,7 +220,7 @@ Public Class JAplicarPlanosProdutosAgendaAlunos
         ' When any year, class or situation is ticked, the list is rebuilt from DcDados by process
         ' number, so the name or process text filter is ignored.
         If lstAnos.Any OrElse lstTurmas.Any() OrElse lstSituacao.Any() Then
-            Dim LstDadosAlunos As IEnumerable(Of ExternalServices.Domain.DadosAluno) = _DcIdAlunoDadosAnoLetivo.Values.Select(Function(x) x)
+            Dim LstDadosAlunos As IEnumerable(Of DadosAluno) = _DcIdAlunoDadosAnoLetivo.Values.Select(Function(x) x)
             If lstAnos.Any Then LstDadosAlunos = LstDadosAlunos.Where(Function(x) x.AnoEscolarDescricao.IsIn(lstAnos.ToArray()))
             If lstTurmas.Any Then LstDadosAlunos = LstDadosAlunos.Where(Function(x) x.Turma.IsIn(lstTurmas.ToArray()))
             If lstSituacao.Any Then LstDadosAlunos = LstDadosAlunos.Where(Function(x) x.SituacaoAbr.IsIn(lstSituacao.ToArray()))

@@ -485,7 +485,7 @@ Public Class JAvisosFaturacao
     ''' <summary>
     ''' Returns Nothing when the item is not a panel item or its panel is not a T.
     ''' </summary>
-    Public Function TryCastObjectPanelTo(Of T As Control)(ByVal item As ListViewItem) As T
+    Public Function TryCastObjectPanelTo(Of T As {Class, Control})(ByVal item As ListViewItem) As T
         Dim itemContainer = TryCast(item, ListViewPanelItem)
         If (itemContainer Is Nothing) Then
             Return Nothing

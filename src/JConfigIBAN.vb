@@ -1,10 +1,10 @@
 Imports Faturacao.ExternalServices.Domain
 Imports Faturacao.Services
-Imports InovarMais.Core.Web
+Imports MilaLia.Core.Web
 
 
 Public Class JConfigIBAN
-    Inherits InovarMais.Core.Web.FormBase
+    Inherits MilaLia.Core.Web.FormBase
 
     Private _serv As Faturacao.Services.ConfiguracoesGeraisService
     Private _conf As ExternalServices.Domain.ConfiguracoesGerais
@@ -15,7 +15,7 @@ Public Class JConfigIBAN
     ''' set here.
     ''' </summary>
     Public Sub PopulateForm()
-        _serv = New Services.ConfiguracoesGeraisService(InovarMais.Core.Web.ApplicationHelper.GetCnnStrIdent)
+        _serv = New Faturacao.Services.ConfiguracoesGeraisService(ApplicationHelper.GetCnnStrIdent)
         CarregaDados()
         PreencheGrid(_conf.LstIBANs)
     End Sub

@@ -10,8 +10,8 @@ Public Class JConfigurarMovBanc
 
     Dim _listaModosPagamento As New List(Of ModosPagamento)
 
-    Dim _confServ As Services.ConfiguracoesGeraisService
-    Dim _confGeral As ConfiguracoesGerais
+    Dim _confServ As Faturacao.Services.ConfiguracoesGeraisService
+    Dim _confGeral As ExternalServices.Domain.ConfiguracoesGerais
     Dim _lstBancos As New List(Of ContasBancarias)
 
     Private IDUtilizador As String
@@ -25,10 +25,10 @@ Public Class JConfigurarMovBanc
     Public Sub PopulateForm()
         dirtyWarning.SetOriginalWarningControlTemplate()
         dirtyWarning.SetWarningsToEnableTo(False)
-        Dim ap As New Faturacao.API.V1.AcessoAoServico(MilaLia.Core.Web.ApplicationHelper.GetCnnStrIdent)
+        Dim ap As New Faturacao.API.V1.AcessoAoServico(ApplicationHelper.GetCnnStrIdent)
         _dadosAcesso = ap.Get(1)
 
-        _confServ = New Faturacao.Services.ConfiguracoesGeraisService(MilaLia.Core.Web.ApplicationHelper.GetCnnStrIdent)
+        _confServ = New Faturacao.Services.ConfiguracoesGeraisService(ApplicationHelper.GetCnnStrIdent)
         _confGeral = _confServ.GetConfiguracoesGerais
 
         CarregaModosPagamento()

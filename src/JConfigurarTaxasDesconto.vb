@@ -3,7 +3,7 @@ Imports Faturacao.DBASE.Services
 Imports Faturacao.ExternalServices.Domain
 
 Public Class JConfigurarTaxasDesconto
-    Inherits InovarMais.Core.Web.FormBase
+    Inherits MilaLia.Core.Web.FormBase
     Public Event Gravou()
     Dim dirtyWarning As New WarningOnDirty
     Dim _lstDados As New List(Of TipoTaxaDesconto)

@@ -38,7 +38,7 @@ Public Class JConfirmaEnvioEmail
 
         ' The 2ª Via box is hidden for this school, so while it stays unchecked the copy count
         ' always comes from the combo.
-        If Services.FaturacaoService.UsaInovar_SAGE(SessionHelper.NIFEscola) Then
+        If Faturacao.Services.FaturacaoService.UsaInovar_SAGE(SessionHelper.NIFEscola) Then
             Chk2Via.Visible = False
         End If
     End Sub
@@ -50,7 +50,7 @@ Public Class JConfirmaEnvioEmail
         _dcDocsCliente = dcDocsCliente
         btVerEmails.Visible = False
 
-        If Services.FaturacaoService.UsaInovar_SAGE(SessionHelper.NIFEscola) Then
+        If Faturacao.Services.FaturacaoService.UsaInovar_SAGE(SessionHelper.NIFEscola) Then
             Chk2Via.Visible = False
         End If
     End Sub

@@ -1,5 +1,5 @@
 Partial Class JDadosFaturar
-    Inherits InovarMais.Core.Web.FormBase
+    Inherits MilaLia.Core.Web.FormBase
 
     'NOTE: The following procedure is required by the WebGUI Form Designer
     'It can be modified using the WebGUI Form Designer.  
@@ -982,5 +982,69 @@ Partial Class JDadosFaturar
         Me.ResumeLayout(False)
 
     End Sub
+
+    Friend WithEvents ToolTip1 As Gizmox.WebGUI.Forms.ToolTip
+    Private WithEvents DGResultados As Gizmox.WebGUI.Forms.DataGridView
+    Friend WithEvents dgImgStatus As Gizmox.WebGUI.Forms.DataGridViewImageColumn
+    Friend WithEvents dgtEntidade As Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents dgtNif As Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents dgtTotal As Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
+    Private WithEvents BtFaturar As Gizmox.WebGUI.Forms.Button
+    Friend WithEvents Label1 As Gizmox.WebGUI.Forms.Label
+    Friend WithEvents TxtTotal As Gizmox.WebGUI.Forms.TextBox
+    Friend WithEvents Label2 As Gizmox.WebGUI.Forms.Label
+    Friend WithEvents DpDataVencimento As Gizmox.WebGUI.Forms.DateTimePicker
+    Friend WithEvents Label3 As Gizmox.WebGUI.Forms.Label
+    Friend WithEvents Label4 As Gizmox.WebGUI.Forms.Label
+    Friend WithEvents TxtDias As Gizmox.WebGUI.Forms.TextBox
+    Friend WithEvents Label5 As Gizmox.WebGUI.Forms.Label
+    Friend WithEvents CmbTipoDoc As Gizmox.WebGUI.Forms.ComboBox
+    Friend WithEvents DpDataDoc As Gizmox.WebGUI.Forms.DateTimePicker
+    Friend WithEvents Label6 As Gizmox.WebGUI.Forms.Label
+    Friend WithEvents ChkAgrupar As Gizmox.WebGUI.Forms.CheckBox
+    Friend WithEvents dgtDD As Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents PanelModoPag As Gizmox.WebGUI.Forms.Panel
+    Friend WithEvents cmbModoPag As Gizmox.WebGUI.Forms.ComboBox
+    Friend WithEvents lblModoPag As Gizmox.WebGUI.Forms.Label
+    Friend WithEvents dgtSerie As Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents TabControl1 As Gizmox.WebGUI.Forms.TabControl
+    Friend WithEvents TabFaturasVendas As Gizmox.WebGUI.Forms.TabPage
+    Friend WithEvents Panel1 As Gizmox.WebGUI.Forms.Panel
+    Friend WithEvents TabNotasCredito As Gizmox.WebGUI.Forms.TabPage
+    Private WithEvents DGNotasCredito As Gizmox.WebGUI.Forms.DataGridView
+    Friend WithEvents DataGridViewTextBoxColumn1 As Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn2 As Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn4 As Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn5 As Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewImageColumn1 As Gizmox.WebGUI.Forms.DataGridViewImageColumn
+    Friend WithEvents Panel2 As Gizmox.WebGUI.Forms.Panel
+    Friend WithEvents txtTotalNC As Gizmox.WebGUI.Forms.TextBox
+    Friend WithEvents Label8 As Gizmox.WebGUI.Forms.Label
+    Friend WithEvents Panel3 As Gizmox.WebGUI.Forms.Panel
+    Friend WithEvents Panel4 As Gizmox.WebGUI.Forms.Panel
+    Friend WithEvents DpDataNotaCredito As Gizmox.WebGUI.Forms.DateTimePicker
+    Friend WithEvents Label9 As Gizmox.WebGUI.Forms.Label
+    Friend WithEvents dgtFatura As Gizmox.WebGUI.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents dgChkEmitirNC As Gizmox.WebGUI.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents chkSelNC As Gizmox.WebGUI.Forms.CheckBox
+    Friend WithEvents lblDataUltimoDoc As Gizmox.WebGUI.Forms.Label
+    Friend WithEvents Label10 As Gizmox.WebGUI.Forms.Label
+    Friend WithEvents Label12 As Gizmox.WebGUI.Forms.Label
+    Friend WithEvents lblDataDoUltimaNC As Gizmox.WebGUI.Forms.Label
+    Friend WithEvents cmbCAE As Gizmox.WebGUI.Forms.ComboBox
+    Friend WithEvents lblCae As Gizmox.WebGUI.Forms.Label
+    Friend WithEvents lblCAENC As Gizmox.WebGUI.Forms.Label
+    Friend WithEvents cmbCAENC As Gizmox.WebGUI.Forms.ComboBox
+    Friend WithEvents lblObs As Gizmox.WebGUI.Forms.Label
+    Friend WithEvents txtObs As Gizmox.WebGUI.Forms.TextBox
+    Friend WithEvents pnlConta As Gizmox.WebGUI.Forms.Panel
+    Friend WithEvents Label11 As Gizmox.WebGUI.Forms.Label
+    Friend WithEvents CmbConta As Gizmox.WebGUI.Forms.ComboBox
+    Private WithEvents btConfigurarSeries As Gizmox.WebGUI.Forms.Button
+    Friend WithEvents pnlSeriesInvalidas As Gizmox.WebGUI.Forms.Panel
+    Friend WithEvents lbErrosSeries As Gizmox.WebGUI.Forms.Label
+    Friend WithEvents cmbSerie As Gizmox.WebGUI.Forms.ComboBox
+    Friend WithEvents Label13 As Gizmox.WebGUI.Forms.Label
+    Friend WithEvents mskHora As Gizmox.WebGUI.Forms.MaskedTextBox
 
 End Class

@@ -26,7 +26,7 @@ Public Class JEditarLinhaAgendaAvancado
     ''' This fills the form from the line being edited. All fields are loaded before the dirty
     ''' warnings are enabled.
     ''' </summary>
-    Public Sub PopulateForm(Agenda As DBASE.Models.Agenda.Agenda, LinhaAgenda As DBASE.Models.Agenda.LinhaAgenda, LinhasAgr As List(Of DBASE.Models.Agenda.LinhaAgenda), DcProdutos As Dictionary(Of Integer, API.V1.Artigos))
+    Public Sub PopulateForm(Agenda As DBASE.Models.Agenda.Agenda, LinhaAgenda As DBASE.Models.Agenda.LinhaAgenda, LinhasAgr As List(Of DBASE.Models.Agenda.LinhaAgenda), DcProdutos As Dictionary(Of Integer, ExternalServices.Domain.Artigos))
         dirtyWarning.SetOriginalWarningControlTemplate()
         ' Warnings stay off while the fields are filled from the line, so loading does not count
         ' as an edit. They are switched back on at the end.
@@ -198,7 +198,7 @@ Public Class JEditarLinhaAgendaAvancado
         End If
 
         ' IdProduto comes from the combo, whose values are exactly the keys of DcProdutos.
-        Dim Produto As API.V1.Artigos = MilaLia.Core.Extensions.Collections.Dictionaries.Try(Of Integer, API.V1.Artigos)(DcProdutos, IdProduto, Nothing)
+        Dim Produto As ExternalServices.Domain.Artigos = MilaLia.Core.Extensions.Collections.Dictionaries.Try(Of Integer, ExternalServices.Domain.Artigos)(DcProdutos, IdProduto, Nothing)
 
         Dim ValorProduto As Double = 0
         If IsNumeric(TxtValor.Text) Then
@@ -310,7 +310,7 @@ Public Class JEditarLinhaAgendaAvancado
             Exit Sub
         End If
         Dim intID As Integer = CmbProdutos.SelectedValue
-        Dim pPLano As API.V1.Artigos = MilaLia.Core.Extensions.Collections.Dictionaries.Try(Of Integer, API.V1.Artigos)(DcProdutos, intID, Nothing)
+        Dim pPLano As ExternalServices.Domain.Artigos = MilaLia.Core.Extensions.Collections.Dictionaries.Try(Of Integer, ExternalServices.Domain.Artigos)(DcProdutos, intID, Nothing)
         If pPLano Is Nothing Then Exit Sub
 
         TxtValor.Text = pPLano.Preco.ToString("0.00")

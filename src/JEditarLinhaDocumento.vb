@@ -16,7 +16,7 @@ Public Class JEditarLinhaDocumento
     Private ApiAgenda As DBASE.Services.Agendas.AgendaService
 
     Private dirtyWarning As New WarningOnDirty
-    Private _usarDalraBex As Boolean = Services.FaturacaoService.UsaDalraBex(SessionHelper.NIFEscola)
+    Private _usarDalraBex As Boolean = Faturacao.Services.FaturacaoService.UsaDalraBex(SessionHelper.NIFEscola)
     Private _usaQtVariavel As Boolean = ApplicationHelper.UsaQuantidadesNasNotasDeCredito(SessionHelper.NIFEscola)
 
     Sub PopulateForm(ByVal LinhaAgenda As DBASE.Models.Agenda.LinhaAgenda)

@@ -8,7 +8,7 @@ Partial Public Class JEditarLinhaPlanoV2
 
 #Region "Declarações"
     Private CnnIdent As String = ""
-    Private DcProdutos As New Dictionary(Of Integer, Faturacao.Artigos)
+    Private DcProdutos As New Dictionary(Of Integer, ExternalServices.Domain.Artigos)
     Private LinhaPlano As New LinhasPlano
 
     Public Novo As Boolean = False

@@ -23,7 +23,7 @@ Public Class JEditarMandatos
     Public Event GravouDados(Mandato As Mandatos)
 
     Private APICredor As API.V2.DadosDoCredor
-    Private DadosCredor As DadosCredor
+    Private DadosCredor As ExternalServices.Domain.DadosCredor
 
     Public Sub PopulateForm(IdResponsavel As Integer, IdAluno As Integer, NIF As String, NomeCli As String)
 

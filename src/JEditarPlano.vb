@@ -15,7 +15,7 @@ Public Class JEditarPlano
         dirtyWarning.SetWarningsToEnableTo(False)
         dirtyWarning.SetOriginalWarningControlTemplate()
 
-        CnnIdent = Configuration.ConfigurationManager.ConnectionStrings("IdentificacaoCnnStr").ConnectionString
+        CnnIdent = System.Configuration.ConfigurationManager.ConnectionStrings("IdentificacaoCnnStr").ConnectionString
         Me.Plano = Plano
         Me.ListaAnos = ListaAnos
 

@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class JEditarProdutoCiclo
-    Inherits InovarMais.Core.Web.FormBase
+    Inherits MilaLia.Core.Web.FormBase
 
     'Descartar substituições de formulário para limpar a lista de componentes.
     <System.Diagnostics.DebuggerNonUserCode()> _

@@ -1,4 +1,4 @@
-Imports InovarMais.Core.Extensions.Collections
+Imports MilaLia.Core.Extensions.Collections
 
 ''' <summary>
 ''' Popup that edits one product configuration for a level of education and SIGE meal grouping, and

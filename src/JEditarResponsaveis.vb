@@ -1,4 +1,4 @@
-Imports InovarMais.Core.General
+Imports MilaLia.Core.General
 Imports Faturacao.Services
 Imports Faturacao.API.V1
 Imports Faturacao.API.V2
@@ -10,7 +10,7 @@ Imports Faturacao.ExternalServices.Domain
 ''' optionally registers the person as a billing client, saves, then closes and raises GravouDados.
 ''' </summary>
 Public Class JEditarResponsaveis
-    Inherits InovarMais.Core.Web.FormBase
+    Inherits MilaLia.Core.Web.FormBase
     Dim CnnIdent As String = ""
     Dim ApiResponsaveis As ResponsaveisFinanceiros
     Dim ApiMandatos As MandatosCliente
@@ -23,7 +23,7 @@ Public Class JEditarResponsaveis
     Dim LstFiliacao As List(Of Responsavel)
     Dim DadosAcesso As AcessoServico
     Dim dirtyWarning As WarningOnDirty = New WarningOnDirty
-    Dim Aluno As ExternalServices.Domain.DadosAluno
+    Dim Aluno As DadosAluno
     ''' <summary>
     ''' Known billing clients keyed by NIF, loaded in PopulateForm and consulted by CheckCliente
     ''' before the web service.
@@ -36,7 +36,7 @@ Public Class JEditarResponsaveis
     ''' </summary>
     Dim _ValidaCampoNifEntidade As Boolean = True
 
-    Public Sub PopulateForm(ByVal Resp As Responsavel, ByVal LstFiliacao As List(Of Responsavel), ByVal Aluno As ExternalServices.Domain.DadosAluno)
+    Public Sub PopulateForm(ByVal Resp As Responsavel, ByVal LstFiliacao As List(Of Responsavel), ByVal Aluno As DadosAluno)
         ' Warnings stay off while the fields are filled in code, so loading does not mark the form
         ' dirty. They are re-enabled at the end, and also by PreencheCampos.
         dirtyWarning.SetOriginalWarningControlTemplate()

@@ -9,7 +9,7 @@ Imports Faturacao.ExternalServices
 ''' and without duplicates.
 ''' </summary>
 Public Class JEscolherProdutos
-    Inherits InovarMais.Core.Web.FormBase
+    Inherits MilaLia.Core.Web.FormBase
 
     Private _cnnIdent As String = ""
 
@@ -33,7 +33,7 @@ Public Class JEscolherProdutos
         ' as a user edit.
         dirtyWarning.SetWarningsToEnableTo(False)
         dirtyWarning.SetOriginalWarningControlTemplate()
-        _cnnIdent = Configuration.ConfigurationManager.ConnectionStrings("IdentificacaoCnnStr").ConnectionString
+        _cnnIdent = System.Configuration.ConfigurationManager.ConnectionStrings("IdentificacaoCnnStr").ConnectionString
         _permiteSoEscolherUm = permiteSoEscolherUm
         If _permiteSoEscolherUm Then
             chkSelTodos.Visible = False

@@ -42,7 +42,7 @@ Public Class JEstornoRecibos
 
         _ListaRecibos = ListaRecibos
 
-        Dim ApiAcessoServico As New Faturacao.API.V1.AcessoAoServico(Faturacao.ApplicationHelper.GetCnnStrIdent)
+        Dim ApiAcessoServico As New Faturacao.API.V1.AcessoAoServico(ApplicationHelper.GetCnnStrIdent)
         Me.DadosAcesso = ApiAcessoServico.[Get](1)
 
         PreencheComboTipoDoc()
@@ -84,7 +84,7 @@ Public Class JEstornoRecibos
 
         For Each Item In _ListaRecibos
             ' Every row starts ticked, so all receipts are reversed unless the user unticks some.
-            Dim Pos As Integer = DGDocumentos.Rows.Add(Item.DescricaoDoc, Item.DataDoc.ToString("dd-MM-yyyy"), Item.TotalDocumento.ToString("0.00") & " " & Faturacao.ApplicationHelper.GetMoeda(Faturacao.SessionHelper.NIFEscola), True)
+            Dim Pos As Integer = DGDocumentos.Rows.Add(Item.DescricaoDoc, Item.DataDoc.ToString("dd-MM-yyyy"), Item.TotalDocumento.ToString("0.00") & " " & ApplicationHelper.GetMoeda(SessionHelper.NIFEscola), True)
             Dim DR = DGDocumentos.Rows(Pos)
             ' GetLinhasSelecionadas reads the receipt back from the row Tag.
             DR.Tag = Item
@@ -320,7 +320,7 @@ Public Class JEstornoRecibos
     ''' </summary>
     Private Function SeriesValidas(MostrarErro As Boolean) As Boolean
 
-        Dim ApiAcessoServico As New Faturacao.API.V1.AcessoAoServico(Faturacao.ApplicationHelper.GetCnnStrIdent)
+        Dim ApiAcessoServico As New Faturacao.API.V1.AcessoAoServico(ApplicationHelper.GetCnnStrIdent)
         Dim DadosAcesso = ApiAcessoServico.[Get](1)
         Dim ListaDeSeries = ApiAcessoServico.GetListaSeriesRecibos()
 
@@ -372,7 +372,7 @@ Public Class JEstornoRecibos
     End Sub
     Private Sub PreencheComboSerie()
 
-        Dim ApiAcessoServico As New Faturacao.API.V1.AcessoAoServico(Faturacao.ApplicationHelper.GetCnnStrIdent)
+        Dim ApiAcessoServico As New Faturacao.API.V1.AcessoAoServico(ApplicationHelper.GetCnnStrIdent)
         Dim ListaDeSeries = ApiAcessoServico.GetListaSeriesRecibos()
 
         Dim Tipo As String = cmbTipoDoc.SelectedValue

@@ -162,7 +162,7 @@ Partial Public Class JExtratoContaCorrente
         chk.CheckAlign = System.Drawing.ContentAlignment.MiddleCenter
         Row.SubItems.Add(chk)
         Row.BackColor = corGrupo
-        Row.Font = New Font(Me.Font, Drawing.FontStyle.Regular)
+        Row.Font = New Font(Me.Font, System.Drawing.FontStyle.Regular)
         Row.Update()
         ' GetListaSelecionada reads the selected customers back from Tag, so every row must carry
         ' its ContaCorrenteEstruturada here.
@@ -237,7 +237,7 @@ Partial Public Class JExtratoContaCorrente
     ''' Returns Nothing when the item is Nothing, is not a panel item, or holds a panel of another
     ''' type.
     ''' </summary>
-    Public Function TryCastObjectPanelTo(Of T As Control)(item As ListViewItem) As T
+    Public Function TryCastObjectPanelTo(Of T As {Class, Control})(item As ListViewItem) As T
         Dim ListViewPanel As ListViewPanelItem = TryCast(item, ListViewPanelItem)
         If ListViewPanel Is Nothing Then
             Return Nothing

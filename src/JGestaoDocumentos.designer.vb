@@ -53,6 +53,16 @@ Partial Class JGestaoDocumentos
     Friend WithEvents lblDataDoc As Gizmox.WebGUI.Forms.Label
     Friend WithEvents Label8 As Gizmox.WebGUI.Forms.Label
 
+    Private WithEvents DGDocumentos As Gizmox.WebGUI.Forms.DataGridView
+    Private WithEvents BtRefrescar As Gizmox.WebGUI.Forms.Button
+    Private WithEvents BtEnviarEmail As Gizmox.WebGUI.Forms.Button
+    Private WithEvents DGEmails As Gizmox.WebGUI.Forms.DataGridView
+    Private WithEvents BtImprimirTodasVendas As Gizmox.WebGUI.Forms.Button
+    Private WithEvents btnAnularDocumento As Gizmox.WebGUI.Forms.Button
+    Private WithEvents btGerarRefe As Gizmox.WebGUI.Forms.Button
+    Private WithEvents btAnularSelecionados As Gizmox.WebGUI.Forms.Button
+    Private WithEvents BtExportarDados As Gizmox.WebGUI.Forms.Button
+
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
         Dim DataGridViewCellStyle1 As Gizmox.WebGUI.Forms.DataGridViewCellStyle = New Gizmox.WebGUI.Forms.DataGridViewCellStyle()

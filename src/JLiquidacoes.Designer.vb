@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class JLiquidacoes
-    Inherits InovarMais.Core.Web.FormBase
+    Inherits MilaLia.Core.Web.FormBase
 
     'Form esquerda sobrepõe a euser control substituindo o dispose para limpar os componentes.
     <System.Diagnostics.DebuggerNonUserCode()> _

@@ -16,7 +16,7 @@ Imports Gizmox.WebGUI.Forms
 Imports System.Drawing
 
 Public Class JLiquidacoes
-    Inherits InovarMais.Core.Web.FormBase
+    Inherits MilaLia.Core.Web.FormBase
 
 #Region "Variáveis"
     Private DadosAcesso As AcessoServico
@@ -165,7 +165,7 @@ Public Class JLiquidacoes
         Dim DR = DGLiquidacoes.CurrentRow
         Dim Doc = TryCast(DR.Tag, Faturacao.ExternalServices.Domain.Recibos)
 
-        Dim Ws As New WsFaturacaoDocumentosV2(DadosAcesso)
+        Dim Ws As New Faturacao.ExternalServices.WebServiceFaturacao.Documentos.WsFaturacaoDocumentosV2(DadosAcesso)
         Dim Bytes() As Byte = Ws.ImprimirRecibo(Doc, PapelA5, ComLogotipo, IdVia)
         If Bytes Is Nothing Then
             MyMsg.W("Erro ao imprimir recibo.")
@@ -177,7 +177,7 @@ Public Class JLiquidacoes
         Dim nomeDoc As String = (Doc.NifEntidade & "-" & Doc.TipoDoc & Doc.Serie & Doc.Numero & ".pdf")
 
         ' The PDF is sent before any email, so an email failure does not stop the download.
-        SendFile(Bytes, nomeDoc, InovarMais.Core.[Shared].DownloadContentType.Pdf)
+        SendFile(Bytes, nomeDoc, MilaLia.Core.[Shared].DownloadContentType.Pdf)
 
         If Bytes Is Nothing = False Then
             If EnviarEmail Then

@@ -1,15 +1,15 @@
 Imports Faturacao.Web.Services
-Imports InovarMais.Core.Extensions
-Imports InovarMais.Core.Extensions.Data
-Imports InovarMais.Core.Extensions.Collections
+Imports MilaLia.Core.Extensions
+Imports MilaLia.Core.Extensions.Data
+Imports MilaLia.Core.Extensions.Collections
 Imports System.Data.SqlClient
 Imports Faturacao.ExternalServices.WebServiceFaturacao.Clientes
 Imports Faturacao.ExternalServices
 Imports Faturacao.ExternalServices.Catalogo
 Imports Faturacao.ExternalServices.Domain
 Imports Faturacao.ExternalServices.Pagamentos
-Imports InovarMais.Core.Web
-Imports InovarMais.Core.Shared
+Imports MilaLia.Core.Web
+Imports MilaLia.Core.Shared
 Imports Gizmox.WebGUI.Forms
 
 Partial Public Class JMapaPendentes
@@ -367,7 +367,7 @@ Partial Public Class JMapaPendentes
     ''' <summary>
     ''' Returns Nothing when the item is not a panel item or its panel is of another type.
     ''' </summary>
-    Public Function TryCastObjectPanelTo(Of T As Gizmox.WebGUI.Forms.Control)(ByVal item As ListViewItem) As T
+    Public Function TryCastObjectPanelTo(Of T As {Class, Gizmox.WebGUI.Forms.Control})(ByVal item As ListViewItem) As T
         Dim PanelItem As ListViewPanelItem = TryCast(item, ListViewPanelItem)
         If PanelItem Is Nothing Then
             Return Nothing
@@ -996,7 +996,7 @@ Partial Public Class JMapaPendentes
             ColumnToSort = 0
 
             ' Initialize the sort order to 'none'.
-            OrderOfSort = SortOrder.None
+            OrderOfSort = SortOrder.Unspecified
 
             ' Initialize the CaseInsensitiveComparer object.
             ObjectCompare = New CaseInsensitiveComparer()

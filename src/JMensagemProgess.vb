@@ -1,5 +1,5 @@
 Imports System
-Imports TaskService
+Imports Faturacao.Web.TaskService
 Imports Gizmox.WebGUI.Forms
 
 Public Class JMensagemProgess : Inherits MilaLia.Core.Web.FormBase

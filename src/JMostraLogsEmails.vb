@@ -1,5 +1,5 @@
 Public Class JMostraLogsEmails
-   Inherits InovarMais.Core.Web.FormBase
+   Inherits MilaLia.Core.Web.FormBase
 
    Public Sub PopulateForm(Avisos As List(Of Logs.Models.GenericLog(Of Logs.Models.EnvioDeEmail)))
       Dim lista As New List(Of Logs.Models.EnvioDeEmail)

@@ -10,7 +10,7 @@ Public Class JMultiproduto
     Private _dadosAcesso As AcessoServico
     Public GravouDados As System.Action
 
-    Private _produtos As List(Of Faturacao.DBASE.Models.Produto.Artigos)
+    Private _produtos As List(Of ExternalServices.Domain.Artigos)
 
     Private dirtyWarning As New WarningOnDirty
     Private _idLancTipo As Integer?
@@ -225,7 +225,7 @@ Public Class JMultiproduto
         ' This comparison is case-sensitive, so typing the same reference in another case looks it
         ' up again.
         If linha.Referencia = "" OrElse linha.Referencia <> referenciaProd Then
-            Dim art As DBASE.Models.Produto.Artigos = _produtos.Find(Function(x) x.Referencia.ToUpper = refUPPER)
+            Dim art As ExternalServices.Domain.Artigos = _produtos.Find(Function(x) x.Referencia.ToUpper = refUPPER)
             If art IsNot Nothing Then
                 linha.Referencia = art.Referencia
                 linha.PrecoUnitario = art.Preco

@@ -27,7 +27,7 @@ Public Class JNotasCredito
 
 
     Private Agenda As DBASE.Models.Agenda.Agenda
-    Private Aluno As Domain.DadosAluno
+    Private Aluno As DadosAluno
     Private DcResponsaveis As Dictionary(Of Integer, Responsavel)
 
     Private LinhasAg As List(Of DBASE.Models.Agenda.LinhaAgenda) = New List(Of DBASE.Models.Agenda.LinhaAgenda)
@@ -81,7 +81,7 @@ Public Class JNotasCredito
 
     Public Sub PopulateForm(ByVal Acesso As AcessoServico,
                             ByVal Agenda As DBASE.Models.Agenda.Agenda,
-                            ByVal Aluno As Domain.DadosAluno,
+                            ByVal Aluno As DadosAluno,
                             ByVal DcResponsaveis As Dictionary(Of Integer, Responsavel))
 
 
@@ -107,8 +107,8 @@ Public Class JNotasCredito
         ' The service list supplies names for NIFs that come with an empty name, so it must load
         ' before PreencheComboClientes. On a repeated NIF the last entry wins.
         Dim ListaClientes = clientsService.GetListaClientes(received)
-        For Each cliente In ListaClientes
-            DcClientesServico(cliente.Nif) = cliente.Nome
+        For Each cli In ListaClientes
+            DcClientesServico(cli.Nif) = cli.Nome
         Next
 
         ' PreencheComboTipoNotas must run before PreencheComboSerie, because the series are

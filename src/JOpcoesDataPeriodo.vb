@@ -7,7 +7,7 @@ Imports Faturacao.Logs.Models
 
 Imports System.Configuration
 
-Imports InovarMais.Core.Web
+Imports MilaLia.Core.Web
 Imports System.Data
 
 Public Class JOpcoesDataPeriodo

@@ -26,7 +26,7 @@ Public Class JOpcoesEnvioEmail
 
         ' For schools where UsaInovar_SAGE is true, the second-copy option is hidden, so only the
         ' combo sets the copy type.
-        If Services.FaturacaoService.UsaInovar_SAGE(SessionHelper.NIFEscola) Then
+        If Faturacao.Services.FaturacaoService.UsaInovar_SAGE(SessionHelper.NIFEscola) Then
             Me.Chk2Via.Visible = False
         End If
 
@@ -47,7 +47,7 @@ Public Class JOpcoesEnvioEmail
         txtMensagem.Text = Mensagem
         txtAssunto.Text = Assunto
 
-        If Services.FaturacaoService.UsaInovar_SAGE(SessionHelper.NIFEscola) Then
+        If Faturacao.Services.FaturacaoService.UsaInovar_SAGE(SessionHelper.NIFEscola) Then
             Me.Chk2Via.Visible = False
         End If
 

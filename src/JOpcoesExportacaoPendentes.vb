@@ -128,7 +128,7 @@ Partial Class JOpcoesExportacaoPendentes
 
                 For Each itemF As DocumentosPendentes In listaDocsF
                     ' Left keeps at most the first 35 characters of the document reference.
-                    Dim Desc As String = "Doc. " & Left(itemF.Documento, 35)
+                    Dim Desc As String = "Doc. " & Microsoft.VisualBasic.Left(itemF.Documento, 35)
                     Dim tipo As String = ""
                     If ListaTipoDocs.ContainsKey(itemF.TipoDoc) Then
                         tipo = ListaTipoDocs(itemF.TipoDoc)

@@ -164,7 +164,7 @@ Public Class JOutrasCobrancasPendentes
     ''' <summary>
     ''' Returns Nothing for a Nothing item, a non-panel item, or a panel of another type.
     ''' </summary>
-    Function TryCastObjectPanelTo(Of T As Control)(ByVal item As ListViewItem) As T
+    Function TryCastObjectPanelTo(Of T As {Class, Control})(ByVal item As ListViewItem) As T
 
         Dim lItemRemessa = TryCast(item, ListViewPanelItem)
         If lItemRemessa Is Nothing Then Return Nothing

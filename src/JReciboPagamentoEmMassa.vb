@@ -55,7 +55,7 @@ Public Class JReciboPagamentoEmMassa
             _modoPagContaCaixa.Add("TRF")
         End If
         dirtyWarning.SetWarningsToEnableTo(True)
-        Dim cnf As New Services.ConfiguracoesGeraisService(ApplicationHelper.GetCnnStrIdent())
+        Dim cnf As New Faturacao.Services.ConfiguracoesGeraisService(ApplicationHelper.GetCnnStrIdent())
         _confGeral = cnf.GetConfiguracoesGerais()
 
         ' Order matters. The account combo must be filled before EscolheModo preselects an
@@ -205,7 +205,7 @@ Public Class JReciboPagamentoEmMassa
         cmbSerie.DisplayMember = "Descricao"
         cmbSerie.ValueMember = "ID"
 
-        Dim SerieService As New Services.FaturacaoService
+        Dim SerieService As New Faturacao.Services.FaturacaoService
         ' From here on DadosAcesso is the record returned by apiAcesso.Get(1), replacing the one
         ' passed to PopulateForm. Type lookups in BtGravar_Click and receipt creation in Executar
         ' use this one. The bank account IDs were built earlier with the old one.

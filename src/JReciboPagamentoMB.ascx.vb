@@ -30,7 +30,7 @@ Partial Public Class JReciboPagamentoMB
     Private _lstSeries As New List(Of SeriesDocs)
 
     Dim _modoPagContaCaixa As New List(Of String)(New String() {"MB", "RPT"})
-    Private _confGeral As ConfiguracoesGerais
+    Private _confGeral As ExternalServices.Domain.ConfiguracoesGerais
     Private _angola As Boolean = False
     Private _listaModosPagamento As New List(Of ModosPagamento)
 
@@ -84,7 +84,7 @@ Partial Public Class JReciboPagamentoMB
 
         dirtyWarning.SetWarningsToEnableTo(True)
 
-        Dim confSerVice As New Services.ConfiguracoesGeraisService(ApplicationHelper.GetCnnStrIdent)
+        Dim confSerVice As New Faturacao.Services.ConfiguracoesGeraisService(ApplicationHelper.GetCnnStrIdent)
         _confGeral = confSerVice.GetConfiguracoesGerais
 
         ' Order matters. The account combo must be bound before the payment-mode combo, because

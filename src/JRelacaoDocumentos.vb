@@ -857,7 +857,7 @@ Partial Public Class JRelacaoDocumentos
             Else
                 ''Caso não seja o recibo é Verificado o periodo de anulação
                 Dim srvCfgGerais As New ConfiguracoesGeraisService(ApplicationHelper.CnnIdent)
-                Dim cfgGerais As ConfiguracoesGerais = srvCfgGerais.GetConfiguracoesGerais
+                Dim cfgGerais As ExternalServices.Domain.ConfiguracoesGerais = srvCfgGerais.GetConfiguracoesGerais
 
                 ' Inovar users skip this rule. For everyone else, when PermitirAnularFASoNoMes is
                 ' set, the month of DataDoc must equal the current month.

@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Class JRelacaoDocumentosV2
-    Inherits InovarMais.Core.Web.FormBase
+    Inherits MilaLia.Core.Web.FormBase
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()>

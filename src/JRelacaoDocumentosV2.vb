@@ -3,10 +3,10 @@ Imports Faturacao.ExternalServices
 Imports Faturacao.ExternalServices.Domain
 Imports System.IO
 Imports Faturacao.ExternalServices.WebServiceFaturacao
-Imports InovarMais.Core.UI.Days
-Imports InovarMais.Core.Extensions.Collections
-Imports InovarMais.Core.Web
-Imports InovarMais.Core.Extensions.Data
+Imports MilaLia.Core.UI.Days
+Imports MilaLia.Core.Extensions.Collections
+Imports MilaLia.Core.Web
+Imports MilaLia.Core.Extensions.Data
 Imports Gizmox.WebGUI.Forms
 
 Public Class JRelacaoDocumentosV2
@@ -242,7 +242,7 @@ Public Class JRelacaoDocumentosV2
 
         Dim cVal As String = "Documento.pdf"
 
-        SendFile(Pdf, cVal, InovarMais.Core.Shared.DownloadContentType.PDF)
+        SendFile(Pdf, cVal, MilaLia.Core.Shared.DownloadContentType.PDF)
 
         If Pdf IsNot Nothing Then
             If EnviarEmail Then
@@ -343,7 +343,7 @@ Public Class JRelacaoDocumentosV2
         End If
 
         Dim cVal = objRecibo.NifEntidade & "-" & objRecibo.TipoDoc & objRecibo.Serie & objRecibo.Numero & ".pdf"
-        SendFile(pdf, cVal, InovarMais.Core.Shared.DownloadContentType.PDF)
+        SendFile(pdf, cVal, MilaLia.Core.Shared.DownloadContentType.PDF)
         If pdf IsNot Nothing Then
             If EnviarEmail Then
                 For Each Email In LstEmailPara
@@ -585,7 +585,7 @@ Public Class JRelacaoDocumentosV2
         Dim Buffer As Byte() = Ms.ToArray()
 
 
-        SendFile(Buffer, "Documentos.xls", InovarMais.Core.Shared.DownloadContentType.Excel)
+        SendFile(Buffer, "Documentos.xls", MilaLia.Core.Shared.DownloadContentType.Excel)
     End Sub
     Private Sub BtExportarDados_Click(sender As Object, e As EventArgs) Handles BtExportarDados.Click
 

@@ -139,8 +139,8 @@ Public Class JResultadosFaturacao
     End Sub
     Private Sub ImprimirNotaPagamento(Res As ResultadosFaturacao)
         Dim fImp As JOcoesImpressaoNotasPag = New JOcoesImpressaoNotasPag
-        Dim Lista As List(Of NotaPagamento) = New List(Of NotaPagamento)
-        Dim not1 As NotaPagamento = New NotaPagamento(Res.IdDoc, Nothing, Nothing, Res.NomeEntidade, Res.DescricaoNotaPagto, Res.CodEntidade, Res.TipoDocExtenal, Res.Serie, Res.Numero, Res.Nif, Nothing, "", "", New List(Of NotaPagamento.DocumentoAssociado))
+        Dim Lista As List(Of ExternalServices.Domain.NotaPagamento) = New List(Of ExternalServices.Domain.NotaPagamento)
+        Dim not1 As ExternalServices.Domain.NotaPagamento = New ExternalServices.Domain.NotaPagamento(Res.IdDoc, Nothing, Nothing, Res.NomeEntidade, Res.DescricaoNotaPagto, Res.CodEntidade, Res.TipoDocExtenal, Res.Serie, Res.Numero, Res.Nif, Nothing, "", "", New List(Of ExternalServices.Domain.NotaPagamento.DocumentoAssociado))
         Lista.Add(not1)
         taxaCambio = ApplicationHelper.TaxaEuroMeticais
         fImp.PopulateForm(Lista)
@@ -166,7 +166,7 @@ Public Class JResultadosFaturacao
     ''' Prints a payment note through MapasService and downloads it. The email settings come from
     ''' the options dialog.
     ''' </summary>
-    Private Sub ConfirmouImprimirNotaPagamento(Documento As NotaPagamento, EnviarEmail As Boolean, EmailDe As String, ListEmailPara As List(Of String), Assunto As String, Mensagem As String)
+    Private Sub ConfirmouImprimirNotaPagamento(Documento As ExternalServices.Domain.NotaPagamento, EnviarEmail As Boolean, EmailDe As String, ListEmailPara As List(Of String), Assunto As String, Mensagem As String)
         Dim SrvMapas As MapasService = New MapasService()
         Dim Doc As Documento = New Documento
         Doc.IDdoc = Documento.RefIDdoc

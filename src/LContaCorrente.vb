@@ -147,7 +147,7 @@ Public Class LContaCorrente
         lvItem.Tag = cabecalho
     End Sub
 
-    Public Function TryCastObjectPanelTo(Of T As Control)(item As ListViewItem) As T
+    Public Function TryCastObjectPanelTo(Of T As {Class, Control})(item As ListViewItem) As T
         Dim pro = TryCast(item, ListViewPanelItem)
         ' Rows without a detail panel return Nothing, and callers then ignore them.
         If pro Is Nothing Then Return Nothing

@@ -5,7 +5,7 @@ Imports Faturacao.ExternalServices.Domain
 Imports Faturacao.ExternalServices.WebServiceFaturacao.Documentos
 Imports Faturacao.Web.Services
 Imports Gizmox.WebGUI.Forms
-Imports InovarMais.Core.Web
+Imports MilaLia.Core.Web
 Imports System.Web.UI.WebControls
 
 Public Class LContaCorrenteGeral
@@ -192,7 +192,7 @@ Public Class LContaCorrenteGeral
     ''' <summary>
     ''' Returns Nothing when the item is not a panel item or its panel is not of type T.
     ''' </summary>
-    Function TryCastObjectPanelTo(Of T As Control)(item As ListViewItem) As T
+    Function TryCastObjectPanelTo(Of T As {Class, Control})(item As ListViewItem) As T
 
         Dim listPanelItem = TryCast(item, ListViewPanelItem)
 

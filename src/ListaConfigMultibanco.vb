@@ -71,7 +71,7 @@ Public Class ListaConfigMultibanco
     ''' <summary>
     ''' Returns Nothing when the item is not a panel item or its panel is not a T.
     ''' </summary>
-    Public Function TryCastObjectPanelTo(Of T As Control)(item As ListViewItem) As T
+    Public Function TryCastObjectPanelTo(Of T As {Class, Control})(item As ListViewItem) As T
         Dim lvi = TryCast(item, ListViewPanelItem)
         If lvi Is Nothing Then Return Nothing
         Dim elem = TryCast(lvi.Panel, T)

@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class ListaPlanos
-    Inherits InovarMais.Core.Web.UserControlBase
+    Inherits MilaLia.Core.Web.UserControlBase
 
     'Descartar substituições do formulário para limpar a lista de componentes.
     <System.Diagnostics.DebuggerNonUserCode()> _

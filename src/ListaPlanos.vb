@@ -3,13 +3,13 @@ Imports Faturacao.API.V1
 Imports Faturacao.API
 Imports Faturacao.DBASE.Services.Agendas
 Imports System.IO
-Imports InovarMais.Core
-Imports InovarMais.Core.Extensions
-Imports InovarMais.Core.Extensions.Data
-Imports InovarMais.Core.Interfaces
+Imports MilaLia.Core
+Imports MilaLia.Core.Extensions
+Imports MilaLia.Core.Extensions.Data
+Imports MilaLia.Core.Interfaces
 
 Public Class ListaPlanos
-    Inherits InovarMais.Core.Web.UserControlBase
+    Inherits MilaLia.Core.Web.UserControlBase
 
     Private CnnIdent As String = ""
     Private ApiPlanos As PlanosDePagamento
@@ -316,7 +316,7 @@ Public Class ListaPlanos
         Dim ms = New MemoryStream
         dtAlunos.ToExcelStream(ms)
         Dim Arr As Byte() = ms.ToArray
-        SendFile(Arr, "AlunosPorPlano.xls", InovarMais.Core.Shared.DownloadContentType.Application_octet_stream)
+        SendFile(Arr, "AlunosPorPlano.xls", MilaLia.Core.Shared.DownloadContentType.Application_octet_stream)
     End Sub
 
     Private Sub btAtualizarPrecos_Click(sender As Object, e As EventArgs) Handles btAtualizarPrecos.Click

@@ -15,7 +15,7 @@ Public Class ListaProdutosCtrl
     Private DadosAcesso As AcessoServico
     Private UtilizaProdutosExternos As Boolean
     Private AnoLetivo As Integer
-    Private DicAlunos As Dictionary(Of Integer, ExternalServices.Domain.DadosAluno)
+    Private DicAlunos As Dictionary(Of Integer, DadosAluno)
     Private _ListaAnosLetivos As List(Of Integer)
     Private _lstAtividadesExtra As List(Of DTOs.AtividadeExtraAlunosPlano) = New List(Of DTOs.AtividadeExtraAlunosPlano)
 
@@ -23,7 +23,7 @@ Public Class ListaProdutosCtrl
     ''' Must run before any button is used. It creates ApiProdutos and loads LstProdutos, and every
     ''' handler relies on both.
     ''' </summary>
-    Public Sub PopulateForm(_AnoLetivo As Integer, _DcIdAlunoDadosAnoLetivo As Dictionary(Of Integer, ExternalServices.Domain.DadosAluno), ListaAnosLetivos As List(Of Integer), lstAtividadesExtra As List(Of DTOs.AtividadeExtraAlunosPlano))
+    Public Sub PopulateForm(_AnoLetivo As Integer, _DcIdAlunoDadosAnoLetivo As Dictionary(Of Integer, DadosAluno), ListaAnosLetivos As List(Of Integer), lstAtividadesExtra As List(Of DTOs.AtividadeExtraAlunosPlano))
         UtilizaProdutosExternos = False
         If ApplicationHelper.DadosAcesso IsNot Nothing Then
             UtilizaProdutosExternos = ApplicationHelper.DadosAcesso.UsaProdutosExternos
@@ -48,7 +48,7 @@ Public Class ListaProdutosCtrl
         ' SIGE3Url checks below never meet Nothing.
         DadosAcesso = api.Get(1)
         If DadosAcesso Is Nothing Then
-            DadosAcesso = New Faturacao.API.V1.AcessoServico
+            DadosAcesso = New AcessoServico
         End If
         ' Runs after ApiProdutos is created, because loading the list needs it.
         PreencheListaProdutos()
@@ -313,7 +313,7 @@ Public Class ListaProdutosCtrl
     End Sub
 
     Public Sub AplicarAlteracoesAgenda(obj As Dictionary(Of Integer, DTOs.AtividadeExtraPlano))
-        Dim svc = New Services.FaturacaoService
+        Dim svc = New Faturacao.Services.FaturacaoService
         Dim res = svc.ProcessaAlteracaoPlanoAtividadeExtra(obj, Utils.DaNomeUtilizador())
         ' Only a failure is reported; success gives no message.
         If Not res.Ok Then

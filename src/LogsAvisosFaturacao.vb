@@ -85,7 +85,7 @@ Public Class LogsAvisosFaturacao
     End Sub
 
 
-    Public Function TryCastObjectPanelTo(Of T As Control)(item As ListViewItem) As T
+    Public Function TryCastObjectPanelTo(Of T As {Class, Control})(item As ListViewItem) As T
         Dim objAux As ListViewPanelItem = TryCast(item, ListViewPanelItem)
         ' Rows that are not panel rows give Nothing.
         If objAux Is Nothing Then Return Nothing

@@ -9,7 +9,7 @@ Public Class MenuFaturacao
     Private CnnIdent As String = ""
     Private NomeAluno As String
     Private ListaAnosLetivos As List(Of Integer)
-    Private DcProdutos As Dictionary(Of Integer, Faturacao.DBASE.Models.Artigo.Artigos)
+    Private DcProdutos As Dictionary(Of Integer, ExternalServices.Domain.Artigos)
     Private AnoLetivo As Integer
     Private ApiAgenda As DBASE.Services.Agendas.AgendaService
     Private baseUrl As String = ""
@@ -44,7 +44,7 @@ Public Class MenuFaturacao
     ''' <summary>
     ''' The session NIF is set first because the checks at 253 and the account tab rule read it.
     ''' </summary>
-    Public Sub PopulateForm(ByVal AnoLetivo As Integer, ByVal Aluno As Faturacao.ExternalServices.Domain.DadosAluno, ByVal ListaAnosLetivos As List(Of Integer), ByVal LstFiliacao As List(Of Responsavel), EmailEscola As String, NIFEscola As String, CnnUtilizadores As String, pkUtilizador As Integer, dadosEmail As DadosEmailAlunos, taxaCambio As Double)
+    Public Sub PopulateForm(ByVal AnoLetivo As Integer, ByVal Aluno As DadosAluno, ByVal ListaAnosLetivos As List(Of Integer), ByVal LstFiliacao As List(Of Responsavel), EmailEscola As String, NIFEscola As String, CnnUtilizadores As String, pkUtilizador As Integer, dadosEmail As DadosEmailAlunos, taxaCambio As Double)
         ApplicationHelper.CnnUtilizadores = CnnUtilizadores
         SessionHelper.NIFEscola = NIFEscola
         SessionHelper.PKUtilizador = pkUtilizador

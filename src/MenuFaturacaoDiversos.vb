@@ -43,7 +43,7 @@ Public Class MenuFaturacaoDiversos
     ''' parameters shadow the fields until they are assigned further down.
     ''' </summary>
     Public Sub PopulateForm(ByVal AnoLetivo As Integer, ByVal ListaAnosLetivos As List(Of Integer), ByVal Nif As String, ByVal EmailEscola As String, ByVal UtilizadorInovar As Boolean, ByVal CnnUtilizadores As String, ByVal pkUtilizador As Integer, ByVal SuperVisor As Boolean, ByVal dadosEmail As DadosEmailAlunos, ByVal taxaEurosMeticais As Double, ByVal lstAtividadesExtra As List(Of DTOs.AtividadesExtraAluno))
-        Dim faturacaoService As Services.FaturacaoService = New Services.FaturacaoService
+        Dim faturacaoService As Faturacao.Services.FaturacaoService = New Faturacao.Services.FaturacaoService
         _lstAtividadesExtra = faturacaoService.GetPlanosAtividadesAluno(lstAtividadesExtra, AnoLetivo)
         SessionHelper.NIFEscola = Nif
         SessionHelper.PKUtilizador = pkUtilizador
@@ -63,7 +63,7 @@ Public Class MenuFaturacaoDiversos
         _DcIdAlunoDadosAnoLetivo = DcAlunos
         ApplicationHelper.VerificaTrocaNIFPorNumProcesso(SessionHelper.NIFEscola, _DcIdAlunoDadosAnoLetivo)
 
-        CnnIdent = Configuration.ConfigurationManager.ConnectionStrings("IdentificacaoCnnStr").ConnectionString
+        CnnIdent = System.Configuration.ConfigurationManager.ConnectionStrings("IdentificacaoCnnStr").ConnectionString
         dirtyWarningServExt.SetOriginalWarningControlTemplate()
 
         ApiAgenda = New DBASE.Services.Agendas.AgendaService

@@ -7,8 +7,8 @@ Imports Gizmox.WebGUI.Forms
 Imports Gizmox.WebGUI.Common.Resources
 Imports Faturacao.ExternalServices
 Imports Faturacao.DBASE.Services.Documentos
-Imports InovarMais.Core.Extensions
-Imports InovarMais.Core.Extensions.Collections
+Imports MilaLia.Core.Extensions
+Imports MilaLia.Core.Extensions.Collections
 Imports Faturacao.ExternalServices.WebServiceFaturacao
 Imports Faturacao.ExternalServices.WebServiceFaturacao.Documentos
 Imports Faturacao.DBASE
@@ -18,7 +18,7 @@ Imports Faturacao.API.V1
 Imports TaskBarEx
 
 Partial Public Class OperacoesContaCorrente
-    Inherits InovarMais.Core.Web.UserControlBase
+    Inherits MilaLia.Core.Web.UserControlBase
 
     Dim CnnIdent As String = ""
     Private DadosAcesso As AcessoServico
@@ -64,7 +64,7 @@ Partial Public Class OperacoesContaCorrente
         Angola = ApplicationHelper.IsNIFAngola(SessionHelper.NIFEscola)
         _temAcessoContasCaixa = ApplicationHelper.TemAcessoContasCaixa(SessionHelper.NIFEscola)
         EmailDaEscola = EmailEscola
-        _confGeral = (New Services.ConfiguracoesGeraisService(ApplicationHelper.GetCnnStrIdent)).GetConfiguracoesGerais
+        _confGeral = (New Faturacao.Services.ConfiguracoesGeraisService(ApplicationHelper.GetCnnStrIdent)).GetConfiguracoesGerais
 
         CarregaModosPagamento()
 
@@ -140,7 +140,7 @@ Partial Public Class OperacoesContaCorrente
     End Sub
 
     Private Sub CarregaModosPagamento()
-        Dim ServDocs As New WsFaturacaoDocumentosV2(DadosAcesso)
+        Dim ServDocs As New ExternalServices.WebServiceFaturacao.Documentos.WsFaturacaoDocumentosV2(DadosAcesso)
         Dim Erro As String = ""
         ListaModosPagamento = ServDocs.GetModosPagamento(Erro)
     End Sub
@@ -205,7 +205,7 @@ Partial Public Class OperacoesContaCorrente
         dt.Columns.Add("Descricao", GetType(String))
         dt.AcceptChanges()
 
-        Dim NovoServico As New WsFaturacaoDocumentosV2(DadosAcesso)
+        Dim NovoServico As New ExternalServices.WebServiceFaturacao.Documentos.WsFaturacaoDocumentosV2(DadosAcesso)
         Dim Erro As String = ""
         Dim Lista As List(Of Domain.ContasBancarias) = NovoServico.GetContasBancarias(Erro)
         For Each Item In Lista
@@ -269,7 +269,7 @@ Partial Public Class OperacoesContaCorrente
 
         Try
             'Cria Recibo
-            Dim Servico As New WsFaturacaoDocumentosV2(DadosAcesso)
+            Dim Servico As New ExternalServices.WebServiceFaturacao.Documentos.WsFaturacaoDocumentosV2(DadosAcesso)
             Dim Erro As String = ""
             Dim DadosDoc = Servico.CriaRecibo(LstDoc, ModoPag, _serieDoc, TipoDoc, Erro, contaBancaria, _DataDoc, Utilizador, "", numCheque, bancoCheque, idBanco)
 
@@ -766,7 +766,7 @@ Partial Public Class OperacoesContaCorrente
         cbSerie.DisplayMember = "Descricao"
         cbSerie.ValueMember = "ID"
 
-        Dim SerieService As New Services.FaturacaoService
+        Dim SerieService As New Faturacao.Services.FaturacaoService
         ' The default series for the type is selected after binding the list.
         Dim Serie As String = SerieService.GetSeriePorDefeito(DadosAcesso, RecSeleccionadaId)
         cbSerie.SelectedValue = Serie
@@ -810,8 +810,8 @@ Partial Public Class OperacoesContaCorrente
     End Sub
 
     Private Sub MudaVisibilidadeConta()
-        Dim usaInovarSige As Boolean = Services.FaturacaoService.UsaInovarSIGE(SessionHelper.NIFEscola)
-        Dim usaInovar_SAGE As Boolean = Services.FaturacaoService.UsaInovar_SAGE(SessionHelper.NIFEscola)
+        Dim usaInovarSige As Boolean = Faturacao.Services.FaturacaoService.UsaInovarSIGE(SessionHelper.NIFEscola)
+        Dim usaInovar_SAGE As Boolean = Faturacao.Services.FaturacaoService.UsaInovar_SAGE(SessionHelper.NIFEscola)
         Dim modoPagSelecionado As String = CmbModoPag.SelectedValue
         If usaInovarSige OrElse usaInovar_SAGE Then
             Dim modoPagamento As Domain.ModosPagamento = ListaModosPagamento.Find(Function(x) x.CodMov = modoPagSelecionado)

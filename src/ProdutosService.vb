@@ -208,7 +208,7 @@ Public Class ProdutosService
     ''' <param name="p"></param>
     ''' <returns></returns>
     Public Function GetRefeicoesConsumidasSIGE_Agendas(ByVal lstMeses As List(Of Integer), ByVal anoLetivo As Integer,
-                                                 ByVal dcIdAlunos As Dictionary(Of Integer, ExternalServices.Domain.DadosAluno),
+                                                 ByVal dcIdAlunos As Dictionary(Of Integer, DadosAluno),
                                                        ByVal ano As Integer,
                                                        ByVal p As PeriodoDatas) As APIResponse(Of Dictionary(Of Integer, List(Of AgendaAlunoLinha)))
         Dim dcIdAgendaAlunoLinhas As New Dictionary(Of Integer, List(Of AgendaAlunoLinha))
@@ -221,9 +221,9 @@ Public Class ProdutosService
             Return Msg
         End If
 
-        Dim dcProcessos As New Dictionary(Of Long, ExternalServices.Domain.DadosAluno)
+        Dim dcProcessos As New Dictionary(Of Long, DadosAluno)
         For Each Key As Integer In dcIdAlunos.Keys
-            Dim al As ExternalServices.Domain.DadosAluno = dcIdAlunos(Key)
+            Dim al As DadosAluno = dcIdAlunos(Key)
             ' If several students share a process number, the last one read wins.
             dcProcessos(al.NumProcesso) = al
         Next
@@ -487,7 +487,7 @@ Public Class ProdutosService
                                         ByVal valor As Double,
                                         ByVal descricao As String,
                                         ByVal produto As Artigos,
-                                        ByVal al As ExternalServices.Domain.DadosAluno,
+                                        ByVal al As DadosAluno,
                                         ByVal comMulta As Boolean,
                                         ByVal idResponsavel As Integer,
                                         ByVal dataAplicavel As Date,
@@ -652,7 +652,7 @@ Public Class ProdutosService
     End Function
 
     Public Function ProcessaRequisicoes_Agendas(ByVal lstRequisicoes As List(Of DocRequisicoes), ByVal anoLetivo As Integer,
-                                                 ByVal dcIdAlunos As Dictionary(Of Integer, ExternalServices.Domain.DadosAluno),
+                                                 ByVal dcIdAlunos As Dictionary(Of Integer, DadosAluno),
                                   ByVal dataInicio As Date, ByVal dataFim As Date, ByVal dataFaturacaoEsperada As Date) As APIResponse(Of Dictionary(Of Integer, List(Of AgendaAlunoLinha)))
         Dim dcIdAgendaAlunoLinhas As New Dictionary(Of Integer, List(Of AgendaAlunoLinha))
         Dim Msg As New APIResponse(Of Dictionary(Of Integer, List(Of AgendaAlunoLinha)))(dcIdAgendaAlunoLinhas,
@@ -664,9 +664,9 @@ Public Class ProdutosService
 
         ' Keyed by the process number as text because requisitions carry the student in
         ' Entidade. The match is exact, so an Entidade with leading zeros finds no student.
-        Dim dcProcessos As New Dictionary(Of String, ExternalServices.Domain.DadosAluno)
+        Dim dcProcessos As New Dictionary(Of String, DadosAluno)
         For Each Key As Integer In dcIdAlunos.Keys
-            Dim al As ExternalServices.Domain.DadosAluno = dcIdAlunos(Key)
+            Dim al As DadosAluno = dcIdAlunos(Key)
             dcProcessos(CStr(al.NumProcesso)) = al
         Next
 
@@ -712,7 +712,7 @@ Public Class ProdutosService
                 Continue For
             Else
                 'obtem a agenda
-                Dim al As ExternalServices.Domain.DadosAluno = dcProcessos(dr.Entidade)
+                Dim al As DadosAluno = dcProcessos(dr.Entidade)
                 Dim ag As DBASE.Models.Agenda.Agenda = Nothing
                 ' The student's entry is added even when no agenda is found, so that warning
                 ' line becomes the first one stored, and every later requisition of the same

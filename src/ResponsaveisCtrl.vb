@@ -3,10 +3,10 @@ Imports RelatoriosFaturacao
 
 Imports Gizmox.WebGUI.Forms
 
-Imports InovarMais.Core.Web
-Imports InovarMais.Core.Extensions
-Imports InovarMais.Core.Extensions.Data
-Imports InovarMais.Core.Shared
+Imports MilaLia.Core.Web
+Imports MilaLia.Core.Extensions
+Imports MilaLia.Core.Extensions.Data
+Imports MilaLia.Core.Shared
 
 Imports Faturacao.API.V1
 Imports Faturacao.Web.Services
@@ -26,7 +26,7 @@ Public Class ResponsaveisCtrl
     Private ApiResp As ResponsaveisFinanceiros
     Private LstResponsaveis As List(Of Responsavel)
     Private DadosAcesso As AcessoServico
-    Private DicAlunos As Dictionary(Of Integer, ExternalServices.Domain.DadosAluno)
+    Private DicAlunos As Dictionary(Of Integer, DadosAluno)
 #Region "Populate"
     Public Sub PopulateForm(ByVal PodeEditar As Boolean)
         CnnIdent = System.Configuration.ConfigurationManager.ConnectionStrings("IdentificacaoCnnStr").ConnectionString

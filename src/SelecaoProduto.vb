@@ -29,7 +29,7 @@ Public Class SelecaoProduto
     Sub PopulateForm(onSelectChangeAction As Action(Of Artigos), soAtivos As Boolean)
         Me.FiltrarSoAtivos = soAtivos
         ClickAction = onSelectChangeAction
-        ApiProdutos = New API.V1.ArtigosServicos(Utils.CnnIdent)
+        ApiProdutos = New API.V1.ArtigosServicos(ApplicationHelper.CnnIdent)
         DcProdutos = ApiProdutos.GetDcArtigos(soAtivos)
         Filtra()
         PreencheComboProdutos()

@@ -17,7 +17,7 @@ Public Class configuracoesGerais
     Inherits MilaLia.Core.Web.UserControlBase
 
     Private confServ As ConfiguracoesGeraisService
-    Private confs As ConfiguracoesGerais
+    Private confs As ExternalServices.Domain.ConfiguracoesGerais
     Private _multas As UCMultas
     Private APIAcesso As API.V1.AcessoAoServico
     Private Acesso As AcessoServico

@@ -1,4 +1,4 @@
-Namespace DTOs
+Namespace Global.Faturacao.DTOs
 Public Class AlunoPlanoPagamento
         Public Property idAluno As Integer
         ''' <summary>

@@ -930,7 +930,7 @@ Namespace Services
             Dim agendaService As New DBASE.Services.Agendas.AgendaService
             Dim Agendas = agendaService.GetAgendasAnoLetivo(AnoLetivo)
             Dim IdsAgendas = (From X In Agendas Select X.ID).ToList
-            Dim DcIdsAgendaIdsComLinhasAgenda As Dictionary(Of Integer, List(Of DBASE.Models.Agenda.LinhaAgenda)) = agendaService.GetDicIdAgendaLinhasAgenda(IdsAgendas)
+            Dim DcIdAgendaIdsComLinhasAgenda As Dictionary(Of Integer, List(Of DBASE.Models.Agenda.LinhaAgenda)) = agendaService.GetDicIdAgendaLinhasAgenda(IdsAgendas)
             'Crio dicionario de id dos alunos com agenda com a respetiva agenda
             Dim DcIdAlunosComAgenda As New Dictionary(Of Integer, Integer) 'de id do aluno "Key" para Idagenda "Value"
             For Each AlunoAgenda In Agendas

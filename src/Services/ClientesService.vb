@@ -97,7 +97,7 @@ Namespace Services
             Dim lstIdsAlunosAgenda As List(Of Integer) = ServiceAgenda.GetIdsAlunosComAgenda()
 
 
-            Dim dcIdsAlunos As Dictionary(Of Integer, DadosAluno) = aSE.GetDcIdAlunos(ids:=lstIdsAlunosAgenda, NifEscola:=NIFEscola)
+            Dim dcIdsAlunos As Dictionary(Of Integer, DadosAluno) = aSE.GetDcIdAlunos(ListaIdsAlunos:=lstIdsAlunosAgenda, NifEscola:=NIFEscola)
 
             For Each idAl As Integer In dcIdsAlunos.Keys
                 Dim dadAl As DadosAluno = dcIdsAlunos(idAl)

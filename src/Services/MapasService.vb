@@ -898,7 +898,7 @@ Namespace Services
             Dim ListaTipoDocNotaCredito = Acesso.GetTiposDocsNotaCredito()
             Dim FService = New FaturacaoService()
 
-            Dim WsDoc = New WsFaturacaoDocumentosV2(Acesso)
+            Dim WsDoc = New ExternalServices.WebServiceFaturacao.Documentos.WsFaturacaoDocumentosV2(Acesso)
             Dim ErrMsg = ""
 
             Dim proc As Faturacao.ExternalServices.Domain.DadosFiltro.DataPesquisa

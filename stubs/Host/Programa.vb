@@ -1,28 +1,73 @@
 ' Arranque: substitui o anfitrião web e o programa de gestão escolar que abre os ecrãs do módulo.
 ' Dá ao processo um HttpContext com sessão, põe na sessão os valores que o anfitrião põe
-' e abre o ponto de entrada indicado na linha de comandos (FormVendas, FormCC, FormConf,
-' MenuFaturacao <id do aluno>, MenuFaturacaoDiversos, MenuUtilizadores).
+' (NIF da escola, utilizador e o seu tipo), lê os alunos da escola pelo próprio
+' Services.AlunosService e abre o ponto de entrada indicado na linha de comandos com PopulateForm.
 Imports System.Configuration
 Imports System.IO
 Imports System.Web
 Imports System.Web.SessionState
+Imports Faturacao.Web
+Imports Faturacao.ExternalServices.Domain
+Imports Gizmox.WebGUI.Forms
 
 Namespace Host
     Public Module Programa
 
+        Private Function Definicao(chave As String) As String
+            Return ConfigurationManager.AppSettings(chave)
+        End Function
+
+        ''' <summary>Cria o pedido web e a sessão que o anfitrião daria ao módulo.</summary>
         Public Sub CriaContexto()
+            ' Sob o Mono, o System.Web troca a configuração da aplicação pela de um site web ao criar
+            ' o pedido; repõe-se a do programa (App.config), que é onde estão as definições.
+            Dim campo = GetType(ConfigurationManager).GetField("configSystem", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
+            Dim configuracao = If(campo Is Nothing, Nothing, campo.GetValue(Nothing))
             Dim ctx As New HttpContext(New HttpRequest("", "http://localhost/", ""), New HttpResponse(New StringWriter()))
             Dim sessao As New HttpSessionStateContainer("sessao", New SessionStateItemCollection(), New HttpStaticObjectsCollection(), 20, True, HttpCookieMode.UseUri, SessionStateMode.InProc, False)
             SessionStateUtility.AddHttpSessionStateToContext(ctx, sessao)
             HttpContext.Current = ctx
+            If configuracao IsNot Nothing Then campo.SetValue(Nothing, configuracao)
+            SessionHelper.NIFEscola = Definicao("NIFEscola")
+            SessionHelper.PKUtilizador = CInt(Definicao("PKUtilizador"))
+            SessionHelper.AnoLetivoInteiro = CInt(Definicao("AnoLetivo"))
+            SessionHelper.TipoUtilizadorProgramaAdministrador = Definicao("TipoUtilizador") = "Administrador"
+            SessionHelper.TipoUtilizadorInovar = False
+            SessionHelper.TipoUtilizadorServicos = False
         End Sub
 
-        Public Function AbreEntrada(nome As String, args As String()) As Object
-            Dim tipo = System.Reflection.Assembly.Load("Faturacao.Web").GetTypes().FirstOrDefault(Function(t) t.Name = nome)
-            If tipo Is Nothing Then Throw New ArgumentException("Ponto de entrada desconhecido: " & nome)
-            Return Activator.CreateInstance(tipo)
+        ''' <summary>Cria o ecrã pedido e preenche-o como o programa da escola o faz.</summary>
+        Public Function AbreEntrada(args As String()) As System.Windows.Forms.Control
+            Dim ano = SessionHelper.AnoLetivoInteiro
+            Dim anos As New List(Of Integer) From {ano - 1, ano}
+            Dim nifEscola = SessionHelper.NIFEscola
+            Dim emailEscola = Definicao("EmailEscola")
+            Dim cnnUtilizadores = ConfigurationManager.ConnectionStrings("UtilizadoresCnnStr").ConnectionString
+            Dim alunos = New Services.AlunosService().GetDcAlunos(nifEscola)
+            ' Os ecrãs são criados pelo nome e preenchidos por chamada tardia, como o anfitrião os abre.
+            Dim tipo = GetType(SessionHelper).Assembly.GetType("Faturacao.Web." & args(0))
+            If tipo Is Nothing Then Throw New ArgumentException("Ponto de entrada desconhecido: " & args(0))
+            Dim ecra As Object = Activator.CreateInstance(tipo)
+            Select Case args(0)
+                Case "FormVendas"
+                    ecra.PopulateForm(ano, alunos, emailEscola, 1.0)
+                Case "FormCC"
+                    ecra.PopulateForm(emailEscola, False, ano, anos)
+                Case "FormConf"
+                    ecra.PopulateForm(False, emailEscola, anos, ano, alunos, 1.0)
+                Case "MenuFaturacao"
+                    Dim aluno = alunos(CInt(args(1)))
+                    Dim filiacao = New Faturacao.API.V1.ResponsaveisFinanceiros(ApplicationHelper.GetCnnStrIdent()).GetResponsaveisAluno(aluno.IdAluno)
+                    ecra.PopulateForm(ano, aluno, anos, filiacao, emailEscola, nifEscola, cnnUtilizadores, SessionHelper.PKUtilizador, New DadosEmailAlunos, 1.0)
+                Case "MenuFaturacaoDiversos"
+                    ecra.PopulateForm(ano, anos, nifEscola, emailEscola, False, cnnUtilizadores, SessionHelper.PKUtilizador, True, New DadosEmailAlunos, 1.0, New List(Of Faturacao.DTOs.AtividadesExtraAluno))
+                Case "MenuUtilizadores"
+                    ecra.PopulateForm(cnnUtilizadores)
+                Case Else
+                    Throw New ArgumentException("Ponto de entrada desconhecido: " & args(0))
+            End Select
+            Return CType(ecra, System.Windows.Forms.Control)
         End Function
-
         <STAThread>
         Public Function Main(args As String()) As Integer
             If args.Length = 0 Then
@@ -30,8 +75,14 @@ Namespace Host
                 Return 2
             End If
             CriaContexto()
-            Dim ecra = AbreEntrada(args(0), args)
-            Console.WriteLine("Aberto: " & ecra.GetType().FullName)
+            Dim ecra = AbreEntrada(args)
+            Dim janela = TryCast(ecra, System.Windows.Forms.Form)
+            If janela Is Nothing Then
+                janela = New Form With {.Text = args(0), .Width = 1280, .Height = 800}
+                ecra.Dock = System.Windows.Forms.DockStyle.Fill
+                janela.Controls.Add(ecra)
+            End If
+            System.Windows.Forms.Application.Run(janela)
             Return 0
         End Function
     End Module

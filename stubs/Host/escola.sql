@@ -1,1 +1,62 @@
--- Tabelas da escola (programa de gestão escolar) com alguns registos de demonstração
+-- Tabelas da escola que o programa de gestão escolar (anfitrião) mantém e que o módulo lê,
+-- com alguns registos de demonstração. Substituto da base de dados da escola.
+CREATE TABLE IF NOT EXISTS T_CODIGOS_POSTAIS (
+    ID integer PRIMARY KEY,
+    Codigo varchar(4),
+    CP3 varchar(3),
+    Localidade varchar(100)
+);
+CREATE TABLE IF NOT EXISTS I_IdentAluno (
+    PK_IdentAluno integer PRIMARY KEY,
+    NOME varchar(200),
+    NFiscal varchar(20),
+    NumeroProcesso integer,
+    EMAIL varchar(200),
+    RESIDENCIA varchar(200),
+    ID_Codigo_Postal integer,
+    IBAN varchar(34),
+    SWIFT_BIC varchar(11),
+    Observ varchar(500),
+    OutroDocIdent varchar(50),
+    SEXO varchar(1),
+    N_BENEF varchar(20),
+    NASCIMENTO date,
+    PAI varchar(200),
+    MAE varchar(200),
+    AnoEscolar varchar(20),
+    Turma varchar(20)
+);
+CREATE TABLE IF NOT EXISTS D_Escola (
+    NomeEscola varchar(200),
+    NIF varchar(20)
+);
+CREATE TABLE IF NOT EXISTS D_NomeAnoEscolar (
+    Designacao varchar(50),
+    FK_NivelEnsino integer,
+    NomeAbreviadoParaTurma varchar(20),
+    NomeExtensoParaTurma varchar(100)
+);
+CREATE TABLE IF NOT EXISTS u_parentesco (
+    pk_parentesco integer PRIMARY KEY,
+    descricao varchar(50)
+);
+CREATE TABLE IF NOT EXISTS I_FamiliaAluno (
+    fk_aluno integer,
+    fk_alunoRelacionado integer,
+    fk_parentesco integer,
+    DeletedOn timestamp
+);
+
+INSERT INTO T_CODIGOS_POSTAIS VALUES (1, '1000', '123', 'Lisboa'), (2, '4000', '322', 'Porto')
+ON CONFLICT DO NOTHING;
+INSERT INTO I_IdentAluno (PK_IdentAluno, NOME, NFiscal, NumeroProcesso, EMAIL, RESIDENCIA, ID_Codigo_Postal, IBAN, SWIFT_BIC, SEXO, NASCIMENTO, PAI, MAE, AnoEscolar, Turma) VALUES
+ (1, 'Ana Sofia Martins', '245831726', 101, 'ana.martins@example.org', 'Rua das Flores 10', 1, 'PT50000201231234567890154', 'CGDIPTPL', 'F', '2015-03-02', 'Rui Martins', 'Sofia Martins', '5.º ano', '5A'),
+ (2, 'Bruno Miguel Costa', '213456781', 102, 'bruno.costa@example.org', 'Av. da Boavista 200', 2, '', '', 'M', '2014-07-19', 'Miguel Costa', 'Rita Costa', '6.º ano', '6B'),
+ (3, 'Carla Martins', '232115479', 103, 'carla.martins@example.org', 'Rua das Flores 10', 1, '', '', 'F', '2017-11-05', 'Rui Martins', 'Sofia Martins', '3.º ano', '3A')
+ON CONFLICT DO NOTHING;
+INSERT INTO D_Escola (NomeEscola, NIF) SELECT 'Escola de Demonstração', '500000000' WHERE NOT EXISTS (SELECT 1 FROM D_Escola);
+INSERT INTO D_NomeAnoEscolar SELECT * FROM (VALUES ('Terceiro ano', 1, '3.º ano', 'Terceiro ano'), ('Quinto ano', 2, '5.º ano', 'Quinto ano'), ('Sexto ano', 2, '6.º ano', 'Sexto ano')) v
+WHERE NOT EXISTS (SELECT 1 FROM D_NomeAnoEscolar);
+INSERT INTO u_parentesco VALUES (1, 'Irmão'), (2, 'Irmã'), (3, 'Pai'), (4, 'Mãe') ON CONFLICT DO NOTHING;
+INSERT INTO I_FamiliaAluno SELECT * FROM (VALUES (1, 3, 2, NULL::timestamp), (3, 1, 1, NULL::timestamp)) v
+WHERE NOT EXISTS (SELECT 1 FROM I_FamiliaAluno);

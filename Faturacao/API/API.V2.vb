@@ -1,0 +1,410 @@
+' Serviços de dados Faturacao.API.V2: famílias de artigos, credor SEPA, ficheiros SEPA, mandatos,
+' remessas bancárias (cobranças por débito direto) e configuração IfThenPay, em PostgreSQL.
+Imports System.Collections.Generic
+Imports System.Data
+Imports System.Linq
+Imports System.Threading
+Imports Faturacao.DBASE
+Imports Faturacao.ExternalServices
+Imports Faturacao.ExternalServices.Domain
+
+Namespace API.V2
+
+    ''' <summary>Famílias e subfamílias dos artigos.</summary>
+    Public Class APIFamilias
+        Private ReadOnly CnnStr As String
+
+        Public Sub New(cnnStr As String)
+            Me.CnnStr = cnnStr
+        End Sub
+
+        Public Function GetFamilias() As List(Of Familias)
+            Dim lista As New List(Of Familias)
+            For Each r As DataRow In Bd.Q(CnnStr, "SELECT familia, descricao FROM familias ORDER BY familia").Rows
+                lista.Add(New Familias With {.Familia = Bd.Texto(r, "familia"), .Descricao = Bd.Texto(r, "descricao")})
+            Next
+            Return lista
+        End Function
+
+        Public Function GetSubFamilias() As List(Of SubFamilias)
+            Dim lista As New List(Of SubFamilias)
+            For Each r As DataRow In Bd.Q(CnnStr, "SELECT familia, subfamilia, descricao FROM subfamilias ORDER BY familia, subfamilia").Rows
+                lista.Add(New SubFamilias With {.Familia = Bd.Texto(r, "familia"), .SubFamilia = Bd.Texto(r, "subfamilia"), .Descricao = Bd.Texto(r, "descricao")})
+            Next
+            Return lista
+        End Function
+
+        Public Sub SaveFamilia(familia As Familias)
+            If familia Is Nothing OrElse String.IsNullOrEmpty(familia.Familia) Then Exit Sub
+            Bd.X(CnnStr, "INSERT INTO familias (familia, descricao) VALUES (@f, @d) ON CONFLICT (familia) DO UPDATE SET descricao = EXCLUDED.descricao",
+                 "f", familia.Familia, "d", If(familia.Descricao, ""))
+        End Sub
+    End Class
+
+    ''' <summary>Dados do credor SEPA da escola (um registo por id).</summary>
+    Public Class DadosDoCredor
+        Private ReadOnly CnnStr As String
+
+        Public Sub New(cnnStr As String)
+            Me.CnnStr = cnnStr
+        End Sub
+
+        ''' <summary>Dados do credor gravados, ou Nothing se ainda não foram preenchidos.</summary>
+        Public Function [Get](id As Integer) As API.BE.DadosCredor
+            Dim dt = Bd.Q(CnnStr, "SELECT dados FROM dadoscredor WHERE id = @id", "id", id)
+            If dt.Rows.Count = 0 Then Return Nothing
+            Return Bd.DeJson(Of API.BE.DadosCredor)(Bd.Texto(dt.Rows(0), "dados"))
+        End Function
+
+        ''' <summary>Grava os dados do credor (registo 1) e devolve-os como ficaram gravados.</summary>
+        Public Function Save(dados As DadosCredor) As API.BE.DadosCredor
+            Dim d As New API.BE.DadosCredor With {.NomeCredor = dados.NomeCredor, .NumSEPA = dados.NumSEPA, .IBAN = dados.IBAN, .BIC = dados.BIC}
+            If TypeOf dados Is API.BE.DadosCredor Then d.IdCredor = DirectCast(dados, API.BE.DadosCredor).IdCredor
+            Bd.X(CnnStr, "INSERT INTO dadoscredor (id, dados) VALUES (1, @d) ON CONFLICT (id) DO UPDATE SET dados = EXCLUDED.dados",
+                 "d", Bd.ParaJson(d))
+            Return d
+        End Function
+    End Class
+
+    ''' <summary>Ficheiros SEPA gerados para as remessas.</summary>
+    Public Class FichSEPA
+        Private ReadOnly CnnStr As String
+
+        Public Sub New(cnnStr As String)
+            Me.CnnStr = cnnStr
+        End Sub
+
+        Private Function Converte(r As DataRow) As DBASE.Services.Agendas.FicheiroSEPA
+            Dim f As New DBASE.Services.Agendas.FicheiroSEPA
+            f.Id = CInt(r("id"))
+            f.MsgId = Bd.Texto(r, "msg_id")
+            f.NomeFicheiro = Bd.Texto(r, "nome_ficheiro")
+            f.PathFile = Bd.Texto(r, "caminho")
+            Return f
+        End Function
+
+        ''' <summary>O ficheiro com o id dado, ou Nothing.</summary>
+        Public Function [Get](id As Integer) As DBASE.Services.Agendas.FicheiroSEPA
+            Dim dt = Bd.Q(CnnStr, "SELECT id, msg_id, nome_ficheiro, caminho FROM ficheiros_sepa_gerados WHERE id = @id", "id", id)
+            If dt.Rows.Count = 0 Then Return Nothing
+            Return Converte(dt.Rows(0))
+        End Function
+
+        Public Function GetDc(ids As List(Of Integer)) As Dictionary(Of Integer, FicheiroSEPA)
+            Dim dc As New Dictionary(Of Integer, FicheiroSEPA)
+            For Each r As DataRow In Bd.Q(CnnStr, "SELECT id, msg_id, nome_ficheiro, caminho FROM ficheiros_sepa_gerados WHERE id = ANY(@ids)", "ids", ids.ToArray()).Rows
+                dc(CInt(r("id"))) = Converte(r)
+            Next
+            Return dc
+        End Function
+    End Class
+
+    ''' <summary>Mandatos de débito direto dos clientes (por NIF).</summary>
+    Public Class MandatosCliente
+        Private ReadOnly CnnStr As String
+
+        Public Sub New(cnnStr As String)
+            Me.CnnStr = cnnStr
+        End Sub
+
+        Public ReadOnly Property GetAtivos As List(Of Mandatos)
+            Get
+                Return Bd.Ler(Of Mandatos)(CnnStr, "mandatos", "ativo")
+            End Get
+        End Property
+
+        Public Function GetDcIdStrMandato() As Dictionary(Of String, Mandatos)
+            Dim dc As New Dictionary(Of String, Mandatos)
+            For Each m In Bd.Ler(Of Mandatos)(CnnStr, "mandatos", "")
+                dc(If(m.GetMandatoStr, "")) = m
+            Next
+            Return dc
+        End Function
+
+        Public Function GetDcNifsAtivos() As Dictionary(Of String, Mandatos)
+            Dim dc As New Dictionary(Of String, Mandatos)
+            For Each m In GetAtivos
+                dc(If(m.NIF, "")) = m
+            Next
+            Return dc
+        End Function
+
+        Public Function GetNIF(nif As String) As List(Of Mandatos)
+            Return Bd.Ler(Of Mandatos)(CnnStr, "mandatos", "nif = @nif", "nif", If(nif, ""))
+        End Function
+
+        ''' <summary>O mandato ativo do NIF, ou Nothing.</summary>
+        Public Function GetNIFAtivo(nif As String) As Mandatos
+            Return Bd.Ler(Of Mandatos)(CnnStr, "mandatos", "nif = @nif AND ativo", "nif", If(nif, "")).LastOrDefault()
+        End Function
+
+        ''' <summary>Depois da primeira cobrança, os mandatos passam de FRST a RCUR.</summary>
+        Public Sub MudaEstadoTipoCobranca(ids As List(Of Integer))
+            For Each m In Bd.Ler(Of Mandatos)(CnnStr, "mandatos", "id = ANY(@ids)", "ids", ids.Distinct().ToArray())
+                If m.TipoCobranca <> "RCUR" Then
+                    m.TipoCobranca = "RCUR"
+                    Save(m)
+                End If
+            Next
+        End Sub
+
+        ''' <summary>Grava o mandato; um mandato ativo desativa os outros do mesmo NIF.</summary>
+        Public Function Save(mandato As Mandatos) As Mandatos
+            If String.IsNullOrEmpty(mandato.TipoCobranca) Then mandato.TipoCobranca = "FRST"
+            Bd.Gravar(CnnStr, "mandatos", mandato, "nif", If(mandato.NIF, ""), "ativo", mandato.AutorizacaoAtiva)
+            If mandato.AutorizacaoAtiva Then SetAtivo(mandato.Id)
+            Return mandato
+        End Function
+
+        ''' <summary>Torna este mandato o ativo do seu NIF.</summary>
+        Public Sub SetAtivo(id As Integer)
+            Dim m = Bd.LerUm(Of Mandatos)(CnnStr, "mandatos", id)
+            If m Is Nothing Then Exit Sub
+            For Each outro In GetNIF(m.NIF)
+                Dim ativo = (outro.Id = id)
+                If outro.AutorizacaoAtiva <> ativo OrElse outro.Id = id Then
+                    outro.AutorizacaoAtiva = ativo
+                    Bd.Gravar(CnnStr, "mandatos", outro, "nif", If(outro.NIF, ""), "ativo", ativo)
+                End If
+            Next
+        End Sub
+    End Class
+
+    ''' <summary>Remessas bancárias (cobranças por débito direto) e as suas linhas.</summary>
+    Public Class RemessasBanco
+        Private ReadOnly CnnStr As String
+
+        Public Sub New(cnnStr As String)
+            Me.CnnStr = cnnStr
+        End Sub
+
+        Public Function Save(remessa As RemessaBancaria) As RemessaBancaria
+            If remessa.LinhasRem Is Nothing Then remessa.LinhasRem = New List(Of LinhasRemessasBanc)
+            remessa.ValorTotal = remessa.LinhasRem.Sum(Function(l) l.TotalDocumento)
+            If remessa.DataRemessa = Date.MinValue Then remessa.DataRemessa = Date.Now
+            Dim id = Bd.Gravar(CnnStr, "remessasbanco", remessa, "datacobranca", remessa.DataCobranca.Date, "idficheiro", remessa.IdFicheiro)
+            Bd.X(CnnStr, "DELETE FROM linhasremessa WHERE idremessa = @id", "id", id)
+            For Each l In remessa.LinhasRem
+                l.IdRemessa = id
+                Bd.X(CnnStr, "INSERT INTO linhasremessa (idremessa, iddocorig, nif, mandato, rejeitada, dados) VALUES (@r, @d, @n, @m, @rej, @dados)",
+                     "r", id, "d", If(l.IDDocOrig, ""), "n", If(l.NIF, ""), "m", CInt(Val(l.Mandato)),
+                     "rej", Not String.IsNullOrEmpty(l.CodigoReversao), "dados", Bd.ParaJson(l))
+            Next
+            Bd.X(CnnStr, "UPDATE remessasbanco SET dados = @dados WHERE id = @id", "dados", Bd.ParaJson(remessa), "id", id)
+            Return remessa
+        End Function
+
+        Public Function GetEntreDatasCobranca(dataInicio As Date, dataFim As Date) As List(Of RemessaBancaria)
+            Return Bd.Ler(Of RemessaBancaria)(CnnStr, "remessasbanco", "datacobranca BETWEEN @ini AND @fim", "ini", dataInicio.Date, "fim", dataFim.Date)
+        End Function
+
+        ''' <summary>Ids dos documentos das remessas dadas (sem remessas, de todas as remessas gravadas).</summary>
+        Public Function GetListaIdsDocumentos(Optional remessas As List(Of RemessaBancaria) = Nothing) As List(Of String)
+            If remessas Is Nothing Then
+                Return Bd.Q(CnnStr, "SELECT DISTINCT iddocorig FROM linhasremessa WHERE iddocorig <> ''").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToList()
+            End If
+            Return remessas.Where(Function(r) r.LinhasRem IsNot Nothing).SelectMany(Function(r) r.LinhasRem).
+                Select(Function(l) l.IDDocOrig).Where(Function(s) Not String.IsNullOrEmpty(s)).Distinct().ToList()
+        End Function
+
+        ''' <summary>Documentos que já estão numa cobrança e não foram rejeitados.</summary>
+        Public Function GetIdsDocsExistentesNasCobrancas() As HashSet(Of String)
+            Dim hs As New HashSet(Of String)
+            For Each r As DataRow In Bd.Q(CnnStr, "SELECT DISTINCT iddocorig FROM linhasremessa WHERE NOT rejeitada").Rows
+                hs.Add(Bd.Texto(r, "iddocorig"))
+            Next
+            Return hs
+        End Function
+
+        ''' <summary>Linhas rejeitadas pelo banco; só as de documentos que não voltaram a ser cobrados, se pedido.</summary>
+        Public Function GetLinhasDocsRejeitadosNaCobrancas(soNaoRecobrados As Boolean) As List(Of LinhasRemessasBanc)
+            Dim filtro = "rejeitada"
+            If soNaoRecobrados Then filtro &= " AND NOT EXISTS (SELECT 1 FROM linhasremessa o WHERE o.iddocorig = linhasremessa.iddocorig AND NOT o.rejeitada AND o.id > linhasremessa.id)"
+            Return Bd.Ler(Of LinhasRemessasBanc)(CnnStr, "linhasremessa", filtro)
+        End Function
+
+        ''' <summary>A última linha de cobrança feita com o mandato (referência), ou Nothing.</summary>
+        Public Function GetInformacaoMandatoUltimaCobranca(mandatoStr As String) As LinhasRemessasBanc
+            Dim ids = New MandatosCliente(CnnStr).GetDcIdStrMandato().Where(Function(kv) kv.Key = mandatoStr).Select(Function(kv) kv.Value.Id).ToArray()
+            If ids.Length = 0 Then Return Nothing
+            Return Bd.Ler(Of LinhasRemessasBanc)(CnnStr, "linhasremessa", "mandato = ANY(@ids)", "ids", ids).LastOrDefault()
+        End Function
+
+        ''' <summary>Para cada documento, se o seu cliente tem um mandato ativo.</summary>
+        Public Function GetMandadosAtivosDosDocumentos(idsDocs As List(Of String)) As Dictionary(Of String, Boolean)
+            Dim nifsAtivos = New MandatosCliente(CnnStr).GetDcNifsAtivos()
+            Dim dc As New Dictionary(Of String, Boolean)
+            For Each r As DataRow In Bd.Q(CnnStr, "SELECT id_doc, nif, cod_entidade FROM ws_documentos WHERE id_doc = ANY(@ids)", "ids", idsDocs.ToArray()).Rows
+                dc(Bd.Texto(r, "id_doc")) = nifsAtivos.ContainsKey(Bd.Texto(r, "nif")) OrElse nifsAtivos.ContainsKey(Bd.Texto(r, "cod_entidade"))
+            Next
+            Return dc
+        End Function
+
+        Private Function Documentos(filtro As String, ParamArray pares() As Object) As List(Of Documento)
+            Dim dt = Bd.Q(CnnStr, "SELECT * FROM ws_documentos WHERE NOT anulado AND natureza = 'D' AND valor_pendente > 0 AND " & filtro &
+                          " ORDER BY data_doc, tipo_doc, serie, numero", pares)
+            Dim lista As New List(Of Documento)
+            For Each r As DataRow In dt.Rows
+                Dim d As New Documento
+                d.IDdoc = Bd.Texto(r, "id_doc")
+                d.TipoDoc = Bd.Texto(r, "tipo_doc")
+                d.TipoDocumento = Bd.Texto(r, "tipo_doc")
+                d.Serie = Bd.Texto(r, "serie")
+                d.Numero = CInt(r("numero"))
+                d.DataDoc = CDate(r("data_doc"))
+                If Not IsDBNull(r("data_vencimento")) Then d.DataVencimento = CDate(r("data_vencimento"))
+                d.ModoPag = Bd.Texto(r, "modo_pag")
+                d.TotalDocumento = CDbl(r("total_documento"))
+                d.ValorPendente = CDbl(r("valor_pendente"))
+                d.RefIdAgenda = CInt(r("ref_id_agenda"))
+                d.RefIdResponsavel = CInt(r("ref_id_responsavel"))
+                d.NifResponsavel = Bd.Texto(r, "nif")
+                d.Cliente = New DadosCliente With {.Nif = Bd.Texto(r, "nif"), .Nome = Bd.Texto(r, "nome_cliente"), .CodEntidade = Bd.Texto(r, "cod_entidade")}
+                lista.Add(d)
+            Next
+            Return lista
+        End Function
+
+        ''' <summary>Documentos pendentes a pagar por débito direto, de clientes com mandato ativo, ainda fora de cobranças.</summary>
+        Public Function GetDocumentosParaCobrancas(acesso As AcessoServico) As List(Of Documento)
+            Dim jaCobrados = GetIdsDocsExistentesNasCobrancas()
+            Dim nifs = New MandatosCliente(CnnStr).GetDcNifsAtivos()
+            Return Documentos("modo_pag = 'DD'").FindAll(Function(d) Not jaCobrados.Contains(d.IDdoc) AndAlso
+                                                          (nifs.ContainsKey(d.Cliente.Nif) OrElse nifs.ContainsKey(d.Cliente.CodEntidade)))
+        End Function
+
+        ''' <summary>Documentos ainda pendentes de remessas totalmente rejeitadas até à data, para nova cobrança.</summary>
+        Public Function GetDocsTotalmenteRejeitadosParaNovaCobranca(ateData As Date) As List(Of Documento)
+            Dim ids As New HashSet(Of String)
+            For Each remessa In Bd.Ler(Of RemessaBancaria)(CnnStr, "remessasbanco", "datacobranca <= @d", "d", ateData.Date)
+                If remessa.TotalmenteRejeitada AndAlso remessa.LinhasRem IsNot Nothing Then
+                    For Each l In remessa.LinhasRem
+                        ids.Add(l.IDDocOrig)
+                    Next
+                End If
+            Next
+            Dim jaCobrados = GetIdsDocsExistentesNasCobrancas()
+            If ids.Count = 0 Then Return New List(Of Documento)
+            Return Documentos("id_doc = ANY(@ids)", "ids", ids.ToArray()).FindAll(Function(d) Not jaCobrados.Contains(d.IDdoc))
+        End Function
+
+        ''' <summary>Cria e grava a remessa com uma linha por documento (com o mandato ativo do cliente).</summary>
+        Public Function ProcessaRemBancariaAgendaDocs(anoLetivo As Integer, docs As List(Of Documento), dataCobranca As Date, acesso As AcessoServico) As RemessaBancaria
+            Dim nifs = New MandatosCliente(CnnStr).GetDcNifsAtivos()
+            Dim remessa As New RemessaBancaria
+            remessa.DataCobranca = dataCobranca
+            remessa.DataRemessa = Date.Now
+            remessa.LinhasRem = New List(Of LinhasRemessasBanc)
+            For Each d In docs
+                Dim nif As String = ""
+                Dim nome As String = ""
+                If d.Cliente IsNot Nothing Then
+                    nif = d.Cliente.Nif
+                    nome = d.Cliente.Nome
+                    If Not nifs.ContainsKey(If(nif, "")) AndAlso nifs.ContainsKey(If(d.Cliente.CodEntidade, "")) Then nif = d.Cliente.CodEntidade
+                End If
+                If String.IsNullOrEmpty(nif) Then nif = d.NifResponsavel
+                If Not nifs.ContainsKey(If(nif, "")) Then Continue For
+                Dim m = nifs(nif)
+                Dim l As New LinhasRemessasBanc
+                l.IDDocOrig = d.IDdoc
+                l.TipoDocOrig = d.TipoDoc
+                l.SerieOrig = d.Serie
+                l.NumeroOrig = CInt(d.Numero)
+                l.NIF = nif
+                l.NomeCliente = If(String.IsNullOrEmpty(m.NomeCliente), nome, m.NomeCliente)
+                l.Mandato = m.Id
+                l.IBAN = m.IBAN
+                l.SwiftBIC = m.BIC
+                l.TotalDocumento = If(d.ValorPendente > 0, d.ValorPendente, d.TotalDocumento)
+                l.EstadoCobranca = "Pendente"
+                remessa.LinhasRem.Add(l)
+            Next
+            Return Save(remessa)
+        End Function
+    End Class
+
+    ''' <summary>Configuração IfThenPay (um registo).</summary>
+    Public Class IFTHENPAYConfig
+        Inherits V1.IFTHENPAYConfig
+    End Class
+
+    Public Class IFTHENPAYConfigAPI
+        Private ReadOnly CnnStr As String
+
+        Public Sub New(cnnStr As String)
+            Me.CnnStr = cnnStr
+        End Sub
+
+        ''' <summary>A configuração gravada, ou uma inativa e vazia.</summary>
+        Public Function [Get]() As IFTHENPAYConfig
+            Dim dt = Bd.Q(CnnStr, "SELECT dados FROM ifthenpayconfig WHERE id = 1")
+            If dt.Rows.Count = 0 Then Return New IFTHENPAYConfig
+            Return Bd.DeJson(Of IFTHENPAYConfig)(Bd.Texto(dt.Rows(0), "dados"))
+        End Function
+
+        Public Function Save(config As V1.IFTHENPAYConfig) As IFTHENPAYConfig
+            Dim c As New IFTHENPAYConfig With {.APIKEY = config.APIKEY, .Ativo = config.Ativo, .Enidade = config.Enidade, .Subentidade = config.Subentidade}
+            Bd.X(CnnStr, "INSERT INTO ifthenpayconfig (id, dados) VALUES (1, @d) ON CONFLICT (id) DO UPDATE SET dados = EXCLUDED.dados", "d", Bd.ParaJson(c))
+            Return c
+        End Function
+    End Class
+
+    ''' <summary>Barra de progresso de tarefas longas: corre a tarefa noutra linha de execução e avisa quando termina.</summary>
+    Public Class TaskBar
+
+        Public Class MProgressValueEventArgs
+            Inherits EventArgs
+            Public Property Valor As Integer
+            Public Property Minimo As Integer
+            Public Property Maximo As Integer
+        End Class
+
+        Public Class MDataReceivedEventArgs
+            Inherits EventArgs
+            Public Property Titulo As String
+            Public Property Mensagem As String
+        End Class
+
+        Public Class ProgrBar
+            Public Event DataReceived(sender As Object, e As MDataReceivedEventArgs)
+            Public Event ProgressBarValueChanged(sender As Object, e As MProgressValueEventArgs)
+            Public Event Terminou(sender As Object, e As EventArgs)
+
+            Public ReadOnly Property Nome As String
+            Public ReadOnly Property Titulo As String
+            Private _min As Integer
+            Private _max As Integer
+
+            Public Sub New(nome As String, mostraBarra As Boolean, mostraMensagem As Boolean)
+                Me.Nome = nome
+            End Sub
+
+            Public Sub SetTitle(titulo As String)
+                _Titulo = titulo
+                RaiseEvent DataReceived(Me, New MDataReceivedEventArgs With {.Titulo = titulo, .Mensagem = ""})
+            End Sub
+
+            Public Sub SetMinMaxProgressBar(minimo As Integer, maximo As Integer)
+                _min = minimo
+                _max = maximo
+            End Sub
+
+            Public Sub ReportProgress(valor As Integer, titulo As String, mensagem As String)
+                RaiseEvent ProgressBarValueChanged(Me, New MProgressValueEventArgs With {.Valor = valor, .Minimo = _min, .Maximo = _max})
+                RaiseEvent DataReceived(Me, New MDataReceivedEventArgs With {.Titulo = If(String.IsNullOrEmpty(titulo), _Titulo, titulo), .Mensagem = mensagem})
+            End Sub
+
+            ''' <summary>Corre a tarefa até ao fim e lança Terminou (também quando a tarefa falha).</summary>
+            Public Sub RunTask(tarefa As Action)
+                Try
+                    tarefa()
+                Finally
+                    RaiseEvent Terminou(Me, EventArgs.Empty)
+                End Try
+            End Sub
+        End Class
+
+    End Class
+
+End Namespace

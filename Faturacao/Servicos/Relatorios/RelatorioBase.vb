@@ -1,0 +1,269 @@
+' Back end do produto (substitui a biblioteca de relatórios RelatoriosFaturacao): base dos relatórios.
+' Cada relatório é um Telerik.Reporting.Report (o substituto de stubs/Telerik.Reporting) com um título, linhas de
+' cabeçalho e uma tabela de dados; ToPDF desenha-o como PDF simples (A4) com o PDFsharp.
+Imports System.Data
+Imports System.IO
+Imports PdfSharp.Drawing
+Imports PdfSharp.Fonts
+Imports PdfSharp.Pdf
+
+Namespace Global.RelatoriosFaturacao
+
+    ''' <summary>Coluna de uma tabela de relatório (largura relativa e alinhamento à direita para valores).</summary>
+    Friend Class ColunaRelatorio
+        Public Property Titulo As String
+        Public Property Largura As Double
+        Public Property Direita As Boolean
+
+        Public Sub New(titulo As String, largura As Double, Optional direita As Boolean = False)
+            Me.Titulo = titulo
+            Me.Largura = largura
+            Me.Direita = direita
+        End Sub
+    End Class
+
+    ''' <summary>Fontes DejaVu do sistema para o PDFsharp (usadas quando não há outro resolvedor de fontes).</summary>
+    Friend Class ResolvedorFontesRelatorios
+        Implements IFontResolver
+
+        Private Shared ReadOnly Pastas As String() = {"/usr/share/fonts/truetype/dejavu", "/usr/share/fonts/dejavu", "C:\Windows\Fonts"}
+
+        Public Function ResolveTypeface(familyName As String, bold As Boolean, italic As Boolean) As FontResolverInfo Implements IFontResolver.ResolveTypeface
+            Dim nome = "DejaVuSans" & If(bold AndAlso italic, "-BoldOblique", If(bold, "-Bold", If(italic, "-Oblique", "")))
+            Return New FontResolverInfo(nome)
+        End Function
+
+        Public Function GetFont(faceName As String) As Byte() Implements IFontResolver.GetFont
+            For Each p In Pastas
+                Dim f = Path.Combine(p, faceName & ".ttf")
+                If File.Exists(f) Then Return File.ReadAllBytes(f)
+            Next
+            Dim arial = Path.Combine("C:\Windows\Fonts", If(faceName.Contains("Bold"), "arialbd.ttf", "arial.ttf"))
+            If File.Exists(arial) Then Return File.ReadAllBytes(arial)
+            Return Nothing
+        End Function
+
+        Private Shared _definido As Boolean
+        Friend Shared Sub Garante()
+            If _definido Then Exit Sub
+            _definido = True
+            Try
+                If GlobalFontSettings.FontResolver Is Nothing Then GlobalFontSettings.FontResolver = New ResolvedorFontesRelatorios()
+            Catch
+                ' Já há fontes em uso: fica o resolvedor atual.
+            End Try
+        End Sub
+    End Class
+
+    ''' <summary>Relatório simples: título, linhas de cabeçalho, tabela (com quebra de página) e linhas de rodapé.</summary>
+    Public MustInherit Class RelatorioBase
+        Inherits Telerik.Reporting.Report
+
+        Friend Property TituloRelatorio As String = ""
+        Friend Property Cabecalho As New List(Of String)
+        Friend Property Colunas As New List(Of ColunaRelatorio)
+        Friend Property Linhas As New List(Of String())
+        ''' <summary>Linhas de grupo: índice da linha da tabela antes da qual aparece o texto do grupo.</summary>
+        Friend Property Grupos As New Dictionary(Of Integer, String)
+        Friend Property Rodape As New List(Of String)
+        Friend Property Paisagem As Boolean
+
+        ''' <summary>Preenche título, cabeçalho, colunas e linhas a partir dos dados do relatório.</summary>
+        Friend MustOverride Sub Preenche()
+
+        Friend Shared Function Txt(v As Object) As String
+            If v Is Nothing Then Return ""
+            Return v.ToString()
+        End Function
+
+        Friend Shared Function Num(v As Object) As String
+            If v Is Nothing Then Return ""
+            Dim d As Decimal
+            If TypeOf v Is String Then
+                If Not Decimal.TryParse(CStr(v), Globalization.NumberStyles.Number, Globalization.CultureInfo.CurrentCulture, d) Then Return CStr(v)
+            Else
+                Try
+                    d = Convert.ToDecimal(v)
+                Catch
+                    Return v.ToString()
+                End Try
+            End If
+            Return d.ToString("N2", Globalization.CultureInfo.GetCultureInfo("pt-PT"))
+        End Function
+
+        Friend Shared Function Dec(v As Object) As Decimal
+            If v Is Nothing Then Return 0D
+            Dim d As Decimal
+            If TypeOf v Is String Then
+                If Decimal.TryParse(CStr(v), Globalization.NumberStyles.Number, Globalization.CultureInfo.CurrentCulture, d) Then Return d
+                Return 0D
+            End If
+            Try
+                Return Convert.ToDecimal(v)
+            Catch
+                Return 0D
+            End Try
+        End Function
+
+        ''' <summary>Preenche o relatório e passa o título e a tabela ao Telerik.Reporting.Report (Title e DataSource),
+        ''' para que também o desenhador de relatórios o possa mostrar.</summary>
+        Protected Sub Prepara()
+            Linhas.Clear() : Cabecalho.Clear() : Colunas.Clear() : Grupos.Clear() : Rodape.Clear()
+            Preenche()
+            Global.Faturacao.Servicos.Atribui(Me, "Name", Me.GetType().Name)
+            Global.Faturacao.Servicos.Atribui(Me, "Title", TituloRelatorio)
+            Dim dt As New DataTable(Me.GetType().Name)
+            For Each c In Colunas
+                Dim nome = If(String.IsNullOrEmpty(c.Titulo), "Coluna" & dt.Columns.Count, c.Titulo)
+                While dt.Columns.Contains(nome)
+                    nome &= " "
+                End While
+                dt.Columns.Add(nome, GetType(String))
+            Next
+            For Each l In Linhas
+                Dim valores(dt.Columns.Count - 1) As Object
+                For i = 0 To Math.Min(l.Length, valores.Length) - 1
+                    valores(i) = l(i)
+                Next
+                dt.Rows.Add(valores)
+            Next
+            Global.Faturacao.Servicos.Atribui(Me, "DataSource", dt)
+        End Sub
+
+        ''' <summary>O relatório em PDF.</summary>
+        Public Overridable Function GeraPDF() As Byte()
+            Prepara()
+            ResolvedorFontesRelatorios.Garante()
+            Using pdf As New PdfDocument()
+                pdf.Info.Title = TituloRelatorio
+                ' Texto em WinAnsi e conteúdo sem compressão: o texto do relatório fica legível no próprio PDF.
+                pdf.Options.CompressContentStreams = False
+                Dim opcoes As New XPdfFontOptions(PdfFontEncoding.WinAnsi)
+                Dim fTitulo As New XFont("DejaVu Sans", 13, XFontStyleEx.Bold, opcoes)
+                Dim fNormal As New XFont("DejaVu Sans", 8, XFontStyleEx.Regular, opcoes)
+                Dim fNegrito As New XFont("DejaVu Sans", 8, XFontStyleEx.Bold, opcoes)
+                Dim margem As Double = 36
+                Dim pagina As PdfPage = Nothing
+                Dim g As XGraphics = Nothing
+                Dim y As Double = 0
+                Dim largura As Double = 0
+                Dim altura As Double = 0
+                Dim nPagina = 0
+                Dim totalRel = Math.Max(Colunas.Sum(Function(c) c.Largura), 1)
+                Dim alturaLinha As Double = 11
+
+                Dim novaPagina = Sub()
+                                     If g IsNot Nothing Then g.Dispose()
+                                     pagina = pdf.AddPage()
+                                     pagina.Size = PdfSharp.PageSize.A4
+                                     If Paisagem Then pagina.Orientation = PdfSharp.PageOrientation.Landscape
+                                     g = XGraphics.FromPdfPage(pagina)
+                                     largura = pagina.Width.Point - 2 * margem
+                                     altura = pagina.Height.Point
+                                     nPagina += 1
+                                     y = margem
+                                     g.DrawString(TituloRelatorio, fTitulo, XBrushes.Black, New XRect(margem, y, largura, 18), XStringFormats.TopLeft)
+                                     y += 22
+                                     If nPagina = 1 Then
+                                         For Each c In Cabecalho
+                                             For Each parte In Quebra(g, c, fNormal, largura)
+                                                 g.DrawString(parte, fNormal, XBrushes.Black, New XRect(margem, y, largura, alturaLinha), XStringFormats.TopLeft)
+                                                 y += alturaLinha
+                                             Next
+                                         Next
+                                         y += 6
+                                     End If
+                                     If Colunas.Count > 0 Then
+                                         Dim x = margem
+                                         For Each col In Colunas
+                                             Dim w = largura * col.Largura / totalRel
+                                             g.DrawString(Corta(g, col.Titulo, fNegrito, w - 4), fNegrito, XBrushes.Black, New XRect(x + 2, y, w - 4, alturaLinha),
+                                                          If(col.Direita, XStringFormats.TopRight, XStringFormats.TopLeft))
+                                             x += w
+                                         Next
+                                         y += alturaLinha + 1
+                                         g.DrawLine(XPens.Black, margem, y, margem + largura, y)
+                                         y += 3
+                                     End If
+                                 End Sub
+
+                novaPagina()
+                For i = 0 To Linhas.Count - 1
+                    If y + 2 * alturaLinha > altura - margem - 14 Then novaPagina()
+                    Dim grupo As String = Nothing
+                    If Grupos.TryGetValue(i, grupo) Then
+                        y += 3
+                        g.DrawString(Corta(g, grupo, fNegrito, largura), fNegrito, XBrushes.Black, New XRect(margem, y, largura, alturaLinha), XStringFormats.TopLeft)
+                        y += alturaLinha + 1
+                    End If
+                    Dim x = margem
+                    Dim linha = Linhas(i)
+                    For c = 0 To Colunas.Count - 1
+                        Dim col = Colunas(c)
+                        Dim w = largura * col.Largura / totalRel
+                        Dim texto = If(c < linha.Length, If(linha(c), ""), "")
+                        g.DrawString(Corta(g, texto, fNormal, w - 4), fNormal, XBrushes.Black, New XRect(x + 2, y, w - 4, alturaLinha),
+                                     If(col.Direita, XStringFormats.TopRight, XStringFormats.TopLeft))
+                        x += w
+                    Next
+                    y += alturaLinha
+                Next
+                If Rodape.Count > 0 Then
+                    y += 4
+                    g.DrawLine(XPens.Black, margem, y, margem + largura, y)
+                    y += 4
+                    For Each r In Rodape
+                        For Each parte In Quebra(g, r, fNegrito, largura)
+                            If y + alturaLinha > altura - margem - 14 Then novaPagina()
+                            g.DrawString(parte, fNegrito, XBrushes.Black, New XRect(margem, y, largura, alturaLinha), XStringFormats.TopLeft)
+                            y += alturaLinha
+                        Next
+                    Next
+                End If
+                If g IsNot Nothing Then g.Dispose()
+                ' Número das páginas.
+                For p = 0 To pdf.PageCount - 1
+                    Using gp = XGraphics.FromPdfPage(pdf.Pages(p), XGraphicsPdfPageOptions.Append)
+                        gp.DrawString("Página " & (p + 1) & " de " & pdf.PageCount, fNormal, XBrushes.Gray,
+                                      New XRect(margem, pdf.Pages(p).Height.Point - margem + 4, pdf.Pages(p).Width.Point - 2 * margem, 10), XStringFormats.TopRight)
+                    End Using
+                Next
+                Using ms As New MemoryStream()
+                    pdf.Save(ms, False)
+                    Return ms.ToArray()
+                End Using
+            End Using
+        End Function
+
+        Private Shared Function Corta(g As XGraphics, texto As String, f As XFont, largura As Double) As String
+            If String.IsNullOrEmpty(texto) Then Return ""
+            texto = texto.Replace(vbCr, " ").Replace(vbLf, " ")
+            If g.MeasureString(texto, f).Width <= largura Then Return texto
+            Dim s = texto
+            While s.Length > 1 AndAlso g.MeasureString(s & "…", f).Width > largura
+                s = s.Substring(0, s.Length - 1)
+            End While
+            Return s & "…"
+        End Function
+
+        Private Shared Function Quebra(g As XGraphics, texto As String, f As XFont, largura As Double) As List(Of String)
+            Dim res As New List(Of String)
+            For Each paragrafo In If(texto, "").Replace(vbCrLf, vbLf).Split(CChar(vbLf))
+                Dim atual = ""
+                For Each palavra In paragrafo.Split(" "c)
+                    Dim tentativa = If(atual = "", palavra, atual & " " & palavra)
+                    If atual <> "" AndAlso g.MeasureString(tentativa, f).Width > largura Then
+                        res.Add(atual)
+                        atual = palavra
+                    Else
+                        atual = tentativa
+                    End If
+                Next
+                res.Add(atual)
+            Next
+            Return res
+        End Function
+
+    End Class
+
+End Namespace

@@ -1,0 +1,107 @@
+' Tipos de dados do programa: Faturacao.ExternalServices.TipoDoc, a identidade de cada tipo de documento configurado
+' (ConfigTipoDoc.TipoIdent). Vários nomes do mesmo tipo (por exemplo FA, FT e Fatura) têm o mesmo valor.
+
+Namespace ExternalServices
+
+    ''' <summary>
+    ''' Identidade de um tipo de documento (o que o documento é), independente do código que cada escola lhe dá.
+    ''' Os nomes alternativos do mesmo tipo têm o mesmo valor.
+    ''' </summary>
+    Public Enum TipoDoc
+        Nenhum = 0
+        None = 0
+        NoTipo = 0
+
+        ' Faturas
+        Fatura = 1
+        FA = 1
+        FT = 1
+        F = 1
+        Factura = 1
+        Facturas = 1
+        Faturas = 1
+
+        ' Faturas-recibo / vendas a dinheiro
+        FaturaRecibo = 2
+        FR = 2
+        Fatura_Recibo = 2
+        FacturasRecibo = 2
+        FaturasRecibos = 2
+        VD = 2
+        Venda = 2
+        NotaVenda = 2
+        DocumentoVenda = 2
+        FaturaRecibo_Credito = 3
+
+        FaturaSimplificada = 4
+        FaturaSimplicificada = 4
+
+        ' Notas de crédito
+        NotaCredito = 5
+        NC = 5
+        Nota_de_Credito = 5
+        NotasDeCredito = 5
+        Notas_de_Credito_de_Clientes = 5
+        NotaDeCreditoCTSIMP = 6
+        NotaCreditoRecibo = 7
+
+        ' Notas de débito
+        NotaDebito = 8
+        ND = 8
+        Nota_de_Debito = 8
+        Debito = 8
+
+        ' Recibos
+        Recibo = 9
+        REC = 9
+        Recibos = 9
+        ReciboSimplificado = 10
+        ReciboCVY = 11
+        RG = 12
+        RecibosAdiantamento = 13
+        RecibosDeAdiantamento = 13
+        RecAd = 13
+        RA = 13
+        RAD = 13
+        AdiantamentoRecibo = 13
+        RecibosNotasCredito = 14
+
+        ' Adiantamentos
+        Adiantamentos = 15
+        ADI = 15
+        FaAd = 15
+        FactAdiantamanto = 15
+        AdiantamentoCliente = 15
+        Adiantamento_de_Cliente = 15
+        AdiantamentoRecebido = 15
+        PagtoAdiantado = 15
+        Adiantamento_Pagamento = 15
+        Adiantamento_a_Fornecedor = 16
+        AdiantamentoFornecedor = 16
+        Adiantamentos_a_fornecedores = 16
+
+        ' Notas de lançamento (documentos de terceiros: FAC/RGC)
+        Documentos_de_terceiros = 17
+        Nota_de_Lançamento = 17
+
+        ' Pró-formas e orçamentos
+        Prof = 18
+        PRO = 18
+        FP = 19
+        DPP = 20
+        PedidoOrcamento = 21
+        PedidoOrcamentoCVY = 22
+
+        NotaPagamento = 23
+        Pagamento = 24
+        AvisoCobranca = 25
+        SaldosIniciais = 26
+        RegulaSaft = 27
+        Anular = 28
+        MAPAREGISTOHABITUAL = 29
+        DocomVA = 30
+        EncomendaDeFornecedor = 31
+        DevolucaoDeFornecedor = 32
+    End Enum
+
+End Namespace

@@ -1,0 +1,454 @@
+' Classe própria do projeto (Faturacao.Web.ApplicationHelper), em falta no src: ligações, dados de
+' acesso da escola da sessão, regras por escola (NIF) e o bloqueio de geração de documentos.
+' Chamada também como Web.ApplicationHelper e Utils.ApplicationHelper (propriedade de Utils).
+Imports System.Configuration
+Imports System.Web
+Imports Gizmox.WebGUI.Forms
+Imports Faturacao.ExternalServices
+Imports Faturacao.ExternalServices.Domain
+
+Public Class ApplicationHelper
+
+#Region "Imagens das grelhas"
+    ''' <summary>
+    ''' As imagens partilhadas das grelhas (StylerInit) ficam prontas na primeira utilização desta
+    ''' classe, que todos os menus fazem ao abrir.
+    ''' </summary>
+    Shared Sub New()
+        Try
+            InicializaImagens()
+        Catch
+        End Try
+    End Sub
+
+    Public Shared Sub InicializaImagens()
+        StylerInit.ImgEditCellDG = MyResources.GetIcon(MyResourcesIcons.lapis)
+        StylerInit.ImgDeleteCellDG = MyResources.GetIcon(MyResourcesIcons.delete)
+        StylerInit.ImgCopyCellDG = MyResources.GetIcon(MyResourcesIcons.Copiar)
+        StylerInit.ImgPrintCellDG = MyResources.GetIcon(MyResourcesIcons.printer)
+        StylerInit.ImgErrorCellDG = MyResources.GetIcon(MyResourcesIcons.deleteX)
+        StylerInit.ImgOkVerdeCellDG = MyResources.GetIcon(MyResourcesIcons.okVerde)
+        StylerInit.ImgLupaProcurar = MyResources.GetIcon(MyResourcesIcons.Find)
+        StylerInit.ImgNotas = MyResources.GetIcon(MyResourcesIcons.Notas)
+    End Sub
+#End Region
+
+#Region "Sessão"
+    ''' <summary>
+    ''' Valores guardados na sessão do pedido atual; sem pedido HTTP (testes, tarefas) ficam num
+    ''' dicionário partilhado do processo.
+    ''' </summary>
+    Private Shared ReadOnly _semSessao As New Dictionary(Of String, Object)
+    Private Shared ReadOnly _lockSessao As New Object
+
+    Private Shared Function LeSessao(chave As String) As Object
+        If HttpContext.Current IsNot Nothing AndAlso HttpContext.Current.Session IsNot Nothing Then
+            Return HttpContext.Current.Session(chave)
+        End If
+        SyncLock _lockSessao
+            Dim valor As Object = Nothing
+            _semSessao.TryGetValue(chave, valor)
+            Return valor
+        End SyncLock
+    End Function
+
+    Private Shared Sub GravaSessao(chave As String, valor As Object)
+        If HttpContext.Current IsNot Nothing AndAlso HttpContext.Current.Session IsNot Nothing Then
+            HttpContext.Current.Session(chave) = valor
+            Exit Sub
+        End If
+        SyncLock _lockSessao
+            _semSessao(chave) = valor
+        End SyncLock
+    End Sub
+#End Region
+
+#Region "Ligações"
+    ''' <summary>
+    ''' Ligação à base de dados da escola (IdentificacaoCnnStr do ficheiro de configuração).
+    ''' </summary>
+    Public Shared Function GetCnnStrIdent() As String
+        Dim cnn = ConfigurationManager.ConnectionStrings("IdentificacaoCnnStr")
+        If cnn Is Nothing Then Return ""
+        Return cnn.ConnectionString
+    End Function
+
+    Public Shared Function CnnIdent() As String
+        Return GetCnnStrIdent()
+    End Function
+
+    ''' <summary>
+    ''' Ligação à base de dados dos códigos postais (MISICnnStr); sem ela, a da escola.
+    ''' </summary>
+    Public Shared Function GetCnnStrMISI() As String
+        Dim cnn = ConfigurationManager.ConnectionStrings("MISICnnStr")
+        If cnn Is Nothing OrElse String.IsNullOrWhiteSpace(cnn.ConnectionString) Then Return GetCnnStrIdent()
+        Return cnn.ConnectionString
+    End Function
+
+    ''' <summary>
+    ''' Ligação à base de dados dos utilizadores: a que o programa anfitrião passa aos menus; se
+    ''' nenhuma foi passada, UtilizadoresCnnStr do ficheiro de configuração.
+    ''' </summary>
+    Public Shared Property CnnUtilizadores As String
+        Get
+            Dim valor = CStr(LeSessao("Faturacao_Session_CnnUtilizadores"))
+            If Not String.IsNullOrWhiteSpace(valor) Then Return valor
+            Dim cnn = ConfigurationManager.ConnectionStrings("UtilizadoresCnnStr")
+            If cnn Is Nothing Then Return ""
+            Return cnn.ConnectionString
+        End Get
+        Set(value As String)
+            GravaSessao("Faturacao_Session_CnnUtilizadores", value)
+        End Set
+    End Property
+#End Region
+
+#Region "Dados de acesso"
+    ''' <summary>
+    ''' Dados de acesso ao serviço de faturação da escola da sessão (lidos da base de dados na
+    ''' primeira chamada ou em SetDadosAcesso).
+    ''' </summary>
+    Public Shared Function DadosAcesso() As AcessoServico
+        Dim acesso = TryCast(LeSessao("Faturacao_Session_DadosAcesso"), AcessoServico)
+        If acesso Is Nothing Then
+            SetDadosAcesso()
+            acesso = TryCast(LeSessao("Faturacao_Session_DadosAcesso"), AcessoServico)
+        End If
+        Return acesso
+    End Function
+
+    ''' <summary>
+    ''' Volta a ler os dados de acesso (depois de gravados noutro ecrã).
+    ''' </summary>
+    Public Shared Sub SetDadosAcesso()
+        Dim api As New Global.Faturacao.API.V1.AcessoAoServico(GetCnnStrIdent())
+        GravaSessao("Faturacao_Session_DadosAcesso", api.Get(1))
+    End Sub
+
+    ''' <summary>
+    ''' Taxa de câmbio euro/metical que o programa anfitrião passa aos menus.
+    ''' </summary>
+    Public Shared Property TaxaEuroMeticais As Double
+        Get
+            Dim valor = LeSessao("Faturacao_Session_TaxaEuroMeticais")
+            If valor Is Nothing Then Return 0
+            Return CDbl(valor)
+        End Get
+        Set(value As Double)
+            GravaSessao("Faturacao_Session_TaxaEuroMeticais", value)
+        End Set
+    End Property
+#End Region
+
+#Region "Bloqueio de geração de documentos"
+    Private Shared _estaAGerarDocumentoAgenda As Boolean
+    Private Shared ReadOnly _lockGeracao As New Object
+
+    ''' <summary>
+    ''' Verdadeiro enquanto um utilizador está a emitir documentos: partilhado por todas as
+    ''' sessões da aplicação, para que outro utilizador não emita ao mesmo tempo.
+    ''' </summary>
+    Public Shared Property EstaAGerarDocumentoAgenda As Boolean
+        Get
+            SyncLock _lockGeracao
+                Return _estaAGerarDocumentoAgenda
+            End SyncLock
+        End Get
+        Set(value As Boolean)
+            SyncLock _lockGeracao
+                _estaAGerarDocumentoAgenda = value
+            End SyncLock
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Uma agenda não pode ser gravada enquanto outro utilizador está a gerar documentos, nem se
+    ''' deixou de existir na base de dados.
+    ''' </summary>
+    Public Shared Function VerificaSePodeGravarAgenda(agenda As Global.Faturacao.DBASE.Models.Agenda.Agenda) As Boolean
+        If agenda Is Nothing Then Return False
+        If EstaAGerarDocumentoAgenda Then Return False
+        If agenda.ID <= 0 Then Return True
+        Dim srv As New Global.Faturacao.DBASE.Services.Agendas.AgendaService
+        Return srv.GetAgenda(agenda.ID) IsNot Nothing
+    End Function
+
+    Public Shared Function VerificaSePodeGravarListaAgenda(agendas As IEnumerable(Of Global.Faturacao.DBASE.Models.Agenda.Agenda)) As Boolean
+        If agendas Is Nothing Then Return True
+        For Each ag In agendas
+            If Not VerificaSePodeGravarAgenda(ag) Then Return False
+        Next
+        Return True
+    End Function
+#End Region
+
+#Region "Escolas (NIF)"
+    ''' <summary>
+    ''' Verifica se o NIF está na lista (separada por vírgulas) da definição indicada.
+    ''' </summary>
+    Private Shared Function NifNaDefinicao(chave As String, nif As String) As Boolean
+        If String.IsNullOrWhiteSpace(nif) Then Return False
+        Dim lista = ConfigurationManager.AppSettings(chave)
+        If String.IsNullOrWhiteSpace(lista) Then Return False
+        Return lista.Split({","c, ";"c}, StringSplitOptions.RemoveEmptyEntries).Any(Function(x) x.Trim() = nif.Trim())
+    End Function
+
+    ''' <summary>
+    ''' NIF da escola da sessão ("" sem pedido HTTP).
+    ''' </summary>
+    Friend Shared Function NifSessao() As String
+        If HttpContext.Current Is Nothing OrElse HttpContext.Current.Session Is Nothing Then Return ""
+        Return SessionHelper.NIFEscola
+    End Function
+
+    Public Shared Function IsNIFAngola(nif As String) As Boolean
+        Return NifNaDefinicao("NIFsAngola", nif)
+    End Function
+
+    Public Shared Function IsNIFMocambique(nif As String) As Boolean
+        Return NifNaDefinicao("NIFsMocambique", nif)
+    End Function
+
+    Public Shared Function IsNIFSaoTome(nif As String) As Boolean
+        Return NifNaDefinicao("NIFsSaoTome", nif)
+    End Function
+
+    Public Shared Function IsNIFRalvoVan(nif As String) As Boolean
+        Return NifNaDefinicao("NIFsRalvoVan", nif)
+    End Function
+
+    Public Shared Function IsNIFDorbezo(nif As String) As Boolean
+        Return NifNaDefinicao("NIFsDorbezo", nif)
+    End Function
+
+    Public Shared Function IsNIFEvretix(nif As String) As Boolean
+        Return NifNaDefinicao("NIFsEvretix", nif)
+    End Function
+
+    Public Shared Function IsNIFExtDratefen(nif As String) As Boolean
+        Return NifNaDefinicao("NIFsExtDratefen", nif)
+    End Function
+
+    Public Shared Function IsNIFGaldenix(nif As String) As Boolean
+        Return NifNaDefinicao("NIFsGaldenix", nif)
+    End Function
+
+    Public Shared Function IsNIFLanriRex(nif As String) As Boolean
+        Return NifNaDefinicao("NIFsLanriRex", nif)
+    End Function
+
+    Public Shared Function IsNIFLordeTix(nif As String) As Boolean
+        Return NifNaDefinicao("NIFsLordeTix", nif)
+    End Function
+
+    Public Shared Function IsNIF_FendaTo(nif As String) As Boolean
+        Return NifNaDefinicao("NIFsFendaTo", nif)
+    End Function
+
+    Public Shared Function IsNIF_GaldeTo(nif As String) As Boolean
+        Return NifNaDefinicao("NIFsGaldeTo", nif)
+    End Function
+
+    Public Shared Function IsNIF_Calbetix(Optional nif As String = Nothing) As Boolean
+        Return NifNaDefinicao("NIFsCalbetix", If(nif, NifSessao()))
+    End Function
+
+    Public Shared Function IsNIF_Zalrerio(Optional nif As String = Nothing) As Boolean
+        Return NifNaDefinicao("NIFsZalrerio", If(nif, NifSessao()))
+    End Function
+
+    Public Shared Function IsNIF_EvvoRa(Optional nif As String = Nothing) As Boolean
+        Return NifNaDefinicao("NIFsEvvoRa", If(nif, NifSessao()))
+    End Function
+
+    ''' <summary>
+    ''' Escolas que usam o número de processo do aluno como código de cliente (em vez do NIF):
+    ''' as da definição ou as que o configuraram nos dados de acesso.
+    ''' </summary>
+    Public Shared Function IsNIF_NumProcessoCodigoCliente(nif As String) As Boolean
+        If NifNaDefinicao("NIFsNumProcessoCodigoCliente", nif) Then Return True
+        If String.IsNullOrWhiteSpace(nif) OrElse nif <> NifSessao() Then Return False
+        Dim acesso = TryCast(LeSessao("Faturacao_Session_DadosAcesso"), AcessoServico)
+        Return acesso IsNot Nothing AndAlso acesso.UsarProcessoCodCliente
+    End Function
+
+    ''' <summary>
+    ''' Escolas fora de Portugal não comunicam séries à AT.
+    ''' </summary>
+    Private Shared Function EscolaEstrangeira(nif As String) As Boolean
+        Return IsNIFAngola(nif) OrElse IsNIFMocambique(nif) OrElse IsNIFSaoTome(nif)
+    End Function
+
+    ''' <summary>
+    ''' Moeda dos documentos da escola.
+    ''' </summary>
+    Public Shared Function GetMoeda(nif As String) As String
+        If IsNIFAngola(nif) Then Return "Kz"
+        If IsNIFMocambique(nif) Then Return "MT"
+        If IsNIFSaoTome(nif) Then Return "Db"
+        Return "€"
+    End Function
+
+    ''' <summary>
+    ''' Texto do campo que identifica o cliente (NIF, NUIT ou código de entidade).
+    ''' </summary>
+    Public Shared Function GetTxtEntidade(nif As String) As String
+        If IsNIF_NumProcessoCodigoCliente(nif) Then Return "Cód. Entidade"
+        If IsNIFMocambique(nif) Then Return "NUIT"
+        Return "NIF"
+    End Function
+
+    ''' <summary>
+    ''' Verdadeiro quando as séries do tipo de documento têm de ser comunicadas à AT (escolas
+    ''' portuguesas, documentos fiscais). TipoDoc.None pergunta se a escola comunica séries.
+    ''' </summary>
+    Public Shared Function ComunicaSerie(nif As String, tipo As TipoDoc) As Boolean
+        If EscolaEstrangeira(nif) Then Return False
+        Select Case tipo
+            Case TipoDoc.AvisoCobranca, TipoDoc.NotaPagamento, TipoDoc.PedidoOrcamento,
+                 TipoDoc.Prof, TipoDoc.SaldosIniciais, TipoDoc.Anular
+                Return False
+        End Select
+        Return True
+    End Function
+
+    Public Shared Function DaNumCasasDecimaisArredProdutos(nif As String) As Integer
+        Dim valor = ConfigurationManager.AppSettings("CasasDecimaisArredProdutos")
+        Dim n As Integer
+        If Integer.TryParse(valor, n) AndAlso n >= 0 Then Return n
+        Return 2
+    End Function
+
+    Public Shared Function EscolaComProprioPrimavera(nif As String) As Boolean
+        Return NifNaDefinicao("NIFsProprioPrimavera", nif)
+    End Function
+
+    Public Shared Function UsaQuantidadesNasNotasDeCredito(nif As String) As Boolean
+        Return NifNaDefinicao("NIFsQuantidadesNotasCredito", nif)
+    End Function
+
+    Public Shared Function MostraContaPagamentoCliente(nif As String) As Boolean
+        Return NifNaDefinicao("NIFsContaPagamentoCliente", nif)
+    End Function
+
+    Public Shared Function UsaAvisosFaturacao(nif As String) As Boolean
+        Return NifNaDefinicao("NIFsAvisosFaturacao", nif)
+    End Function
+
+    Public Shared Function TemAcessoContasCaixa(nif As String) As Boolean
+        Return NifNaDefinicao("NIFsContasCaixa", nif)
+    End Function
+
+    Public Shared Function TemAcessoNovaConfiguracaoDesconto(nif As String) As Boolean
+        Return NifNaDefinicao("NIFsNovaConfiguracaoDesconto", nif)
+    End Function
+
+    ''' <summary>
+    ''' Documentos de adiantamento: escola da definição ou que ativou o uso de adiantamentos.
+    ''' </summary>
+    Public Shared Function TemAcessoAdiantamentos(nif As String, acesso As AcessoServico) As Boolean
+        If NifNaDefinicao("NIFsAdiantamentos", nif) Then Return True
+        Return acesso IsNot Nothing AndAlso acesso.UsaDocsAdiantamentos
+    End Function
+#End Region
+
+#Region "Permissões"
+    ''' <summary>
+    ''' Verdadeiro quando já foram configuradas permissões para algum funcionário.
+    ''' </summary>
+    Public Shared Function TemPermissoesConfiguradas() As Boolean
+        Dim srv As New Global.Faturacao.Services.PermissoesService(GetCnnStrIdent(), CnnUtilizadores)
+        Dim lista = srv.GetAllPessoalConfiguracoes()
+        If lista Is Nothing Then Return False
+        Return lista.Any(Function(f) f.Permissoes IsNot Nothing AndAlso f.Permissoes.Count > 0)
+    End Function
+#End Region
+
+#Region "Documentos"
+    ''' <summary>
+    ''' Séries ativas do tipo de documento de recibo indicado.
+    ''' </summary>
+    Public Shared Function GetSeriesRecibo(codTipoDoc As String) As List(Of SeriesDocs)
+        Dim api As New Global.Faturacao.API.V1.AcessoAoServico(GetCnnStrIdent())
+        Dim series = api.GetListaSeries()
+        If series Is Nothing Then Return New List(Of SeriesDocs)
+        Return series.FindAll(Function(s) s.TipoDoc = codTipoDoc AndAlso Not s.Inativa)
+    End Function
+
+    ''' <summary>
+    ''' Modos de pagamento que servem a natureza do tipo de documento: um documento a crédito
+    ''' (natureza "C", ex.: nota de crédito) só aceita modos que não sejam de cheque (Tipo 1);
+    ''' tipos não configurados aceitam todos.
+    ''' </summary>
+    Public Shared Function FiltraModosPorNatureza(lista As List(Of ModosPagamento), codTipoDoc As String, acesso As AcessoServico) As List(Of ModosPagamento)
+        If lista Is Nothing Then Return New List(Of ModosPagamento)
+        If acesso Is Nothing OrElse acesso.TipoDocs Is Nothing Then Return lista.ToList()
+        Dim conf = acesso.TipoDocs.Find(Function(x) x.CodTipoDoc = codTipoDoc)
+        If conf Is Nothing OrElse String.IsNullOrWhiteSpace(conf.Natureza) Then Return lista.ToList()
+        If conf.Natureza.Trim().ToUpper() = "C" Then
+            Return lista.FindAll(Function(m) m.Tipo <> 1)
+        End If
+        Return lista.ToList()
+    End Function
+
+    ''' <summary>
+    ''' Falso quando a conta bancária é exigida (escola com contas de caixa e opção "exigir conta
+    ''' bancária no documento") e não foi escolhida.
+    ''' </summary>
+    Public Shared Function ValidaContaBancariaPreenchida(nif As String, modoPag As String, contaVisivel As Boolean, contaEscolhida As Boolean) As Boolean
+        If Not contaVisivel OrElse contaEscolhida Then Return True
+        If String.IsNullOrWhiteSpace(modoPag) Then Return True
+        If Not TemAcessoContasCaixa(nif) Then Return True
+        Dim acesso = DadosAcesso()
+        Return Not (acesso IsNot Nothing AndAlso acesso.ExigirContaBancariaNoDoc)
+    End Function
+
+    ''' <summary>
+    ''' Nas escolas que usam o número de processo como código de cliente, os alunos sem NIF (ou
+    ''' com NIF anonimizado) passam a ser identificados pelo número de processo.
+    ''' </summary>
+    Public Shared Sub VerificaTrocaNIFPorNumProcesso(nifEscola As String, dcAlunos As Dictionary(Of Integer, DadosAluno))
+        If dcAlunos Is Nothing Then Exit Sub
+        If Not IsNIF_NumProcessoCodigoCliente(nifEscola) Then Exit Sub
+        For Each aluno In dcAlunos.Values
+            If aluno Is Nothing OrElse aluno.NumProcesso <= 0 Then Continue For
+            aluno.Nif = aluno.NumProcesso.ToString()
+        Next
+    End Sub
+#End Region
+
+#Region "Descontos"
+    Private Shared Function LeValor(txt As TextBox) As Decimal
+        If txt Is Nothing Then Return 0
+        Dim texto = If(txt.Text, "").Trim().Replace("€", "").Replace(" ", "")
+        If texto = "" Then Return 0
+        Dim valor As Decimal
+        If Decimal.TryParse(texto, System.Globalization.NumberStyles.Number, System.Globalization.CultureInfo.CurrentCulture, valor) Then Return valor
+        If Decimal.TryParse(texto.Replace(",", "."), System.Globalization.NumberStyles.Number, System.Globalization.CultureInfo.InvariantCulture, valor) Then Return valor
+        Return 0
+    End Function
+
+    ''' <summary>
+    ''' Recalcula o desconto de uma linha: com desconto em valor, calcula a percentagem; com
+    ''' desconto em percentagem, calcula o valor. O valor final é o valor sem desconto menos o
+    ''' desconto (arredondados a 2 casas).
+    ''' </summary>
+    Public Shared Sub CalculaDescontoAtualizaTextBox(txtValorSemDesconto As TextBox, txtDesconto As TextBox, txtDescontoPercent As TextBox, txtValor As TextBox, descontoEmValor As Boolean)
+        Dim semDesconto = LeValor(txtValorSemDesconto)
+        Dim desconto As Decimal
+        Dim percentagem As Decimal
+        If descontoEmValor Then
+            desconto = Utils.Arredonda(LeValor(txtDesconto), 2)
+            percentagem = If(semDesconto = 0, 0, Utils.Arredonda(desconto / semDesconto * 100, 2))
+            txtDescontoPercent.Text = percentagem.ToString("0.00")
+        Else
+            percentagem = LeValor(txtDescontoPercent)
+            desconto = Utils.Arredonda(semDesconto * percentagem / 100, 2)
+            txtDesconto.Text = desconto.ToString("0.00")
+        End If
+        txtValor.Text = Utils.Arredonda(semDesconto - desconto, 2).ToString("0.00")
+    End Sub
+#End Region
+
+End Class

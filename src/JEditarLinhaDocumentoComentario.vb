@@ -1,0 +1,29 @@
+' Ecrã próprio do projeto em falta no src (Faturacao.Web.JEditarLinhaDocumentoComentario): edita o
+' texto de uma linha de comentário de um documento (nota de crédito) e devolve-a em GravouDados.
+Public Class JEditarLinhaDocumentoComentario
+    Inherits MilaLia.Core.Web.FormBase
+
+    Public Event GravouDados(linha As Global.Faturacao.ExternalServices.Domain.LinhasDocumento)
+
+    Private _linha As Global.Faturacao.ExternalServices.Domain.LinhasDocumento
+
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    Public Sub PopulateForm(linha As Global.Faturacao.ExternalServices.Domain.LinhasDocumento)
+        _linha = If(linha, New Global.Faturacao.ExternalServices.Domain.LinhasDocumento())
+        txtComentario.Text = _linha.Descricao
+    End Sub
+
+    Private Sub BtGravar_Click(sender As Object, e As EventArgs) Handles BtGravar.Click
+        If String.IsNullOrWhiteSpace(txtComentario.Text) Then
+            MyMsg.W("Indique o comentário")
+            Exit Sub
+        End If
+        _linha.Descricao = txtComentario.Text.Trim()
+        Me.Close()
+        RaiseEvent GravouDados(_linha)
+    End Sub
+
+End Class

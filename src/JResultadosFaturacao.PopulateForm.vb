@@ -1,0 +1,25 @@
+' Membro em falta da classe JResultadosFaturacao: recebe os resultados de uma emissão e os dados de
+' acesso, prepara o envio por e-mail (emissor, assunto e mensagem da escola) e mostra a grelha.
+Imports Faturacao.ExternalServices.Domain
+
+Partial Public Class JResultadosFaturacao
+
+    Public Sub PopulateForm(lista As List(Of ResultadosFaturacao), acesso As AcessoServico)
+        ListaResultados = If(lista, New List(Of ResultadosFaturacao))
+        DadosAcesso = If(acesso, ApplicationHelper.DadosAcesso())
+        dadosEmail = SessionHelper.DadosEmailAlunos
+        cnnIdent = ApplicationHelper.GetCnnStrIdent()
+        _NIFEscola = SessionHelper.NIFEscola
+        _Utilizador = Utils.DaNomeUtilizador()
+
+        txtDe.Text = AcessoServico.GetMail(cnnIdent)
+        If DadosAcesso IsNot Nothing Then
+            txtAssunto.Text = DadosAcesso.AssuntoDocsVenda
+            txtMensagem.Text = DadosAcesso.MsgEmaiDocsVenda
+        End If
+
+        AlteraNomesControlos()
+        MostraResultados()
+    End Sub
+
+End Class

@@ -1,0 +1,374 @@
+' Substituto do Visual WebGUI (Gizmox) sobre System.Windows.Forms.
+' A lista do WebGUI: além do texto, um item pode ter um painel (ListViewPanelItem, o controlo de detalhe
+' que abre por baixo do item) e subitens com controlos (ListViewSubControlItem). No ambiente de trabalho
+' esses controlos são filhos da lista, postos sobre a célula do subitem ou por baixo do item.
+Imports System.Drawing
+Imports Gizmox.WebGUI.Common.Resources
+Imports WF = System.Windows.Forms
+
+Namespace Gizmox.WebGUI.Forms
+
+    Partial Public Class ListView
+        Inherits WF.ListView
+
+        Private ReadOnly _itens As ListViewItemCollection
+        Private _posicionando As Boolean
+
+        Public Sub New()
+            MyBase.New()
+            View = WF.View.Details
+            _itens = New ListViewItemCollection(Me)
+        End Sub
+
+        ''' <summary>Os itens da lista.</summary>
+        Public Shadows ReadOnly Property Items As ListViewItemCollection
+            Get
+                Return _itens
+            End Get
+        End Property
+
+        ''' <summary>O primeiro item escolhido (ou Nothing).</summary>
+        Public Property SelectedItem As ListViewItem
+            Get
+                If SelectedItems.Count = 0 Then Return Nothing
+                Return TryCast(SelectedItems(0), ListViewItem)
+            End Get
+            Set(value As ListViewItem)
+                SelectedItems.Clear()
+                If value IsNot Nothing Then value.Selected = True
+            End Set
+        End Property
+
+        Public Property AutoGenerateColumns As Boolean
+        Public Property DataMember As String
+        Public Property ItemsPerPage As Integer
+        Public Property UseInternalPaging As Boolean
+        Public Property WrapColumnHeaders As Boolean
+
+        Public Shadows Event ItemCheck As ItemCheckEventHandler
+        Public Shadows Event ColumnClick As ColumnClickEventHandler
+
+        Protected Overrides Sub OnItemCheck(e As WF.ItemCheckEventArgs)
+            MyBase.OnItemCheck(e)
+            Dim a As New ItemCheckEventArgs(e.Index, e.NewValue, e.CurrentValue)
+            RaiseEvent ItemCheck(Me, a)
+            e.NewValue = a.NewValue
+        End Sub
+
+        Protected Overrides Sub OnColumnClick(e As WF.ColumnClickEventArgs)
+            MyBase.OnColumnClick(e)
+            RaiseEvent ColumnClick(Me, New ColumnClickEventArgs(e.Column))
+        End Sub
+
+        Protected Overrides Sub OnLayout(e As WF.LayoutEventArgs)
+            MyBase.OnLayout(e)
+            PosicionaControlos()
+        End Sub
+
+        Protected Overrides Sub OnColumnWidthChanged(e As WF.ColumnWidthChangedEventArgs)
+            MyBase.OnColumnWidthChanged(e)
+            PosicionaControlos()
+        End Sub
+
+        ''' <summary>Põe cada controlo de subitem sobre a sua célula e cada painel visível por baixo do seu item.</summary>
+        Friend Sub PosicionaControlos()
+            If _posicionando OrElse Not IsHandleCreated Then Exit Sub
+            _posicionando = True
+            Try
+                For Each it As WF.ListViewItem In MyBase.Items
+                    Dim item = TryCast(it, ListViewItem)
+                    If item Is Nothing Then Continue For
+                    For i = 0 To item.SubItems.Count - 1
+                        Dim sc = TryCast(item.SubItems(i), ListViewItem.ListViewSubControlItem)
+                        If sc Is Nothing OrElse sc.Control Is Nothing Then Continue For
+                        Dim r = If(i = 0, item.Bounds, sc.Bounds)
+                        If i < Columns.Count AndAlso i > 0 Then r.Width = Columns(i).Width
+                        Coloca(sc.Control, r)
+                    Next
+                    Dim pi = TryCast(item, ListViewPanelItem)
+                    If pi IsNot Nothing AndAlso pi.Panel IsNot Nothing AndAlso pi.Panel.Visible AndAlso Parent IsNot Nothing Then
+                        ' O painel fica no contentor da lista, por cima dela, logo abaixo do item.
+                        Dim b = item.Bounds
+                        If pi.Panel.Parent IsNot Parent Then Parent.Controls.Add(pi.Panel)
+                        pi.Panel.Bounds = New Rectangle(Left + b.Left, Top + b.Bottom, Math.Max(ClientSize.Width - b.Left, 10), pi.Panel.Height)
+                        pi.Panel.BringToFront()
+                    End If
+                Next
+            Finally
+                _posicionando = False
+            End Try
+        End Sub
+
+        Private Sub Coloca(c As WF.Control, r As Rectangle)
+            If c.Parent IsNot Me Then MyBase.Controls.Add(c)
+            c.Bounds = r
+        End Sub
+
+        Friend Sub Acolhe(c As WF.Control, Optional naLista As Boolean = True)
+            If c Is Nothing Then Exit Sub
+            If naLista AndAlso c.Parent IsNot Me Then MyBase.Controls.Add(c)
+            RemoveHandler c.VisibleChanged, AddressOf ControloMudou
+            AddHandler c.VisibleChanged, AddressOf ControloMudou
+            PosicionaControlos()
+        End Sub
+
+        Private Sub ControloMudou(sender As Object, e As EventArgs)
+            PosicionaControlos()
+        End Sub
+
+        ''' <summary>Os itens de uma lista do WebGUI.</summary>
+        Public Class ListViewItemCollection
+            Implements IEnumerable
+
+            Private ReadOnly _lista As ListView
+
+            Friend Sub New(lista As ListView)
+                _lista = lista
+            End Sub
+
+            Private ReadOnly Property Base As WF.ListView.ListViewItemCollection
+                Get
+                    Return DirectCast(_lista, WF.ListView).Items
+                End Get
+            End Property
+
+            Default Public ReadOnly Property Item(indice As Integer) As ListViewItem
+                Get
+                    Return DirectCast(Base(indice), ListViewItem)
+                End Get
+            End Property
+
+            Public ReadOnly Property Count As Integer
+                Get
+                    Return Base.Count
+                End Get
+            End Property
+
+            Public Function Add(item As ListViewItem) As ListViewItem
+                Base.Add(item)
+                item.Acolhe()
+                Return item
+            End Function
+
+            Public Function Add(texto As String) As ListViewItem
+                Return Add(New ListViewItem(texto))
+            End Function
+
+            ''' <summary>Acrescenta um item com painel: o controlo é o detalhe que abre por baixo do item.</summary>
+            Public Function Add(painel As WF.Control, texto As String) As ListViewPanelItem
+                Dim item As New ListViewPanelItem(painel, texto)
+                Add(item)
+                Return item
+            End Function
+
+            Public Sub Remove(item As ListViewItem)
+                Base.Remove(item)
+                item.Liberta()
+            End Sub
+
+            Public Sub RemoveAt(indice As Integer)
+                Remove(Item(indice))
+            End Sub
+
+            Public Sub Clear()
+                For Each it As WF.ListViewItem In Base
+                    Dim g = TryCast(it, ListViewItem)
+                    If g IsNot Nothing Then g.Liberta()
+                Next
+                Base.Clear()
+            End Sub
+
+            Public Function IndexOf(item As ListViewItem) As Integer
+                Return Base.IndexOf(item)
+            End Function
+
+            Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
+                Return Base.GetEnumerator()
+            End Function
+        End Class
+    End Class
+
+    ''' <summary>Item de uma lista; os subitens podem ter controlos.</summary>
+    Public Class ListViewItem
+        Inherits WF.ListViewItem
+
+        Private _subItens As ListViewSubItemCollection
+
+        Public Sub New()
+            MyBase.New()
+        End Sub
+
+        Public Sub New(texto As String)
+            MyBase.New(texto)
+        End Sub
+
+        Public Sub New(textos As String())
+            MyBase.New(textos)
+        End Sub
+
+        ''' <summary>Os subitens do item.</summary>
+        Public Shadows ReadOnly Property SubItems As ListViewSubItemCollection
+            Get
+                If _subItens Is Nothing Then _subItens = New ListViewSubItemCollection(Me)
+                Return _subItens
+            End Get
+        End Property
+
+        ''' <summary>A lista do WebGUI a que o item pertence.</summary>
+        Friend ReadOnly Property Lista As ListView
+            Get
+                Return TryCast(ListView, ListView)
+            End Get
+        End Property
+
+        ''' <summary>Redesenha o item na lista (e repõe os seus controlos).</summary>
+        Public Sub Update()
+            Dim l = Lista
+            If l Is Nothing Then Exit Sub
+            l.Invalidate(Bounds)
+            l.PosicionaControlos()
+        End Sub
+
+        ''' <summary>Põe os controlos do item na lista.</summary>
+        Friend Overridable Sub Acolhe()
+            Dim l = Lista
+            If l Is Nothing Then Exit Sub
+            For Each s As WF.ListViewItem.ListViewSubItem In MyBase.SubItems
+                Dim sc = TryCast(s, ListViewSubControlItem)
+                If sc IsNot Nothing Then l.Acolhe(sc.Control)
+            Next
+        End Sub
+
+        ''' <summary>Tira os controlos do item da lista.</summary>
+        Friend Overridable Sub Liberta()
+            Dim l = Lista
+            If l Is Nothing Then Exit Sub
+            For Each s As WF.ListViewItem.ListViewSubItem In MyBase.SubItems
+                Dim sc = TryCast(s, ListViewSubControlItem)
+                If sc IsNot Nothing AndAlso sc.Control IsNot Nothing Then l.Controls.Remove(sc.Control)
+            Next
+        End Sub
+
+        ''' <summary>Subitem que mostra um controlo na sua célula.</summary>
+        Public Class ListViewSubControlItem
+            Inherits WF.ListViewItem.ListViewSubItem
+
+            Public Sub New(controlo As WF.Control)
+                MyBase.New()
+                Me.Control = controlo
+            End Sub
+
+            Public ReadOnly Property Control As WF.Control
+        End Class
+
+        ''' <summary>Os subitens de um item do WebGUI.</summary>
+        Public Class ListViewSubItemCollection
+            Implements IEnumerable
+
+            Private ReadOnly _item As ListViewItem
+
+            Friend Sub New(item As ListViewItem)
+                _item = item
+            End Sub
+
+            Private ReadOnly Property Base As WF.ListViewItem.ListViewSubItemCollection
+                Get
+                    Return DirectCast(_item, WF.ListViewItem).SubItems
+                End Get
+            End Property
+
+            Default Public ReadOnly Property Item(indice As Integer) As WF.ListViewItem.ListViewSubItem
+                Get
+                    Return Base(indice)
+                End Get
+            End Property
+
+            Public ReadOnly Property Count As Integer
+                Get
+                    Return Base.Count
+                End Get
+            End Property
+
+            Public Function Add(texto As String) As WF.ListViewItem.ListViewSubItem
+                Return Base.Add(texto)
+            End Function
+
+            ''' <summary>Acrescenta um subitem com um controlo (caixa de verificação, botão, etiqueta...).</summary>
+            Public Function Add(controlo As WF.Control) As ListViewSubControlItem
+                Dim s As New ListViewSubControlItem(controlo)
+                Base.Add(s)
+                Dim l = _item.Lista
+                If l IsNot Nothing Then l.Acolhe(controlo)
+                Return s
+            End Function
+
+            Public Sub AddRange(textos As String())
+                Base.AddRange(textos)
+            End Sub
+
+            Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
+                Return Base.GetEnumerator()
+            End Function
+        End Class
+    End Class
+
+    ''' <summary>Item com painel: o controlo de detalhe, mostrado por baixo do item quando visível.</summary>
+    Public Class ListViewPanelItem
+        Inherits ListViewItem
+
+        Public Sub New(painel As WF.Control, texto As String)
+            MyBase.New(texto)
+            Me.Panel = painel
+        End Sub
+
+        Public ReadOnly Property Panel As WF.Control
+
+        Friend Overrides Sub Acolhe()
+            MyBase.Acolhe()
+            If Lista IsNot Nothing Then Lista.Acolhe(Panel, False)
+        End Sub
+
+        Friend Overrides Sub Liberta()
+            MyBase.Liberta()
+            If Panel IsNot Nothing AndAlso Panel.Parent IsNot Nothing Then Panel.Parent.Controls.Remove(Panel)
+        End Sub
+    End Class
+
+    ''' <summary>Coluna de uma lista; Type, ContentAlign e Image são do WebGUI.</summary>
+    Public Class ColumnHeader
+        Inherits WF.ColumnHeader
+
+        Private _larguraVisivel As Integer = -1
+
+        Public Property Type As ListViewColumnType
+        Public Property ContentAlign As ExtendedHorizontalAlignment
+        Public Property Image As ResourceHandle
+
+        ''' <summary>Uma coluna escondida fica com largura zero.</summary>
+        Public Property Visible As Boolean
+            Get
+                Return _larguraVisivel < 0
+            End Get
+            Set(value As Boolean)
+                If value = Visible Then Exit Property
+                If value Then
+                    Width = _larguraVisivel
+                    _larguraVisivel = -1
+                Else
+                    _larguraVisivel = Width
+                    Width = 0
+                End If
+            End Set
+        End Property
+    End Class
+
+    Public Class ColumnClickEventArgs
+        Inherits WF.ColumnClickEventArgs
+        Public Sub New(coluna As Integer)
+            MyBase.New(coluna)
+        End Sub
+    End Class
+
+    Public Delegate Sub ColumnClickEventHandler(sender As Object, e As ColumnClickEventArgs)
+
+End Namespace
