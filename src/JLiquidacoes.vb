@@ -159,7 +159,7 @@ Public Class JLiquidacoes
         End If
     End Sub
 
-    Private Sub ConfirmouImprimir(ByVal IdDoc As String, ByVal TipoDoc As String, ByVal IdVia As Integer, ByVal EnviarEmail As Boolean, ByVal EmailDe As String, ByVal EmailPara As String, ByVal Assunto As String, ByVal Mensagem As String, ByVal PapelA5 As Boolean, ByVal ComLogotipo As Boolean, Optional ByVal taxaMeticai As Double = 0)
+    Private Sub ConfirmouImprimir(ByVal IdDoc As String, ByVal TipoDoc As String, ByVal IdVia As Integer, ByVal EnviarEmail As Boolean, ByVal EmailDe As String, ByVal EmailPara As List(Of String), ByVal Assunto As String, ByVal Mensagem As String, ByVal PapelA5 As Boolean, ByVal ComLogotipo As Boolean, Optional ByVal taxaMeticai As Double = 0)
         ' Reads the receipt from the grid's current row when the dialog confirms, not from the row
         ' that was clicked, so the current row must not change while the print dialog is open.
         Dim DR = DGLiquidacoes.CurrentRow
@@ -182,7 +182,7 @@ Public Class JLiquidacoes
         If Bytes Is Nothing = False Then
             If EnviarEmail Then
                 Try
-                    EnviaEmail(Bytes, EmailDe, EmailPara, Assunto, Mensagem)
+                    EnviaEmail(Bytes, EmailDe, String.Join(";", EmailPara), Assunto, Mensagem)
                 Catch ex As Exception
                     MyMsg.W("Erro ao enviar E-Mail")
                 End Try

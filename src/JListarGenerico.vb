@@ -16,7 +16,7 @@ Partial Public Class JListarGenerico
 
     Public Class Linha
         Public Valores() As Object
-        Public Sub New(ByVal valores() As Object)
+        Public Sub New(ByVal ParamArray valores() As Object)
             Me.Valores = valores
         End Sub
     End Class

@@ -50,7 +50,7 @@ Partial Public Class JReciboPagamentoMB
         TxtTotal.Text = Total.ToString
     End Sub
 
-    Public Sub PopulateForm(ByVal Acesso As AcessoServico, ByVal pagamentos As List(Of DadosMB), ByVal soModosTransf As Boolean, ByVal permiteAgrupar As Boolean)
+    Public Sub PopulateForm(ByVal Acesso As AcessoServico, ByVal pagamentos As List(Of DadosMB), Optional ByVal soModosTransf As Boolean = False, Optional ByVal permiteAgrupar As Boolean = False)
         dirtyWarning.SetOriginalWarningControlTemplate()
 
         ' Warnings are off while initial values are set, so loading the form does not mark it as

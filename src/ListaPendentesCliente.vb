@@ -56,7 +56,7 @@ Public Class ListaPendentesCliente
 
     Public Function ToPDF() As Byte()
         Dim titulo = String.Join(" - ", {Convert.ToString(_dados.NomeEscola), _dados.Titulo, _dados.DataImpresso}.Where(Function(x) Not String.IsNullOrWhiteSpace(x)))
-        Dim relatorio As New Telerik.Reporting.Report() With {.Name = "DocumentosPendentes", .Title = titulo, .DataSource = TabelaDados()}
+        Dim relatorio As New Telerik.Reporting.Report() With {.Title = titulo, .DataSource = TabelaDados()}
         Dim resultado = New Telerik.Reporting.Processing.ReportProcessor().RenderReport("PDF", New Telerik.Reporting.InstanceReportSource(relatorio))
         If resultado.HasErrors AndAlso resultado.Errors IsNot Nothing AndAlso resultado.Errors.Length > 0 Then Throw resultado.Errors(0)
         Return resultado.DocumentBytes

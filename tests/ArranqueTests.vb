@@ -1,5 +1,7 @@
 Imports Xunit
 
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 Public Class ArranqueTests
     <Fact>
     Public Sub SemArgumentosIndicaUso()

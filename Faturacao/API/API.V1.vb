@@ -350,10 +350,14 @@ Namespace API
                 Me.CnnStr = cnnStr
             End Sub
 
-            ''' <summary>Todos os responsáveis, ou os do aluno indicado.</summary>
-            Public Function [Get](Optional idAluno As Integer = 0) As List(Of Responsavel)
-                If idAluno = 0 Then Return Bd.Ler(Of Responsavel)(CnnStr, "responsaveis", "")
-                Return GetResponsaveisAluno(idAluno)
+            ''' <summary>Todos os responsáveis.</summary>
+            Public Function [Get]() As List(Of Responsavel)
+                Return Bd.Ler(Of Responsavel)(CnnStr, "responsaveis", "")
+            End Function
+
+            ''' <summary>O responsável com o Id indicado (Nothing se não existir).</summary>
+            Public Function [Get](id As Integer) As Responsavel
+                Return Bd.LerUm(Of Responsavel)(CnnStr, "responsaveis", id)
             End Function
 
             Public Function GetDc() As Dictionary(Of Integer, Responsavel)

@@ -189,12 +189,13 @@ Namespace ExternalServices.Domain
         Public Property NIF As String = ""
         Public Property ValorTotal As Decimal
         Public Property ValorPendente As Decimal
-        Public Property ValorAPagar As Decimal
+        Public Property ValorAPagar As Double
         Public Property Anulado As Boolean
         Public Property ModoPag As String = ""
         Public Property CondPag As String = ""
         Public Property CAE As String = ""
         Public Property ReferenciaMB As String = ""
+        Public Property Incobravel As Boolean
 
         ''' <summary>Nome do documento, por exemplo "FA 2024/15".</summary>
         Public Function GetNomeDoc() As String

@@ -20,8 +20,8 @@ Namespace Services
             ''' <summary>Estado do grupo (ACCP, RJCT, PART, ...).</summary>
             Public Property CodigoCabecalho As String = ""
             Public Property DescricaoCodigoCabecalho As String = ""
-            ''' <summary>Referência da cobrança (EndToEndId original, numérico).</summary>
-            Public Property ReferenciaDoc As Decimal
+            ''' <summary>Referência da cobrança (EndToEndId original).</summary>
+            Public Property ReferenciaDoc As String = ""
             ''' <summary>Código do motivo (AM04, MD01, MS02, ...).</summary>
             Public Property CodigoMotivoReversao As String = ""
             Public Property MensagemCodigoMotivoReversao As String = ""
@@ -120,8 +120,7 @@ Namespace Services
                 Return linhas
             End If
             For Each tx In transacoes
-                Dim referencia As Decimal = 0
-                Decimal.TryParse(Texto(tx, "OrgnlEndToEndId"), NumberStyles.Number, CultureInfo.InvariantCulture, referencia)
+                Dim referencia = Texto(tx, "OrgnlEndToEndId")
                 Dim motivo = Texto(tx, "StsRsnInf", "Rsn", "Cd")
                 Dim mensagem = Descricao(Motivos, motivo)
                 Dim adicional = Texto(tx, "StsRsnInf", "AddtlInf")

@@ -33,7 +33,7 @@ Namespace Services
             For Each nif As String In dcsAlunos.Keys
                 Dim dadAl As DadosAluno = dcsAlunos(nif)
                 If Not ResDict.ContainsKey(nif) Then
-                    Dim cli As DadosCliente = DadosAlunoUtils.ConvertParaCliente(dadAl, NIFEscola, objAcessoWS)
+                    Dim cli As DadosCliente = DadosAlunoUtils.ConvertParaCliente(dadAl, NIFEscola, objAcessoWS, Nothing)
                     ' Pupil entries always get Parentesco "Outro"; responsibles keep their own
                     ' value.
                     cli.Parentesco = "Outro"

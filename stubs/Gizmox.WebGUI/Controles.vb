@@ -142,8 +142,46 @@ Namespace Gizmox.WebGUI.Forms
         End Property
     End Class
 
+    ''' <summary>
+    ''' Separador. No WebGUI um separador escondido (Visible = False, Hide) deixa de aparecer na barra
+    ''' de separadores; aqui é retirado do TabControl e volta a ser posto no seu lugar ao mostrar.
+    ''' </summary>
     Partial Public Class TabPage
         Inherits WF.TabPage
+
+        Private _oculto As Boolean
+        Private _dono As WF.TabControl
+        Private Shared ReadOnly _ordem As New Dictionary(Of WF.TabControl, List(Of WF.TabPage))
+
+        Public Shadows Property Visible As Boolean
+            Get
+                Return Not _oculto
+            End Get
+            Set(value As Boolean)
+                If value Then
+                    Show()
+                Else
+                    Hide()
+                End If
+            End Set
+        End Property
+
+        Public Shadows Sub Hide()
+            _oculto = True
+            Dim dono = TryCast(Parent, WF.TabControl)
+            If dono Is Nothing Then Exit Sub
+            If Not _ordem.ContainsKey(dono) Then _ordem(dono) = dono.TabPages.Cast(Of WF.TabPage)().ToList()
+            _dono = dono
+            dono.TabPages.Remove(Me)
+        End Sub
+
+        Public Shadows Sub Show()
+            _oculto = False
+            If _dono Is Nothing OrElse _dono.TabPages.Contains(Me) Then Exit Sub
+            Dim ordem = _ordem(_dono)
+            Dim posicao = ordem.TakeWhile(Function(p) p IsNot Me).Count(Function(p) _dono.TabPages.Contains(p))
+            _dono.TabPages.Insert(posicao, Me)
+        End Sub
     End Class
 
 #End Region

@@ -219,6 +219,12 @@ Namespace Gizmox.WebGUI.Forms
         CenterParent = 4
     End Enum
 
+    Public Enum FormWindowState
+        Normal = 0
+        Minimized = 1
+        Maximized = 2
+    End Enum
+
     ''' <summary>Alinhamento horizontal; Middle do WebGUI vale Center.</summary>
     Public Enum HorizontalAlignment
         Left = 0

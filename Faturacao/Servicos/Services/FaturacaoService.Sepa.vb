@@ -225,7 +225,7 @@ Namespace Services
 
         ''' <summary>Identificação da mensagem: NIF da escola + data/hora (máx. 35 carateres).</summary>
         Private Shared Function NovoMsgId(nifEscola As String, remessa As RemessaBancaria) As String
-            Dim s = "DD" & If(nifEscola, "") & "-" & remessa.Id & "-" & Date.Now.ToString("yyyyMMddHHmmss")
+            Dim s = "DD" & If(nifEscola, "") & Date.Now.ToString("yyyyMMddHHmmss") & "-" & remessa.Id
             Return TextoSEPA(s, 35)
         End Function
 
@@ -287,7 +287,7 @@ Namespace Services
                     Dim idm = CStr(l.Mandato)
                     If mandatos IsNot Nothing AndAlso idm <> "" AndAlso mandatos.Contains(idm) Then m = mandatos(idm)
                     Dim tx = Elem(doc, pmt, "DrctDbtTxInf")
-                    Elem(doc, Elem(doc, tx, "PmtId"), "EndToEndId", TextoSEPA(If(l.IDDocOrig = "", l.GetNomeDocOrigem, l.IDDocOrig), 35))
+                    Elem(doc, Elem(doc, tx, "PmtId"), "EndToEndId", TextoSEPA(If(l.Referencia <> "", l.Referencia, If(l.IDDocOrig = "", l.GetNomeDocOrigem, l.IDDocOrig)), 35))
                     Dim amt = Elem(doc, tx, "InstdAmt", Valor(l.TotalDocumento))
                     amt.SetAttribute("Ccy", "EUR")
                     Dim mnd = Elem(doc, Elem(doc, tx, "DrctDbtTx"), "MndtRltdInf")
@@ -344,7 +344,7 @@ Namespace Services
         End Function
 
         ''' <summary>Gera e grava o ficheiro SEPA da remessa na pasta SEPA; regista-o e devolve os seus dados (MsgId, nome, caminho).</summary>
-        Public Function GerarSepaCobranca(Remessa As RemessaBancaria, CaminhoBase As String, CnnStr As String, NifEscola As String) As DBASE.FicheiroSEPA
+        Public Function GerarSepaCobranca(Remessa As RemessaBancaria, CaminhoBase As String, CnnStr As String, NifEscola As String) As DBASE.Services.Agendas.FicheiroSEPA
             Dim msgId As String = ""
             Dim xml = GeraXmlSepa(Remessa, CnnStr, NifEscola, msgId)
             If Not CriaCaminhoSEPA(CaminhoBase) Then Throw New IOException("Não foi possível criar a pasta dos ficheiros SEPA em " & CaminhoBase)
@@ -359,7 +359,7 @@ Namespace Services
                 Dim tipoRem = GetType(FaturacaoService).Assembly.GetType("Faturacao.API.V2.RemessasBanco", False, True)
                 If tipoRem IsNot Nothing Then CallByName(Activator.CreateInstance(tipoRem, CnnStr), "Save", CallType.Method, Remessa)
             End If
-            Dim f = Novo(Of DBASE.FicheiroSEPA)()
+            Dim f = Novo(Of DBASE.Services.Agendas.FicheiroSEPA)()
             Atribui(f, "Id", idFicheiro)
             Atribui(f, "MsgId", msgId)
             Atribui(f, "NomeFicheiro", nome)

@@ -13,12 +13,12 @@ Namespace Services
     ''' <summary>Pagamento recebido (Multibanco ou movimento bancário) e o documento que paga.</summary>
     Public Class DadosMB
         Public Property Referencia As String = ""
-        Public Property Valor As Decimal
-        Public Property Data As Object
+        Public Property Valor As String = ""
+        Public Property Data As Date
         Public Property DataPagamento As Object
         Public Property Documento As Object
-        Public Property IDDocumento As Object
-        Public Property NIF As Object
+        Public Property IDDocumento As String = ""
+        Public Property NIF As String = ""
         Public Property NomeCliente As Object
         Public Property Processo As Object
         Public Property DocumentoPrimavera As Documento
@@ -45,7 +45,7 @@ Namespace Services
     ''' <summary>Movimento de um extrato bancário importado.</summary>
     Public Class MovimentoExtrato
         Public Property DataLancamento As Date
-        Public Property DataValor As Date
+        Public Property DataValor As Date?
         Public Property Descricao As String = ""
         Public Property Moeda As String = "EUR"
         Public Property Montante As Decimal
