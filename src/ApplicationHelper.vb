@@ -355,13 +355,14 @@ Public Class ApplicationHelper
 
 #Region "Permissões"
     ''' <summary>
-    ''' Verdadeiro quando já foram configuradas permissões para algum funcionário.
+    ''' Verdadeiro quando já foram configuradas permissões para algum funcionário (algum tem pelo
+    ''' menos uma permissão concedida; o serviço devolve sempre uma entrada por funcionalidade).
     ''' </summary>
     Public Shared Function TemPermissoesConfiguradas() As Boolean
         Dim srv As New Global.Faturacao.Services.PermissoesService(GetCnnStrIdent(), CnnUtilizadores)
         Dim lista = srv.GetAllPessoalConfiguracoes()
         If lista Is Nothing Then Return False
-        Return lista.Any(Function(f) f.Permissoes IsNot Nothing AndAlso f.Permissoes.Count > 0)
+        Return lista.Any(Function(f) f.Permissoes IsNot Nothing AndAlso f.Permissoes.Any(Function(p) p.Permite))
     End Function
 #End Region
 

@@ -7,7 +7,7 @@ Imports Faturacao.DBASE.Services
 Imports Faturacao.DBASE.Services.Agendas
 Imports Faturacao.DBASE.Services.Documentos
 Imports Faturacao.ExternalServices.WebServiceFaturacao.Documentos
-Imports ServiceStack.Text
+Imports ServiceStack
 Imports Faturacao.DBASE.Models.Documentos
 Imports Faturacao.Logs
 Imports Faturacao.Logs.Models

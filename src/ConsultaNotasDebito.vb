@@ -5,7 +5,7 @@ Imports MilaLia.Core.Shared.Connections
 
 Imports TaskBarEx
 Imports Faturacao.Logs
-Imports ServiceStack.Text
+Imports ServiceStack
 Imports Faturacao.API.V1
 Imports Faturacao.DBASE
 Imports Gizmox.WebGUI.Forms

@@ -3,7 +3,7 @@ Imports Gizmox.WebGUI.Forms
 Imports Gizmox.WebGUI.Common.Resources
 Imports Faturacao.ExternalServices.Domain
 Imports MilaLia.Core.Web
-Imports ServiceStack.Text
+Imports ServiceStack
 
 ''' <summary>
 ''' Payment notes screen: lists notes loaded for the agenda and date range, filters them in memory,

@@ -60,7 +60,7 @@ Partial Public Class JDadosFaturar
     Public Event ConfirmarFaturarDocs As ConfirmarFaturarDocsEventHandler
 
     Private DcLinhasAgendas As Dictionary(Of Integer, List(Of Faturacao.DBASE.Models.Agenda.LinhaAgenda))
-    Private DcAgendaAluno As Dictionary(Of Integer, Faturacao.ExternalServices.Domain.DadosAluno)
+    Private DcAgendaAluno As Dictionary(Of Integer, DadosAluno)
     ''' <summary>
     ''' This dictionary is created empty at construction and can be read at any time, unlike the
     ''' Dictionary fields above it declared without New, which start as Nothing.
@@ -651,10 +651,10 @@ Partial Public Class JDadosFaturar
 
         Dim DataNotaCredito As Date = DpDataNotaCredito.Value
 
-        ' Non-credit-note documents are dropped here, so only credit notes reach the
-        ' ConfirmarFaturarDocs handler. GravaCliente must run before this line because it reads
-        ' the documents this line removes.
-        ListaDocs.RemoveAll(Function(x) Not HashNC.Contains(x.TipoDocumento))
+        ' Credit notes left unticked on the credit-notes tab are dropped here, so only the
+        ' documents to issue reach the ConfirmarFaturarDocs handler.
+        Dim NCsEmitir As List(Of Documento) = GetNCProcessar()
+        ListaDocs.RemoveAll(Function(x) HashNC.Contains(x.TipoDocumento) AndAlso Not NCsEmitir.Contains(x))
 
         Me.Close()
         Me.Dispose()

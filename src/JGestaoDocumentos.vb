@@ -30,6 +30,7 @@ Imports Faturacao.DBASE.Enumerados
 Imports Faturacao.Reporting.RelatoriosFaturacao
 Imports Faturacao.ExternalServices.QueryStrings
 Imports ServiceStack.Text
+Imports ServiceStack
 Imports Faturacao.Web.DALDTOs
 Imports PdfSharp
 Imports System.Drawing.Printing
@@ -100,7 +101,7 @@ Partial Public Class JGestaoDocumentos
     Private ErroBarraProgresso As String = ""
     Private IdVia As Integer
     Private _ListaVendas As New List(Of DocumentoDeVenda)
-    Private ListaAlunos As New List(Of ExternalServices.Domain.DadosAluno)
+    Private ListaAlunos As New List(Of DadosAluno)
     Private AlunosServ As New Services.AlunosService
     Private ApiAgenda As AgendaService
     Private _NIFEscola As String = ""
@@ -471,7 +472,7 @@ Partial Public Class JGestaoDocumentos
         Dim dcClientes As New Dictionary(Of String, DadosCliente)
 
         'Um pouco ineficiente mas tenho que reenviar apenas para os selecionados....
-        Dim lstIdDocs As List(Of String) = GetHashIdDocsSelecionados()
+        Dim lstIdDocs As HashSet(Of String) = GetHashIdDocsSelecionados()
         'Popula um novo
         PreencheDadosEnvioVendas(True, False)
 
@@ -1144,11 +1145,11 @@ Partial Public Class JGestaoDocumentos
             Me._ListaVendas = Me._ListaVendas.OrderBy(Function(x) x.ModifiedOnExternal).ToList
 
             Dim LstIdsAlunos As List(Of Integer) = Me._LstAgenda.Select(Function(x) x.IdAluno).Distinct().ToList()
-            Me.ListaAlunos = Me.AlunosServ.GetAlunos(LstIdsAlunos, Me.SessionHelper.NIFEscola)
+            Me.ListaAlunos = Me.AlunosServ.GetAlunos(LstIdsAlunos, SessionHelper.NIFEscola)
 
             'Dc de Processos dos Alunos
             Me._dcAlunoProcesso = New Dictionary(Of String, String)
-            For Each a As ExternalServices.Domain.DadosAluno In Me.ListaAlunos
+            For Each a As DadosAluno In Me.ListaAlunos
                 ' Item assignment overwrites rather than adding, so pupils sharing a NIF keep the
                 ' process number of the last pupil in the list.
                 Me._dcAlunoProcesso.Item(a.Nif) = a.NumProcesso.ToString
@@ -1177,7 +1178,7 @@ Partial Public Class JGestaoDocumentos
 
             ' If the selected pupil is not among the loaded pupils, no documents are fetched from
             ' the service. The filter range below is still recorded as loaded.
-            Dim aluno As ExternalServices.Domain.DadosAluno = Me.ListaAlunos.FirstOrDefault(Function(x) x.IdAluno = Me._IdAluno)
+            Dim aluno As DadosAluno = Me.ListaAlunos.FirstOrDefault(Function(x) x.IdAluno = Me._IdAluno)
 
             Dim ListaCodEntidades As New List(Of String)
 
@@ -1186,7 +1187,7 @@ Partial Public Class JGestaoDocumentos
 
                 ' For these integrations the pupil's NIF is first resolved to the client's
                 ' CodEntidade. If no client is found, only the guardians' NIFs are searched.
-                If Faturacao.Services.FaturacaoService.UsaInovarSIGE(Me.SessionHelper.NIFEscola) OrElse Faturacao.Services.FaturacaoService.UsaInovar_SAGE(Me.SessionHelper.NIFEscola) Then
+                If Faturacao.Services.FaturacaoService.UsaInovarSIGE(SessionHelper.NIFEscola) OrElse Faturacao.Services.FaturacaoService.UsaInovar_SAGE(SessionHelper.NIFEscola) Then
 
                     Dim msgNaoSincronizados As String = ""
                     Dim WsClientes As New ExternalServices.WebServiceFaturacao.Clientes.WsFaturacaoClientes(Me.DadosAcesso)
@@ -1219,7 +1220,7 @@ Partial Public Class JGestaoDocumentos
 
                 ' With Inovar_SAGE no history is requested, so LstDocsHistorico stays empty and no
                 ' documents are added for the pupil.
-                If Faturacao.Services.FaturacaoService.UsaInovar_SAGE(Me.SessionHelper.NIFEscola) = False Then
+                If Faturacao.Services.FaturacaoService.UsaInovar_SAGE(SessionHelper.NIFEscola) = False Then
                     'Carrega os Documentos.
                     'Filtro quando vai buscar só os documentos de Vendas. Ao nivel do Servico
 
@@ -1273,7 +1274,7 @@ Partial Public Class JGestaoDocumentos
 
                     'Caso exista forma de Decidir Para que escola é Melhor Opcao passar o Responsavel como Entidade.
 
-                    If Me.ApplicationHelper.IsNIF_NumProcessoCodigoCliente(Me.SessionHelper.NIFEscola) Then
+                    If ApplicationHelper.IsNIF_NumProcessoCodigoCliente(SessionHelper.NIFEscola) Then
                         'Vai Guardar a Entidade Externa Correntamente É preciso para os relatórios
                         DocVenda.NIFEntidade = DocHistorico.Entidade
                     End If
@@ -1426,7 +1427,7 @@ Partial Public Class JGestaoDocumentos
             Exit Sub
         End If
 
-        Me._NIFEscola = Me.SessionHelper.NIFEscola
+        Me._NIFEscola = SessionHelper.NIFEscola
 
         Dim pbar As New TaskBarEx.FrmProgressBar(Guid.NewGuid.ToString, "A processar")
         pbar.Run(Sub() ExecutarImprimirTodasVendas(pbar), Sub() ConcluiuImprimirTodasVendas())
@@ -1455,14 +1456,14 @@ Partial Public Class JGestaoDocumentos
 
                 Dim TextoIban As String = Faturacao.Web.Utils.TextoParaIBAN(DadosAcesso)
 
-                Dim ListaStreamPdf As New List(Of IO.Stream)
+                Dim ListaStreamPdf As New List(Of System.IO.Stream)
                 Dim i = 0
 
                 For Each Doc As ExternalServices.Domain.Documento In Me.TodosDocumentos
 
                     Dim MsgErro As String = ""
                     ' This local Pdf shadows the field. The field is set only by the merge below.
-                    Dim Pdf As Byte() = WsFat.ImprimirDocumentos(Doc, Me.FormatoA5, Me.ComLogotipo, TextoIban, Me.ConnIdent, Me.IdVia, Me.ApplicationHelper.TaxaEuroMeticais, MsgErro)
+                    Dim Pdf As Byte() = WsFat.ImprimirDocumentos(Doc, Me.FormatoA5, Me.ComLogotipo, TextoIban, Me.ConnIdent, Me.IdVia, ApplicationHelper.TaxaEuroMeticais, MsgErro)
 
                     ' One failed print aborts the whole batch. Me.Pdf stays Nothing and the
                     ' message is shown in ConcluiuImprimirTodasVendas, so no partial merged file
@@ -1471,7 +1472,7 @@ Partial Public Class JGestaoDocumentos
                         Throw New Exception("O ocorreu um erro ao imprimir. A impressão será cancelada, por favor tente novamente.")
                     End If
 
-                    Dim stream As IO.Stream = New MemoryStream(Pdf)
+                    Dim stream As System.IO.Stream = New MemoryStream(Pdf)
 
                     ListaStreamPdf.Add(stream)
 
@@ -1526,12 +1527,12 @@ Partial Public Class JGestaoDocumentos
         End If
 
         'Parametrizar se é possível anular apenas no mês corrente
-        Dim ConfigSrv As New ConfiguracoesGeraisService(Me.ApplicationHelper.CnnIdent)
+        Dim ConfigSrv As New ConfiguracoesGeraisService(ApplicationHelper.CnnIdent)
         Dim config As ExternalServices.Domain.ConfiguracoesGerais = ConfigSrv.GetConfiguracoesGerais()
         ' This only applies to users who are not Inovar users, and only when the setting is on.
         ' Month and year must both match today's, so a document dated 31 March cannot be cancelled
         ' on 1 April.
-        If Not Me.SessionHelper.TipoUtilizadorInovar AndAlso (config.PermitirAnularFASoNoMes And (Doc.DataDocumento.Value.Month <> Date.Now.Month OrElse Doc.DataDocumento.Value.Year <> Date.Now.Year)) Then
+        If Not SessionHelper.TipoUtilizadorInovar AndAlso (config.PermitirAnularFASoNoMes And (Doc.DataDocumento.Value.Month <> Date.Now.Month OrElse Doc.DataDocumento.Value.Year <> Date.Now.Year)) Then
             MyMsg.W("Não é possivel Anular o Documento. Está fora do mês em que foi faturado")
             Exit Sub
         End If
@@ -1574,7 +1575,7 @@ Partial Public Class JGestaoDocumentos
         End If
 
         ' Cancelling is refused while documents are being generated, even by another user.
-        If Me.ApplicationHelper.EstaAGerarDocumentoAgenda Then
+        If ApplicationHelper.EstaAGerarDocumentoAgenda Then
             MyMsg.W("Não pode continuar porque outro utilizador já está a gerar documentos.")
             Exit Sub
         End If
@@ -1632,23 +1633,23 @@ Partial Public Class JGestaoDocumentos
 
     Public Sub ConfiguraPermissoes() Implements ISecure.ConfiguraPermissoes
 
-        Dim IdUtilizadorSessao As Integer = Me.SessionHelper.PKUtilizador
+        Dim IdUtilizadorSessao As Integer = SessionHelper.PKUtilizador
 
         ' Inovar users and the session user with key 5 always see the button, without any
         ' permission lookup.
-        If Me.SessionHelper.TipoUtilizadorInovar OrElse IdUtilizadorSessao = 5 Then
+        If SessionHelper.TipoUtilizadorInovar OrElse IdUtilizadorSessao = 5 Then
             Me.btnAnularDocumento.Visible = True
 
             Exit Sub
         End If
 
         ' Without configured permissions, the button keeps its design-time visibility.
-        If Me.ApplicationHelper.TemPermissoesConfiguradas() = False Then
+        If ApplicationHelper.TemPermissoesConfiguradas() = False Then
             Exit Sub
         End If
 
         'Permissões genéricas
-        Dim PermServ As New Faturacao.Services.PermissoesService(Me.ApplicationHelper.GetCnnStrIdent, Me.ApplicationHelper.CnnUtilizadores)
+        Dim PermServ As New Faturacao.Services.PermissoesService(ApplicationHelper.GetCnnStrIdent, ApplicationHelper.CnnUtilizadores)
         Dim Rslt As ExternalServices.Domain.FuncionarioPermissoes = PermServ.GetFuncionarioConfiguracoes(IdUtilizadorSessao)
 
         Dim Permissao As ExternalServices.Domain.PermissaoFuncionario = Rslt.Permissoes.FirstOrDefault(Function(x) x.Funcionalidade = ExternalServices.Domain.TipoFuncionalidade.AnularDocumento)
@@ -1659,7 +1660,7 @@ Partial Public Class JGestaoDocumentos
             PermiteAnularDocs = Permissao.Permite
         End If
 
-        Me.btnAnularDocumento.Visible = (PermiteAnularDocs OrElse Me.SessionHelper.TipoUtilizadorProgramaAdministrador OrElse Me.SessionHelper.TipoUtilizadorInovar OrElse Me.SessionHelper.TipoUtilizadorServicos)
+        Me.btnAnularDocumento.Visible = (PermiteAnularDocs OrElse SessionHelper.TipoUtilizadorProgramaAdministrador OrElse SessionHelper.TipoUtilizadorInovar OrElse SessionHelper.TipoUtilizadorServicos)
 
     End Sub
 

@@ -103,7 +103,7 @@ Partial Public Class JRecebimentos
     ''' Date fields default to Date.MinValue until assigned, so an unset date is not today.
     ''' </summary>
     Dim _DataDoc As Date
-    Dim _ConfGeral As ConfiguracoesGerais
+    Dim _ConfGeral As ExternalServices.Domain.ConfiguracoesGerais
     Dim _ZenlevioCBranco As Boolean = False
     Dim _observacoes As String = ""
     Dim _temAcessoContasCaixa As Boolean = False
@@ -167,7 +167,7 @@ Partial Public Class JRecebimentos
         DcClientesServico = New Dictionary(Of String, DadosCliente)
         Dim Lclientes As List(Of DadosCliente) = ws.GetListaClientes(err)
         ' Keyed by NIF. A repeated NIF overwrites the earlier entry instead of throwing.
-        For Each cliente In Lclientes
+        For Each cliente As DadosCliente In Lclientes
             DcClientesServico(cliente.Nif) = cliente
         Next
 
@@ -205,7 +205,7 @@ Partial Public Class JRecebimentos
         lbInfoValExcesso.Visible = Angola OrElse _usaAdiantamentos
         ' In Angola the panel is shown but this text is not set.
         If _usaAdiantamentos AndAlso Not Angola Then
-            Dim tipoRAD As String = DadosAcesso.GetPrimeiroTipoDoc(TipoDoc.RA)
+            Dim tipoRAD As String = DadosAcesso.GetPrimeiroTipoDoc(ExternalServices.TipoDoc.RA)
             lbInfoValExcesso.Text = $"O valor em excesso irá criar um documento automático {tipoRAD}. Este valor terá que ser positivo"
         End If
 
@@ -246,10 +246,10 @@ Partial Public Class JRecebimentos
 
         ' Rows are added in this order: REC, then ADI, then RAD, then DPP. The first REC is the
         ' default choice.
-        Dim LTiposDoc = DadosAcesso.TipoDocs.FindAll(Function(x) x.TipoIdent = TipoDoc.REC OrElse
-                                                            x.TipoIdent = TipoDoc.RAD)
+        Dim LTiposDoc = DadosAcesso.TipoDocs.FindAll(Function(x) x.TipoIdent = ExternalServices.TipoDoc.REC OrElse
+                                                            x.TipoIdent = ExternalServices.TipoDoc.RAD)
 
-        Dim LRecibos = LTiposDoc.FindAll(Function(x) x.TipoIdent = TipoDoc.REC)
+        Dim LRecibos = LTiposDoc.FindAll(Function(x) x.TipoIdent = ExternalServices.TipoDoc.REC)
         Dim IDSelecionado As String = Nothing
         For Each Tp In LRecibos
             dt.Rows.Add(Tp.CodTipoDoc, Tp.Descr)
@@ -262,18 +262,18 @@ Partial Public Class JRecebimentos
         ' are filled. The Inovar SIGE and RalvoVan override does not apply to this list.
         If (Angola OrElse ApplicationHelper.TemAcessoAdiantamentos(SessionHelper.NIFEscola, DadosAcesso)) AndAlso
             Not ApplicationHelper.IsNIFDorbezo(SessionHelper.NIFEscola) Then
-            For Each tpDoc In DadosAcesso.TipoDocs.FindAll(Function(x) x.TipoIdent = TipoDoc.ADI)
+            For Each tpDoc In DadosAcesso.TipoDocs.FindAll(Function(x) x.TipoIdent = ExternalServices.TipoDoc.ADI)
                 dt.Rows.Add(tpDoc.CodTipoDoc, tpDoc.Descr)
             Next
         End If
 
         If Not ApplicationHelper.IsNIFDorbezo(SessionHelper.NIFEscola) Then
-            For Each tpDoc In LTiposDoc.FindAll(Function(x) x.TipoIdent = TipoDoc.RAD)
+            For Each tpDoc In LTiposDoc.FindAll(Function(x) x.TipoIdent = ExternalServices.TipoDoc.RAD)
                 dt.Rows.Add(tpDoc.CodTipoDoc, tpDoc.Descr)
             Next
         End If
 
-        For Each tpDoc In DadosAcesso.TipoDocs.FindAll(Function(x) x.TipoIdent = TipoDoc.DPP)
+        For Each tpDoc In DadosAcesso.TipoDocs.FindAll(Function(x) x.TipoIdent = ExternalServices.TipoDoc.DPP)
             dt.Rows.Add(tpDoc.CodTipoDoc, tpDoc.Descr)
         Next
 
@@ -426,7 +426,7 @@ Partial Public Class JRecebimentos
 
         ' DPP and ADI documents take no payment method, so the selection is cleared and the combo
         ' hidden.
-        If tpDoc.TipoIdent = TipoDoc.DPP OrElse tpDoc.TipoIdent = TipoDoc.ADI Then
+        If tpDoc.TipoIdent = ExternalServices.TipoDoc.DPP OrElse tpDoc.TipoIdent = ExternalServices.TipoDoc.ADI Then
             CmbModoPag.SelectedItem = Nothing
             CmbModoPag.Visible = False
             lblModoPag.Visible = False
@@ -480,7 +480,7 @@ Partial Public Class JRecebimentos
         DGPendentes.Rows.Clear()
         Dim DcDocsNaoColocar As New Dictionary(Of String, String)
 
-        Dim lTpDocsMostrarNomePR = DadosAcesso.TipoDocs.FindAll(Function(x) x.TipoIdent = TipoDoc.PRO) _
+        Dim lTpDocsMostrarNomePR = DadosAcesso.TipoDocs.FindAll(Function(x) x.TipoIdent = ExternalServices.TipoDoc.PRO) _
             .Select(Function(x) x.CodTipoDoc).ToList()
 
         CheckCarregamentoDocsInDD()

@@ -15,4 +15,13 @@ Public Class ArranqueTests
         Dim ecra = Host.Programa.AbreEntrada(New String() {"MenuUtilizadores"})
         Assert.IsType(Of Faturacao.Web.MenuUtilizadores)(ecra)
     End Sub
+
+    <Fact>
+    Public Sub LeAlunosDaEscolaComCodigoPostal()
+        Host.Programa.CriaContexto()
+        Dim alunos = New Faturacao.Web.Services.AlunosService().GetDcAlunos(Faturacao.Web.SessionHelper.NIFEscola)
+        Assert.Equal(3, alunos.Count)
+        Assert.Equal("1000-123", alunos(1).CodPostal)
+        Assert.Equal("Lisboa", alunos(1).Localidade)
+    End Sub
 End Class

@@ -398,9 +398,15 @@ Namespace API
                 Bd.Gravar(CnnStr, "responsaveis", resp, "idaluno", CInt(resp.IdAluno), "nif", If(resp.Nif, ""))
             End Sub
 
-            ''' <summary>As percentagens dos responsáveis ativos do aluno têm de somar 100; diferenca = 100 - soma.</summary>
+            ''' <summary>
+            ''' As percentagens dos responsáveis ativos do aluno têm de somar 100; diferenca = 100 - soma.
+            ''' Sem responsáveis ativos é o próprio aluno que paga (linhas sem responsável), o que é válido.
+            ''' </summary>
             Public Function TotalContribuicaoResponsaveisValido(idAluno As Integer, ByRef diferenca As Double) As Boolean
-                Dim soma As Double = GetResponsaveisAluno(idAluno).Where(Function(r) Not r.Inativo).Sum(Function(r) CDbl(r.ContribuicaoPerc))
+                Dim ativos = GetResponsaveisAluno(idAluno).Where(Function(r) Not r.Inativo).ToList()
+                diferenca = 0
+                If ativos.Count = 0 Then Return True
+                Dim soma As Double = ativos.Sum(Function(r) CDbl(r.ContribuicaoPerc))
                 diferenca = 100 - soma
                 Return Math.Abs(diferenca) < 0.001
             End Function

@@ -43,9 +43,35 @@ Namespace Gizmox.WebGUI.Forms
             RaiseEvent FormClosed(Me, New FormClosedEventArgs(e.CloseReason))
         End Sub
 
+        Private _emDialogo As Boolean
+        Private _libertarNoFim As Boolean
+
+        ''' <summary>
+        ''' Mostra a janela modal. No WebGUI uma janela pode fechar-se e libertar-se (Close + Dispose) dentro do seu
+        ''' próprio clique; no WinForms isso deixaria o ciclo modal à espera, por isso a libertação fica para o fim do ciclo.
+        ''' </summary>
+        Public Overloads Function ShowDialog() As WF.DialogResult
+            _emDialogo = True
+            Try
+                Return MyBase.ShowDialog()
+            Finally
+                _emDialogo = False
+                If _libertarNoFim Then Dispose()
+            End Try
+        End Function
+
+        Protected Overrides Sub Dispose(disposing As Boolean)
+            If disposing AndAlso _emDialogo Then
+                _libertarNoFim = True
+                If Visible Then Close()
+                Exit Sub
+            End If
+            MyBase.Dispose(disposing)
+        End Sub
+
         ''' <summary>Mostra a janela modal e, ao fechar, chama a função de retorno (com a janela como sender).</summary>
         Public Overloads Function ShowDialog(aoFechar As EventHandler) As WF.DialogResult
-            Dim r = MyBase.ShowDialog()
+            Dim r = ShowDialog()
             If aoFechar IsNot Nothing Then aoFechar(Me, EventArgs.Empty)
             Return r
         End Function
@@ -329,6 +355,17 @@ Namespace Gizmox.WebGUI.Forms
 
     Partial Public Class MaskedTextBox
         Inherits WF.MaskedTextBox
+
+        ''' <summary>O texto escrito; como no WebGUI, uma caixa onde nada foi escrito tem o texto vazio (sem os literais da máscara).</summary>
+        Public Overrides Property Text As String
+            Get
+                If MaskedTextProvider IsNot Nothing AndAlso MaskedTextProvider.AssignedEditPositionCount = 0 Then Return ""
+                Return MyBase.Text
+            End Get
+            Set(value As String)
+                MyBase.Text = value
+            End Set
+        End Property
     End Class
 
     Partial Public Class ComboBox

@@ -330,9 +330,20 @@ Namespace Gizmox.WebGUI.Forms
     Public Class DataGridViewRowCollection
         Inherits WF.DataGridViewRowCollection
 
+        Private ReadOnly _grelha As WF.DataGridView
+
         Public Sub New(grelha As WF.DataGridView)
             MyBase.New(grelha)
+            _grelha = grelha
         End Sub
+
+        ''' <summary>Linha nova com os valores por ordem das colunas; como no WebGUI, os valores a mais do que as colunas são ignorados.</summary>
+        Public Overloads Function Add(ParamArray valores() As Object) As Integer
+            If valores IsNot Nothing AndAlso _grelha IsNot Nothing AndAlso valores.Length > _grelha.Columns.Count Then
+                ReDim Preserve valores(_grelha.Columns.Count - 1)
+            End If
+            Return MyBase.Add(valores)
+        End Function
 
         Default Public Shadows ReadOnly Property Item(indice As Integer) As DataGridViewRow
             Get

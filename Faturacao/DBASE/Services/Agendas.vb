@@ -290,7 +290,7 @@ Namespace DBASE.Services.Agendas
         End Sub
 
         ''' <summary>Liga as linhas ainda sem documento ao documento emitido.</summary>
-        Public Sub AtualizaDadosDocumentoLinhasAgendaSemDocumento(linhas As List(Of LinhaAgenda), idDoc As String, descricaoDocumento As String, utilizador As String)
+        Public Sub AtualizaDadosDocumentoLinhasAgendaSemDocumento(linhas As List(Of LinhaAgenda), descricaoDocumento As String, idDoc As String, utilizador As String)
             For Each l In linhas
                 Dim atual = Bd.LerUm(Of LinhaAgenda)(CnnStr, "linhasagenda", l.ID)
                 If atual Is Nothing OrElse Not String.IsNullOrEmpty(atual.IDdoc) Then Continue For
@@ -301,7 +301,7 @@ Namespace DBASE.Services.Agendas
         End Sub
 
         ''' <summary>Liga as linhas sem nota de crédito à nota de crédito emitida.</summary>
-        Public Sub AtualizaDadosNotaCreditoLinhasAgendaSemDocumento(linhas As List(Of LinhaAgenda), idDocNC As String, descricaoNC As String, utilizador As String)
+        Public Sub AtualizaDadosNotaCreditoLinhasAgendaSemDocumento(linhas As List(Of LinhaAgenda), descricaoNC As String, idDocNC As String, utilizador As String)
             For Each l In linhas
                 Dim atual = Bd.LerUm(Of LinhaAgenda)(CnnStr, "linhasagenda", l.ID)
                 If atual Is Nothing OrElse Not String.IsNullOrEmpty(atual.IdDocNC) Then Continue For
@@ -311,22 +311,21 @@ Namespace DBASE.Services.Agendas
             Next
         End Sub
 
-        ''' <summary>Marca com o GUID do documento em preparação as linhas ainda sem documento.</summary>
-        Public Sub AtualizaLinhaGUIDLinhasAgendaSemDocumento(linhas As List(Of LinhaAgenda), guid As String)
+        ''' <summary>Grava nas linhas ainda sem documento o GUID do documento em preparação que cada linha já tem (LinhaGuid).</summary>
+        Public Sub AtualizaLinhaGUIDLinhasAgendaSemDocumento(linhas As List(Of LinhaAgenda), utilizador As String)
             For Each l In linhas
                 If l.ID = 0 Then Continue For
-                Bd.X(CnnStr, "UPDATE linhasagenda SET linhaguid = @g WHERE id = @id AND COALESCE(iddoc, '') = ''", "g", If(guid, ""), "id", l.ID)
-                l.LinhaGuid = guid
+                Bd.X(CnnStr, "UPDATE linhasagenda SET linhaguid = @g WHERE id = @id AND COALESCE(iddoc, '') = ''", "g", If(l.LinhaGuid, ""), "id", l.ID)
                 AtualizaJson(l.ID)
             Next
         End Sub
 
         ''' <summary>Tira o GUID às linhas que continuam sem documento (o documento não chegou a ser emitido).</summary>
-        Public Sub RetiraLinhaGUIDLinhasAgendaSemDocumento(linhas As List(Of LinhaAgenda), guid As String)
+        Public Sub RetiraLinhaGUIDLinhasAgendaSemDocumento(linhas As List(Of LinhaAgenda), utilizador As String)
             For Each l In linhas
                 If l.ID = 0 Then Continue For
-                Bd.X(CnnStr, "UPDATE linhasagenda SET linhaguid = '' WHERE id = @id AND linhaguid = @g AND COALESCE(iddoc, '') = ''", "g", If(guid, ""), "id", l.ID)
-                If l.LinhaGuid = guid AndAlso String.IsNullOrEmpty(l.IDdoc) Then l.LinhaGuid = ""
+                Bd.X(CnnStr, "UPDATE linhasagenda SET linhaguid = '' WHERE id = @id AND COALESCE(iddoc, '') = ''", "id", l.ID)
+                If String.IsNullOrEmpty(l.IDdoc) Then l.LinhaGuid = ""
                 AtualizaJson(l.ID)
             Next
         End Sub

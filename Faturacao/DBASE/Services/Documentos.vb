@@ -31,11 +31,12 @@ Namespace DBASE.Services.Documentos
             Return Bd.Existe(CnnStr, "SELECT 1 FROM docsincobraveis WHERE tipodoc = @t AND serie = @s AND numero = @n", "t", tipoDoc, "s", serie, "n", numero)
         End Function
 
-        ''' <summary>Marca o documento como incobrável.</summary>
-        Public Function SaveDocumentoIncobravel(tipoDoc As String, serie As String, numero As String, utilizador As String) As Boolean
+        ''' <summary>Marca o documento como incobrável; devolve o registo gravado (Nothing se não ficou gravado).</summary>
+        Public Function SaveDocumentoIncobravel(tipoDoc As String, serie As String, numero As String, utilizador As String) As DataRow
             Bd.X(CnnStr, "INSERT INTO docsincobraveis (tipodoc, serie, numero, utilizador) VALUES (@t, @s, @n, @u) ON CONFLICT DO NOTHING",
                  "t", tipoDoc, "s", serie, "n", numero, "u", If(utilizador, ""))
-            Return True
+            Dim t = Bd.Q(CnnStr, "SELECT * FROM docsincobraveis WHERE tipodoc = @t AND serie = @s AND numero = @n", "t", tipoDoc, "s", serie, "n", numero)
+            Return If(t.Rows.Count > 0, t.Rows(0), Nothing)
         End Function
 
         Public Sub RemoveDocIncobravel(tipoDoc As String, serie As String, numero As String)

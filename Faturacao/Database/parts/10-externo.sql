@@ -256,9 +256,15 @@ INSERT INTO ws_series (tipo_doc, serie, descricao) VALUES
  ('NC', 'A', 'Série A de notas de crédito'),
  ('ND', 'A', 'Série A de notas de débito'),
  ('RE', 'A', 'Série A de recibos'),
+ ('RA', 'A', 'Série A de recibos de adiantamento'),
  ('NL', 'A', 'Série A de notas de lançamento'),
  ('ES', 'A', 'Série A de estornos'),
  ('REQ', 'A', 'Série A de requisições internas')
+ON CONFLICT (tipo_doc, serie) DO NOTHING;
+
+-- Série dos recibos da escola de demonstração (tipo REC dos dados de acesso), já comunicada à AT
+INSERT INTO ws_series (tipo_doc, serie, descricao, codigo_at, estado_com, resposta_at) VALUES
+ ('REC', 'A', 'Série A de recibos', 'JJKPRWBD', 1, 'Série comunicada com sucesso')
 ON CONFLICT (tipo_doc, serie) DO NOTHING;
 
 INSERT INTO ws_modos_pagamento (cod_mov, descricao, tipo) VALUES

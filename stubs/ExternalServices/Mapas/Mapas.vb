@@ -536,11 +536,14 @@ Namespace ExternalServices.WebServiceFaturacao.Mapas
         End Function
 
         Public Function GetListaMapasVendasDisponiveis() As List(Of InfoMapas)
-            Return New List(Of InfoMapas) From {
+            Dim lst As New List(Of InfoMapas) From {
                 New InfoMapas("ESTATISTICAS", "Estatísticas de vendas", TipoMapa.Estatisticas),
                 New InfoMapas("DOCS_EMITIDOS", "Documentos de venda emitidos", TipoMapa.DocumentosVendaEmitidos),
                 New InfoMapas("ANALISE_LIQ", "Análise de liquidações das vendas", TipoMapa.AnaliseLiquidacoesVendas),
-                New InfoMapas("MAPA_IVA", "Mapa de IVA", TipoMapa.MapaDeIVA)}
+                New InfoMapas("MAPA_IVA", "Mapa de IVA", TipoMapa.MapaDeIVA),
+                New InfoMapas("RELACAO_DOCS", "Relação de documentos emitidos", TipoMapa.RelacaoDocumentos)}
+            ' A consulta de vendas tem também os mapas de conta corrente e de alunos.
+            Return lst.Concat(GetListaMapasCCDisponiveis()).Concat(GetListaMapasAlunosDisponiveis()).ToList()
         End Function
 
         Public Function GetListaMapasCCDisponiveis() As List(Of InfoMapas)
@@ -561,7 +564,7 @@ Namespace ExternalServices.WebServiceFaturacao.Mapas
         End Function
 
         Public Function GetListaMapasDisponiveis() As List(Of InfoMapas)
-            Return GetListaMapasVendasDisponiveis().Concat(GetListaMapasCCDisponiveis()).Concat(GetListaMapasAlunosDisponiveis()).ToList()
+            Return GetListaMapasVendasDisponiveis()
         End Function
 
         ''' <summary>Bases e IVA dos documentos de venda não anulados do período, por tipo de documento e taxa.</summary>

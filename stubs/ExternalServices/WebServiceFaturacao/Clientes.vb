@@ -165,7 +165,8 @@ Namespace ExternalServices.WebServiceFaturacao.Clientes
             msg = ""
             Try
                 Dim lst = ServicoClientes.Le(" AND (nif = @n OR cod_entidade = @n)", Par("n", If(nifOuCodigo, "")))
-                If lst.Count = 0 Then msg = "O cliente não existe." : Return False
+                ' um responsável que nunca foi registado como cliente não tem nada a remover
+                If lst.Count = 0 Then Return True
                 For Each c In lst
                     Dim temDocs = BdQ("SELECT 1 FROM ws_documentos WHERE cod_entidade = @c LIMIT 1", Par("c", c.CodEntidade)).Rows.Count > 0
                     If temDocs Then

@@ -1,0 +1,247 @@
+' Testes dos trabalhos do menu de contas correntes (FormCC / MenuContasCorrentes), abertos pelo arranque como o
+' programa da escola os abre, na base de dados PostgreSQL local. As janelas modais que os ecrãs abrem são tratadas
+' quando aparecem.
+Imports System.IO
+Imports System.Reflection
+Imports Faturacao.ExternalServices.Domain
+Imports Faturacao.ExternalServices.WebServiceFaturacao.Clientes
+Imports Faturacao.ExternalServices.WebServiceFaturacao.Documentos
+Imports Xunit
+Imports WF = System.Windows.Forms
+
+Public Class ContasCorrentesTests
+
+    Private Const Cnn As String = "Host=127.0.0.1;Port=5432;Database=faturacao;Username=faturacao;Password=faturacao"
+    Private ReadOnly _menu As Faturacao.Web.MenuContasCorrentes
+    Private ReadOnly _janela As WF.Form
+    Private ReadOnly _textos As New List(Of String)
+
+    Public Sub New()
+        Host.Programa.CriaContexto()
+        Dim ecra = Host.Programa.AbreEntrada(New String() {"FormCC"})
+        _janela = TryCast(ecra, WF.Form)
+        _janela.Show()
+        _menu = Procura(Of Faturacao.Web.MenuContasCorrentes)(_janela)
+    End Sub
+
+#Region "Ajudas"
+
+    ''' <summary>Primeiro controlo do tipo T (e com o nome dado, se dado) dentro de raiz.</summary>
+    Private Shared Function Procura(Of T As WF.Control)(raiz As WF.Control, Optional nome As String = Nothing) As T
+        For Each c As WF.Control In raiz.Controls
+            If TypeOf c Is T AndAlso (nome Is Nothing OrElse c.Name = nome) Then Return CType(c, T)
+            Dim r = Procura(Of T)(c, nome)
+            If r IsNot Nothing Then Return r
+        Next
+        Return Nothing
+    End Function
+
+    Private Shared Function Campo(Of T)(obj As Object, nome As String) As T
+        Dim f = obj.GetType().GetField(nome, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.IgnoreCase)
+        If f IsNot Nothing Then Return CType(f.GetValue(obj), T)
+        Return CType(obj.GetType().GetProperty(nome, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.IgnoreCase).GetValue(obj), T)
+    End Function
+
+    Private Shared Sub CarregaCelula(grelha As WF.DataGridView, coluna As Integer, linha As Integer)
+        GetType(WF.DataGridView).GetMethod("OnCellContentClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grelha, New Object() {New WF.DataGridViewCellEventArgs(coluna, linha)})
+    End Sub
+
+    ''' <summary>Carrega num botão como o utilizador (dispara o Click).</summary>
+    Private Shared Sub Clica(botao As WF.Control)
+        GetType(WF.Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(botao, New Object() {EventArgs.Empty})
+    End Sub
+
+    Private Sub Separador(tabs As WF.TabControl, nome As String)
+        tabs.SelectedTab = tabs.TabPages.Cast(Of WF.TabPage)().First(Function(p) p.Name = nome)
+        WF.Application.DoEvents()
+    End Sub
+
+    Private Shared Function TextoDe(c As WF.Control) As String
+        Dim s = c.Text
+        For Each f As WF.Control In c.Controls
+            s &= " " & TextoDe(f)
+        Next
+        Return s
+    End Function
+
+    ''' <summary>
+    ''' Enquanto corre, cada janela modal que se abre é passada a acao (se for do tipo T) e fechada;
+    ''' o texto das outras (avisos) fica em _textos e elas são fechadas.
+    ''' </summary>
+    Private Sub Janelas(Of T As WF.Form)(acao As Action(Of T), corre As Action)
+        Dim tratadas As New HashSet(Of WF.Form)
+        Dim tm As New WF.Timer With {.Interval = 50}
+        AddHandler tm.Tick,
+            Sub()
+                For Each f In WF.Application.OpenForms.Cast(Of WF.Form)().ToList()
+                    If f Is _janela OrElse Not f.Visible OrElse Not f.Modal OrElse tratadas.Contains(f) Then Continue For
+                    tratadas.Add(f)
+                    If TypeOf f Is T AndAlso acao IsNot Nothing Then
+                        acao(CType(f, T))
+                    ElseIf TypeOf f Is TaskBarEx.FrmProgressBar Then
+                        tratadas.Remove(f)
+                        Continue For
+                    Else
+                        _textos.Add(TextoDe(f))
+                    End If
+                    If Not f.IsDisposed AndAlso f.Visible Then f.Close()
+                Next
+            End Sub
+        tm.Start()
+        Try
+            corre()
+        Finally
+            tm.Stop()
+        End Try
+    End Sub
+
+    Private Sub Avisos(corre As Action)
+        Janelas(Of WF.Form)(Nothing, corre)
+    End Sub
+
+    Private Shared Function Descarga(nome As String) As String
+        Return Path.Combine(MilaLia.Core.Web.Descargas.Pasta(), nome)
+    End Function
+
+    Private Shared Function Escalar(sql As String, ParamArray valores() As Object) As Object
+        Using c As New Npgsql.NpgsqlConnection(Cnn)
+            c.Open()
+            Using cmd As New Npgsql.NpgsqlCommand(sql, c)
+                For i = 0 To valores.Length - 1
+                    cmd.Parameters.AddWithValue("p" & i, valores(i))
+                Next
+                Return cmd.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
+    ''' <summary>NIF português válido e novo (dígito de controlo certo), para um cliente só deste teste.</summary>
+    Private Shared Function NovoNif() As String
+        Dim r As New Random(Guid.NewGuid().GetHashCode())
+        Dim b = "2" & r.Next(1000000, 9999999).ToString()
+        Dim soma = 0
+        For i = 0 To 7
+            soma += CInt(b(i).ToString()) * (9 - i)
+        Next
+        Dim d = 11 - (soma Mod 11)
+        If d >= 10 Then d = 0
+        Return b & d
+    End Function
+
+    ''' <summary>Emite uma fatura de hoje no programa de faturação para o NIF dado.</summary>
+    Private Shared Function Fatura(nif As String, nome As String, valor As Decimal) As Documento
+        Dim msg As String = ""
+        Dim cli = New WsFaturacaoClientes(Nothing).GuardarCliente(New DadosCliente With {.Nif = nif, .Nome = nome}, msg)
+        Dim d As New Documento With {.TipoDocumento = "FA", .Serie = "A", .DataDoc = Date.Today, .Cliente = cli,
+            .LinhasDoc = New List(Of LinhasDocumento) From {New LinhasDocumento With {.Descricao = "Propina", .Referencia = "PROP", .Valor = valor, .Quantidade = 1, .Iva = 0}}}
+        Dim r = New WsFaturacaoDocumentosV3(Nothing).CriaDocumento(d, "", "testes")
+        Assert.True(r.Success, r.Message)
+        Return r.Dados
+    End Function
+
+    ''' <summary>Operações conta corrente: escolhe o cliente pelo "..." (JListaClientes) como o utilizador.</summary>
+    Private Function EscolheCliente(nif As String) As Faturacao.Web.OperacoesContaCorrente
+        Dim op = Procura(Of Faturacao.Web.OperacoesContaCorrente)(_menu)
+        Janelas(Of Faturacao.Web.JListaClientes)(
+            Sub(j)
+                Dim g = Campo(Of WF.DataGridView)(j, "DGClientes")
+                Dim linha = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(x) CType(x.Tag, DadosCliente).Nif = nif)
+                g.CurrentCell = linha.Cells(1)
+                Clica(Campo(Of WF.Control)(j, "BtAplicar"))
+            End Sub, Sub() Clica(Campo(Of WF.Control)(op, "BtProcCliente")))
+        Return op
+    End Function
+
+
+    ''' <summary>Responde "Sim" às perguntas (MyYesOrNoMessageBox) enquanto corre; os outros avisos ficam em _textos.</summary>
+    Private Sub Sim(corre As Action)
+        Janelas(Of Faturacao.Web.MyYesOrNoMessageBox)(Sub(j) Clica(Campo(Of WF.Control)(j, "btnSim")), corre)
+    End Sub
+
+    ''' <summary>Fatura a pagar por débito direto, com o mandato ativo do cliente (gravado pela API dos mandatos).</summary>
+    Private Shared Function FaturaDD(nif As String, valor As Decimal) As Documento
+        Dim m As New Mandatos With {.NIF = nif, .NomeCliente = "Cliente DD " & nif, .IBAN = "PT50000201231234567890154", .BIC = "CGDIPTPL",
+                                    .AutorizacaoAtiva = True, .TipoCobranca = "FRST", .EstadoEnvio = "Aceite", .DataAssinatura = Date.Today.AddMonths(-1)}
+        Dim api As New Faturacao.API.V2.MandatosCliente(Cnn)
+        m = api.Save(m)
+        Dim msg As String = ""
+        Dim cli = New WsFaturacaoClientes(Nothing).GuardarCliente(New DadosCliente With {.Nif = nif, .Nome = "Cliente DD " & nif}, msg)
+        Dim d As New Documento With {.TipoDocumento = "FA", .Serie = "A", .DataDoc = Date.Today, .Cliente = cli, .ModoPag = "DD", .NifResponsavel = nif,
+            .LinhasDoc = New List(Of LinhasDocumento) From {New LinhasDocumento With {.Descricao = "Propina", .Referencia = "PROP", .Valor = valor, .Quantidade = 1, .Iva = 0}}}
+        Dim r = New WsFaturacaoDocumentosV3(Nothing).CriaDocumento(d, "", "testes")
+        Assert.True(r.Success, r.Message)
+        Return r.Dados
+    End Function
+
+    ''' <summary>Débito Directo: abre o separador e devolve o ecrã das cobranças.</summary>
+    Private Function DebitoDirecto() As Faturacao.Web.CobrancasBancarias
+        Separador(Procura(Of WF.TabControl)(_menu, "TabControl1"), "TabDD")
+        Return Procura(Of Faturacao.Web.CobrancasBancarias)(_menu)
+    End Function
+
+    ''' <summary>Cria a cobrança (JCriarRemBancariaDocs) do documento dado, como o utilizador, e devolve o id da remessa.</summary>
+    Private Function NovaCobranca(cb As Faturacao.Web.CobrancasBancarias, doc As Documento) As Integer
+        Janelas(Of Faturacao.Web.JCriarRemBancariaDocs)(
+            Sub(j)
+                Dim g = Campo(Of WF.DataGridView)(j, "DGListaDocumentos")
+                Dim linha = g.Rows.Cast(Of WF.DataGridViewRow)().FirstOrDefault(Function(x) CType(x.Tag, Documento).IDdoc = doc.IDdoc)
+                Assert.True(linha IsNot Nothing, String.Join(" / ", g.Rows.Cast(Of WF.DataGridViewRow)().Select(Function(x) String.Join(";", x.Cells.Cast(Of WF.DataGridViewCell)().Select(Function(c) CStr(c.FormattedValue))))))
+                Dim usar = Campo(Of WF.DataGridViewColumn)(j, "dgChkUsar").Index
+                Assert.False(linha.Cells(usar).ReadOnly, "linha sem mandato")
+                linha.Cells(usar).Value = True
+                Campo(Of WF.DateTimePicker)(j, "dtDataNovaCobranca").Value = Date.Today.AddDays(14)
+                Sim(Sub() Clica(Campo(Of WF.Control)(j, "BtCriarCobranca")))
+            End Sub, Sub() Clica(Campo(Of WF.Control)(cb, "btNovasCobrancas")))
+        Dim id = Escalar("SELECT max(idremessa) FROM linhasremessa WHERE iddocorig = @p0", doc.IDdoc)
+        Assert.True(id IsNot Nothing AndAlso Not IsDBNull(id), String.Join(" | ", _textos))
+        Return CInt(id)
+    End Function
+
+#End Region
+
+    <Fact>
+    Public Sub RegularizaPendentesDoClienteComRecibo()
+        Dim nif = NovoNif()
+        Dim fa = Fatura(nif, "Cliente CC recibo", 80D)
+        Dim op = EscolheCliente(nif)
+        Dim g = Campo(Of WF.DataGridView)(op, "DGPendentes")
+        Assert.Equal(1, g.Rows.Count)
+        g.Rows(0).Cells(0).Value = True
+        Avisos(Sub() Clica(Campo(Of WF.Control)(op, "BtGravar")))
+        Assert.True(0D = CDec(Escalar("SELECT valor_pendente FROM ws_documentos WHERE id_doc = @p0", fa.IDdoc)), String.Join(" | ", _textos))
+        Assert.Equal(1L, CLng(Escalar("SELECT count(*) FROM ws_documentos WHERE nif = @p0 AND tipo_doc = 'REC'", nif)))
+    End Sub
+
+    <Fact>
+    Public Sub RegularizarSemLinhasMarcadasAvisa()
+        Dim nif = NovoNif()
+        Fatura(nif, "Cliente CC sem linhas", 10D)
+        Dim op = EscolheCliente(nif)
+        Avisos(Sub() Clica(Campo(Of WF.Control)(op, "BtGravar")))
+        Assert.Contains(_textos, Function(t) t.Contains("Indique os documentos que pretende regularizar"))
+    End Sub
+
+    <Fact>
+    Public Sub CriaCobrancaSepaDosDocumentosEmDebitoDireto()
+        Dim nif = NovoNif()
+        Dim fa = FaturaDD(nif, 55D)
+        Dim cb = DebitoDirecto()
+        Dim id = NovaCobranca(cb, fa)
+        Dim xml = CStr(Escalar("SELECT xml FROM ficheiros_sepa_gerados WHERE id_remessa = @p0 ORDER BY id DESC LIMIT 1", id))
+        Assert.Contains("<InstdAmt Ccy=""EUR"">55.00</InstdAmt>", xml)
+        Assert.Equal("RCUR", New Faturacao.API.V2.MandatosCliente(Cnn).GetNIFAtivo(nif).TipoCobranca)
+    End Sub
+
+    <Fact>
+    Public Sub ListaCobrancasEExportaExcel()
+        Dim nif = NovoNif()
+        Dim id = NovaCobranca(DebitoDirecto(), FaturaDD(nif, 20D))
+        Dim cb = DebitoDirecto()
+        Dim lv = Campo(Of WF.ListView)(cb, "LVRemessa")
+        Assert.Contains(lv.Items.Cast(Of WF.ListViewItem)(), Function(i) CType(i.Tag, Faturacao.RemessaBancaria).Id = id)
+        File.Delete(Descarga("Cobrança bancária.xls"))
+        Avisos(Sub() Clica(Campo(Of WF.Control)(cb, "btExcel")))
+        Assert.True(File.Exists(Descarga("Cobrança bancária.xls")), String.Join(" | ", _textos))
+    End Sub
+
+End Class

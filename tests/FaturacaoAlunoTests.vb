@@ -1,0 +1,540 @@
+' Testes dos trabalhos do menu de um aluno (MenuFaturacao, separador Financeiro): o menu é aberto pela entrada do
+' arranque, como o programa da escola o abre, e os seus ecrãs são conduzidos como um utilizador (botões, grelhas,
+' janelas modais); verifica-se o que fica na base de dados PostgreSQL. Os ecrãs são lidos pelo nome dos controlos.
+Imports System.Configuration
+Imports Faturacao.ExternalServices.Domain
+Imports Xunit
+Imports WF = System.Windows.Forms
+
+Public Class FaturacaoAlunoTests
+
+    Private Const IdAluno As Integer = 1
+    Private Const NifValido As String = "245831720"
+
+#Region "Condução dos ecrãs"
+
+    ''' <summary>Responde às janelas modais que os ecrãs abrem, como o utilizador, e regista o que mostram.</summary>
+    Private Class Respondedor
+        Implements IDisposable
+        Public ReadOnly Registo As New List(Of String)
+        Public ReadOnly Acoes As New Dictionary(Of String, Action(Of WF.Form))
+        Public ReadOnly RespostasYN As New Queue(Of Boolean)
+        Private ReadOnly Relogio As New WF.Timer With {.Interval = 50}
+        Private ReadOnly Tratadas As New HashSet(Of WF.Form)
+
+        Public Sub New()
+            AddHandler Relogio.Tick, AddressOf Tique
+            Relogio.Start()
+        End Sub
+
+        Private Sub Tique(s As Object, e As EventArgs)
+            Dim f = WF.Application.OpenForms.Cast(Of WF.Form)().LastOrDefault(Function(x) x.Visible AndAlso x.Modal AndAlso Not Tratadas.Contains(x))
+            If f Is Nothing Then Exit Sub
+            Tratadas.Add(f)
+            ' sob o Mono a sessão web não passa para o BeginInvoke: repõe-se
+            Dim ctx = System.Web.HttpContext.Current
+            f.BeginInvoke(New Action(Sub()
+                                         System.Web.HttpContext.Current = ctx
+                                         Trata(f)
+                                     End Sub))
+        End Sub
+
+        Private Sub Trata(f As WF.Form)
+            Dim nome = f.GetType().Name
+            Try
+                If Acoes.ContainsKey(nome) Then
+                    Acoes(nome)(f)
+                ElseIf nome = "MyOwnMessageBox" Then
+                    Registo.Add("W: " & Ctl(f, "txtMsg").Text)
+                ElseIf nome = "MyYesOrNoMessageBox" Then
+                    Registo.Add("YN: " & CStr(CallByName(f, "_ConteudoMensagem", CallType.Get)))
+                    Dim sim = RespostasYN.Count = 0 OrElse RespostasYN.Dequeue()
+                    Clica(Ctl(f, If(sim, "btnSim", "btnNao")))
+                ElseIf nome = "JAvisos" Then
+                    Registo.Add("Avisos[" & f.Text & "]: " & Ctl(f, "TxtAvisos").Text)
+                Else
+                    Registo.Add("Janela: " & nome)
+                End If
+            Catch ex As Exception
+                Registo.Add("ERRO em " & nome & ": " & ex.Message)
+            End Try
+            If Not f.IsDisposed AndAlso f.Visible Then f.Close()
+        End Sub
+
+        Public Function Mostrou(texto As String) As Boolean
+            Return Registo.Exists(Function(l) l.Contains(texto))
+        End Function
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Relogio.Stop()
+            Relogio.Dispose()
+        End Sub
+    End Class
+
+    Private Shared Function Ctl(raiz As WF.Control, nome As String) As Object
+        Return raiz.Controls.Find(nome, True).First()
+    End Function
+
+    Private Shared Sub Clica(b As Object)
+        CType(b, WF.Button).PerformClick()
+    End Sub
+
+    ''' <summary>Dispara um evento do controlo pelo seu On... (como o faria o clique do utilizador).</summary>
+    Private Shared Sub Dispara(c As Object, metodo As String, e As EventArgs)
+        Dim m = c.GetType().GetMethods(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).
+            First(Function(x) x.Name = metodo AndAlso x.GetParameters().Length = 1 AndAlso x.GetParameters()(0).ParameterType.IsAssignableFrom(e.GetType()))
+        m.Invoke(c, New Object() {e})
+    End Sub
+
+    Private Shared Sub ClicaIcone(grelha As Object, linha As Integer, coluna As String)
+        Dim g = CType(grelha, WF.DataGridView)
+        Dim ci = g.Columns(coluna).Index
+        g.CurrentCell = g.Rows(linha).Cells(ci)
+        Dispara(g, "OnCellContentClick", New WF.DataGridViewCellEventArgs(ci, linha))
+    End Sub
+
+    Private Shared Sub Espera(Optional ms As Integer = 300)
+        Dim fim = Date.Now.AddMilliseconds(ms)
+        While Date.Now < fim
+            WF.Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+    End Sub
+
+    ''' <summary>Abre o menu do aluno (MenuFaturacao) como o arranque o faz, numa janela.</summary>
+    Private Shared Function AbreMenu(Optional inovar As Boolean = False) As WF.Control
+        Faturacao.Web.SessionHelper.TipoUtilizadorInovar = inovar
+        Dim menu = Host.Programa.AbreEntrada(New String() {"MenuFaturacao", IdAluno.ToString()})
+        Dim janela As New WF.Form With {.Width = 1280, .Height = 800}
+        menu.Dock = WF.DockStyle.Fill
+        janela.Controls.Add(menu)
+        janela.Show()
+        Espera()
+        Return menu
+    End Function
+
+    ''' <summary>O separador Financeiro (ListaResponsaveis) do menu do aluno.</summary>
+    Private Shared Function AbreFinanceiro(Optional inovar As Boolean = False) As WF.Control
+        Return CType(Ctl(AbreMenu(inovar), "ListaResponsaveis1"), WF.Control)
+    End Function
+
+#End Region
+
+#Region "Dados"
+
+    Private Shared ReadOnly Property Cnn As String
+        Get
+            Return ConfigurationManager.ConnectionStrings("IdentificacaoCnnStr").ConnectionString
+        End Get
+    End Property
+
+    ''' <summary>Põe o NIF do aluno na tabela da escola (do programa anfitrião) e devolve o que lá estava.</summary>
+    Private Shared Function MudaNifAluno(nif As String, Optional idAluno As Integer = IdAluno) As String
+        Dim antes = CStr(MilaLia.Core.SQL.Q(Cnn, "SELECT NFiscal FROM I_IdentAluno WHERE PK_IdentAluno = @id", MilaLia.Core.SQL.Parameter("id", idAluno)).Rows(0)(0))
+        MilaLia.Core.SQL.X(Cnn, "UPDATE I_IdentAluno SET NFiscal = @nif WHERE PK_IdentAluno = @id", MilaLia.Core.SQL.Parameter("nif", nif), MilaLia.Core.SQL.Parameter("id", idAluno))
+        Return antes
+    End Function
+
+    Private Shared Function Responsaveis() As Faturacao.API.V1.ResponsaveisFinanceiros
+        Return New Faturacao.API.V1.ResponsaveisFinanceiros(Cnn)
+    End Function
+
+    Private Shared Function Clientes() As Faturacao.ExternalServices.WebServiceFaturacao.Clientes.WsFaturacaoClientes
+        Return New Faturacao.ExternalServices.WebServiceFaturacao.Clientes.WsFaturacaoClientes(New Faturacao.API.V1.AcessoAoServico(Cnn).Get(1))
+    End Function
+
+    ''' <summary>Retira os responsáveis do aluno (e os seus clientes de faturação), para o teste começar do zero.</summary>
+    Private Shared Sub SemResponsaveis()
+        For Each r In Responsaveis().GetResponsaveisAluno(IdAluno)
+            Clientes().RemoveCliente(r.Nif, "")
+            Responsaveis().Delete(r)
+        Next
+    End Sub
+
+    Private Shared Function NovoResponsavel(nome As String, nif As String, perc As Double) As Responsavel
+        Dim r As New Responsavel(0, IdAluno, nome, nif, perc, False, "Mãe", "", "", "", "", "", "Mãe", False, nif, nif)
+        r.Country = "PT" : r.Moeda = "EUR"
+        Responsaveis().Save(r, "testes")
+        Return r
+    End Function
+
+    ''' <summary>Um artigo e um plano de três mensalidades no ano letivo da sessão, como o menu de configuração os grava.</summary>
+    Private Shared Function PlanoDeTeste() As Faturacao.DBASE.Models.Planos.PlanoPagamento
+        Dim apiPl As New Faturacao.API.V1.PlanosDePagamento(Cnn)
+        Dim ano = Faturacao.Web.SessionHelper.AnoLetivoInteiro
+        Dim pl = apiPl.GetAnoLetivo(ano).Find(Function(p) p.Nome = "Plano testes aluno")
+        If pl IsNot Nothing Then Return pl
+        Dim apiArt As New Faturacao.API.V1.ArtigosServicos(Cnn)
+        Dim art = apiArt.Get().Find(Function(a) a.Referencia = "MENSTA")
+        If art Is Nothing Then
+            art = New Artigos(0, "MENSTA", "Mensalidade (testes)", 100, 0, "ISE", "UN", True, "", "", False, "M07", 1, "")
+            apiArt.Save(art)
+        End If
+        pl = New Faturacao.DBASE.Models.Planos.PlanoPagamento(0, "Plano testes aluno", ano, New List(Of Faturacao.DBASE.Models.Planos.LinhasPlano))
+        For m = 0 To 2
+            Dim d = New Date(ano, 9, 1).AddMonths(m)
+            pl.LinhasPlano.Add(New Faturacao.DBASE.Models.Planos.LinhasPlano With {.IdProduto = art.Id, .NomeProduto = art.Descricao, .Referencia = art.Referencia,
+                               .Descricao = "Mensalidade " & d.ToString("MM/yyyy"), .DataFaturacaoEsperada = d, .AplicavelAte = d.AddYears(2), .PrSD = 100, .Valor = 100})
+        Next
+        apiPl.Save(pl)
+        Return pl
+    End Function
+
+    Private Shared Function MarcaPlano(lr As WF.Control, nome As String) As Boolean
+        CType(Ctl(lr, "cbxMostraTodosOsPlanosDisponiveis"), WF.CheckBox).Checked = True
+        For Each r As WF.DataGridViewRow In CType(Ctl(lr, "dgplanos"), WF.DataGridView).Rows
+            If CStr(r.Cells(1).Value) = nome Then r.Cells(0).Value = True : Return True
+        Next
+        Return False
+    End Function
+
+    ''' <summary>Comunica à AT as séries configuradas (o que o ecrã ExportacaoAT do menu de configuração faz).</summary>
+    Private Shared Sub SeriesComunicadas()
+        Dim acesso = New Faturacao.API.V1.AcessoAoServico(Cnn)
+        Dim ws As New Faturacao.ExternalServices.WebServiceFaturacao.Documentos.WsFaturacaoDocumentosV3(acesso.Get(1))
+        Assert.True(ws.ComunicarSeries(acesso.GetListaSeries(), "utilizador-at", "senha-at").Success)
+    End Sub
+
+    Private Shared Function ContaDocumentos(tipo As String) As Integer
+        Return CInt(MilaLia.Core.SQL.Q(Cnn, "SELECT COUNT(*) FROM ws_documentos WHERE tipo_doc = @t", MilaLia.Core.SQL.Parameter("t", tipo)).Rows(0)(0))
+    End Function
+
+    Private Shared Function AbreSeparador(menu As WF.Control, indice As Integer) As WF.Control
+        CType(Ctl(menu, "TabControl1"), WF.TabControl).SelectedIndex = indice
+        Espera()
+        Return menu
+    End Function
+
+    Private Shared Function LinhasDoPlano(idPlano As Integer) As Integer
+        Dim ag As New Faturacao.DBASE.Services.Agendas.AgendaService()
+        Dim agenda = ag.GetAgenda(IdAluno, Faturacao.Web.SessionHelper.AnoLetivoInteiro)
+        Return ag.GetLinhasAgendas(agenda.ID).FindAll(Function(l) l.IdPlano = idPlano AndAlso Not l.PlanoRemovido).Count
+    End Function
+
+    Public Sub New()
+        Dim n = ConfigurationManager.ConnectionStrings.Count
+        Host.Programa.CriaContexto()
+    End Sub
+
+#End Region
+
+    ' A1: ao abrir, os dados do aluno que impedem documentos aparecem no JAvisos.
+    <Fact>
+    Public Sub A1_AvisaQueONifDoAlunoNaoEValido()
+        Dim antes = MudaNifAluno("245831721")
+        Try
+            Using resp As New Respondedor()
+                AbreFinanceiro()
+                Assert.True(resp.Mostrou("O NIF do aluno (245831721) não é válido."), String.Join(" / ", resp.Registo))
+            End Using
+        Finally
+            MudaNifAluno(antes)
+        End Try
+    End Sub
+
+    ' B1: ao abrir o separador Financeiro, a agenda do ano existe e o aluno fica cliente do serviço de faturação.
+    <Fact>
+    Public Sub B1_CriaAgendaEClienteDoAluno()
+        Dim antes = MudaNifAluno(NifValido)
+        Try
+            Clientes().RemoveCliente(NifValido, "")
+            Faturacao.Web.Services.AlunosService.HashIdAlunoClienteCriado.Clear()
+            Using resp As New Respondedor()
+                Dim lr = AbreFinanceiro()
+                Dim cli = Clientes().GetClienteNif(NifValido, "")
+                Assert.NotNull(cli)
+                Assert.Equal("Ana Sofia Martins", cli.Nome)
+                Assert.NotNull(New Faturacao.DBASE.Services.Agendas.AgendaService().GetAgenda(IdAluno, Faturacao.Web.SessionHelper.AnoLetivoInteiro))
+            End Using
+        Finally
+            MudaNifAluno(antes)
+        End Try
+    End Sub
+
+    ' B2: os planos marcados são aplicados à agenda ("Regenerar agenda"), depois de verificada a soma das percentagens.
+    <Fact>
+    Public Sub B2_RegeneraAAgendaComOPlanoMarcado()
+        Dim antes = MudaNifAluno(NifValido)
+        Try
+            SemResponsaveis()
+            Dim plano = PlanoDeTeste()
+            Dim meia = NovoResponsavel("Sofia Martins", "213456788", 50)
+            Using resp As New Respondedor()
+                Dim lr = AbreFinanceiro()
+                Assert.True(MarcaPlano(lr, plano.Nome))
+                Clica(Ctl(lr, "BtGravar"))
+                Assert.True(resp.Mostrou("A Soma Total da Percentagem não é válida. Faz uma diferença de 50%"), String.Join(" / ", resp.Registo))
+                Responsaveis().Delete(meia)
+                Clica(Ctl(lr, "BtGravar"))
+                Assert.True(resp.Mostrou("W: Concluido"), String.Join(" / ", resp.Registo))
+            End Using
+            Assert.Equal(3, LinhasDoPlano(plano.Id))
+        Finally
+            MudaNifAluno(antes)
+        End Try
+    End Sub
+
+    ' B3: "Pré-Validar" pede planos marcados e mostra a pré-validação no JAvisos.
+    <Fact>
+    Public Sub B3_PreValidaOsPlanosMarcados()
+        Dim antes = MudaNifAluno(NifValido)
+        Try
+            Dim plano = PlanoDeTeste()
+            Using resp As New Respondedor()
+                Dim lr = AbreFinanceiro()
+                CType(Ctl(lr, "cbxMostraTodosOsPlanosDisponiveis"), WF.CheckBox).Checked = True
+                For Each r As WF.DataGridViewRow In CType(Ctl(lr, "dgplanos"), WF.DataGridView).Rows
+                    r.Cells(0).Value = False
+                Next
+                Clica(Ctl(lr, "BtAvisos"))
+                Assert.True(resp.Mostrou("Não existem Planos Seleccionados para Validar"))
+                MarcaPlano(lr, plano.Nome)
+                Clica(Ctl(lr, "BtAvisos"))
+                Assert.True(resp.Mostrou("Avisos[PRÉ-VALIDAÇÃO DE DADOS A APLICAR]"), String.Join(" / ", resp.Registo))
+            End Using
+        Finally
+            MudaNifAluno(antes)
+        End Try
+    End Sub
+
+    ' B4: "+" abre o JEditarResponsaveis; o NIF inválido é recusado e o responsável válido fica gravado e cliente.
+    <Fact>
+    Public Sub B4_AdicionaResponsavelQueFicaCliente()
+        Dim antes = MudaNifAluno(NifValido)
+        Try
+            SemResponsaveis()
+            Clientes().RemoveCliente("192837460", "")
+            Using resp As New Respondedor()
+                resp.RespostasYN.Enqueue(False) ' não regenerar a agenda agora
+                resp.Acoes("JEditarResponsaveis") = Sub(f)
+                                                        CType(Ctl(f, "CmbParentesco"), WF.ComboBox).SelectedValue = "Pai"
+                                                        Ctl(f, "TxtNome").Text = "Rui Martins"
+                                                        Ctl(f, "TxtEmail").Text = "rui.martins@example.org"
+                                                        Ctl(f, "TxtNIFCodigo").Text = "123456780"
+                                                        CType(Ctl(f, "ChkCliente"), WF.CheckBox).Checked = True
+                                                        Clica(Ctl(f, "BtGravar"))
+                                                        Ctl(f, "TxtNIFCodigo").Text = "192837460"
+                                                        Clica(Ctl(f, "BtGravar"))
+                                                    End Sub
+                Dim lr = AbreFinanceiro()
+                Clica(Ctl(lr, "btAdicionar"))
+                Espera()
+                Assert.True(resp.Mostrou("O Nº de Contribuinte é inválido"), String.Join(" / ", resp.Registo))
+                Assert.Equal(1, CType(Ctl(lr, "DGResponsaveis"), WF.DataGridView).Rows.Count)
+            End Using
+            Dim r = Responsaveis().GetResponsaveisAluno(IdAluno).Single()
+            Assert.Equal("192837460", r.Nif)
+            Assert.Equal(100.0, CDbl(r.ContribuicaoPerc))
+            Assert.Equal("Rui Martins", Clientes().GetClienteNif("192837460", "").Nome)
+        Finally
+            MudaNifAluno(antes)
+        End Try
+    End Sub
+
+    ' B6: o ícone de remover pede confirmação e apaga o responsável sem linhas na agenda.
+    <Fact>
+    Public Sub B6_RemoveResponsavel()
+        Dim antes = MudaNifAluno(NifValido)
+        Try
+            SemResponsaveis()
+            NovoResponsavel("Sofia Martins", "213456788", 0)
+            Using resp As New Respondedor()
+                Dim lr = AbreFinanceiro()
+                ClicaIcone(Ctl(lr, "DGResponsaveis"), 0, "dgImgRemover")
+                Espera()
+                Assert.True(resp.Mostrou("YN: Remover Responsável?"))
+                Assert.Equal(0, CType(Ctl(lr, "DGResponsaveis"), WF.DataGridView).Rows.Count)
+            End Using
+            Assert.Empty(Responsaveis().GetResponsaveisAluno(IdAluno))
+        Finally
+            MudaNifAluno(antes)
+        End Try
+    End Sub
+
+    ' B7 (utilizador Inovar): "Retirar Resp. da agenda" apaga o responsável escolhido depois de confirmado.
+    <Fact>
+    Public Sub B7_RetiraResponsavelDaAgenda()
+        Dim antes = MudaNifAluno(NifValido)
+        Try
+            SemResponsaveis()
+            NovoResponsavel("Sofia Martins", "213456788", 100)
+            Using resp As New Respondedor()
+                Dim lr = AbreFinanceiro(inovar:=True)
+                Dim g = CType(Ctl(lr, "DGResponsaveis"), WF.DataGridView)
+                g.CurrentCell = g.Rows(0).Cells(1)
+                Clica(Ctl(lr, "btRetirarRespAgenda"))
+                Espera()
+                Assert.True(resp.Mostrou("YN: Deseja retirar este responsável da agenda?"))
+            End Using
+            Assert.Empty(Responsaveis().GetResponsaveisAluno(IdAluno))
+        Finally
+            Faturacao.Web.SessionHelper.TipoUtilizadorInovar = False
+            MudaNifAluno(antes)
+        End Try
+    End Sub
+
+    ' B9 (utilizador Inovar): duplo clique no código de cliente > JAlterarCodigoCliente muda o código no serviço de faturação.
+    <Fact>
+    Public Sub B9_AlteraOCodigoDeClienteDoAluno()
+        Dim antes = MudaNifAluno(NifValido)
+        Try
+            Faturacao.Web.Services.AlunosService.HashIdAlunoClienteCriado.Clear()
+            Dim cli = Clientes().GetClienteNif(NifValido, "")
+            If cli Is Nothing Then
+                Clientes().GuardarCliente(New DadosCliente With {.Nif = NifValido, .Nome = "Ana Sofia Martins", .Country = "PT", .Moeda = "EUR"}, "")
+                cli = Clientes().GetClienteNif(NifValido, "")
+            End If
+            Dim codigo = cli.CodEntidade
+            Using resp As New Respondedor()
+                resp.Acoes("JAlterarCodigoCliente") = Sub(f)
+                                                          Clica(Ctl(f, "btGravar"))
+                                                          Ctl(f, "txtCodigoNovo").Text = "ALU-T" & codigo
+                                                          Clica(Ctl(f, "btGravar"))
+                                                      End Sub
+                Dim lr = AbreFinanceiro(inovar:=True)
+                Dispara(Ctl(lr, "txtCodCliente"), "OnDoubleClick", EventArgs.Empty)
+                Espera()
+                Assert.True(resp.Mostrou("Indique o novo código de cliente"), String.Join(" / ", resp.Registo))
+                Assert.True(resp.Mostrou("Código alterado com sucesso"), String.Join(" / ", resp.Registo))
+                Assert.Equal("ALU-T" & codigo, Ctl(lr, "txtCodCliente").Text)
+            End Using
+            Assert.Equal("ALU-T" & codigo, Clientes().GetClienteNif(NifValido, "").CodEntidade)
+            Clientes().AlteraCodigoCliente("ALU-T" & codigo, codigo)
+        Finally
+            Faturacao.Web.SessionHelper.TipoUtilizadorInovar = False
+            MudaNifAluno(antes)
+        End Try
+    End Sub
+
+    ' B10 (utilizador Inovar): a periodicidade escolhida fica gravada na agenda.
+    <Fact>
+    Public Sub B10_GravaAPeriodicidadeDaAgenda()
+        Dim antes = MudaNifAluno(NifValido)
+        Try
+            Using resp As New Respondedor()
+                Dim lr = AbreFinanceiro(inovar:=True)
+                Dim cb = CType(Ctl(lr, "cmbPeriodicidade"), WF.ComboBox)
+                cb.SelectedIndex = cb.Items.Count - 1
+                Dim escolhida = CInt(cb.SelectedValue)
+                Clica(Ctl(lr, "btGravarPeriodicidade"))
+                Assert.True(resp.Mostrou("Dados gravados"))
+                Dim agenda = New Faturacao.DBASE.Services.Agendas.AgendaService().GetAgenda(IdAluno, Faturacao.Web.SessionHelper.AnoLetivoInteiro)
+                Assert.Equal(escolhida, CInt(agenda.Periodicidade))
+            End Using
+        Finally
+            Faturacao.Web.SessionHelper.TipoUtilizadorInovar = False
+            MudaNifAluno(antes)
+        End Try
+    End Sub
+
+    ' C7: no separador Faturação, "Adiantamento" > JCriarFaturasAdiantamentoAgenda cria a fatura com a linha indicada.
+    <Fact>
+    Public Sub C7_EmiteFaturaDeAdiantamentoDaAgenda()
+        Dim antes = MudaNifAluno(NifValido)
+        Try
+            SeriesComunicadas()
+            Dim art = New Faturacao.API.V1.ArtigosServicos(Cnn).Get().First()
+            Dim faturas = ContaDocumentos("FA")
+            Using resp As New Respondedor()
+                resp.Acoes("JDadosLinhaDocumento") = Sub(f)
+                                                         CallByName(Ctl(f, "SelecaoProduto1"), "SetProdutoSelecionado", CallType.Method, art.Id)
+                                                         Ctl(f, "TxtDescricao").Text = "Adiantamento setembro"
+                                                         Ctl(f, "TxtValor").Text = "50"
+                                                         Ctl(f, "txtQuant").Text = "1"
+                                                         Clica(Ctl(f, "BtGravar"))
+                                                     End Sub
+                resp.Acoes("JCriarFaturasAdiantamentoAgenda") = Sub(f)
+                                                                    Clica(Ctl(f, "BtFaturar"))
+                                                                    Clica(Ctl(f, "btAdicionarLinhaDoc"))
+                                                                    Clica(Ctl(f, "BtFaturar"))
+                                                                End Sub
+                Dim lg = Ctl(AbreSeparador(AbreMenu(), 1), "LAgenda1")
+                Clica(Ctl(lg, "BtAdiantamento"))
+                Espera()
+                Assert.True(resp.Mostrou("Não existem produtos para processar."), String.Join(" / ", resp.Registo))
+                Assert.True(resp.Mostrou("YN: Deseja Criar Documento?"), String.Join(" / ", resp.Registo))
+            End Using
+            Assert.Equal(faturas + 1, ContaDocumentos("FA"))
+        Finally
+            MudaNifAluno(antes)
+        End Try
+    End Sub
+
+    ' C8: "Nota de crédito" > JNotasCredito copia as linhas da agenda (JEscolherLinhas) e cria a nota de crédito.
+    <Fact>
+    Public Sub C8_EmiteNotaDeCreditoComLinhasDaAgenda()
+        Dim antes = MudaNifAluno(NifValido)
+        Try
+            SeriesComunicadas()
+            Dim plano = PlanoDeTeste()
+            Dim acesso = New Faturacao.API.V1.AcessoAoServico(Cnn).Get(1)
+            Dim agendas As New Faturacao.DBASE.Services.Agendas.AgendaService()
+            agendas.AplicarPlano(plano.Id, IdAluno, Faturacao.Web.SessionHelper.AnoLetivoInteiro, Date.Now, NifValido, False, True, Cnn, "testes", acesso)
+            Dim notas = ContaDocumentos("NC")
+            Using resp As New Respondedor()
+                resp.Acoes("JEscolherLinhas") = Sub(f)
+                                                    Clica(Ctl(f, "BtCopiar"))
+                                                    For Each r As WF.DataGridViewRow In CType(Ctl(f, "DGLinhas"), WF.DataGridView).Rows
+                                                        r.Cells("dgChkProcessar").Value = True
+                                                    Next
+                                                    Clica(Ctl(f, "BtCopiar"))
+                                                End Sub
+                resp.Acoes("JNotasCredito") = Sub(f)
+                                                  Clica(Ctl(f, "BtCriarDoc"))
+                                                  Clica(Ctl(f, "BtCopiaLinhas"))
+                                                  Clica(Ctl(f, "BtCriarDoc"))
+                                              End Sub
+                Dim lg = Ctl(AbreSeparador(AbreMenu(), 1), "LAgenda1")
+                Clica(Ctl(lg, "BtNotaCredito"))
+                Espera()
+                Assert.True(resp.Mostrou("Não existem linhas para criar o documento"), String.Join(" / ", resp.Registo))
+                Assert.True(resp.Mostrou("Não indicou as linhas que pretende copiar"), String.Join(" / ", resp.Registo))
+            End Using
+            Assert.Equal(notas + 1, ContaDocumentos("NC"))
+        Finally
+            MudaNifAluno(antes)
+        End Try
+    End Sub
+
+    ' E12 (utilizador Inovar): Consultas > "Responsáveis financeiros" lista os responsáveis; o duplo clique abre o
+    ' JCorrigirDadosResponsaveis, que recusa o código postal mal formado e grava a correção.
+    <Fact>
+    Public Sub E12_CorrigeResponsavelNaListaDeResponsaveis()
+        Dim antes = MudaNifAluno(NifValido)
+        Try
+            SemResponsaveis()
+            Dim r = NovoResponsavel("Sofia Martins", "213456788", 100)
+            Using resp As New Respondedor()
+                resp.Acoes("JCorrigirDadosResponsaveis") = Sub(f)
+                                                               Ctl(f, "MTxtCodPostal").Text = "12"
+                                                               Clica(Ctl(f, "BtGravar"))
+                                                               Ctl(f, "MTxtCodPostal").Text = "1000-100"
+                                                               Ctl(f, "TxtMorada").Text = "Rua Nova 1"
+                                                               Clica(Ctl(f, "BtGravar"))
+                                                           End Sub
+                resp.Acoes("JGenerico") = Sub(f)
+                                              Dim g = CType(Ctl(f, "DGResponsaveis"), WF.DataGridView)
+                                              For i = 0 To g.Rows.Count - 1
+                                                  If CType(g.Rows(i).Tag, Responsavel).Id = r.Id Then Dispara(g, "OnCellContentDoubleClick", New WF.DataGridViewCellEventArgs(1, i))
+                                              Next
+                                          End Sub
+                Dim gm = CType(Ctl(AbreSeparador(AbreMenu(inovar:=True), 3), "DGMapas"), WF.DataGridView)
+                For i = 0 To gm.Rows.Count - 1
+                    If gm.Rows(i).Tag IsNot Nothing AndAlso CallByName(gm.Rows(i).Tag, "Tipo", CallType.Get).ToString() = "ResponsaveisFinanceiros" Then
+                        gm.CurrentCell = gm.Rows(i).Cells("dgImgImprimir")
+                        Dispara(gm, "OnCellContentClick", New WF.DataGridViewCellEventArgs(gm.Columns("dgImgImprimir").Index, i))
+                    End If
+                Next
+                Espera()
+                Assert.True(resp.Mostrou("O Codigo Postal é inválido. Tem que respeitar o formato 0000-000"), String.Join(" / ", resp.Registo))
+            End Using
+            Dim gravado = Responsaveis().Get(r.Id)
+            Assert.Equal("Rua Nova 1", gravado.Morada)
+            Assert.Equal("1000-100", gravado.CodPostal)
+        Finally
+            Faturacao.Web.SessionHelper.TipoUtilizadorInovar = False
+            MudaNifAluno(antes)
+        End Try
+    End Sub
+
+End Class
