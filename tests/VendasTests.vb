@@ -75,6 +75,7 @@ Public Class VendasTests
                 For Each f In WF.Application.OpenForms.Cast(Of WF.Form)().ToList()
                     If f Is _janela OrElse Not f.Visible OrElse Not f.Modal OrElse tratadas.Contains(f) OrElse TypeOf f Is TaskBarEx.FrmProgressBar Then Continue For
                     tratadas.Add(f)
+                    File.AppendAllText("/tmp/vx/trace.txt", Date.Now.ToString("HH:mm:ss.fff") & " " & f.GetType().Name & " " & f.Text & vbLf)
                     If TypeOf f Is T AndAlso acao IsNot Nothing Then
                         Try
                             acao(CType(f, T))
