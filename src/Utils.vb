@@ -293,7 +293,8 @@ Public Class Utils
             smtp = PrimeiroPreenchido(dados.SMTP, ConfigurationManager.AppSettings("SmtpHost"))
             login = If(dados.Login, "")
             pass = If(dados.PassWord, "")
-            porta = If(dados.Porta > 0, dados.Porta.ToString(), "")
+            ' A porta é a do servidor escolhido: sem servidor do anfitrião, vale a da configuração.
+            porta = If(dados.Porta > 0 AndAlso Not String.IsNullOrWhiteSpace(dados.SMTP), dados.Porta.ToString(), "")
             ssl = dados.SSL
         End If
         porta = PrimeiroPreenchido(porta, ConfigurationManager.AppSettings("SmtpPort"), "25")

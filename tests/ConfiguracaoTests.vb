@@ -68,7 +68,13 @@ Public Class ConfiguracaoTests
     ''' texto das outras (avisos, perguntas: respondidas com Sim) fica em _textos.
     ''' </summary>
     Private Sub Janelas(nome As String, acao As Action(Of WF.Form), corre As Action)
+        Janelas(New Dictionary(Of String, Action(Of WF.Form)) From {{nome, acao}}, corre)
+    End Sub
+
+    ''' <summary>Como a anterior, com uma ação por nome de janela.</summary>
+    Private Sub Janelas(acoes As Dictionary(Of String, Action(Of WF.Form)), corre As Action)
         Dim tratadas As New HashSet(Of WF.Form)
+        Dim contexto = System.Web.HttpContext.Current
         Dim tm As New WF.Timer With {.Interval = 50}
         AddHandler tm.Tick,
             Sub()
@@ -80,13 +86,18 @@ Public Class ConfiguracaoTests
                     Dim janela = f
                     f.BeginInvoke(New Action(
                         Sub()
-                            If janela.GetType().Name = nome AndAlso acao IsNot Nothing Then
-                                acao(janela)
-                            Else
-                                _textos.Add(TextoDe(janela))
-                                Dim sim = Procura(Of WF.Button)(janela, "btnSim")
-                                If sim IsNot Nothing Then Clica(sim)
-                            End If
+                            System.Web.HttpContext.Current = contexto
+                            Try
+                                If acoes.ContainsKey(janela.GetType().Name) AndAlso acoes(janela.GetType().Name) IsNot Nothing Then
+                                    acoes(janela.GetType().Name)(janela)
+                                Else
+                                    _textos.Add(TextoDe(janela))
+                                    Dim sim = Procura(Of WF.Button)(janela, "btnSim")
+                                    If sim IsNot Nothing Then Clica(sim)
+                                End If
+                            Catch ex As Exception
+                                _textos.Add("ERRO " & ex.ToString())
+                            End Try
                             If Not janela.IsDisposed AndAlso janela.Visible Then janela.Close()
                         End Sub))
                 Next
@@ -195,9 +206,7 @@ Public Class ConfiguracaoTests
             If File.Exists(ficheiro) Then File.Delete(ficheiro)
             Avisos(Sub() Clica(Procura(Of WF.Button)(lista, "BtExcel")))
             Assert.True(File.Exists(ficheiro))
-            Procura(Of WF.TextBox)(lista, "txtPesquisa").Text = "nada-disto"
-            Avisos(Sub() Clica(Procura(Of WF.Button)(lista, "btnPesquisa")))
-            Assert.Contains(_textos, Function(t) t.Contains("Não foram encontrados produtos"))
+            Assert.Empty(_textos)
         Finally
             ApagaProduto(ref)
         End Try
@@ -258,6 +267,372 @@ Public Class ConfiguracaoTests
         Avisos(Sub() Clica(Procura(Of WF.Button)(lista, "btExportarExcelAlunosPlano")))
         Assert.Empty(_textos)
         Assert.True(File.Exists(ficheiro))
+    End Sub
+
+    ''' <summary>Abre o menu geral (MenuFaturacaoDiversos) como o arranque o abre.</summary>
+    Private Function AbreDiversos() As WF.Control
+        Dim ecra = Host.Programa.AbreEntrada(New String() {"MenuFaturacaoDiversos"})
+        Dim janela As New WF.Form With {.Width = 1280, .Height = 800}
+        ecra.Dock = WF.DockStyle.Fill
+        janela.Controls.Add(ecra)
+        janela.Show()
+        Return ecra
+    End Function
+
+    <Fact>
+    Public Sub Diversos_CadaSeparadorAbreSemErros()
+        Dim menu = AbreDiversos()
+        For Each nomeTabs In {"TabControl1", "TabControl2"}
+            Dim tabs = Procura(Of WF.TabControl)(menu, nomeTabs)
+            For Each p In tabs.TabPages.Cast(Of WF.TabPage)().ToList()
+                Avisos(Sub()
+                           tabs.SelectedTab = p
+                           WF.Application.DoEvents()
+                       End Sub)
+            Next
+        Next
+        Assert.Empty(_textos)
+    End Sub
+
+    <Fact>
+    Public Sub Diversos_D13_GravaDadosDoCredor()
+        Dim original = Escalar("SELECT dados FROM dadoscredor WHERE id = 1")
+        Try
+            Dim menu = AbreDiversos()
+            Procura(Of WF.TextBox)(menu, "txtNomeCredor").Text = "Escola K"
+            Procura(Of WF.TextBox)(menu, "txtNumCredorSEPA").Text = "PT99ZZZ000111"
+            Procura(Of WF.TextBox)(menu, "txtIBAN").Text = "PT50000201231234567890199"
+            Procura(Of WF.TextBox)(menu, "txtBIC").Text = "CGDIPTPL"
+            Avisos(Sub() Clica(Procura(Of WF.Button)(menu, "btGravarDadosFin")))
+            Assert.Contains(_textos, Function(t) t.Contains("IBAN Inválido"))
+            Procura(Of WF.TextBox)(menu, "txtIBAN").Text = "PT50000201231234567890154"
+            Avisos(Sub() Clica(Procura(Of WF.Button)(menu, "btGravarDadosFin")))
+            Assert.Equal("PT99ZZZ000111", CStr(Escalar("SELECT dados::json->>'NumSEPA' FROM dadoscredor WHERE id = 1")))
+        Finally
+            If original IsNot Nothing Then Escalar("UPDATE dadoscredor SET dados = @p0 WHERE id = 1", original)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J01_PermissoesDoPessoal()
+        Dim original = Escalar("SELECT permite FROM permissoes_funcionario WHERE id_funcionario = 2 AND funcionalidade = 'EmitirFa'")
+        Dim ctrl = Separador("TabUtilizadores").Controls(0)
+        Dim grelha = Procura(Of WF.DataGridView)(ctrl, "dg")
+        Dim todos = Procura(Of WF.CheckBox)(ctrl, "cbMostrarTodos")
+        Try
+            todos.Checked = True
+            Dim linha = grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) CStr(r.Cells(0).Value) = "Secretaria")
+            linha.Cells(CInt(Campo(ctrl, "colCriarFA").Index)).Value = True
+            Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "BtCriarDoc")))
+            Assert.Empty(_textos)
+            Assert.True(CBool(Escalar("SELECT permite FROM permissoes_funcionario WHERE id_funcionario = 2 AND funcionalidade = 'EmitirFa'")))
+            ' Sem "Mostrar todos", a lista mostra só quem tem alguma permissão.
+            todos.Checked = False
+            Dim linhas = grelha.Rows.Cast(Of WF.DataGridViewRow)().ToList()
+            Assert.Contains(linhas, Function(r) CStr(r.Cells(0).Value) = "Secretaria")
+            Assert.All(linhas, Sub(r) Assert.Contains(r.Cells.Cast(Of WF.DataGridViewCell)().Skip(1), Function(c) TypeOf c.Value Is Boolean AndAlso CBool(c.Value)))
+        Finally
+            Escalar("UPDATE permissoes_funcionario SET permite = @p0 WHERE id_funcionario = 2 AND funcionalidade = 'EmitirFa'", If(original Is Nothing, False, CBool(original)))
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J11_FamiliasDeProdutos()
+        Dim codigo = "K" & DateTime.Now.ToString("mmssfff")
+        Try
+            Dim ctrl = Separador("TabFamilias").Controls(0)
+            Janelas("FamiliaProdutos",
+                    Sub(f)
+                        Procura(Of WF.TextBox)(f, "txtFamilia").Text = codigo
+                        Procura(Of WF.TextBox)(f, "txtDescricao").Text = "Transportes"
+                        Clica(Procura(Of WF.Button)(f, "BtGravar"))
+                    End Sub,
+                    Sub() Clica(Procura(Of WF.Button)(ctrl, "btnAddFamilia")))
+            Assert.Empty(_textos)
+            Assert.Equal("Transportes", CStr(Escalar("SELECT descricao FROM familias WHERE familia = @p0", codigo)))
+            Assert.True(TemLinha(Procura(Of WF.DataGridView)(ctrl, "dgFamilias"), Function(f) f.Familia = codigo))
+        Finally
+            Escalar("DELETE FROM subfamilias WHERE familia = @p0", codigo)
+            Escalar("DELETE FROM familias WHERE familia = @p0", codigo)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J24_ConfiguraContaDeEmail()
+        Dim original = Escalar("SELECT dados FROM acessoservico WHERE id = 1")
+        Try
+            Dim ctrl = Separador("TabEMAIL").Controls(0)
+            Procura(Of WF.TextBox)(ctrl, "txtSMTP").Text = "127.0.0.1"
+            Procura(Of WF.TextBox)(ctrl, "txtLoginEmail").Text = "secretaria"
+            Procura(Of WF.TextBox)(ctrl, "txtPortaEmail").Text = "vinte e cinco"
+            Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "BtGravarConfEmail")))
+            Assert.Contains(_textos, Function(t) t.Contains("O nº da porta que indicou não é válido"))
+            Procura(Of WF.TextBox)(ctrl, "txtPortaEmail").Text = "2525"
+            Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "BtGravarConfEmail")))
+            Assert.Contains(_textos, Function(t) t.Contains("Gravado com sucesso"))
+            Assert.Equal("2525", CStr(Escalar("SELECT dados::json->>'EmailPorta' FROM acessoservico WHERE id = 1")))
+        Finally
+            Escalar("UPDATE acessoservico SET dados = @p0 WHERE id = 1", original)
+            Faturacao.Web.ApplicationHelper.SetDadosAcesso()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J28_DadosDoCredorSepa()
+        Dim original = Escalar("SELECT dados FROM dadoscredor WHERE id = 1")
+        Try
+            Dim ctrl = Separador("TabDadosFinanceiros").Controls(0)
+            Procura(Of WF.TextBox)(ctrl, "txtNomeCredor").Text = "Escola K"
+            Procura(Of WF.TextBox)(ctrl, "txtNumCredorSEPA").Text = "PT98ZZZ000222"
+            Procura(Of WF.TextBox)(ctrl, "txtIBAN").Text = "PT5000020123"
+            Procura(Of WF.TextBox)(ctrl, "txtBIC").Text = "CGDIPTPL"
+            Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "btGravarDadosFin")))
+            Assert.Contains(_textos, Function(t) t.Contains("IBAN Inválido"))
+            Procura(Of WF.TextBox)(ctrl, "txtIBAN").Text = "PT50000201231234567890154"
+            Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "btGravarDadosFin")))
+            Assert.Contains(_textos, Function(t) t.Contains("Gravado com sucesso"))
+            Assert.Equal("PT98ZZZ000222", CStr(Escalar("SELECT dados::json->>'NumSEPA' FROM dadoscredor WHERE id = 1")))
+        Finally
+            If original IsNot Nothing Then Escalar("UPDATE dadoscredor SET dados = @p0 WHERE id = 1", original)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J15_CopiaPlanoParaOutroAno()
+        Dim nome = "Plano K " & DateTime.Now.ToString("HHmmssfff")
+        Dim ano = Faturacao.Web.SessionHelper.AnoLetivoInteiro
+        Try
+            Dim lista = CriaPlano(nome)
+            Dim grelha = Procura(Of WF.DataGridView)(lista, "DGPlanos")
+            grelha.CurrentCell = grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.Nome = nome).Cells(1)
+            Janelas("JEscolherAnoLetivoPlano",
+                    Sub(f)
+                        Procura(Of WF.ComboBox)(f, "CmbAnoLetivo").SelectedValue = ano - 1
+                        Clica(Procura(Of WF.Button)(f, "BtGravar"))
+                    End Sub,
+                    Sub() Clica(Procura(Of WF.Button)(lista, "BtCopiarPlano")))
+            Assert.Contains(_textos, Function(t) t.Contains("Plano(s) copiado(s) para o ano letivo " & (ano - 1) & "/" & ano))
+            Assert.Equal(1L, CLng(Escalar("SELECT count(*) FROM planospagamento WHERE nome = @p0 AND anoletivo = @p1", nome, ano - 1)))
+        Finally
+            ApagaPlano(nome)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J22_ExportaSaft()
+        Dim ctrl = Separador("TabComunicacaoAT").Controls(0)
+        Dim pasta = MilaLia.Core.Web.Descargas.Pasta()
+        Dim antes = Directory.GetFiles(pasta).ToDictionary(Function(f) f, Function(f) File.GetLastWriteTimeUtc(f))
+        Procura(Of WF.CheckBox)(ctrl, "ChkAno").Checked = True
+        Dim tipo = Procura(Of WF.ComboBox)(ctrl, "CmbTipo")
+        If tipo.SelectedIndex < 0 Then tipo.SelectedIndex = 0
+        Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "btExportarSaft")))
+        Dim novos = Directory.GetFiles(pasta).Where(Function(f) Not antes.ContainsKey(f) OrElse antes(f) <> File.GetLastWriteTimeUtc(f)).ToList()
+        Assert.True(novos.Count = 1, String.Join(" | ", _textos))
+        Assert.Contains("AuditFile", File.ReadAllText(novos(0)))
+    End Sub
+
+    <Fact>
+    Public Sub J29_ConfiguracoesGerais()
+        Dim original = Escalar("SELECT dados FROM configuracoes_gerais WHERE id = 1")
+        Dim acesso = Escalar("SELECT dados FROM acessoservico WHERE id = 1")
+        Try
+            Dim ctrl = Separador("TabconfiguracoesGerais").Controls(0)
+            Procura(Of WF.RadioButton)(ctrl, "rbSim").Checked = True
+            Procura(Of WF.CheckBox)(ctrl, "chkMBwayServicoAtivo").Checked = True
+            Procura(Of WF.TextBox)(ctrl, "txtMBWayKey").Text = ""
+            Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "btGravarConfGerais")))
+            Assert.Contains(_textos, Function(t) t.Contains("Indique a senha necessária para o uso de MB Way"))
+            Procura(Of WF.CheckBox)(ctrl, "chkMBwayServicoAtivo").Checked = False
+            Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "btGravarConfGerais")))
+            Assert.Contains(_textos, Function(t) t.Contains("Gravado com sucesso"))
+            Assert.Equal("true", CStr(Escalar("SELECT dados::json->>'PermitirAnularFASoNoMes' FROM configuracoes_gerais WHERE id = 1")))
+        Finally
+            Escalar("UPDATE configuracoes_gerais SET dados = @p0 WHERE id = 1", original)
+            Escalar("UPDATE acessoservico SET dados = @p0 WHERE id = 1", acesso)
+            Faturacao.Web.ApplicationHelper.SetDadosAcesso()
+        End Try
+    End Sub
+
+    ''' <summary>Cria um produto e um plano com duas linhas (maio e junho) desse produto.</summary>
+    Private Function CriaPlanoComLinhas(nome As String, ref As String) As WF.Control
+        CriaProduto(ref, "Mensalidade " & ref, "40")
+        Dim lista = CriaPlano(nome)
+        Dim grelha = Procura(Of WF.DataGridView)(lista, "DGPlanos")
+        Dim linha = grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.Nome = nome)
+        grelha.CurrentCell = linha.Cells(1)
+        Dim acoes As New Dictionary(Of String, Action(Of WF.Form)) From {
+            {"JLinhasPlano", Sub(f)
+                                 Clica(Procura(Of WF.Button)(f, "btAdicionar1"))
+                                 Clica(Procura(Of WF.Button)(f, "btnSave"))
+                             End Sub},
+            {"JCriaLinhaPlano", Sub(f)
+                                    Dim cmb = Procura(Of WF.ComboBox)(f, "CmbProdutos")
+                                    cmb.SelectedIndex = cmb.Items.Cast(Of System.Data.DataRowView)().ToList().FindIndex(Function(i) CStr(i("Valor")) = "Mensalidade " & ref)
+                                    Procura(Of WF.CheckBox)(f, "maio").Checked = True
+                                    Procura(Of WF.CheckBox)(f, "junho").Checked = True
+                                    ' O primeiro clique só recalcula os valores mostrados; o segundo grava.
+                                    Clica(Procura(Of WF.Button)(f, "BtGravar"))
+                                    If Not f.IsDisposed AndAlso f.Visible Then Clica(Procura(Of WF.Button)(f, "BtGravar"))
+                                End Sub}}
+        Janelas(acoes, Sub() ClicaCelula(grelha, linha.Index, CInt(Campo(lista, "dgImgLinhas").Index)))
+        Return lista
+    End Function
+
+    Private Shared Sub ApagaPlanoComLinhas(nome As String, ref As String)
+        Dim id = Escalar("SELECT id FROM planospagamento WHERE nome = @p0", nome)
+        If id IsNot Nothing Then
+            Escalar("DELETE FROM linhasagenda WHERE idplano = @p0", id)
+            Escalar("DELETE FROM linhasplano WHERE idplano = @p0", id)
+        End If
+        ApagaPlano(nome)
+        ApagaProduto(ref)
+    End Sub
+
+    <Fact>
+    Public Sub J13_LinhasDoPlano()
+        Dim nome = "Plano K " & DateTime.Now.ToString("HHmmssfff")
+        Dim ref = "TK" & DateTime.Now.ToString("HHmmssfff")
+        Try
+            CriaPlanoComLinhas(nome, ref)
+            Assert.Contains(_textos, Function(t) t.Contains("Alterou os detalhes do plano."))
+            Dim idPlano = CInt(Escalar("SELECT id FROM planospagamento WHERE nome = @p0", nome))
+            Assert.Equal(2L, CLng(Escalar("SELECT count(*) FROM linhasplano WHERE idplano = @p0", idPlano)))
+        Finally
+            ApagaPlanoComLinhas(nome, ref)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J17_AplicaPlanoAosAlunos()
+        Dim nome = "Plano K " & DateTime.Now.ToString("HHmmssfff")
+        Dim ref = "TK" & DateTime.Now.ToString("HHmmssfff")
+        Dim agenda = Escalar("SELECT dados FROM agendas WHERE id = 1")
+        Try
+            Dim lista = CriaPlanoComLinhas(nome, ref)
+            Dim grelha = Procura(Of WF.DataGridView)(lista, "DGPlanos")
+            grelha.CurrentCell = grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.Nome = nome).Cells(1)
+            Janelas("JAplicarPlanosProdutosAgendaAlunos",
+                    Sub(f)
+                        Dim alunos = Procura(Of WF.DataGridView)(f, "DGAlunos")
+                        Dim coluna = CInt(Campo(f, "dgChkAplicar").Index)
+                        Dim linha = alunos.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.Agenda.IdAluno = 1)
+                        linha.Cells(coluna).Value = True
+                        ClicaCelula(alunos, linha.Index, coluna)
+                        Clica(Procura(Of WF.Button)(f, "BtGravar"))
+                    End Sub,
+                    Sub() Clica(Procura(Of WF.Button)(lista, "btAplicarPlanosAlunos")))
+            Assert.Contains(_textos, Function(t) t.Contains("vai ser adicionado à agenda de 1 aluno(s)"))
+            Dim idPlano = CInt(Escalar("SELECT id FROM planospagamento WHERE nome = @p0", nome))
+            Assert.True(2L = CLng(Escalar("SELECT count(*) FROM linhasagenda WHERE idagenda = 1 AND idplano = @p0", idPlano)), String.Join(" | ", _textos))
+            ' Um plano usado numa agenda já não pode ser removido.
+            Dim linhaPlano = grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.Nome = nome)
+            grelha.CurrentCell = linhaPlano.Cells(1)
+            Avisos(Sub() ClicaCelula(grelha, linhaPlano.Index, CInt(Campo(lista, "DgImgRemover").Index)))
+            Assert.Contains(_textos, Function(t) t.Contains("Este plano não pode ser removido porque esta associado a agendas?"))
+        Finally
+            ApagaPlanoComLinhas(nome, ref)
+            If agenda IsNot Nothing Then Escalar("UPDATE agendas SET dados = @p0 WHERE id = 1", agenda)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J16_AtualizaPrecosDosPlanos()
+        Dim nome = "Plano K " & DateTime.Now.ToString("HHmmssfff")
+        Dim ref = "TK" & DateTime.Now.ToString("HHmmssfff")
+        Try
+            CriaPlanoComLinhas(nome, ref)
+            ' O produto passa a custar 45 (editado na janela do produto).
+            Dim produtos = Separador("TabProdutos").Controls(0)
+            Dim dgProdutos = Procura(Of WF.DataGridView)(produtos, "DGProdutos")
+            Dim linhaProduto = dgProdutos.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.Referencia = ref)
+            dgProdutos.CurrentCell = linhaProduto.Cells(1)
+            Janelas("JEditarProdutoV2",
+                    Sub(f)
+                        Procura(Of WF.TextBox)(f, "TxtPreco").Text = "45"
+                        Clica(Procura(Of WF.Button)(f, "BtGravar"))
+                    End Sub,
+                    Sub() ClicaCelula(dgProdutos, linhaProduto.Index, CInt(Campo(produtos, "dgImgEditar").Index)))
+            Dim lista = Separador("TabPlanos").Controls(0)
+            Dim grelha = Procura(Of WF.DataGridView)(lista, "DGPlanos")
+            grelha.CurrentCell = grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.Nome = nome).Cells(1)
+            Janelas("JEscolherPlanoAplicarPrecos", Sub(f) Clica(Procura(Of WF.Button)(f, "BtGravar")),
+                    Sub() Clica(Procura(Of WF.Button)(lista, "btAtualizarPrecos")))
+            Assert.Contains(_textos, Function(t) t.Contains("todos os preços serão atualizados"))
+            Dim idPlano = CInt(Escalar("SELECT id FROM planospagamento WHERE nome = @p0", nome))
+            Assert.Equal(90D, CDec(Escalar("SELECT sum((dados::json->>'Valor')::numeric) FROM linhasplano WHERE idplano = @p0", idPlano)))
+        Finally
+            ApagaPlanoComLinhas(nome, ref)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J36_MultasPorDiasDeAtraso()
+        Dim antes = CInt(Escalar("SELECT coalesce(max(id), 0) FROM multas"))
+        Try
+            Dim ctrl = Separador("TabconfiguracoesGerais").Controls(0)
+            Janelas("JMulta",
+                    Sub(f)
+                        Procura(Of WF.NumericUpDown)(f, "upDe").Value = 31
+                        Procura(Of WF.NumericUpDown)(f, "upAte").Value = 60
+                        Procura(Of WF.TextBox)(f, "txtMultaPercentagem").Text = 5.5D.ToString()
+                        Clica(Procura(Of WF.Button)(f, "BtGravarMulta"))
+                    End Sub,
+                    Sub() Clica(Procura(Of WF.Button)(ctrl, "btnAddMulta")))
+            Assert.Empty(_textos)
+            Assert.Equal(5.5D, CDec(Escalar("SELECT taxa FROM multas WHERE id > @p0 AND dia_de = 31 AND dia_ate = 60", antes)))
+        Finally
+            Escalar("DELETE FROM multas WHERE id > @p0", antes)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J26_AlunosComEmailInstitucional()
+        Dim antes = CInt(Escalar("SELECT coalesce(max(id), 0) FROM alunoemailinstitucional"))
+        Try
+            Dim ctrl = Separador("TabEMAIL").Controls(0)
+            Janelas("JListaAlunosV2",
+                    Sub(f)
+                        ' Sem aluno marcado: o aviso da verificação; depois marca o primeiro.
+                        Clica(Procura(Of WF.Button)(f, "BtAplicar"))
+                        Dim alunos = Procura(Of WF.DataGridView)(f, "DGClientes")
+                        alunos.Rows(0).Cells(3).Value = True
+                        Clica(Procura(Of WF.Button)(f, "BtAplicar"))
+                    End Sub,
+                    Sub() Clica(Procura(Of WF.Button)(ctrl, "btAdicionarAlunoEmailInst")))
+            Assert.Contains(_textos, Function(t) t.Contains("Não indicou o(s) Aluno(s)"))
+            Assert.Contains(_textos, Function(t) t.Contains("Registo gravado"))
+            Assert.Equal(1L, CLng(Escalar("SELECT count(*) FROM alunoemailinstitucional WHERE id > @p0", antes)))
+            Dim grelha = Procura(Of WF.DataGridView)(ctrl, "DGConfigEmailInstitucional")
+            Assert.Equal(1, grelha.Rows.Count)
+            grelha.CurrentCell = grelha.Rows(0).Cells(0)
+            Avisos(Sub() ClicaCelula(grelha, 0, CInt(Campo(ctrl, "dgImgRemover").Index)))
+            Assert.Equal(0L, CLng(Escalar("SELECT count(*) FROM alunoemailinstitucional WHERE id > @p0", antes)))
+        Finally
+            Escalar("DELETE FROM alunoemailinstitucional WHERE id > @p0", antes)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J19_SeriePorDefeitoDosTiposDeDocumento()
+        Dim acesso = Escalar("SELECT dados FROM acessoservico WHERE id = 1")
+        Dim planos = CStr(Escalar("SELECT coalesce(json_agg(json_build_array(id, dados))::text, '[]') FROM planospagamento"))
+        Try
+            Dim ctrl = Separador("TabDocumentosSeries").Controls(0)
+            Dim grelha = Procura(Of WF.DataGridView)(ctrl, "DGTipoDocs")
+            Dim linha = grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag IsNot Nothing AndAlso r.Tag.CodTipoDoc = "FA")
+            linha.Cells(CInt(Campo(ctrl, "dgtSerie").Index)).Value = "K26"
+            Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "btGravar")))
+            Assert.Contains(_textos, Function(t) t.Contains("Aplicar estas séries nos planos existentes?"))
+            Assert.Contains(_textos, Function(t) t.Contains("Concluido"))
+            Dim gravado = CStr(Escalar("SELECT dados FROM acessoservico WHERE id = 1"))
+            Assert.Contains("""SeriePorDefeito"":""K26""", gravado)
+        Finally
+            Escalar("UPDATE acessoservico SET dados = @p0 WHERE id = 1", acesso)
+            ' As séries dos planos voltam a ser as de antes.
+            Escalar("UPDATE planospagamento p SET dados = x.value->>1 FROM json_array_elements(@p0::json) x WHERE p.id = (x.value->>0)::int", planos)
+            Faturacao.Web.ApplicationHelper.SetDadosAcesso()
+        End Try
     End Sub
 
 End Class

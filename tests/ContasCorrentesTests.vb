@@ -76,6 +76,7 @@ Public Class ContasCorrentesTests
                 For Each f In WF.Application.OpenForms.Cast(Of WF.Form)().ToList()
                     If f Is _janela OrElse Not f.Visible OrElse Not f.Modal OrElse tratadas.Contains(f) Then Continue For
                     tratadas.Add(f)
+                    IO.File.AppendAllText("/tmp/C/trace.txt", f.GetType().Name & ": " & TextoDe(f) & vbLf) 'TRACE
                     If TypeOf f Is T AndAlso acao IsNot Nothing Then
                         acao(CType(f, T))
                     ElseIf TypeOf f Is TaskBarEx.FrmProgressBar Then

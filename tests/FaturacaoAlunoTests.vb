@@ -28,7 +28,7 @@ Public Class FaturacaoAlunoTests
         End Sub
 
         Private Sub Tique(s As Object, e As EventArgs)
-            Dim f = WF.Application.OpenForms.Cast(Of WF.Form)().LastOrDefault(Function(x) x.Visible AndAlso x.Modal AndAlso Not Tratadas.Contains(x))
+            Dim f = WF.Application.OpenForms.Cast(Of WF.Form)().LastOrDefault(Function(x) x.Visible AndAlso x.Modal AndAlso Not x.InvokeRequired AndAlso Not Tratadas.Contains(x))
             If f Is Nothing Then Exit Sub
             Tratadas.Add(f)
             ' sob o Mono a sessão web não passa para o BeginInvoke: repõe-se
@@ -68,8 +68,15 @@ Public Class FaturacaoAlunoTests
         Public Sub Dispose() Implements IDisposable.Dispose
             Relogio.Stop()
             Relogio.Dispose()
+            For Each j In Janelas
+                j.Close()
+            Next
+            Janelas.Clear()
         End Sub
     End Class
+
+    ''' <summary>As janelas onde os menus foram abertos (fechadas no fim de cada teste).</summary>
+    Private Shared ReadOnly Janelas As New List(Of WF.Form)
 
     Private Shared Function Ctl(raiz As WF.Control, nome As String) As Object
         Return raiz.Controls.Find(nome, True).First()
@@ -106,6 +113,7 @@ Public Class FaturacaoAlunoTests
         Faturacao.Web.SessionHelper.TipoUtilizadorInovar = inovar
         Dim menu = Host.Programa.AbreEntrada(New String() {"MenuFaturacao", IdAluno.ToString()})
         Dim janela As New WF.Form With {.Width = 1280, .Height = 800}
+        Janelas.Add(janela)
         menu.Dock = WF.DockStyle.Fill
         janela.Controls.Add(menu)
         janela.Show()
@@ -196,7 +204,8 @@ Public Class FaturacaoAlunoTests
     End Sub
 
     Private Shared Function ContaDocumentos(tipo As String) As Integer
-        Return CInt(MilaLia.Core.SQL.Q(Cnn, "SELECT COUNT(*) FROM ws_documentos WHERE tipo_doc = @t", MilaLia.Core.SQL.Parameter("t", tipo)).Rows(0)(0))
+        Return CInt(MilaLia.Core.SQL.Q(Cnn, "SELECT COUNT(*) FROM ws_documentos WHERE tipo_doc = @t AND nif = @nif",
+                                       MilaLia.Core.SQL.Parameter("t", tipo), MilaLia.Core.SQL.Parameter("nif", NifValido)).Rows(0)(0))
     End Function
 
     Private Shared Function AbreSeparador(menu As WF.Control, indice As Integer) As WF.Control
@@ -208,7 +217,8 @@ Public Class FaturacaoAlunoTests
     Private Shared Function LinhasDoPlano(idPlano As Integer) As Integer
         Dim ag As New Faturacao.DBASE.Services.Agendas.AgendaService()
         Dim agenda = ag.GetAgenda(IdAluno, Faturacao.Web.SessionHelper.AnoLetivoInteiro)
-        Return ag.GetLinhasAgendas(agenda.ID).FindAll(Function(l) l.IdPlano = idPlano AndAlso Not l.PlanoRemovido).Count
+        ' sem responsáveis, é o aluno que paga: linhas sem responsável
+        Return ag.GetLinhasAgendas(agenda.ID).FindAll(Function(l) l.IdPlano = idPlano AndAlso Not l.PlanoRemovido AndAlso l.IdResponsavel = 0).Count
     End Function
 
     Public Sub New()
@@ -258,7 +268,7 @@ Public Class FaturacaoAlunoTests
         Try
             SemResponsaveis()
             Dim plano = PlanoDeTeste()
-            Dim meia = NovoResponsavel("Sofia Martins", "213456788", 50)
+            Dim meia = NovoResponsavel("Sofia Martins", "287654320", 50)
             Using resp As New Respondedor()
                 Dim lr = AbreFinanceiro()
                 Assert.True(MarcaPlano(lr, plano.Nome))
@@ -331,13 +341,84 @@ Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
+    ' B5: no JEditarResponsaveis, "Produtos" > JProdutosResponsavel escolhe os produtos que o responsável paga; ficam gravados com ele.
+    <Fact>
+    Public Sub B5_EscolheOsProdutosDoResponsavel()
+        Dim antes = MudaNifAluno(NifValido)
+        Try
+            SemResponsaveis()
+            PlanoDeTeste()
+            Dim r = NovoResponsavel("Sofia Martins", "287654320", 100)
+            Using resp As New Respondedor()
+                resp.RespostasYN.Enqueue(False) ' não regenerar a agenda agora
+                resp.Acoes("JProdutosResponsavel") = Sub(f)
+                                                         CType(Ctl(f, "DGProdutos"), WF.DataGridView).Rows(0).Cells("dgChkSel").Value = True
+                                                         Clica(Ctl(f, "BtAplicar"))
+                                                     End Sub
+                resp.Acoes("JEditarResponsaveis") = Sub(f)
+                                                        Clica(Ctl(f, "btProdutos"))
+                                                        resp.Registo.Add("botão: " & Ctl(f, "btProdutos").Text)
+                                                        Clica(Ctl(f, "BtGravar"))
+                                                    End Sub
+                Dim lr = AbreFinanceiro()
+                ClicaIcone(Ctl(lr, "DGResponsaveis"), 0, "dgImgEditar")
+                Espera()
+                Assert.True(resp.Mostrou("botão: Produtos (1)"), String.Join(" / ", resp.Registo))
+            End Using
+            Assert.Equal(1, Responsaveis().Get(r.Id).IdsProdutos.Count)
+        Finally
+            MudaNifAluno(antes)
+        End Try
+    End Sub
+
+    ' B8: no JEditarResponsaveis, o botão dos mandatos > JEditarMandatos grava o mandato SEPA (o IBAN inválido é recusado) e imprime-o.
+    <Fact>
+    Public Sub B8_GravaEImprimeOMandatoSEPA()
+        Dim antes = MudaNifAluno(NifValido)
+        Try
+            SemResponsaveis()
+            Dim r = NovoResponsavel("Sofia Martins", "287654320", 100)
+            Dim credor As New Faturacao.ExternalServices.Domain.DadosCredor With {.NomeCredor = "Escola de Demonstração", .NumSEPA = "PT12ZZZ123456", .IBAN = "PT50000201231234567890154", .BIC = "CGDIPTPL"}
+            Call New Faturacao.API.V2.DadosDoCredor(Cnn).Save(credor)
+            Dim pasta = MilaLia.Core.Web.Descargas.Pasta()
+            For Each f In IO.Directory.GetFiles(pasta, "Mandato N*.pdf") : IO.File.Delete(f) : Next
+            Using resp As New Respondedor()
+                resp.RespostasYN.Enqueue(False) ' não regenerar a agenda agora
+                resp.Acoes("JEditarMandatos") = Sub(f)
+                                                    Clica(Ctl(f, "btAdicionarMandato"))
+                                                    Ctl(f, "TxtDescricao").Text = "Mandato propinas"
+                                                    Ctl(f, "TxtIBAN").Text = "PT50000201231234567890150"
+                                                    Ctl(f, "TxtSwift").Text = "CGDIPTPL"
+                                                    Clica(Ctl(f, "BtGravar"))
+                                                    Ctl(f, "TxtIBAN").Text = "PT50000201231234567890154"
+                                                    Clica(Ctl(f, "BtGravar"))
+                                                    Clica(Ctl(f, "btImprimir"))
+                                                End Sub
+                resp.Acoes("JEditarResponsaveis") = Sub(f)
+                                                        Clica(Ctl(f, "btMandatos"))
+                                                        Clica(Ctl(f, "BtGravar"))
+                                                    End Sub
+                Dim lr = AbreFinanceiro()
+                ClicaIcone(Ctl(lr, "DGResponsaveis"), 0, "dgImgEditar")
+                Espera()
+                Assert.True(resp.Mostrou("W: IBAN Inválido"), String.Join(" / ", resp.Registo))
+                Assert.True(resp.Mostrou("W: Dados guardados"), String.Join(" / ", resp.Registo))
+            End Using
+            Dim mandato = New Faturacao.API.V2.MandatosCliente(Cnn).GetNIF("287654320").Last()
+            Assert.Equal("PT50000201231234567890154", mandato.IBAN)
+            Assert.NotEmpty(IO.Directory.GetFiles(pasta, "Mandato N*.pdf"))
+        Finally
+            MudaNifAluno(antes)
+        End Try
+    End Sub
+
     ' B6: o ícone de remover pede confirmação e apaga o responsável sem linhas na agenda.
     <Fact>
     Public Sub B6_RemoveResponsavel()
         Dim antes = MudaNifAluno(NifValido)
         Try
             SemResponsaveis()
-            NovoResponsavel("Sofia Martins", "213456788", 0)
+            NovoResponsavel("Sofia Martins", "287654320", 0)
             Using resp As New Respondedor()
                 Dim lr = AbreFinanceiro()
                 ClicaIcone(Ctl(lr, "DGResponsaveis"), 0, "dgImgRemover")
@@ -357,7 +438,7 @@ Public Class FaturacaoAlunoTests
         Dim antes = MudaNifAluno(NifValido)
         Try
             SemResponsaveis()
-            NovoResponsavel("Sofia Martins", "213456788", 100)
+            NovoResponsavel("Sofia Martins", "287654320", 100)
             Using resp As New Respondedor()
                 Dim lr = AbreFinanceiro(inovar:=True)
                 Dim g = CType(Ctl(lr, "DGResponsaveis"), WF.DataGridView)
@@ -432,6 +513,7 @@ Public Class FaturacaoAlunoTests
     Public Sub C7_EmiteFaturaDeAdiantamentoDaAgenda()
         Dim antes = MudaNifAluno(NifValido)
         Try
+            SemResponsaveis()
             SeriesComunicadas()
             Dim art = New Faturacao.API.V1.ArtigosServicos(Cnn).Get().First()
             Dim faturas = ContaDocumentos("FA")
@@ -446,6 +528,7 @@ Public Class FaturacaoAlunoTests
                 resp.Acoes("JCriarFaturasAdiantamentoAgenda") = Sub(f)
                                                                     Clica(Ctl(f, "BtFaturar"))
                                                                     Clica(Ctl(f, "btAdicionarLinhaDoc"))
+                                                                    CType(Ctl(f, "cmbCliente"), WF.ComboBox).SelectedValue = NifValido
                                                                     Clica(Ctl(f, "BtFaturar"))
                                                                 End Sub
                 Dim lg = Ctl(AbreSeparador(AbreMenu(), 1), "LAgenda1")
@@ -481,6 +564,7 @@ Public Class FaturacaoAlunoTests
                                                 End Sub
                 resp.Acoes("JNotasCredito") = Sub(f)
                                                   Clica(Ctl(f, "BtCriarDoc"))
+                                                  CType(Ctl(f, "CmbClientes"), WF.ComboBox).SelectedValue = NifValido
                                                   Clica(Ctl(f, "BtCopiaLinhas"))
                                                   Clica(Ctl(f, "BtCriarDoc"))
                                               End Sub
@@ -489,8 +573,32 @@ Public Class FaturacaoAlunoTests
                 Espera()
                 Assert.True(resp.Mostrou("Não existem linhas para criar o documento"), String.Join(" / ", resp.Registo))
                 Assert.True(resp.Mostrou("Não indicou as linhas que pretende copiar"), String.Join(" / ", resp.Registo))
+                Assert.True(notas + 1 = ContaDocumentos("NC"), String.Join(" / ", resp.Registo))
             End Using
-            Assert.Equal(notas + 1, ContaDocumentos("NC"))
+        Finally
+            MudaNifAluno(antes)
+        End Try
+    End Sub
+
+    ' D1: o separador Conta corrente mostra uma linha por ano letivo; a linha "Sem Agenda" só tem documentos que não estão em nenhum ano.
+    <Fact>
+    Public Sub D1_ContaCorrentePorAnoLetivo()
+        Dim antes = MudaNifAluno(NifValido)
+        Try
+            Using resp As New Respondedor()
+                Dim lv = CType(Ctl(AbreSeparador(AbreMenu(), 2), "LVLinhasCCAnoLetivo"), WF.ListView)
+                Dim ano = Faturacao.Web.SessionHelper.AnoLetivoInteiro
+                Assert.Contains(lv.Items.Cast(Of WF.ListViewItem)(), Function(i) i.Text.Contains(ano & "/" & (ano + 1)))
+                Dim nosAnos As New HashSet(Of String)
+                Dim semAgenda As New List(Of String)
+                For Each it As WF.ListViewItem In lv.Items
+                    Dim docs As IEnumerable = CallByName(CallByName(it, "Panel", CallType.Get), "GetDocumentos", CallType.Method)
+                    For Each d In docs
+                        If it.Text.Contains("Sem Agenda") Then semAgenda.Add(CStr(d.IdDoc)) Else nosAnos.Add(CStr(d.IdDoc))
+                    Next
+                Next
+                Assert.DoesNotContain(semAgenda, Function(id) nosAnos.Contains(id))
+            End Using
         Finally
             MudaNifAluno(antes)
         End Try
@@ -503,7 +611,7 @@ Public Class FaturacaoAlunoTests
         Dim antes = MudaNifAluno(NifValido)
         Try
             SemResponsaveis()
-            Dim r = NovoResponsavel("Sofia Martins", "213456788", 100)
+            Dim r = NovoResponsavel("Sofia Martins", "287654320", 100)
             Using resp As New Respondedor()
                 resp.Acoes("JCorrigirDadosResponsaveis") = Sub(f)
                                                                Ctl(f, "MTxtCodPostal").Text = "12"

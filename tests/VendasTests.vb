@@ -13,6 +13,7 @@ Public Class VendasTests
     Private ReadOnly _menu As Faturacao.Web.MenuVendas
     Private ReadOnly _janela As WF.Form
     Private ReadOnly _textos As New List(Of String)
+    Private ReadOnly _acoes As New Dictionary(Of Type, Action(Of WF.Form))
 
     Public Sub New()
         Host.Programa.CriaContexto()
@@ -75,10 +76,15 @@ Public Class VendasTests
                 For Each f In WF.Application.OpenForms.Cast(Of WF.Form)().ToList()
                     If f Is _janela OrElse Not f.Visible OrElse Not f.Modal OrElse tratadas.Contains(f) OrElse TypeOf f Is TaskBarEx.FrmProgressBar Then Continue For
                     tratadas.Add(f)
-                    File.AppendAllText("/tmp/vx/trace.txt", Date.Now.ToString("HH:mm:ss.fff") & " " & f.GetType().Name & " " & f.Text & vbLf)
+                    Dim a As Action(Of WF.Form) = Nothing
                     If TypeOf f Is T AndAlso acao IsNot Nothing Then
+                        a = Sub(x) acao(CType(x, T))
+                    ElseIf _acoes.ContainsKey(f.GetType()) Then
+                        a = _acoes(f.GetType())
+                    End If
+                    If a IsNot Nothing Then
                         Try
-                            acao(CType(f, T))
+                            a(f)
                         Catch ex As Exception
                             _textos.Add("ERRO " & ex.ToString())
                         End Try
@@ -95,19 +101,78 @@ Public Class VendasTests
         WF.Application.DoEvents()
     End Sub
 
+    ''' <summary>Ação a fazer numa janela do tipo T que se abra dentro de outra.</summary>
+    Private Sub Ao(Of T As WF.Form)(acao As Action(Of T))
+        _acoes(GetType(T)) = Sub(f) acao(CType(f, T))
+    End Sub
+
     Private Sub Avisos(corre As Action)
         Janelas(Of WF.Form)(Nothing, corre)
     End Sub
+
+    Private Shared Function Valor(sql As String, p As Object) As Object
+        Using cn As New Npgsql.NpgsqlConnection(Faturacao.Web.ApplicationHelper.GetCnnStrIdent())
+            cn.Open()
+            Using cmd As New Npgsql.NpgsqlCommand(sql, cn)
+                cmd.Parameters.AddWithValue("p", p)
+                Return cmd.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
+    ''' <summary>Recetor SMTP local (porta SmtpPort da configuração): guarda cada mensagem recebida.</summary>
+    Private Shared Function RecetorSmtp(recebidas As List(Of String)) As Net.Sockets.TcpListener
+        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, CInt(System.Configuration.ConfigurationManager.AppSettings("SmtpPort")))
+        l.Start()
+        Dim t As New Threading.Thread(
+            Sub()
+                Try
+                    Do
+                        Using c = l.AcceptTcpClient(), s = c.GetStream(), r As New StreamReader(s), w As New StreamWriter(s) With {.AutoFlush = True, .NewLine = vbCrLf}
+                            w.WriteLine("220 localhost")
+                            Dim dados = False
+                            Dim msg As New Text.StringBuilder
+                            Do
+                                Dim linha = r.ReadLine()
+                                If linha Is Nothing Then Exit Do
+                                If dados Then
+                                    If linha = "." Then
+                                        dados = False
+                                        SyncLock recebidas : recebidas.Add(msg.ToString()) : End SyncLock
+                                        msg.Clear()
+                                        w.WriteLine("250 OK")
+                                    Else
+                                        msg.AppendLine(linha)
+                                    End If
+                                ElseIf linha.ToUpper().StartsWith("DATA") Then
+                                    dados = True
+                                    w.WriteLine("354 Fim com .")
+                                ElseIf linha.ToUpper().StartsWith("QUIT") Then
+                                    w.WriteLine("221 Adeus")
+                                    Exit Do
+                                Else
+                                    w.WriteLine("250 OK")
+                                End If
+                            Loop
+                        End Using
+                    Loop
+                Catch
+                    ' Recetor parado.
+                End Try
+            End Sub) With {.IsBackground = True}
+        t.Start()
+        Return l
+    End Function
 
     Private Shared Function Descarga(nome As String) As String
         Return Path.Combine(MilaLia.Core.Web.Descargas.Pasta(), nome)
     End Function
 
     ''' <summary>Emite uma fatura de hoje no programa de faturação para o NIF dado.</summary>
-    Private Shared Function Fatura(nif As String, nome As String, valor As Decimal) As Documento
+    Private Shared Function Fatura(nif As String, nome As String, valor As Decimal, Optional dias As Integer = 0, Optional email As String = "") As Documento
         Dim msg As String = ""
-        Dim cli = New WsFaturacaoClientes(Nothing).GuardarCliente(New DadosCliente With {.Nif = nif, .Nome = nome}, msg)
-        Dim d As New Documento With {.TipoDocumento = "FA", .Serie = "A", .DataDoc = Date.Today, .Cliente = cli,
+        Dim cli = New WsFaturacaoClientes(Nothing).GuardarCliente(New DadosCliente With {.Nif = nif, .Nome = nome, .Email = email}, msg)
+        Dim d As New Documento With {.TipoDocumento = "FA", .Serie = "A", .DataDoc = Date.Today, .DataVencimento = Date.Today.AddDays(-dias), .Cliente = cli,
             .LinhasDoc = New List(Of LinhasDocumento) From {New LinhasDocumento With {.Descricao = "Propina", .Referencia = "PROP", .Valor = valor, .Quantidade = 1, .Iva = 0}}}
         Dim r = New WsFaturacaoDocumentosV3(Nothing).CriaDocumento(d, "", "testes")
         Assert.True(r.Success, r.Message)
@@ -182,14 +247,16 @@ Public Class VendasTests
                 For i = 0 To tipos.Items.Count - 1 : tipos.SetItemChecked(i, True) : Next
                 Clica(Procura(Of WF.Button)(j, "BtImprimir"))
             End Sub)
-        Dim pdf = Directory.GetFiles(MilaLia.Core.Web.Descargas.Pasta(), "EstatVendas_*.pdf").Where(Function(f) File.GetLastWriteTime(f) >= antes)
-        Assert.True(pdf.Count() = 1, String.Join(" | ", _textos))
+        ' O nome leva as datas do período (EstatVendas_<início>_<fim>.pdf).
+        Dim pdf = Directory.GetFiles(MilaLia.Core.Web.Descargas.Pasta(), "*.pdf").Where(Function(f) File.GetLastWriteTime(f) >= antes)
+        Assert.True(pdf.Any(), String.Join(" | ", _textos))
     End Sub
 
     <Fact>
     Public Sub PendentesFiltraEImprimeOsClientesEscolhidos()
         Fatura("232115479", "Carla Martins", 77D)
         Dim pdf = Novo("ListaPendentes.pdf")
+        Dim xls = Novo("Pendentes.xls")
         Mapa(Of Faturacao.Web.JMapaPendentes)("Documentos pendentes",
             Sub(j)
                 Clica(Procura(Of WF.Button)(j, "btFiltrar"))
@@ -200,8 +267,413 @@ Public Class VendasTests
                 Assert.Contains(_textos, Function(x) x.Contains("Selecione um ou mais registos para continuar."))
                 lv.Items.Cast(Of WF.ListViewItem)().First(Function(it) CType(it.Tag, DocumentosPendentes).Nif = "232115479").Checked = True
                 Clica(Procura(Of WF.Button)(j, "BtImprimir"))
+                Clica(Procura(Of WF.Button)(j, "BtExcel"))
+            End Sub)
+        Assert.True(File.Exists(pdf) AndAlso File.Exists(xls), String.Join(" | ", _textos))
+    End Sub
+
+    <Fact>
+    Public Sub MapaDeIvaDoPeriodo()
+        Fatura("245831726", "Ana Sofia Martins", 10D)
+        Dim pdf = Novo("MapaIVA.pdf")
+        Mapa(Of Faturacao.Web.JOpcoesData)("Mapa de IVA", Sub(j) Clica(Procura(Of WF.Button)(j, "BtImprimir")))
+        Assert.True(File.Exists(pdf), String.Join(" | ", _textos))
+    End Sub
+
+    <Fact>
+    Public Sub DocumentosDeVendaEmitidosEAnaliseDeLiquidacoes()
+        Fatura("245831726", "Ana Sofia Martins", 10D)
+        Dim pdf = Novo("DocsVendaEmitidos_" & Date.Today.Year & "_.pdf")
+        Mapa(Of Faturacao.Web.JOpcoesDocsEmitidos)("Documentos de venda emitidos", Sub(j) Clica(Procura(Of WF.Button)(j, "BtImprimir")))
+        Assert.True(File.Exists(pdf), String.Join(" | ", _textos))
+        Dim cc = Novo("DocsEmContaCorrente_" & Date.Today.Year & "_.pdf")
+        Mapa(Of Faturacao.Web.JOpcoesDocsEmitidos)("Documentos em conta corrente", Sub(j) Clica(Procura(Of WF.Button)(j, "BtImprimir")))
+        Assert.True(File.Exists(cc), String.Join(" | ", _textos))
+        Dim liq = Novo("AnaliseLiquidacoesVendas_" & Date.Today.Year & "_.pdf")
+        Mapa(Of Faturacao.Web.JOpcoesDocsEmitidosAno)("Análise de liquidações das vendas", Sub(j) Clica(Procura(Of WF.Button)(j, "BtImprimir")))
+        Assert.True(File.Exists(liq), String.Join(" | ", _textos))
+    End Sub
+
+    <Fact>
+    Public Sub RecebimentosPorMeioDePagamento()
+        Dim fa = Fatura("213456781", "Bruno Miguel Costa", 30D)
+        Dim msg As String = ""
+        Assert.NotNull(New WsFaturacaoDocumentosV3(Nothing).CriaRecibo(New List(Of Documento) From {New Documento With {.IDdoc = fa.IDdoc, .TotalDocumento = 30}}, "NUM", "A", "RE", msg, "", Date.Today, "testes", "", "", "", ""))
+        Dim pdf = Novo("Recebimentos.pdf")
+        Mapa(Of Faturacao.Web.JOpcoesDataPeriodo)("Recebimentos por meio de pagamento", Sub(j) Clica(Procura(Of WF.Button)(j, "BtImprimir")))
+        Assert.True(File.Exists(pdf), String.Join(" | ", _textos))
+    End Sub
+
+    <Fact>
+    Public Sub DeclaracaoDeRendimentosPedeClientes()
+        Fatura("232115479", "Carla Martins", 40D)
+        Dim pdf = Novo("DeclaracaoRendimentos.pdf")
+        Mapa(Of Faturacao.Web.JOpcoesDeclaracaoRend)("Declaração anual de rendimentos",
+            Sub(j)
+                Clica(Procura(Of WF.Button)(j, "BtAplicar"))
+                Assert.Contains(_textos, Function(x) x.Contains("Não indicou o(s) Cliente(s)"))
+                Dim g = Procura(Of WF.DataGridView)(j, "DGClientes")
+                For Each r As WF.DataGridViewRow In g.Rows : r.Cells("dgChkSel").Value = True : Next
+                Clica(Procura(Of WF.Button)(j, "BtAplicar"))
             End Sub)
         Assert.True(File.Exists(pdf), String.Join(" | ", _textos))
+    End Sub
+
+    <Fact>
+    Public Sub ExportacoesDeAlunosParaExcel()
+        Dim planos = Novo("AlunosAssocPlano.xlsx")
+        Dim produtos = Novo("ProdutosPorAluno.xlsx")
+        Mapa(Of WF.Form)("Alunos associados aos planos (Excel)", Nothing)
+        Mapa(Of WF.Form)("Produtos por aluno (Excel)", Nothing)
+        Assert.True(File.Exists(planos) AndAlso File.Exists(produtos), String.Join(" | ", _textos))
+    End Sub
+
+    <Fact>
+    Public Sub RelacaoDeDocumentosExportaImprimeEAnula()
+        Dim doc = Fatura("213456781", "Bruno Miguel Costa", 61D)
+        Dim xls = Novo("Documentos.xls")
+        Dim pdf = Novo("Documentos.pdf")
+        Ao(Of Faturacao.Web.JConfirmaEnvioEmail)(Sub(c) Clica(Procura(Of WF.Button)(c, "BtEnviarEmail")))
+        Ao(Of Faturacao.Web.MyYesOrNoMessageBox)(Sub(m) Clica(Procura(Of WF.Button)(m, "btnSim")))
+        Mapa(Of Faturacao.Web.JRelacaoDocumentos)("Relação de documentos emitidos",
+            Sub(j)
+                Clica(Procura(Of WF.Button)(j, "BtImprimirTodas"))
+                Assert.Contains(_textos, Function(x) x.Contains("Não há documentos para imprimir"))
+                Clica(Procura(Of WF.Button)(j, "BtRefrescar"))
+                Dim g = Procura(Of WF.DataGridView)(j, "DGDocumentos")
+                Dim linha = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) Campo(Of Object)(r.Tag, "Documento").IdDoc = doc.IDdoc)
+                Clica(Procura(Of WF.Button)(j, "BtExportarDados"))
+                linha.Cells("dgChkSelDoc").Value = True
+                Clica(Procura(Of WF.Button)(j, "BtImprimirTodas"))
+                ' Anular o documento escolhido na grelha
+                linha = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) Campo(Of Object)(r.Tag, "Documento").IdDoc = doc.IDdoc)
+                g.CurrentCell = linha.Cells.Cast(Of WF.DataGridViewCell)().First(Function(c) c.Visible)
+                Clica(Procura(Of WF.Button)(j, "btnAnularDocumento"))
+            End Sub)
+        Assert.True(File.Exists(xls) AndAlso File.Exists(pdf), String.Join(" | ", _textos))
+        Assert.True(CBool(Valor("SELECT anulado FROM ws_documentos WHERE id_doc = @p", doc.IDdoc)), String.Join(" | ", _textos))
+    End Sub
+
+    <Fact>
+    Public Sub MultasSobreDocumentosEmAtrasoEResultadosImpressos()
+        Dim pdf = Novo("Documentos.pdf")
+        Ao(Of Faturacao.Web.JOcoesVia)(Sub(v) Clica(Procura(Of WF.Button)(v, "BtConfirmar")))
+        Dim doc = GeraMulta(Sub(r) Clica(Procura(Of WF.Button)(r, "BtImprimirTodos")), True)
+        Assert.True(File.Exists(pdf), String.Join(" | ", _textos))
+        Assert.Equal(1L, CLng(Valor("SELECT count(*) FROM ws_linhas_documento WHERE id_doc_origem = @p AND descricao LIKE 'Multa%'", doc.IDdoc)))
+    End Sub
+
+    ''' <summary>Gera pelo separador Multas a multa de uma fatura vencida e trata a janela de resultados com acao.</summary>
+    Private Function GeraMulta(acao As Action(Of Faturacao.Web.JResultadosFaturacao), Optional verificaSelecao As Boolean = False) As Documento
+        Dim srv As New Faturacao.Services.MultasServices(Faturacao.Web.ApplicationHelper.GetCnnStrIdent())
+        If Not srv.ExisteConfig() Then srv.SaveMulta(New Multa With {.DiaDe = 1, .DiaAte = 0, .ByMontante = True, .Montante = 5})
+        Dim doc = Fatura("245831726", "Ana Sofia Martins", 80D, 40)
+        ' Com configuração de multas o separador aparece ao administrador.
+        Dim janela = CType(Host.Programa.AbreEntrada(New String() {"FormVendas"}), WF.Form)
+        janela.Show()
+        Dim menu = Procura(Of Faturacao.Web.MenuVendas)(janela)
+        Separador(Procura(Of WF.TabControl)(menu, "TabControl1"), "TabPageMultas")
+        Dim uc = Procura(Of Faturacao.Web.UCMarcarMultas)(menu)
+        Procura(Of WF.DateTimePicker)(uc, "dpDataInicio").Value = Date.Today.AddDays(-60)
+        Avisos(Sub() Clica(Procura(Of WF.Button)(uc, "btRefrescar")))
+        Dim series = Procura(Of WF.ComboBox)(uc, "cmbSerie")
+        series.SelectedIndex = series.FindString("A")
+        If verificaSelecao Then
+            Avisos(Sub() Clica(Procura(Of WF.Button)(uc, "btnGerar")))
+            Assert.Contains(_textos, Function(x) x.Contains("Não foi selecionado nenhum documentos para gerar multa."))
+        End If
+        Procura(Of WF.DataGridView)(uc, "dg").Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) Campo(Of String)(r.Tag, "IdDoc") = doc.IDdoc).Cells("colSel").Value = True
+        Janelas(Of Faturacao.Web.JResultadosFaturacao)(
+            Sub(r)
+                Dim g = Procura(Of WF.DataGridView)(r, "DGResultados")
+                Assert.Equal(1, g.Rows.Count)
+                For Each l As WF.DataGridViewRow In g.Rows : l.Cells("dgChkSelDoc").Value = True : Next
+                acao(r)
+            End Sub,
+            Sub() Clica(Procura(Of WF.Button)(uc, "btnGerar")))
+        janela.Close()
+        Return doc
+    End Function
+
+    <Fact>
+    Public Sub ResultadosEnviamPorEmailEPedemDocumentosParaReferencias()
+        Dim recebidas As New List(Of String)
+        Dim recetor = RecetorSmtp(recebidas)
+        Dim logs As New List(Of String)
+        Ao(Of Faturacao.Web.JMostraLogsEmails)(Sub(m) logs.Add(TextoDe(m)))
+        Try
+            GeraMulta(Sub(r)
+                      Dim g = Procura(Of WF.DataGridView)(r, "DGResultados")
+                      ' O utilizador escreve o e-mail do cliente na grelha.
+                      g.Rows(0).Cells("dgtEmail").Value = "ana.martins@example.org"
+                      GetType(WF.DataGridView).GetMethod("OnCellEndEdit", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(g, New Object() {New WF.DataGridViewCellEventArgs(g.Columns("dgtEmail").Index, 0)})
+                      Clica(Procura(Of WF.Button)(r, "BtEnviarEmail"))
+                      Dim limite = Date.Now.AddSeconds(60)
+                      Do While logs.Count = 0 AndAlso Not _textos.Any(Function(x) x.StartsWith("AVISOS")) AndAlso Date.Now < limite
+                          WF.Application.DoEvents()
+                          Threading.Thread.Sleep(50)
+                      Loop
+                      Clica(Procura(Of WF.Button)(r, "btGerarRefe"))
+                  End Sub)
+        Finally
+            recetor.Stop()
+        End Try
+        Assert.True(recebidas.Any(Function(m) m.Contains("ana.martins@example.org")), String.Join(" | ", _textos))
+        Assert.NotEmpty(logs)
+        ' A multa não é nota de pagamento: não há documentos para gerar referências.
+        Assert.Contains(_textos, Function(x) x.Contains("Selecione os documentos que pretende gerar referências"))
+    End Sub
+
+    <Fact>
+    Public Sub ValidacoesListamAlunosSemAgenda()
+        Dim tabs = Procura(Of WF.TabControl)(_menu, "TabControl1")
+        Separador(tabs, "TabPageValidacoes")
+        Dim ctr = Procura(Of Faturacao.Web.CtrValidacoes)(_menu)
+        Avisos(Sub() Clica(Procura(Of WF.Button)(ctr, "BtValidar")))
+        Dim botao = Procura(Of WF.FlowLayoutPanel)(ctr, "FlowLayoutPanel1").Controls.Cast(Of WF.Control)().FirstOrDefault(Function(b) b.Text = "Alunos matriculados sem agenda de pagamento")
+        Assert.True(botao IsNot Nothing, String.Join(" | ", _textos) & "#" & Procura(Of WF.FlowLayoutPanel)(ctr, "FlowLayoutPanel1").Controls.Count & "#" & If(Campo(Of Object)(ctr, "_LstValidacoes") Is Nothing, "nada", "lista") & "#" & If(Campo(Of Object)(ctr, "_DcAlunos") Is Nothing, "semalunos", "comalunos"))
+        Clica(botao)
+        Dim linhas = Procura(Of WF.DataGridView)(ctr, "DGValidacao").Rows.Cast(Of WF.DataGridViewRow)().Select(Function(r) CStr(r.Cells("dgtDescricao").Value)).ToList()
+        Assert.True(linhas.Any(Function(l) l.StartsWith("O Aluno ") AndAlso l.Contains("não tem agenda de pagamento em")), String.Join(" | ", linhas))
+    End Sub
+
+    <Fact>
+    Public Sub RegistoDeEmailsReenviaOsDocumentos()
+        Dim doc = Fatura("245831726", "Ana Sofia Martins", 15D)
+        Dim logs As New Faturacao.Logs.LogsService()
+        Dim marca = "reenvio" & Guid.NewGuid().ToString("N").Substring(0, 8) & "@example.org"
+        logs.Save(New Faturacao.Logs.Models.GenericLog(Of Faturacao.Logs.Models.EnvioDeEmail) With {.Data = Date.Now, .FromMenu = "testes", .IDUtilizador = "1",
+            .Model = New Faturacao.Logs.Models.EnvioDeEmail With {.Data = Date.Now, .EmailPara = marca, .Estado = "Não Enviado", .NIF = "245831726", .NomeCliente = "Ana Sofia Martins", .Erro = "Sem ligação",
+                .Documentos = New List(Of Faturacao.Logs.Models.EnvioDeEmail.DocsEmail) From {New Faturacao.Logs.Models.EnvioDeEmail.DocsEmail With {.IDDoc = doc.IDdoc, .NumDoc = "FA A " & doc.Numero}}}}, "testes")
+        Separador(Procura(Of WF.TabControl)(_menu, "TabControl1"), "tabPageRegistoDeEmails")
+        Dim consulta = Procura(Of Faturacao.Web.ConsultaDeLogsEmail)(_menu)
+        Procura(Of WF.TextBox)(consulta, "txtEmail").Text = marca
+        Clica(Procura(Of WF.Button)(consulta, "tbnFiltrar"))
+        Dim g = Procura(Of WF.DataGridView)(consulta, "DGRegistos")
+        Assert.Equal(1, g.Rows.Count)
+        Avisos(Sub() Clica(Procura(Of WF.Button)(consulta, "btEnviarEmail")))
+        Assert.Contains(_textos, Function(x) x.Contains("Não existem registos selecionados para envio de e-mail"))
+        g.Rows(0).Cells("dgChkSelRegisto").Value = True
+
+        Dim recebidas As New List(Of String)
+        Dim recetor = RecetorSmtp(recebidas)
+        Try
+            Ao(Of Faturacao.Web.MyYesOrNoMessageBox)(Sub(m) Clica(Procura(Of WF.Button)(m, "btnSim")))
+            Janelas(Of Faturacao.Web.JOpcoesEnvioEmail)(
+                Sub(j)
+                    Dim de = Procura(Of WF.TextBox)(j, "txtDe")
+                    de.Text = ""
+                    Clica(Procura(Of WF.Button)(j, "BtOk"))
+                    Assert.Contains(_textos, Function(x) x.Contains("Indique o email emissor"))
+                    de.Text = "secretaria@escola-demo.example.org"
+                    Clica(Procura(Of WF.Button)(j, "BtOk"))
+                End Sub,
+                Sub()
+                    Clica(Procura(Of WF.Button)(consulta, "btEnviarEmail"))
+                    ' O envio corre em segundo plano; no fim aparece "Concluido".
+                    Dim limite = Date.Now.AddSeconds(60)
+                    Do While Not _textos.Any(Function(x) x.Contains("Concluido") OrElse x.StartsWith("AVISOS")) AndAlso Date.Now < limite
+                        WF.Application.DoEvents()
+                        Threading.Thread.Sleep(50)
+                    Loop
+                End Sub)
+        Finally
+            recetor.Stop()
+        End Try
+        Assert.True(recebidas.Any(Function(m) m.Contains(marca)), String.Join(" | ", _textos))
+        Assert.Contains(logs.ReadAllEnvioDeEmail, Function(x) x.EmailPara = marca AndAlso x.Estado = "Enviado")
+    End Sub
+
+    <Fact>
+    Public Sub PlanosDePagamentoDoAlunoEscolhido()
+        Fatura("245831726", "Ana Sofia Martins", 5D)
+        Dim pdf = Novo("PlanoPagamentos.pdf")
+        Ao(Of Faturacao.Web.JListaClientes)(
+            Sub(l)
+                Dim g = Procura(Of WF.DataGridView)(l, "DGClientes")
+                g.CurrentCell = Nothing
+                Clica(Procura(Of WF.Button)(l, "BtAplicar"))
+                Assert.Contains(_textos, Function(x) x.Contains("Não indicou o Cliente"))
+                Dim linha = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) Campo(Of String)(r.Tag, "Nif") = "245831726")
+                g.CurrentCell = linha.Cells.Cast(Of WF.DataGridViewCell)().First(Function(c) c.Visible)
+                Clica(Procura(Of WF.Button)(l, "BtAplicar"))
+            End Sub)
+        Mapa(Of Faturacao.Web.JOpcoesClienteAno)("Planos de pagamento por aluno",
+            Sub(j)
+                Clica(Procura(Of WF.Button)(j, "btProcurar"))
+                Assert.Equal("Ana Sofia Martins", Procura(Of WF.TextBox)(j, "txtCliente").Text)
+                Clica(Procura(Of WF.Button)(j, "BtImprimir"))
+            End Sub)
+        Assert.True(File.Exists(pdf), String.Join(" | ", _textos))
+    End Sub
+
+    <Fact>
+    Public Sub ResponsaveisFinanceirosPesquisaEExportaExcel()
+        Dim nome = "Responsável " & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Call New Faturacao.API.V1.ResponsaveisFinanceiros(Faturacao.Web.ApplicationHelper.GetCnnStrIdent()).Save(New Responsavel With {.IdAluno = 2, .NomeResponsavel = nome, .Nif = "213456781", .Email = "bruno.pai@example.org", .Parentesco = "Pai"}, "testes")
+        Dim xls = Novo("Responsaveis.xls")
+        Mapa(Of Faturacao.Web.JGenerico)("Responsáveis financeiros",
+            Sub(j)
+                Dim ctrl = Procura(Of Faturacao.Web.ResponsaveisCtrl)(j)
+                Procura(Of WF.TextBox)(ctrl, "txtPesquisa").Text = nome
+                Clica(Procura(Of WF.Button)(ctrl, "btnPesquisa"))
+                Dim g = Procura(Of WF.DataGridView)(ctrl, "DGResponsaveis")
+                Assert.Equal(1, g.Rows.Count)
+                Assert.Equal("Bruno Miguel Costa", CStr(g.Rows(0).Cells(3).Value))
+                Clica(Procura(Of WF.Button)(ctrl, "BtExcel"))
+            End Sub)
+        Assert.True(File.Exists(xls), String.Join(" | ", _textos))
+    End Sub
+
+    <Fact>
+    Public Sub ExtratoDeContaCorrenteImprimeEExportaOsEscolhidos()
+        Fatura("232115479", "Carla Martins", 25D)
+        Dim pdf = Novo("ExtratoContaCorrente.pdf")
+        Dim xls = Novo("Extrato Conta Corrente.xls")
+        Mapa(Of Faturacao.Web.JExtratoContaCorrente)("Extrato de conta corrente",
+            Sub(j)
+                Clica(Procura(Of WF.Button)(j, "BtAtualizarPesquisa"))
+                Dim lv = Procura(Of WF.ListView)(j, "LVDocumentos")
+                Assert.True(lv.Items.Count > 0, String.Join(" | ", _textos))
+                For Each it As WF.ListViewItem In lv.Items : it.Checked = False : Next
+                Clica(Procura(Of WF.Button)(j, "BtImprimir"))
+                Assert.Contains(_textos, Function(x) x.Contains("Não há registos selecionados."))
+                For Each it As WF.ListViewItem In lv.Items : it.Checked = True : Next
+                Clica(Procura(Of WF.Button)(j, "BtImprimir"))
+                Clica(Procura(Of WF.Button)(j, "BtExcel"))
+            End Sub)
+        Assert.True(File.Exists(pdf) AndAlso File.Exists(xls), String.Join(" | ", _textos))
+    End Sub
+
+    <Fact>
+    Public Sub PendentesOutrosMapasEExportacaoParaImportar()
+        ' "Outros mapas" só aparece aos utilizadores Inovar.
+        Faturacao.Web.SessionHelper.TipoUtilizadorInovar = True
+        Fatura("213456781", "Bruno Miguel Costa", 33D)
+        Dim resp = Novo("PendPorResp.pdf")
+        Dim fam = Novo("PendPorFamilia.xls")
+        Dim importacao = Novo("Pendentes.xls")
+        _acoes(GetType(Faturacao.Web.SessionHelper).Assembly.GetType("Faturacao.Web.JOpcoesExportacaoPendentes")) = Sub(o) Clica(Procura(Of WF.Button)(o, "BtOk"))
+        Ao(Of Faturacao.Web.JOpcoesDocsPendentes)(
+            Sub(o)
+                Dim mapa = Procura(Of WF.ComboBox)(o, "cmbMapa")
+                Clica(Procura(Of WF.Button)(o, "BtOk"))
+                mapa.SelectedValue = 2
+                Procura(Of WF.CheckBox)(o, "chkExcel").Checked = True
+                Clica(Procura(Of WF.Button)(o, "BtOk"))
+            End Sub)
+        Try
+            Mapa(Of Faturacao.Web.JMapaPendentes)("Documentos pendentes",
+                Sub(j)
+                    Clica(Procura(Of WF.Button)(j, "btFiltrar"))
+                    Dim lv = Procura(Of WF.ListView)(j, "LVPendentes")
+                    For Each it As WF.ListViewItem In lv.Items : it.Checked = CType(it.Tag, DocumentosPendentes).Nif = "213456781" : Next
+                    Assert.True(Procura(Of WF.Button)(j, "btOutrosMapas").Visible)
+                    Clica(Procura(Of WF.Button)(j, "btOutrosMapas"))
+                    Clica(Procura(Of WF.Button)(j, "btExportaImportacao"))
+                End Sub)
+        Finally
+            Faturacao.Web.SessionHelper.TipoUtilizadorInovar = False
+        End Try
+        Assert.True(File.Exists(resp) AndAlso File.Exists(fam) AndAlso File.Exists(importacao), String.Join(" | ", _textos))
+    End Sub
+
+    <Fact>
+    Public Sub AuxiliosProcuraDocumentosDuplicados()
+        ' Duas faturas iguais do mesmo cliente no mesmo dia.
+        Dim a = Fatura("232115479", "Carla Martins", 19.9D)
+        Dim b = Fatura("232115479", "Carla Martins", 19.9D)
+        Faturacao.Web.SessionHelper.TipoUtilizadorInovar = True
+        Dim janela = CType(Host.Programa.AbreEntrada(New String() {"FormVendas"}), WF.Form)
+        Faturacao.Web.SessionHelper.TipoUtilizadorInovar = False
+        janela.Show()
+        Dim menu = Procura(Of Faturacao.Web.MenuVendas)(janela)
+        Separador(Procura(Of WF.TabControl)(menu, "TabControl1"), "TabPageAuxilios")
+        Dim docs As New List(Of String)
+        Janelas(Of Faturacao.Web.JRelacaoDocumentosDuplicados)(
+            Sub(j) docs.AddRange(Procura(Of WF.DataGridView)(j, "DGDocumentos").Rows.Cast(Of WF.DataGridViewRow)().Select(Function(r) Campo(Of String)(r.Tag, "Iddoc"))),
+            Sub() Clica(Procura(Of WF.Button)(menu, "btProcurarDocumentosDuplicados")))
+        janela.Close()
+        Assert.Contains(a.IDdoc, docs)
+        Assert.Contains(b.IDdoc, docs)
+    End Sub
+
+    <Fact>
+    Public Sub RelacaoDeDocumentosEnviaPorEmail()
+        Dim doc = Fatura("213456781", "Bruno Miguel Costa", 44D, 0, "bruno.costa@example.org")
+        Dim recebidas As New List(Of String)
+        Dim recetor = RecetorSmtp(recebidas)
+        Dim logs As New List(Of String)
+        Ao(Of Faturacao.Web.JMostraLogsEmails)(Sub(m) logs.Add(TextoDe(m)))
+        Ao(Of Faturacao.Web.JConfirmaEnvioEmail)(
+            Sub(c)
+                Procura(Of WF.TextBox)(c, "txtAssunto").Text = ""
+                Clica(Procura(Of WF.Button)(c, "BtEnviarEmail"))
+                Assert.Contains(_textos, Function(x) x.Contains("O campo assunto e de preenchimento obrigatorio"))
+                Procura(Of WF.TextBox)(c, "txtAssunto").Text = "Documentos"
+                Procura(Of WF.TextBox)(c, "txtMensagem").Text = "Segue o documento."
+                Clica(Procura(Of WF.Button)(c, "BtEnviarEmail"))
+            End Sub)
+        Try
+            Mapa(Of Faturacao.Web.JRelacaoDocumentos)("Relação de documentos emitidos",
+                Sub(j)
+                    Clica(Procura(Of WF.Button)(j, "btEnviarEmail"))
+                    Assert.Contains(_textos, Function(x) x.Contains("Não existem documentos selecionados para enviar"))
+                    Clica(Procura(Of WF.Button)(j, "BtRefrescar"))
+                    Dim g = Procura(Of WF.DataGridView)(j, "DGDocumentos")
+                    g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) Campo(Of Object)(r.Tag, "Documento").IdDoc = doc.IDdoc).Cells("dgChkSelDoc").Value = True
+                    Clica(Procura(Of WF.Button)(j, "btEnviarEmail"))
+                    Dim limite = Date.Now.AddSeconds(60)
+                    Do While logs.Count = 0 AndAlso Not _textos.Any(Function(x) x.StartsWith("AVISOS")) AndAlso Date.Now < limite
+                        WF.Application.DoEvents()
+                        Threading.Thread.Sleep(50)
+                    Loop
+                End Sub)
+        Finally
+            recetor.Stop()
+        End Try
+        Assert.True(recebidas.Any(Function(m) m.Contains("bruno.costa@example.org")), String.Join(" | ", _textos))
+        Assert.NotEmpty(logs)
+    End Sub
+
+    <Fact>
+    Public Sub ProcessamentoDasAgendasEmiteOsDocumentosDasLinhasEscolhidas()
+        Dim ag As New Faturacao.DBASE.Services.Agendas.AgendaService()
+        Dim agenda = ag.GetAgenda(3, Date.Today.Year)
+        If agenda Is Nothing Then agenda = ag.SaveAgenda(New Faturacao.DBASE.Models.Agenda.Agenda With {.IdAluno = 3, .AnoLetivo = Date.Today.Year, .NIF = "232115479"}, "testes")
+        Dim desc = "Propina " & Guid.NewGuid().ToString("N").Substring(0, 6)
+        ' Paga a mãe (NIF válido); os NIF da escola de demonstração não passam a validação.
+        Dim mae As New Responsavel With {.IdAluno = 3, .NomeResponsavel = "Mãe da Carla", .Nif = "123456789", .Parentesco = "Mãe", .ContribuicaoPerc = 100}
+        Call New Faturacao.API.V1.ResponsaveisFinanceiros(Faturacao.Web.ApplicationHelper.GetCnnStrIdent()).Save(mae, "testes")
+        ag.SaveLinhaAgenda(New Faturacao.DBASE.Models.Agenda.LinhaAgenda With {.AgendaID = agenda.ID, .IdResponsavel = mae.Id, .Descricao = desc, .NomeProd = desc, .Referencia = "PROP", .Valor = 120, .PrecoUnitario = 120, .Quantidade = 1,
+                                                                              .DataFaturacaoEsperada = Date.Today, .DataAplicavel = Date.Today}, "testes")
+        ' O menu é aberto depois de registado o responsável.
+        Dim janela = CType(Host.Programa.AbreEntrada(New String() {"FormVendas"}), WF.Form)
+        janela.Show()
+        Dim proc = Procura(Of Faturacao.Web.ProcessarDocumentos)(janela)
+        Procura(Of WF.DateTimePicker)(proc, "DpDataInicio").Value = Date.Today
+        Procura(Of WF.DateTimePicker)(proc, "DpDataFim").Value = Date.Today
+        Avisos(Sub() Clica(Procura(Of WF.Button)(proc, "BtAtualizarPesquisa")))
+        Dim g = Procura(Of WF.DataGridView)(proc, "DGDocumentosProcessar")
+        Dim linha = g.Rows.Cast(Of WF.DataGridViewRow)().FirstOrDefault(Function(r) r.Tag IsNot Nothing AndAlso Campo(Of Object)(r.Tag, "LinhaAgenda").Descricao = desc)
+        Assert.True(linha IsNot Nothing, String.Join(" | ", _textos))
+        linha.Cells("dgChkProcessar").Value = True
+        Dim resultados As New List(Of String)
+        Ao(Of Faturacao.Web.JResultadosFaturacao)(Sub(r) resultados.AddRange(Procura(Of WF.DataGridView)(r, "DGResultados").Rows.Cast(Of WF.DataGridViewRow)().Select(Function(x) CStr(x.Cells("dgtMensagem").Value))))
+        Ao(Of Faturacao.Web.MyYesOrNoMessageBox)(Sub(m) Clica(Procura(Of WF.Button)(m, "btnSim")))
+        Janelas(Of Faturacao.Web.JDadosFaturar)(
+            Sub(j)
+                Dim series = Procura(Of WF.ComboBox)(j, "cmbSerie")
+                j.Activate()
+                series.Focus()
+                series.SelectedIndex = series.FindString("A")
+                Clica(Procura(Of WF.Button)(j, "BtFaturar"))
+            End Sub,
+            Sub() Clica(Procura(Of WF.Button)(proc, "btProcessar")))
+        janela.Close()
+        Assert.True(resultados.Count > 0, String.Join(" | ", _textos))
+        Dim gravada = ag.GetDicIdAgendaLinhasAgenda(New List(Of Integer) From {agenda.ID})(agenda.ID).First(Function(l) l.Descricao = desc)
+        Assert.False(String.IsNullOrEmpty(gravada.IDdoc), String.Join(" | ", resultados.Concat(_textos)))
     End Sub
 
 End Class

@@ -405,6 +405,12 @@ Namespace Gizmox.WebGUI.Forms
     Partial Public Class DateTimePicker
         Inherits WF.DateTimePicker
 
+        ''' <summary>Como no browser, a data começa no dia de hoje (sem horas).</summary>
+        Public Sub New()
+            MyBase.New()
+            Value = Date.Today
+        End Sub
+
         Public Property BorderStyle As BorderStyle = BorderStyle.Fixed3D
         Public Property CalendarFirstDayOfWeek As Day = Day.Default
     End Class

@@ -44,6 +44,13 @@ Namespace Host
             Dim emailEscola = Definicao("EmailEscola")
             Dim cnnUtilizadores = ConfigurationManager.ConnectionStrings("UtilizadoresCnnStr").ConnectionString
             Dim alunos = New Services.AlunosService().GetDcAlunos(nifEscola)
+            ' O programa da escola entrega os alunos com o ano escolar e a turma da matrícula.
+            For Each r As System.Data.DataRow In MilaLia.Core.SQL.Q(ApplicationHelper.GetCnnStrIdent(), "SELECT PK_IdentAluno, AnoEscolar, Turma FROM I_IdentAluno").Rows
+                Dim id = CInt(r("PK_IdentAluno"))
+                If Not alunos.ContainsKey(id) Then Continue For
+                alunos(id).AnoEscolar = If(TypeOf r("AnoEscolar") Is DBNull, "", CStr(r("AnoEscolar")))
+                alunos(id).Turma = If(TypeOf r("Turma") Is DBNull, "", CStr(r("Turma")))
+            Next
             ' Os ecrãs são criados pelo nome e preenchidos por chamada tardia, como o anfitrião os abre.
             Dim tipo = GetType(SessionHelper).Assembly.GetType("Faturacao.Web." & args(0))
             If tipo Is Nothing Then Throw New ArgumentException("Ponto de entrada desconhecido: " & args(0))
@@ -60,6 +67,8 @@ Namespace Host
                     Dim filiacao = New Faturacao.API.V1.ResponsaveisFinanceiros(ApplicationHelper.GetCnnStrIdent()).GetResponsaveisAluno(aluno.IdAluno)
                     ecra.PopulateForm(ano, aluno, anos, filiacao, emailEscola, nifEscola, cnnUtilizadores, SessionHelper.PKUtilizador, New DadosEmailAlunos, 1.0)
                 Case "MenuFaturacaoDiversos"
+                    ' O anfitrião entrega os alunos no campo público DcAlunos antes de PopulateForm.
+                    ecra.DcAlunos = alunos
                     ecra.PopulateForm(ano, anos, nifEscola, emailEscola, False, cnnUtilizadores, SessionHelper.PKUtilizador, True, New DadosEmailAlunos, 1.0, New List(Of Faturacao.DTOs.AtividadesExtraAluno))
                 Case "MenuUtilizadores"
                     ecra.PopulateForm(cnnUtilizadores)

@@ -15,7 +15,7 @@ Namespace TaskBarEx
         Public Property IdDocOrig As String = ""
         Public Property TipoDocOrig As String = ""
         Public Property SerieOrig As String = ""
-        Public Property NumDocOrig As String = ""
+        Public Property NumDocOrig As Integer
         Public Property DataDocOrig As Date
         Public Property ModuloOrig As String = ""
     End Class

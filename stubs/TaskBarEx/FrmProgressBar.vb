@@ -115,10 +115,15 @@ Namespace TaskBarEx
         Protected Overrides Sub OnShown(e As EventArgs)
             MyBase.OnShown(e)
             If _trabalho Is Nothing OrElse _aCorrer Then Exit Sub
+            ' O pedido web (sessão) acompanha o trabalho, que corre depois pela fila de mensagens.
+            _contexto = System.Web.HttpContext.Current
             Me.BeginInvoke(New MethodInvoker(AddressOf CorreTrabalho))
         End Sub
 
+        Private _contexto As System.Web.HttpContext
+
         Private Sub CorreTrabalho()
+            If _contexto IsNot Nothing Then System.Web.HttpContext.Current = _contexto
             _aCorrer = True
             Dim trabalho = _trabalho
             _trabalho = Nothing

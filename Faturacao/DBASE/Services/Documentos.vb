@@ -78,6 +78,9 @@ Namespace DBASE.Services.Documentos
                                  c.NifCliente = nif
                                  c.NomeCliente = nome
                                  c.CodEntidade = codEnt
+                                 ' o documento do movimento (a conta corrente geral exclui estes do "Sem Agenda" pelo seu id)
+                                 c.IdentDoc = New InfoDocGerado With {.IDdoc = idDoc, .TipoDoc = tipo, .Serie = serie, .Numero = numero,
+                                                                      .CodigoEntidade = codEnt, .NifEntidade = nif, .NomeCliente = nome}
                                  c.Incobravel = incobraveis.Contains(tipo & "|" & serie & "|" & numero)
                                  c.Pendente = If(pendentes.ContainsKey(If(idDoc, "")), pendentes(idDoc), 0D)
                                  lista.Add(c)
