@@ -64,21 +64,39 @@ Public Class ContasCorrentesTests
         Return s
     End Function
 
+    ''' <summary>Nível da chamada de Janelas mais interior: só ela trata as janelas que se abrem.</summary>
+    Private _nivel As Integer
+
     ''' <summary>
     ''' Enquanto corre, cada janela modal que se abre é passada a acao (se for do tipo T) e fechada;
-    ''' o texto das outras (avisos) fica em _textos e elas são fechadas.
+    ''' o texto das outras (avisos) fica em _textos e elas são fechadas. A acao corre fora do relógio
+    ''' (BeginInvoke), para que as janelas que ela própria abre também sejam tratadas.
     ''' </summary>
     Private Sub Janelas(Of T As WF.Form)(acao As Action(Of T), corre As Action)
-        Dim tratadas As New HashSet(Of WF.Form)
+        _nivel += 1
+        Dim meu = _nivel
+        Dim ctx = System.Web.HttpContext.Current
+        Dim tratadas As New HashSet(Of WF.Form)(WF.Application.OpenForms.Cast(Of WF.Form)())
         Dim tm As New WF.Timer With {.Interval = 50}
         AddHandler tm.Tick,
             Sub()
+                If _nivel <> meu Then Return
                 For Each f In WF.Application.OpenForms.Cast(Of WF.Form)().ToList()
                     If f Is _janela OrElse Not f.Visible OrElse Not f.Modal OrElse tratadas.Contains(f) Then Continue For
                     tratadas.Add(f)
-                    IO.File.AppendAllText("/tmp/C/trace.txt", f.GetType().Name & ": " & TextoDe(f) & vbLf) 'TRACE
                     If TypeOf f Is T AndAlso acao IsNot Nothing Then
-                        acao(CType(f, T))
+                        Dim janela = f
+                        f.BeginInvoke(New Action(
+                            Sub()
+                                System.Web.HttpContext.Current = ctx
+                                Try
+                                    acao(CType(janela, T))
+                                Catch ex As Exception
+                                    _textos.Add(ex.ToString())
+                                End Try
+                                If Not janela.IsDisposed AndAlso janela.Visible Then janela.Close()
+                            End Sub))
+                        Continue For
                     ElseIf TypeOf f Is TaskBarEx.FrmProgressBar Then
                         tratadas.Remove(f)
                         Continue For
@@ -93,6 +111,7 @@ Public Class ContasCorrentesTests
             corre()
         Finally
             tm.Stop()
+            _nivel -= 1
         End Try
     End Sub
 
@@ -198,6 +217,51 @@ Public Class ContasCorrentesTests
         Return CInt(id)
     End Function
 
+    ''' <summary>A linha da lista de cobranças (LVRemessa) da remessa dada.</summary>
+    Private Shared Function ItemDaRemessa(cb As Faturacao.Web.CobrancasBancarias, id As Integer) As WF.ListViewItem
+        Dim lv = Campo(Of WF.ListView)(cb, "LVRemessa")
+        Return lv.Items.Cast(Of WF.ListViewItem)().First(Function(i) CType(i.Tag, Faturacao.RemessaBancaria).Id = id)
+    End Function
+
+    ''' <summary>Os controlos (botões, caixas) que a linha da cobrança mostra nas suas colunas.</summary>
+    Private Shared Function ControlosDoItem(item As WF.ListViewItem) As List(Of WF.Control)
+        Return item.SubItems.Cast(Of WF.ListViewItem.ListViewSubItem)().OfType(Of Gizmox.WebGUI.Forms.ListViewItem.ListViewSubControlItem)().
+            Select(Function(s) s.Control).ToList()
+    End Function
+
+    ''' <summary>Relatório de retorno do banco (pain.002 num zip) para a transação dada da remessa.</summary>
+    Private Shared Function RelatorioBanco(idRemessa As Integer, estadoTx As String, motivo As String) As String
+        Dim msgId = CStr(Escalar("SELECT msg_id FROM ficheiros_sepa_gerados WHERE id_remessa = @p0 ORDER BY id DESC LIMIT 1", idRemessa))
+        Dim xml = CStr(Escalar("SELECT xml FROM ficheiros_sepa_gerados WHERE id_remessa = @p0 ORDER BY id DESC LIMIT 1", idRemessa))
+        Dim e2e = Text.RegularExpressions.Regex.Match(xml, "<EndToEndId>([^<]*)</EndToEndId>").Groups(1).Value
+        Dim rsn = If(motivo = "", "", "<StsRsnInf><Rsn><Cd>" & motivo & "</Cd></Rsn></StsRsnInf>")
+        Dim rel = "<?xml version=""1.0"" encoding=""UTF-8""?><Document xmlns=""urn:iso:std:iso:20022:tech:xsd:pain.002.001.03""><CstmrPmtStsRpt>" &
+                  "<GrpHdr><MsgId>RET1</MsgId></GrpHdr><OrgnlGrpInfAndSts><OrgnlMsgId>" & msgId & "</OrgnlMsgId><OrgnlMsgNmId>pain.008.001.02</OrgnlMsgNmId>" &
+                  "<GrpSts>PART</GrpSts></OrgnlGrpInfAndSts><OrgnlPmtInfAndSts><TxInfAndSts><OrgnlEndToEndId>" & e2e & "</OrgnlEndToEndId><TxSts>" & estadoTx & "</TxSts>" &
+                  rsn & "</TxInfAndSts></OrgnlPmtInfAndSts></CstmrPmtStsRpt></Document>"
+        Dim zip = Path.Combine(Path.GetTempPath(), "retorno" & idRemessa & ".zip")
+        File.Delete(zip)
+        Using z = IO.Compression.ZipFile.Open(zip, IO.Compression.ZipArchiveMode.Create)
+            Using w As New StreamWriter(z.CreateEntry("relatorio.xml").Open())
+                w.Write(rel)
+            End Using
+        End Using
+        Return zip
+    End Function
+
+    ''' <summary>Importar relatórios: o ficheiro escolhido na janela de abrir ficheiro é o dado.</summary>
+    Private Sub ImportaRelatorio(cb As Faturacao.Web.CobrancasBancarias, ficheiro As String)
+        Dim dlg = Campo(Of Gizmox.WebGUI.Forms.OpenFileDialog)(cb, "OpenFileDialog1")
+        dlg.FileName = ficheiro
+        Dim env = GetType(Gizmox.WebGUI.Forms.OpenFileDialog.FicheiroEnviado).GetConstructors(BindingFlags.Instance Or BindingFlags.NonPublic)(0).Invoke(New Object() {ficheiro})
+        GetType(Gizmox.WebGUI.Forms.OpenFileDialog).GetField("_File", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(dlg, env)
+        Avisos(Sub() cb.GetType().GetMethod("OpenFileDialog1_FileOk", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(cb, New Object() {dlg, New ComponentModel.CancelEventArgs()}))
+    End Sub
+
+    Private Shared Function DadosRemessa(id As Integer) As String
+        Return CStr(Escalar("SELECT dados FROM remessasbanco WHERE id = @p0", id))
+    End Function
+
 #End Region
 
     <Fact>
@@ -243,6 +307,124 @@ Public Class ContasCorrentesTests
         File.Delete(Descarga("Cobrança bancária.xls"))
         Avisos(Sub() Clica(Campo(Of WF.Control)(cb, "btExcel")))
         Assert.True(File.Exists(Descarga("Cobrança bancária.xls")), String.Join(" | ", _textos))
+    End Sub
+
+    <Fact>
+    Public Sub DescarregaFicheiroSepaDaCobranca()
+        Dim id = NovaCobranca(DebitoDirecto(), FaturaDD(NovoNif(), 31D))
+        Dim cb = DebitoDirecto()
+        Dim nome = CStr(Escalar("SELECT nome_ficheiro FROM ficheiros_sepa_gerados WHERE id_remessa = @p0 ORDER BY id DESC LIMIT 1", id))
+        Dim bt = ControlosDoItem(ItemDaRemessa(cb, id)).First(Function(c) TypeOf c Is WF.Button AndAlso c.Text = "")
+        Avisos(Sub() Clica(bt))
+        Assert.True(File.Exists(Descarga(nome)), String.Join(" | ", _textos))
+    End Sub
+
+    <Fact>
+    Public Sub ImportaRelatorioDoBancoEAtualizaAsCobrancas()
+        Dim id = NovaCobranca(DebitoDirecto(), FaturaDD(NovoNif(), 33D))
+        Dim cb = DebitoDirecto()
+        ImportaRelatorio(cb, RelatorioBanco(id, "RJCT", "AM04"))
+        Dim dados = DadosRemessa(id)
+        Assert.Contains("""CodigoReversao"":""AM04""", dados)
+        Assert.Contains("""RespCodigoMsgCabecalho"":""PART""", dados)
+        Assert.Equal(True, Escalar("SELECT rejeitada FROM linhasremessa WHERE idremessa = @p0", id))
+        ImportaRelatorio(cb, Path.ChangeExtension(RelatorioBanco(id, "RJCT", "AM04"), ".txt"))
+        Assert.Contains(_textos, Function(t) t.Contains("Indique o ficheiro no formato .zip"))
+    End Sub
+
+    <Fact>
+    Public Sub MarcaCobrancaComoTotalmenteRejeitada()
+        Dim id = NovaCobranca(DebitoDirecto(), FaturaDD(NovoNif(), 12D))
+        Dim cb = DebitoDirecto()
+        Dim chk = ControlosDoItem(ItemDaRemessa(cb, id)).OfType(Of WF.CheckBox)().First(Function(c) c.Visible)
+        Clica(chk)
+        Assert.Contains("""TotalmenteRejeitada"":true", DadosRemessa(id))
+    End Sub
+
+    <Fact>
+    Public Sub EmiteRecibosDasCobrancasEfetuadas()
+        Dim fa = FaturaDD(NovoNif(), 41D)
+        Dim id = NovaCobranca(DebitoDirecto(), fa)
+        Dim cb = DebitoDirecto()
+        ImportaRelatorio(cb, RelatorioBanco(id, "ACSC", ""))
+        Janelas(Of Faturacao.Web.JReciboPagamentoEmMassa)(
+            Sub(j)
+                Dim g = Campo(Of WF.DataGridView)(j, "DG")
+                Dim sel = Campo(Of WF.DataGridViewColumn)(j, "dgChkSel").Index
+                For Each r As WF.DataGridViewRow In g.Rows
+                    r.Cells(sel).Value = (CType(r.Tag, DocumentosHistorico).Iddoc = fa.IDdoc)
+                Next
+                Clica(Campo(Of WF.Control)(j, "BtGravar"))
+            End Sub, Sub() Clica(Campo(Of WF.Control)(cb, "btRecibos")))
+        Assert.True(0D = CDec(Escalar("SELECT valor_pendente FROM ws_documentos WHERE id_doc = @p0", fa.IDdoc)), String.Join(" | ", _textos))
+    End Sub
+
+    <Fact>
+    Public Sub RemoveLinhaDaCobranca()
+        Dim id = NovaCobranca(DebitoDirecto(), FaturaDD(NovoNif(), 17D))
+        Dim cb = DebitoDirecto()
+        Dim item = ItemDaRemessa(cb, id)
+        Dim lv = Campo(Of WF.ListView)(cb, "LVRemessa")
+        item.Selected = True
+        Clica(lv)
+        Dim grupo = CType(CType(item, Gizmox.WebGUI.Forms.ListViewPanelItem).Panel, Faturacao.Web.GrupoLinhaRemessa)
+        Assert.True(grupo.Visible)
+        Dim g = Campo(Of WF.DataGridView)(grupo, "DGListaRemessa")
+        g.CurrentCell = g.Rows(0).Cells(0)
+        Sim(Sub() CarregaCelula(g, Campo(Of WF.DataGridViewColumn)(grupo, "dgImgRemover").Index, 0))
+        Assert.Contains(_textos, Function(t) t.Contains("Removido"))
+        Assert.Equal(0L, CLng(Escalar("SELECT count(*) FROM linhasremessa WHERE idremessa = @p0", id)))
+    End Sub
+
+    <Fact>
+    Public Sub RecobraDocumentosRejeitados()
+        Dim fa = FaturaDD(NovoNif(), 23D)
+        Dim id = NovaCobranca(DebitoDirecto(), fa)
+        Dim cb = DebitoDirecto()
+        ImportaRelatorio(cb, RelatorioBanco(id, "RJCT", "MS02"))
+        Janelas(Of Faturacao.Web.JCriarRemBancaria)(
+            Sub(j)
+                Dim g = Campo(Of WF.DataGridView)(j, "DGListaDocumentos")
+                Dim usar = Campo(Of WF.DataGridViewColumn)(j, "dgChkUsar").Index
+                For Each r As WF.DataGridViewRow In g.Rows
+                    r.Cells(usar).Value = (CType(r.Tag, Faturacao.LinhasRemessasBanc).IDDocOrig = fa.IDdoc)
+                Next
+                Sim(Sub() Clica(Campo(Of WF.Control)(j, "BtCriarCobranca")))
+            End Sub, Sub() Clica(Campo(Of WF.Control)(cb, "btReCobrarInvalidas")))
+        Assert.True(CLng(Escalar("SELECT count(*) FROM linhasremessa WHERE iddocorig = @p0 AND idremessa > @p1", fa.IDdoc, id)) = 1, String.Join(" | ", _textos))
+    End Sub
+
+    <Fact>
+    Public Sub LancaPendenteOutros()
+        Dim nif = NovoNif()
+        Dim msg As String = ""
+        Call New WsFaturacaoClientes(Nothing).GuardarCliente(New DadosCliente With {.Nif = nif, .Nome = "Cliente outros " & nif}, msg)
+        Separador(Procura(Of WF.TabControl)(_menu, "TabControl1"), "TabUtilitarios")
+        Separador(Procura(Of WF.TabControl)(_menu, "TabControl2"), "TabPendentesOutros")
+        Dim np = Procura(Of Faturacao.Web.NovoPendenteOutros)(_menu)
+        Janelas(Of Faturacao.Web.JListaClientes)(
+            Sub(j)
+                Dim g = Campo(Of WF.DataGridView)(j, "DGClientes")
+                g.CurrentCell = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(x) CType(x.Tag, DadosCliente).Nif = nif).Cells(1)
+                Clica(Campo(Of WF.Control)(j, "BtAplicar"))
+            End Sub, Sub() Clica(Campo(Of WF.Control)(np, "BtProcesso")))
+        Avisos(Sub() Clica(Campo(Of WF.Control)(np, "BtCriarDoc")))
+        Assert.Contains(_textos, Function(t) t.Contains("Não existem linhas para criar o documento"))
+        Janelas(Of Faturacao.Web.JEditarLinhaDocumentoPen)(
+            Sub(j)
+                Campo(Of WF.Control)(j, "TxtDescricao").Text = "Material escolar"
+                Campo(Of WF.Control)(j, "TxtValor").Text = "15"
+                Clica(Campo(Of WF.Control)(j, "BtGravar"))
+            End Sub, Sub() Clica(Campo(Of WF.Control)(np, "btAdicionar")))
+        Sim(Sub() Clica(Campo(Of WF.Control)(np, "BtCriarDoc")))
+        Assert.True(CLng(Escalar("SELECT count(*) FROM ws_documentos WHERE nif = @p0", nif)) = 1, String.Join(" | ", _textos))
+    End Sub
+
+    <Fact>
+    Public Sub ConsultasListaOsMapasDeContaCorrente()
+        Avisos(Sub() Separador(Procura(Of WF.TabControl)(_menu, "TabControl1"), "TabConsultaCC"))
+        Dim g = Campo(Of WF.DataGridView)(Procura(Of Faturacao.Web.ListaMapasCtrl)(_menu), "DGMapas")
+        Assert.True(g.Rows.Count > 0, String.Join(" | ", _textos))
     End Sub
 
 End Class

@@ -9,6 +9,7 @@ Imports Xunit
 Imports WF = System.Windows.Forms
 
 Public Class VendasTests
+    Implements IDisposable
 
     Private ReadOnly _menu As Faturacao.Web.MenuVendas
     Private ReadOnly _janela As WF.Form
@@ -21,6 +22,10 @@ Public Class VendasTests
         _janela = TryCast(ecra, WF.Form)
         _janela.Show()
         _menu = Procura(Of Faturacao.Web.MenuVendas)(_janela)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        _janela.Close()
     End Sub
 
 #Region "Ajudas"
@@ -41,11 +46,12 @@ Public Class VendasTests
         Return CType(obj.GetType().GetProperty(nome, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.IgnoreCase).GetValue(obj), T)
     End Function
 
-    ''' <summary>Carrega num botão como o utilizador (dispara o Click).</summary>
+    ''' <summary>Carrega numa célula da grelha como o utilizador.</summary>
     Private Shared Sub CarregaCelula(grelha As WF.DataGridView, coluna As Integer, linha As Integer)
         GetType(WF.DataGridView).GetMethod("OnCellContentClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grelha, New Object() {New WF.DataGridViewCellEventArgs(coluna, linha)})
     End Sub
 
+    ''' <summary>Carrega num botão como o utilizador (dispara o Click).</summary>
     Private Shared Sub Clica(botao As WF.Control)
         GetType(WF.Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(botao, New Object() {EventArgs.Empty})
     End Sub
@@ -509,8 +515,11 @@ Public Class VendasTests
 
     <Fact>
     Public Sub ResponsaveisFinanceirosPesquisaEExportaExcel()
-        Dim nome = "Responsável " & Guid.NewGuid().ToString("N").Substring(0, 6)
-        Call New Faturacao.API.V1.ResponsaveisFinanceiros(Faturacao.Web.ApplicationHelper.GetCnnStrIdent()).Save(New Responsavel With {.IdAluno = 2, .NomeResponsavel = nome, .Nif = "213456781", .Email = "bruno.pai@example.org", .Parentesco = "Pai"}, "testes")
+        Dim nome = "Pai do Bruno"
+        Dim api As New Faturacao.API.V1.ResponsaveisFinanceiros(Faturacao.Web.ApplicationHelper.GetCnnStrIdent())
+        If Not api.GetResponsaveisAluno(2).Any(Function(r) r.NomeResponsavel = nome) Then
+            api.Save(New Responsavel With {.IdAluno = 2, .NomeResponsavel = nome, .Nif = "213456781", .Email = "bruno.pai@example.org", .Parentesco = "Pai", .ContribuicaoPerc = 100}, "testes")
+        End If
         Dim xls = Novo("Responsaveis.xls")
         Mapa(Of Faturacao.Web.JGenerico)("Responsáveis financeiros",
             Sub(j)
@@ -637,14 +646,18 @@ Public Class VendasTests
     End Sub
 
     <Fact>
-    Public Sub ProcessamentoDasAgendasEmiteOsDocumentosDasLinhasEscolhidas()
+    Public Sub ProcessamentoDasAgendasEmiteDocumentosENotasDeCredito()
         Dim ag As New Faturacao.DBASE.Services.Agendas.AgendaService()
         Dim agenda = ag.GetAgenda(3, Date.Today.Year)
         If agenda Is Nothing Then agenda = ag.SaveAgenda(New Faturacao.DBASE.Models.Agenda.Agenda With {.IdAluno = 3, .AnoLetivo = Date.Today.Year, .NIF = "232115479"}, "testes")
         Dim desc = "Propina " & Guid.NewGuid().ToString("N").Substring(0, 6)
         ' Paga a mãe (NIF válido); os NIF da escola de demonstração não passam a validação.
-        Dim mae As New Responsavel With {.IdAluno = 3, .NomeResponsavel = "Mãe da Carla", .Nif = "123456789", .Parentesco = "Mãe", .ContribuicaoPerc = 100}
-        Call New Faturacao.API.V1.ResponsaveisFinanceiros(Faturacao.Web.ApplicationHelper.GetCnnStrIdent()).Save(mae, "testes")
+        Dim api As New Faturacao.API.V1.ResponsaveisFinanceiros(Faturacao.Web.ApplicationHelper.GetCnnStrIdent())
+        Dim mae = api.GetResponsaveisAluno(3).FirstOrDefault(Function(r) r.Nif = "123456789")
+        If mae Is Nothing Then
+            mae = New Responsavel With {.IdAluno = 3, .NomeResponsavel = "Mãe da Carla", .Nif = "123456789", .Parentesco = "Mãe", .ContribuicaoPerc = 100}
+            api.Save(mae, "testes")
+        End If
         ag.SaveLinhaAgenda(New Faturacao.DBASE.Models.Agenda.LinhaAgenda With {.AgendaID = agenda.ID, .IdResponsavel = mae.Id, .Descricao = desc, .NomeProd = desc, .Referencia = "PROP", .Valor = 120, .PrecoUnitario = 120, .Quantidade = 1,
                                                                               .DataFaturacaoEsperada = Date.Today, .DataAplicavel = Date.Today}, "testes")
         ' O menu é aberto depois de registado o responsável.
@@ -670,10 +683,72 @@ Public Class VendasTests
                 Clica(Procura(Of WF.Button)(j, "BtFaturar"))
             End Sub,
             Sub() Clica(Procura(Of WF.Button)(proc, "btProcessar")))
-        janela.Close()
         Assert.True(resultados.Count > 0, String.Join(" | ", _textos))
         Dim gravada = ag.GetDicIdAgendaLinhasAgenda(New List(Of Integer) From {agenda.ID})(agenda.ID).First(Function(l) l.Descricao = desc)
         Assert.False(String.IsNullOrEmpty(gravada.IDdoc), String.Join(" | ", resultados.Concat(_textos)))
+
+        ' Botão "Notas de crédito": nota de crédito de 20 sobre a linha já faturada.
+        Procura(Of WF.RadioButton)(proc, "RdProcSim").Checked = True
+        Avisos(Sub() Clica(Procura(Of WF.Button)(proc, "BtAtualizarPesquisa")))
+        g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag IsNot Nothing AndAlso Campo(Of Object)(r.Tag, "LinhaAgenda").Descricao = desc).Cells("dgChkProcessar").Value = True
+        _acoes(GetType(Faturacao.Web.JListarGenerico)) = Sub(l) Clica(Procura(Of WF.Button)(l, "btOk"))
+        Janelas(Of Faturacao.Web.JProcessarNotasCredito)(
+            Sub(n)
+                For Each r As WF.DataGridViewRow In Procura(Of WF.DataGridView)(n, "DGLinhas").Rows : r.Cells("dgChkProcessar").Value = True : Next
+                Procura(Of WF.TextBox)(n, "txtValor").Text = "20"
+                Dim series = Procura(Of WF.ComboBox)(n, "cmbSerie")
+                series.SelectedIndex = series.FindString("A")
+                Clica(Procura(Of WF.Button)(n, "BtGravar"))
+            End Sub,
+            Sub() Clica(Procura(Of WF.Button)(proc, "btNotasCredito")))
+        janela.Close()
+        Assert.Equal(1L, CLng(Valor("SELECT count(*) FROM ws_linhas_documento l JOIN ws_documentos d ON d.id_doc = l.id_doc WHERE d.tipo_doc = 'NC' AND l.id_doc_origem = @p", gravada.IDdoc)))
+    End Sub
+
+    <Fact>
+    Public Sub VendaAvulsaEmiteODocumentoDoCliente()
+        Dim artigos As New Faturacao.API.V1.ArtigosServicos(Faturacao.Web.ApplicationHelper.GetCnnStrIdent())
+        Dim caderno = artigos.GetDcArtigos().Values.FirstOrDefault(Function(a) a.Referencia = "CADERNO")
+        If caderno Is Nothing Then
+            caderno = New Artigos With {.Referencia = "CADERNO", .Descricao = "Caderno", .Preco = 3.5, .Iva = 23, .CodIva = "NOR"}
+            artigos.Save(caderno)
+        End If
+        Dim msg As String = ""
+        Call New WsFaturacaoClientes(Nothing).GuardarCliente(New DadosCliente With {.Nif = "123456789", .Nome = "Mãe da Carla"}, msg)
+        Separador(Procura(Of WF.TabControl)(_menu, "TabControl1"), "TabVendas")
+        Dim venda = Procura(Of Faturacao.Web.EmitirDocumentosVenda)(_menu)
+        Avisos(Sub() Clica(Procura(Of WF.Button)(venda, "BtEmitir")))
+        Assert.Contains(_textos, Function(x) x.Contains("Indique o cliente"))
+        Ao(Of Faturacao.Web.JListaClientes)(
+            Sub(l)
+                Dim g = Procura(Of WF.DataGridView)(l, "DGClientes")
+                g.CurrentCell = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) Campo(Of String)(r.Tag, "Nif") = "123456789").Cells.Cast(Of WF.DataGridViewCell)().First(Function(c) c.Visible)
+                Clica(Procura(Of WF.Button)(l, "BtAplicar"))
+            End Sub)
+        Ao(Of Faturacao.Web.JDadosLinhaDocumento)(
+            Sub(d)
+                Dim produtos = Procura(Of WF.ComboBox)(d, "cmbProdutos")
+                d.Activate()
+                produtos.Focus()
+                produtos.SelectedValue = caderno.Id
+                Procura(Of WF.TextBox)(d, "TxtDescricao").Text = "Caderno"
+                Procura(Of WF.TextBox)(d, "TxtValor").Text = "3.50"
+                Procura(Of WF.ComboBox)(d, "CmbIVA").SelectedValue = 23
+                Clica(Procura(Of WF.Button)(d, "BtGravar"))
+            End Sub)
+        Ao(Of Faturacao.Web.MyYesOrNoMessageBox)(Sub(m) Clica(Procura(Of WF.Button)(m, "btnSim")))
+        Dim resultados As New List(Of String)
+        Ao(Of Faturacao.Web.JResultadosFaturacao)(Sub(r) resultados.AddRange(Procura(Of WF.DataGridView)(r, "DGResultados").Rows.Cast(Of WF.DataGridViewRow)().Select(Function(x) CStr(x.Cells("dgTDocumento").Value))))
+        Avisos(Sub()
+                   Clica(Procura(Of WF.Button)(venda, "btProcurarCliente"))
+                   Clica(Procura(Of WF.Button)(venda, "btAdicionarLinha"))
+                   Dim series = Procura(Of WF.ComboBox)(venda, "cmbSerie")
+                   series.SelectedIndex = series.FindString("A")
+                   Clica(Procura(Of WF.Button)(venda, "BtEmitir"))
+               End Sub)
+        Dim documento = resultados.FirstOrDefault(Function(x) Not String.IsNullOrEmpty(x))
+        Assert.True(documento IsNot Nothing, String.Join(" | ", _textos))
+        Assert.True(CLng(Valor("SELECT count(*) FROM ws_documentos d JOIN ws_linhas_documento l ON l.id_doc = d.id_doc WHERE d.nif = @p AND l.descricao = 'Caderno' AND d.data_doc = current_date", "123456789")) > 0)
     End Sub
 
 End Class

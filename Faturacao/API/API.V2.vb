@@ -188,7 +188,7 @@ Namespace API.V2
                 l.IdRemessa = id
                 Bd.X(CnnStr, "INSERT INTO linhasremessa (idremessa, iddocorig, nif, mandato, rejeitada, dados) VALUES (@r, @d, @n, @m, @rej, @dados)",
                      "r", id, "d", If(l.IDDocOrig, ""), "n", If(l.NIF, ""), "m", CInt(Val(l.Mandato)),
-                     "rej", Not String.IsNullOrEmpty(l.CodigoReversao), "dados", Bd.ParaJson(l))
+                     "rej", Not String.IsNullOrEmpty(l.CodigoReversao) AndAlso l.CodigoReversao <> "0000", "dados", Bd.ParaJson(l))
             Next
             Bd.X(CnnStr, "UPDATE remessasbanco SET dados = @dados WHERE id = @id", "dados", Bd.ParaJson(remessa), "id", id)
             Return remessa
@@ -311,6 +311,7 @@ Namespace API.V2
                 l.TipoDocOrig = d.TipoDoc
                 l.SerieOrig = d.Serie
                 l.NumeroOrig = CInt(d.Numero)
+                l.Referencia = l.TipoDocOrig & " " & l.SerieOrig & "/" & l.NumeroOrig
                 l.NIF = nif
                 l.NomeCliente = If(String.IsNullOrEmpty(m.NomeCliente), nome, m.NomeCliente)
                 l.Mandato = m.Id

@@ -33,7 +33,7 @@ Namespace Services
             {"PDNG", "Pendente"}, {"RCVD", "Recebida"}, {"RJCT", "Rejeitada"}}
 
         Private Shared ReadOnly Motivos As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase) From {
-            {"AC01", "Número de conta incorreto"}, {"AC04", "Conta encerrada"}, {"AC06", "Conta bloqueada"},
+            {"0000", "Cobrança efetuada"}, {"AC01", "Número de conta incorreto"}, {"AC04", "Conta encerrada"}, {"AC06", "Conta bloqueada"},
             {"AC13", "Conta de consumidor não autorizada"}, {"AG01", "Transação proibida nesta conta"},
             {"AG02", "Código de operação inválido"}, {"AM04", "Saldo insuficiente"}, {"AM05", "Cobrança duplicada"},
             {"BE05", "Credor não reconhecido"}, {"CNOR", "Banco do credor não registado"},
@@ -122,6 +122,8 @@ Namespace Services
             For Each tx In transacoes
                 Dim referencia = Texto(tx, "OrgnlEndToEndId")
                 Dim motivo = Texto(tx, "StsRsnInf", "Rsn", "Cd")
+                ' Transação aceite sem motivo: código 0000 (cobrança efetuada), o que permite emitir o recibo.
+                If motivo = "" AndAlso Texto(tx, "TxSts") <> "RJCT" AndAlso Texto(tx, "TxSts") <> "PDNG" Then motivo = "0000"
                 Dim mensagem = Descricao(Motivos, motivo)
                 Dim adicional = Texto(tx, "StsRsnInf", "AddtlInf")
                 If adicional <> "" Then mensagem = (mensagem & " " & adicional).Trim()

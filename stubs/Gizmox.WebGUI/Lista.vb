@@ -279,6 +279,8 @@ Namespace Gizmox.WebGUI.Forms
 
             Default Public ReadOnly Property Item(indice As Integer) As WF.ListViewItem.ListViewSubItem
                 Get
+                    ' Como no WebGUI, uma coluna sem subitem nesse item dá Nothing (sem exceção).
+                    If indice >= Base.Count Then Return Nothing
                     Return Base(indice)
                 End Get
             End Property

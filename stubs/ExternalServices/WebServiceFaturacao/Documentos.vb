@@ -196,6 +196,12 @@ Namespace ExternalServices.WebServiceFaturacao.Documentos
             ElseIf doc IsNot Nothing AndAlso Not String.IsNullOrEmpty(caeOuObs) AndAlso String.IsNullOrEmpty(doc.Obs) Then
                 doc.Obs = caeOuObs
             End If
+            ' Sem série indicada, o pendente fica na primeira série ativa do tipo válida na data do documento.
+            If doc IsNot Nothing AndAlso String.IsNullOrEmpty(doc.Serie) Then
+                Dim series = BdQ("SELECT serie FROM ws_series WHERE tipo_doc = @t AND NOT inativa AND @d BETWEEN data_inicial AND data_final ORDER BY serie LIMIT 1",
+                                 Par("t", If(doc.TipoDocumento, "")), Par("d", doc.DataDoc.Date))
+                If series.Rows.Count > 0 Then doc.Serie = LeS(series.Rows(0), "serie")
+            End If
             Dim novo = MotorFaturacao.Emite(doc, "", msg)
             If novo Is Nothing Then Throw New ApplicationException(msg)
             Return novo
