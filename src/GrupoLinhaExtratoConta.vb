@@ -27,7 +27,7 @@ Partial Public Class GrupoLinhaExtratoConta
             SaldoAcumulado += Linha.Debito - Linha.Credito
 
             Dim LVI As New Gizmox.WebGUI.Forms.ListViewItem(New String() {})
-            LVI.SubItems.Add(Linha.DataDoc.ToString("dd-MM-yyyy"))
+            LVI.SubItems.Add(If(Linha.DataDoc.HasValue, Linha.DataDoc.Value.ToString("dd-MM-yyyy"), ""))
             LVI.SubItems.Add(Linha.Documento)
             LVI.SubItems.Add(Linha.Debito.ToString("F") & " " & Moeda)
             LVI.SubItems.Add(Linha.Credito.ToString("F") & " " & Moeda)

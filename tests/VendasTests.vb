@@ -210,7 +210,7 @@ Public Class VendasTests
 
     <Fact>
     Public Sub AnaliseDeVendasListaOsDocumentosDoPeriodoEExportaExcel()
-        Dim doc = Fatura("245831726", "Ana Sofia Martins", 123.45D)
+        Dim doc = Fatura("245831720", "Ana Sofia Martins", 123.45D)
         Dim analise = Procura(Of Faturacao.Web.AnaliseVendasLiquidacao)(Consulta("TabEstatistica"))
         Procura(Of WF.DateTimePicker)(analise, "DpDataInicio").Value = Date.Today
         Procura(Of WF.DateTimePicker)(analise, "DpDataFim").Value = Date.Today
@@ -242,7 +242,7 @@ Public Class VendasTests
 
     <Fact>
     Public Sub EstatisticaDeVendasPedeTiposEGeraPdf()
-        Fatura("213456781", "Bruno Miguel Costa", 50D)
+        Fatura("213456788", "Bruno Miguel Costa", 50D)
         Dim antes = Date.Now.AddSeconds(-1)
         Mapa(Of Faturacao.Web.JOpcoesEstatisticas)("Estatísticas de vendas",
             Sub(j)
@@ -254,24 +254,24 @@ Public Class VendasTests
                 Clica(Procura(Of WF.Button)(j, "BtImprimir"))
             End Sub)
         ' O nome leva as datas do período (EstatVendas_<início>_<fim>.pdf).
-        Dim pdf = Directory.GetFiles(MilaLia.Core.Web.Descargas.Pasta(), "*.pdf").Where(Function(f) File.GetLastWriteTime(f) >= antes)
+        Dim pdf = Directory.GetFiles(MilaLia.Core.Web.Descargas.Pasta(), "EstatVendas_*.pdf").Where(Function(f) File.GetLastWriteTime(f) >= antes)
         Assert.True(pdf.Any(), String.Join(" | ", _textos))
     End Sub
 
     <Fact>
     Public Sub PendentesFiltraEImprimeOsClientesEscolhidos()
-        Fatura("232115479", "Carla Martins", 77D)
+        Fatura("232115478", "Carla Martins", 77D)
         Dim pdf = Novo("ListaPendentes.pdf")
         Dim xls = Novo("Pendentes.xls")
         Mapa(Of Faturacao.Web.JMapaPendentes)("Documentos pendentes",
             Sub(j)
                 Clica(Procura(Of WF.Button)(j, "btFiltrar"))
                 Dim lv = Procura(Of WF.ListView)(j, "LVPendentes")
-                Assert.Contains(lv.Items.Cast(Of WF.ListViewItem)(), Function(it) CType(it.Tag, DocumentosPendentes).Nif = "232115479")
+                Assert.Contains(lv.Items.Cast(Of WF.ListViewItem)(), Function(it) CType(it.Tag, DocumentosPendentes).Nif = "232115478")
                 For Each it As WF.ListViewItem In lv.Items : it.Checked = False : Next
                 Clica(Procura(Of WF.Button)(j, "BtImprimir"))
                 Assert.Contains(_textos, Function(x) x.Contains("Selecione um ou mais registos para continuar."))
-                lv.Items.Cast(Of WF.ListViewItem)().First(Function(it) CType(it.Tag, DocumentosPendentes).Nif = "232115479").Checked = True
+                lv.Items.Cast(Of WF.ListViewItem)().First(Function(it) CType(it.Tag, DocumentosPendentes).Nif = "232115478").Checked = True
                 Clica(Procura(Of WF.Button)(j, "BtImprimir"))
                 Clica(Procura(Of WF.Button)(j, "BtExcel"))
             End Sub)
@@ -280,7 +280,7 @@ Public Class VendasTests
 
     <Fact>
     Public Sub MapaDeIvaDoPeriodo()
-        Fatura("245831726", "Ana Sofia Martins", 10D)
+        Fatura("245831720", "Ana Sofia Martins", 10D)
         Dim pdf = Novo("MapaIVA.pdf")
         Mapa(Of Faturacao.Web.JOpcoesData)("Mapa de IVA", Sub(j) Clica(Procura(Of WF.Button)(j, "BtImprimir")))
         Assert.True(File.Exists(pdf), String.Join(" | ", _textos))
@@ -288,7 +288,7 @@ Public Class VendasTests
 
     <Fact>
     Public Sub DocumentosDeVendaEmitidosEAnaliseDeLiquidacoes()
-        Fatura("245831726", "Ana Sofia Martins", 10D)
+        Fatura("245831720", "Ana Sofia Martins", 10D)
         Dim pdf = Novo("DocsVendaEmitidos_" & Date.Today.Year & "_.pdf")
         Mapa(Of Faturacao.Web.JOpcoesDocsEmitidos)("Documentos de venda emitidos", Sub(j) Clica(Procura(Of WF.Button)(j, "BtImprimir")))
         Assert.True(File.Exists(pdf), String.Join(" | ", _textos))
@@ -302,7 +302,7 @@ Public Class VendasTests
 
     <Fact>
     Public Sub RecebimentosPorMeioDePagamento()
-        Dim fa = Fatura("213456781", "Bruno Miguel Costa", 30D)
+        Dim fa = Fatura("213456788", "Bruno Miguel Costa", 30D)
         Dim msg As String = ""
         Assert.NotNull(New WsFaturacaoDocumentosV3(Nothing).CriaRecibo(New List(Of Documento) From {New Documento With {.IDdoc = fa.IDdoc, .TotalDocumento = 30}}, "NUM", "A", "RE", msg, "", Date.Today, "testes", "", "", "", ""))
         Dim pdf = Novo("Recebimentos.pdf")
@@ -312,7 +312,10 @@ Public Class VendasTests
 
     <Fact>
     Public Sub DeclaracaoDeRendimentosPedeClientes()
-        Fatura("232115479", "Carla Martins", 40D)
+        ' A declaração é dos valores pagos: fatura e recibo.
+        Dim fa = Fatura("232115478", "Carla Martins", 40D)
+        Dim msg As String = ""
+        Assert.NotNull(New WsFaturacaoDocumentosV3(Nothing).CriaRecibo(New List(Of Documento) From {New Documento With {.IDdoc = fa.IDdoc, .TotalDocumento = 40}}, "NUM", "A", "RE", msg, "", Date.Today, "testes", "", "", "", ""))
         Dim pdf = Novo("DeclaracaoRendimentos.pdf")
         Mapa(Of Faturacao.Web.JOpcoesDeclaracaoRend)("Declaração anual de rendimentos",
             Sub(j)
@@ -336,7 +339,7 @@ Public Class VendasTests
 
     <Fact>
     Public Sub RelacaoDeDocumentosExportaImprimeEAnula()
-        Dim doc = Fatura("213456781", "Bruno Miguel Costa", 61D)
+        Dim doc = Fatura("213456788", "Bruno Miguel Costa", 61D)
         Dim xls = Novo("Documentos.xls")
         Dim pdf = Novo("Documentos.pdf")
         Ao(Of Faturacao.Web.JConfirmaEnvioEmail)(Sub(c) Clica(Procura(Of WF.Button)(c, "BtEnviarEmail")))
@@ -373,7 +376,7 @@ Public Class VendasTests
     Private Function GeraMulta(acao As Action(Of Faturacao.Web.JResultadosFaturacao), Optional verificaSelecao As Boolean = False) As Documento
         Dim srv As New Faturacao.Services.MultasServices(Faturacao.Web.ApplicationHelper.GetCnnStrIdent())
         If Not srv.ExisteConfig() Then srv.SaveMulta(New Multa With {.DiaDe = 1, .DiaAte = 0, .ByMontante = True, .Montante = 5})
-        Dim doc = Fatura("245831726", "Ana Sofia Martins", 80D, 40)
+        Dim doc = Fatura("245831720", "Ana Sofia Martins", 80D, 40)
         ' Com configuração de multas o separador aparece ao administrador.
         Dim janela = CType(Host.Programa.AbreEntrada(New String() {"FormVendas"}), WF.Form)
         janela.Show()
@@ -445,11 +448,11 @@ Public Class VendasTests
 
     <Fact>
     Public Sub RegistoDeEmailsReenviaOsDocumentos()
-        Dim doc = Fatura("245831726", "Ana Sofia Martins", 15D)
+        Dim doc = Fatura("245831720", "Ana Sofia Martins", 15D)
         Dim logs As New Faturacao.Logs.LogsService()
         Dim marca = "reenvio" & Guid.NewGuid().ToString("N").Substring(0, 8) & "@example.org"
         logs.Save(New Faturacao.Logs.Models.GenericLog(Of Faturacao.Logs.Models.EnvioDeEmail) With {.Data = Date.Now, .FromMenu = "testes", .IDUtilizador = "1",
-            .Model = New Faturacao.Logs.Models.EnvioDeEmail With {.Data = Date.Now, .EmailPara = marca, .Estado = "Não Enviado", .NIF = "245831726", .NomeCliente = "Ana Sofia Martins", .Erro = "Sem ligação",
+            .Model = New Faturacao.Logs.Models.EnvioDeEmail With {.Data = Date.Now, .EmailPara = marca, .Estado = "Não Enviado", .NIF = "245831720", .NomeCliente = "Ana Sofia Martins", .Erro = "Sem ligação",
                 .Documentos = New List(Of Faturacao.Logs.Models.EnvioDeEmail.DocsEmail) From {New Faturacao.Logs.Models.EnvioDeEmail.DocsEmail With {.IDDoc = doc.IDdoc, .NumDoc = "FA A " & doc.Numero}}}}, "testes")
         Separador(Procura(Of WF.TabControl)(_menu, "TabControl1"), "tabPageRegistoDeEmails")
         Dim consulta = Procura(Of Faturacao.Web.ConsultaDeLogsEmail)(_menu)
@@ -492,7 +495,9 @@ Public Class VendasTests
 
     <Fact>
     Public Sub PlanosDePagamentoDoAlunoEscolhido()
-        Fatura("245831726", "Ana Sofia Martins", 5D)
+        ' A lista de alunos é a dos que têm agenda.
+        Dim ag As New Faturacao.DBASE.Services.Agendas.AgendaService()
+        If ag.GetAgenda(1, Date.Today.Year) Is Nothing Then ag.SaveAgenda(New Faturacao.DBASE.Models.Agenda.Agenda With {.IdAluno = 1, .AnoLetivo = Date.Today.Year, .NIF = "245831720"}, "testes")
         Dim pdf = Novo("PlanoPagamentos.pdf")
         Ao(Of Faturacao.Web.JListaClientes)(
             Sub(l)
@@ -500,7 +505,8 @@ Public Class VendasTests
                 g.CurrentCell = Nothing
                 Clica(Procura(Of WF.Button)(l, "BtAplicar"))
                 Assert.Contains(_textos, Function(x) x.Contains("Não indicou o Cliente"))
-                Dim linha = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) Campo(Of String)(r.Tag, "Nif") = "245831726")
+                Dim linha = g.Rows.Cast(Of WF.DataGridViewRow)().FirstOrDefault(Function(r) Campo(Of String)(r.Tag, "Nif") = "245831720")
+                Assert.True(linha IsNot Nothing, String.Join(",", g.Rows.Cast(Of WF.DataGridViewRow)().Select(Function(r) Campo(Of String)(r.Tag, "Nif"))))
                 g.CurrentCell = linha.Cells.Cast(Of WF.DataGridViewCell)().First(Function(c) c.Visible)
                 Clica(Procura(Of WF.Button)(l, "BtAplicar"))
             End Sub)
@@ -518,7 +524,7 @@ Public Class VendasTests
         Dim nome = "Pai do Bruno"
         Dim api As New Faturacao.API.V1.ResponsaveisFinanceiros(Faturacao.Web.ApplicationHelper.GetCnnStrIdent())
         If Not api.GetResponsaveisAluno(2).Any(Function(r) r.NomeResponsavel = nome) Then
-            api.Save(New Responsavel With {.IdAluno = 2, .NomeResponsavel = nome, .Nif = "213456781", .Email = "bruno.pai@example.org", .Parentesco = "Pai", .ContribuicaoPerc = 100}, "testes")
+            api.Save(New Responsavel With {.IdAluno = 2, .NomeResponsavel = nome, .Nif = "213456788", .Email = "bruno.pai@example.org", .Parentesco = "Pai", .ContribuicaoPerc = 100}, "testes")
         End If
         Dim xls = Novo("Responsaveis.xls")
         Mapa(Of Faturacao.Web.JGenerico)("Responsáveis financeiros",
@@ -536,7 +542,7 @@ Public Class VendasTests
 
     <Fact>
     Public Sub ExtratoDeContaCorrenteImprimeEExportaOsEscolhidos()
-        Fatura("232115479", "Carla Martins", 25D)
+        Fatura("232115478", "Carla Martins", 25D)
         Dim pdf = Novo("ExtratoContaCorrente.pdf")
         Dim xls = Novo("Extrato Conta Corrente.xls")
         Mapa(Of Faturacao.Web.JExtratoContaCorrente)("Extrato de conta corrente",
@@ -544,10 +550,12 @@ Public Class VendasTests
                 Clica(Procura(Of WF.Button)(j, "BtAtualizarPesquisa"))
                 Dim lv = Procura(Of WF.ListView)(j, "LVDocumentos")
                 Assert.True(lv.Items.Count > 0, String.Join(" | ", _textos))
-                For Each it As WF.ListViewItem In lv.Items : it.Checked = False : Next
+                ' Cada cliente tem a sua caixa "Usar" na linha.
+                Dim usar = lv.Items.Cast(Of WF.ListViewItem)().SelectMany(Function(it) it.SubItems.Cast(Of Object)().OfType(Of Gizmox.WebGUI.Forms.ListViewItem.ListViewSubControlItem)()).Select(Function(x) x.Control).OfType(Of WF.CheckBox)().ToList()
+                For Each c In usar : c.Checked = False : Next
                 Clica(Procura(Of WF.Button)(j, "BtImprimir"))
                 Assert.Contains(_textos, Function(x) x.Contains("Não há registos selecionados."))
-                For Each it As WF.ListViewItem In lv.Items : it.Checked = True : Next
+                For Each c In usar : c.Checked = True : Next
                 Clica(Procura(Of WF.Button)(j, "BtImprimir"))
                 Clica(Procura(Of WF.Button)(j, "BtExcel"))
             End Sub)
@@ -558,7 +566,7 @@ Public Class VendasTests
     Public Sub PendentesOutrosMapasEExportacaoParaImportar()
         ' "Outros mapas" só aparece aos utilizadores Inovar.
         Faturacao.Web.SessionHelper.TipoUtilizadorInovar = True
-        Fatura("213456781", "Bruno Miguel Costa", 33D)
+        Fatura("213456788", "Bruno Miguel Costa", 33D)
         Dim resp = Novo("PendPorResp.pdf")
         Dim fam = Novo("PendPorFamilia.xls")
         Dim importacao = Novo("Pendentes.xls")
@@ -576,7 +584,7 @@ Public Class VendasTests
                 Sub(j)
                     Clica(Procura(Of WF.Button)(j, "btFiltrar"))
                     Dim lv = Procura(Of WF.ListView)(j, "LVPendentes")
-                    For Each it As WF.ListViewItem In lv.Items : it.Checked = CType(it.Tag, DocumentosPendentes).Nif = "213456781" : Next
+                    For Each it As WF.ListViewItem In lv.Items : it.Checked = CType(it.Tag, DocumentosPendentes).Nif = "213456788" : Next
                     Assert.True(Procura(Of WF.Button)(j, "btOutrosMapas").Visible)
                     Clica(Procura(Of WF.Button)(j, "btOutrosMapas"))
                     Clica(Procura(Of WF.Button)(j, "btExportaImportacao"))
@@ -590,8 +598,8 @@ Public Class VendasTests
     <Fact>
     Public Sub AuxiliosProcuraDocumentosDuplicados()
         ' Duas faturas iguais do mesmo cliente no mesmo dia.
-        Dim a = Fatura("232115479", "Carla Martins", 19.9D)
-        Dim b = Fatura("232115479", "Carla Martins", 19.9D)
+        Dim a = Fatura("232115478", "Carla Martins", 19.9D)
+        Dim b = Fatura("232115478", "Carla Martins", 19.9D)
         Faturacao.Web.SessionHelper.TipoUtilizadorInovar = True
         Dim janela = CType(Host.Programa.AbreEntrada(New String() {"FormVendas"}), WF.Form)
         Faturacao.Web.SessionHelper.TipoUtilizadorInovar = False
@@ -609,7 +617,7 @@ Public Class VendasTests
 
     <Fact>
     Public Sub RelacaoDeDocumentosEnviaPorEmail()
-        Dim doc = Fatura("213456781", "Bruno Miguel Costa", 44D, 0, "bruno.costa@example.org")
+        Dim doc = Fatura("213456788", "Bruno Miguel Costa", 44D, 0, "bruno.costa@example.org")
         Dim recebidas As New List(Of String)
         Dim recetor = RecetorSmtp(recebidas)
         Dim logs As New List(Of String)
@@ -647,9 +655,11 @@ Public Class VendasTests
 
     <Fact>
     Public Sub ProcessamentoDasAgendasEmiteDocumentosENotasDeCredito()
+        ' A escola já comunicou à AT as séries da fatura e da nota de crédito.
+        Assert.True(New WsFaturacaoDocumentosV3(Nothing).ComunicarSeries(New List(Of SeriesDocs) From {New SeriesDocs With {.TipoDoc = "FA", .Serie = "A"}, New SeriesDocs With {.TipoDoc = "NC", .Serie = "A"}}, "escola", "senha").Success)
         Dim ag As New Faturacao.DBASE.Services.Agendas.AgendaService()
         Dim agenda = ag.GetAgenda(3, Date.Today.Year)
-        If agenda Is Nothing Then agenda = ag.SaveAgenda(New Faturacao.DBASE.Models.Agenda.Agenda With {.IdAluno = 3, .AnoLetivo = Date.Today.Year, .NIF = "232115479"}, "testes")
+        If agenda Is Nothing Then agenda = ag.SaveAgenda(New Faturacao.DBASE.Models.Agenda.Agenda With {.IdAluno = 3, .AnoLetivo = Date.Today.Year, .NIF = "232115478"}, "testes")
         Dim desc = "Propina " & Guid.NewGuid().ToString("N").Substring(0, 6)
         ' Paga a mãe (NIF válido); os NIF da escola de demonstração não passam a validação.
         Dim api As New Faturacao.API.V1.ResponsaveisFinanceiros(Faturacao.Web.ApplicationHelper.GetCnnStrIdent())

@@ -4,6 +4,7 @@ set -uo pipefail
 cd "$(dirname "$0")/.."
 export MONO_IOMAP=all
 rm -rf tests/TestResults
+bash stubs/Host/db.sh --novo >/dev/null
 timeout 1800 xvfb-run -a dotnet test tests/Faturacao.Tests.vbproj --no-build -nologo --logger "trx;LogFileName=r.trx" --results-directory tests/TestResults
 rc=$?
 trx=$(ls tests/TestResults/*.trx 2>/dev/null | head -1)

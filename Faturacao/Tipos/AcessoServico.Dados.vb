@@ -24,14 +24,14 @@ Namespace ExternalServices.Domain
         End Function
 
         ''' <summary>
-        ''' Confirma o registo de acesso da escola: se ainda não existe, cria-o com os tipos de documento por defeito;
+        ''' Confirma o registo de acesso da escola: se ainda não existe, cria-o com os tipos de documento (e de conta corrente) por defeito;
         ''' se não tem e-mail e o programa da escola entregou um, guarda-o. Devolve o e-mail em uso.
         ''' </summary>
         Public Shared Function CheckMail(CnnIdent As String, EmailEscola As String) As String
             Dim Api As New API.V1.AcessoAoServico(CnnIdent)
             Dim Acesso = Api.Get(1)
             Dim Novo As Boolean = Acesso Is Nothing
-            If Novo Then Acesso = New AcessoServico With {.Id = 1, .TipoDocs = TiposDocsPorDefeito()}
+            If Novo Then Acesso = New AcessoServico With {.Id = 1, .TipoDocs = TiposDocsPorDefeito(), .TipoDocsCC = TiposDocsCCPorDefeito()}
             Dim Atual As String = If(Acesso.EmailEscola, "")
             If String.IsNullOrWhiteSpace(Atual) AndAlso Not String.IsNullOrWhiteSpace(EmailEscola) Then
                 Acesso.EmailEscola = EmailEscola.Trim()

@@ -247,22 +247,31 @@ Namespace ExternalServices.Domain
             Return TipoDocs
         End Function
 
+        ' TipoDocumento dos tipos de venda: 1 = cobrável por débito direto, 2 = pagável por Multibanco, 0 = nenhum (o JDadosFaturar compara-o com 1 e 2).
         ''' <summary>
         ''' Tipos de documento de uma configuração nova: os tipos que o programa de faturação conhece,
         ''' com a identidade, o módulo e a natureza de cada um.
         ''' </summary>
         Public Shared Function TiposDocsPorDefeito() As List(Of ConfigTipoDoc)
             Return New List(Of ConfigTipoDoc) From {
-                New ConfigTipoDoc("FA", "Fatura", "FA", "FA", ModuloFaturacao.Venda, TipoDoc.Fatura, "D", True),
-                New ConfigTipoDoc("FS", "Fatura Simplificada", "FS", "FS", ModuloFaturacao.Venda, TipoDoc.FaturaSimplificada, "D", True),
-                New ConfigTipoDoc("FR", "Fatura-Recibo", "FR", "FR", ModuloFaturacao.Venda, TipoDoc.FaturaRecibo, "D", True),
-                New ConfigTipoDoc("ND", "Nota de Débito", "ND", "ND", ModuloFaturacao.Venda, TipoDoc.NotaDebito, "D", True),
-                New ConfigTipoDoc("NC", "Nota de Crédito", "NC", "NC", ModuloFaturacao.Venda, TipoDoc.NotaCredito, "C", True),
-                New ConfigTipoDoc("FAD", "Fatura de Adiantamento", "FAD", "FAD", ModuloFaturacao.Venda, TipoDoc.Adiantamentos, "D", True),
+                New ConfigTipoDoc("FA", "Fatura", "FA", "1", ModuloFaturacao.Venda, TipoDoc.Fatura, "D", True),
+                New ConfigTipoDoc("FS", "Fatura Simplificada", "FS", "0", ModuloFaturacao.Venda, TipoDoc.FaturaSimplificada, "D", True),
+                New ConfigTipoDoc("FR", "Fatura-Recibo", "FR", "2", ModuloFaturacao.Venda, TipoDoc.FaturaRecibo, "D", True),
+                New ConfigTipoDoc("ND", "Nota de Débito", "ND", "0", ModuloFaturacao.Venda, TipoDoc.NotaDebito, "D", True),
+                New ConfigTipoDoc("NC", "Nota de Crédito", "NC", "0", ModuloFaturacao.Venda, TipoDoc.NotaCredito, "C", True),
+                New ConfigTipoDoc("FAD", "Fatura de Adiantamento", "FAD", "0", ModuloFaturacao.Venda, TipoDoc.Adiantamentos, "D", True),
                 New ConfigTipoDoc("PF", "Pró-Forma", "PF", "PF", ModuloFaturacao.Escola, TipoDoc.Prof, "D", True),
                 New ConfigTipoDoc("REC", "Recibo", "REC", "REC", ModuloFaturacao.Recibo, TipoDoc.Recibo, "C", True),
                 New ConfigTipoDoc("RA", "Recibo de Adiantamento", "RA", "RA", ModuloFaturacao.Recibo, TipoDoc.RecibosAdiantamento, "C", True),
-                New ConfigTipoDoc("NL", "Nota de Lançamento", "NL", "NL", ModuloFaturacao.Venda, TipoDoc.Documentos_de_terceiros, "D", True)}
+                New ConfigTipoDoc("NL", "Nota de Lançamento", "NL", "0", ModuloFaturacao.Venda, TipoDoc.Documentos_de_terceiros, "D", True)}
+        End Function
+
+        ''' <summary>Tipos de documento de conta corrente de uma configuração nova (pendentes lançados à mão), com a natureza de cada um.</summary>
+        Public Shared Function TiposDocsCCPorDefeito() As List(Of TipoDocNatureza)
+            Return New List(Of TipoDocNatureza) From {
+                New TipoDocNatureza With {.Documento = "NL", .Descricao = "Nota de Lançamento", .TipoDocumento = "NL", .Natureza = "D"},
+                New TipoDocNatureza With {.Documento = "ND", .Descricao = "Nota de Débito", .TipoDocumento = "ND", .Natureza = "D"},
+                New TipoDocNatureza With {.Documento = "NC", .Descricao = "Nota de Crédito", .TipoDocumento = "NC", .Natureza = "C"}}
         End Function
 
 #End Region

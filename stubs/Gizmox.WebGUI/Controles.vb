@@ -373,6 +373,26 @@ Namespace Gizmox.WebGUI.Forms
 
         ''' <summary>Borda da caixa (só do WebGUI; sem efeito no desenho do WinForms).</summary>
         Public Property BorderStyle As BorderStyle = BorderStyle.Fixed3D
+
+        ''' <summary>
+        ''' Valor do item escolhido. Como no .NET (DataView.Find converte a chave para o tipo da coluna),
+        ''' o valor 2018 escolhe o item cujo valor é "2018"; o WinForms do Mono só compara com Equals.
+        ''' </summary>
+        Public Shadows Property SelectedValue As Object
+            Get
+                Return MyBase.SelectedValue
+            End Get
+            Set(value As Object)
+                MyBase.SelectedValue = value
+                If MyBase.SelectedIndex >= 0 OrElse value Is Nothing OrElse String.IsNullOrEmpty(ValueMember) Then Exit Property
+                For i = 0 To Items.Count - 1
+                    If String.Equals(Convert.ToString(FilterItemOnProperty(Items(i), ValueMember)), Convert.ToString(value)) Then
+                        MyBase.SelectedIndex = i
+                        Exit For
+                    End If
+                Next
+            End Set
+        End Property
     End Class
 
     Partial Public Class CheckedListBox

@@ -204,7 +204,11 @@ Namespace Gizmox.WebGUI.Forms
 
         Public Sub New(textos As String())
             MyBase.New(textos)
+            ' No WebGUI um item criado sem textos não tem subitens: o primeiro subitem acrescentado é o da 1ª coluna.
+            _semSubItens = textos Is Nothing OrElse textos.Length = 0
         End Sub
+
+        Private _semSubItens As Boolean
 
         ''' <summary>Os subitens do item.</summary>
         Public Shadows ReadOnly Property SubItems As ListViewSubItemCollection
@@ -292,19 +296,34 @@ Namespace Gizmox.WebGUI.Forms
             End Property
 
             Public Function Add(texto As String) As WF.ListViewItem.ListViewSubItem
+                If OcupaPrimeiro() Then
+                    Base(0).Text = texto
+                    Return Base(0)
+                End If
                 Return Base.Add(texto)
+            End Function
+
+            ''' <summary>O item foi criado sem subitens e este é o primeiro: ocupa a 1ª coluna.</summary>
+            Private Function OcupaPrimeiro() As Boolean
+                If Not _item._semSubItens Then Return False
+                _item._semSubItens = False
+                Return Base.Count = 1
             End Function
 
             ''' <summary>Acrescenta um subitem com um controlo (caixa de verificação, botão, etiqueta...).</summary>
             Public Function Add(controlo As WF.Control) As ListViewSubControlItem
                 Dim s As New ListViewSubControlItem(controlo)
-                Base.Add(s)
+                If OcupaPrimeiro() Then Base(0) = s Else Base.Add(s)
                 Dim l = _item.Lista
                 If l IsNot Nothing Then l.Acolhe(controlo)
                 Return s
             End Function
 
             Public Sub AddRange(textos As String())
+                If textos IsNot Nothing AndAlso textos.Length > 0 AndAlso OcupaPrimeiro() Then
+                    Base(0).Text = textos(0)
+                    textos = textos.Skip(1).ToArray()
+                End If
                 Base.AddRange(textos)
             End Sub
 

@@ -61,7 +61,8 @@ Namespace Host
                 Case "FormCC"
                     ecra.PopulateForm(emailEscola, False, ano, anos)
                 Case "FormConf"
-                    ecra.PopulateForm(False, emailEscola, anos, ano, alunos, 1.0)
+                    ' "FormConf inovar" abre-o como utilizador Inovar (separadores e botões só desse perfil).
+                    ecra.PopulateForm(args.Length > 1 AndAlso args(1) = "inovar", emailEscola, anos, ano, alunos, 1.0)
                 Case "MenuFaturacao"
                     Dim aluno = alunos(CInt(args(1)))
                     Dim filiacao = New Faturacao.API.V1.ResponsaveisFinanceiros(ApplicationHelper.GetCnnStrIdent()).GetResponsaveisAluno(aluno.IdAluno)
@@ -80,7 +81,7 @@ Namespace Host
         <STAThread>
         Public Function Main(args As String()) As Integer
             If args.Length = 0 Then
-                Console.Error.WriteLine("Uso: Faturacao.Host <FormVendas|FormCC|FormConf|MenuFaturacao <id aluno>|MenuFaturacaoDiversos|MenuUtilizadores>")
+                Console.Error.WriteLine("Uso: Faturacao.Host <FormVendas|FormCC|FormConf [inovar]|MenuFaturacao <id aluno>|MenuFaturacaoDiversos|MenuUtilizadores>")
                 Return 2
             End If
             CriaContexto()

@@ -158,11 +158,11 @@ Namespace DBASE.Services
             Return lista
         End Function
 
-        ''' <summary>Grava a associação atividade → plano do ano (sem plano, a associação é retirada).</summary>
+        ''' <summary>Grava a associação atividade → plano do ano (sem plano, a atividade fica na lista sem plano).</summary>
         Public Sub SaveConfAtividadePlano(anoLetivo As Integer, lista As List(Of AtividadeExtraPlano), utilizador As String)
             For Each a In lista
                 If a.FkPlano <= 0 Then
-                    Bd.X(CnnStr, "DELETE FROM atividadesextraplano WHERE anoletivo = @ano AND fkatividade = @at", "ano", anoLetivo, "at", a.FkAtividade)
+                    Bd.X(CnnStr, "UPDATE atividadesextraplano SET fkplano = 0, utilizador = @u WHERE anoletivo = @ano AND fkatividade = @at", "ano", anoLetivo, "at", a.FkAtividade, "u", If(utilizador, ""))
                 Else
                     Bd.X(CnnStr, "INSERT INTO atividadesextraplano (anoletivo, fkatividade, fkplano, descricao, utilizador) VALUES (@ano, @at, @p, @d, @u) " &
                          "ON CONFLICT (anoletivo, fkatividade) DO UPDATE SET fkplano = EXCLUDED.fkplano, descricao = EXCLUDED.descricao, utilizador = EXCLUDED.utilizador",

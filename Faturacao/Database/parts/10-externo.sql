@@ -296,6 +296,12 @@ INSERT INTO ws_familias (familia, descricao) VALUES
  ('PROP', 'Propinas'), ('REF', 'Refeições'), ('AEX', 'Atividades extracurriculares'), ('DIV', 'Diversos')
 ON CONFLICT (familia) DO NOTHING;
 
+-- Artigos do programa de faturação externo (demonstração: a escolher em "Sincronizar produtos")
+INSERT INTO ws_artigos (artigo, descricao, familia, cod_iva, taxa_iva, preco) VALUES
+ ('EXT-TRANSP', 'Transporte escolar', 'DIV', 'ISE', 0, 25),
+ ('EXT-NATACAO', 'Natação', 'AEX', 'NOR', 23, 20)
+ON CONFLICT (artigo) DO NOTHING;
+
 INSERT INTO ws_config (chave, valor) VALUES
  ('NomeEmpresa', 'Escola de Demonstração'),
  ('NifEmpresa', '500000000'),

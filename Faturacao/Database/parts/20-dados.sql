@@ -97,6 +97,10 @@ CREATE TABLE IF NOT EXISTS dadoscredor (
     id      integer PRIMARY KEY,
     dados   text NOT NULL DEFAULT ''
 );
+-- Credor SEPA da escola de demonstração (dados financeiros do menu Diversos)
+INSERT INTO dadoscredor (id, dados) VALUES
+ (1, '{"NomeCredor":"Escola de Demonstração","NumSEPA":"PT99ZZZ000111","IBAN":"PT50000201231234567890154","BIC":"CGDIPTPL"}')
+ON CONFLICT (id) DO NOTHING;
 CREATE TABLE IF NOT EXISTS ifthenpayconfig (
     id      integer PRIMARY KEY,
     dados   text NOT NULL DEFAULT ''
@@ -164,6 +168,10 @@ CREATE TABLE IF NOT EXISTS atividadesextraplano (
     utilizador  varchar(200) NOT NULL DEFAULT '',
     PRIMARY KEY (anoletivo, fkatividade)
 );
+-- Atividades extra do ano de demonstração (ainda sem plano: a associar em "Configurar Atividades")
+INSERT INTO atividadesextraplano (anoletivo, fkatividade, fkplano, descricao) VALUES
+ (2026, 12, 0, 'Natação'), (2026, 13, 0, 'Música')
+ON CONFLICT (anoletivo, fkatividade) DO NOTHING;
 CREATE TABLE IF NOT EXISTS planoatividadesrepeticoes (
     id          serial PRIMARY KEY,
     fkplano     integer NOT NULL DEFAULT 0,

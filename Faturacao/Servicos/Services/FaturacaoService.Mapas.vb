@@ -168,19 +168,27 @@ Namespace Services
             Dim res As New List(Of Global.Faturacao.DTOs.AtividadeExtraAlunosPlano)
             If Atividades Is Nothing Then Return res
             Dim planos = PlanosDasAtividades(AnoLetivo)
+            ' Uma entrada por atividade, com os alunos nela inscritos.
+            Dim porAtividade As New Dictionary(Of Integer, Global.Faturacao.DTOs.AtividadeExtraAlunosPlano)
             For Each a In Atividades
-                Dim item As New Global.Faturacao.DTOs.AtividadeExtraAlunosPlano()
-                For Each p In a.GetType().GetProperties()
-                    If p.CanRead Then Atribui(item, p.Name, p.GetValue(a))
-                Next
                 Dim idAtividade = CInt(LeDecimal(a, "IdAtividade"))
                 If idAtividade = 0 Then idAtividade = CInt(LeDecimal(a, "FkAtividade"))
-                Dim idPlano As Integer = 0
-                If planos.TryGetValue(idAtividade, idPlano) Then
-                    Atribui(item, "FkPlano", idPlano)
-                    Atribui(item, "IdPlano", idPlano)
+                Dim item As Global.Faturacao.DTOs.AtividadeExtraAlunosPlano = Nothing
+                If Not porAtividade.TryGetValue(idAtividade, item) Then
+                    item = New Global.Faturacao.DTOs.AtividadeExtraAlunosPlano()
+                    For Each p In a.GetType().GetProperties()
+                        If p.CanRead Then Atribui(item, p.Name, p.GetValue(a))
+                    Next
+                    Dim idPlano As Integer = 0
+                    If planos.TryGetValue(idAtividade, idPlano) Then
+                        Atribui(item, "FkPlano", idPlano)
+                        Atribui(item, "IdPlano", idPlano)
+                    End If
+                    porAtividade(idAtividade) = item
+                    res.Add(item)
                 End If
-                res.Add(item)
+                Dim inscricao = TryCast(a, Global.Faturacao.DTOs.AtividadesExtraAluno)
+                If inscricao IsNot Nothing Then item.Alunos.Add(inscricao)
             Next
             Return res
         End Function

@@ -25,7 +25,8 @@ Namespace MilaLia.Core.Web
 
         ''' <summary>Grava o conteúdo com o nome dado (sem caminho) e devolve o caminho completo.</summary>
         Public Shared Function Grava(conteudo As Byte(), nomeFicheiro As String, Optional tipo As DownloadContentType = DownloadContentType.Default) As String
-            Dim nome = If(String.IsNullOrWhiteSpace(nomeFicheiro), "ficheiro", Path.GetFileName(nomeFicheiro))
+            ' Um caminho completo fica só com o nome; num nome, as barras (por exemplo de datas) passam a "_", como no browser.
+            Dim nome = If(String.IsNullOrWhiteSpace(nomeFicheiro), "ficheiro", If(Path.IsPathRooted(nomeFicheiro), Path.GetFileName(nomeFicheiro), nomeFicheiro.Replace("/"c, "_"c).Replace("\"c, "_"c)))
             For Each c In Path.GetInvalidFileNameChars()
                 nome = nome.Replace(c, "_"c)
             Next

@@ -1,0 +1,494 @@
+' Testes de mais trabalhos do menu de configuração (FormConf / MenuConfiguracao): tipos de documento,
+' mensagens de e-mail por tipo e acesso ao serviço de faturação, abertos pelo arranque como o programa
+' da escola os abre (utilizador Inovar, que vê estes separadores e botões), na base de dados PostgreSQL local.
+Imports System.IO
+Imports System.Reflection
+Imports Xunit
+Imports WF = System.Windows.Forms
+
+Public Class ConfiguracaoMaisTests
+
+    Private ReadOnly _janela As WF.Form
+    Private ReadOnly _menu As WF.Control
+    Private ReadOnly _textos As New List(Of String)
+
+    Public Sub New()
+        Host.Programa.CriaContexto()
+        _janela = CType(Host.Programa.AbreEntrada(New String() {"FormConf", "inovar"}), WF.Form)
+        _janela.Show()
+        _menu = Procura(Of WF.Control)(_janela, "MenuConfiguracao1")
+    End Sub
+
+    #Region "Ajudas"
+
+    ''' <summary>Primeiro controlo do tipo T (e com o nome dado, se dado) dentro de raiz.</summary>
+    Private Shared Function Procura(Of T As WF.Control)(raiz As WF.Control, Optional nome As String = Nothing) As T
+        For Each c As WF.Control In raiz.Controls
+            If TypeOf c Is T AndAlso (nome Is Nothing OrElse c.Name = nome) Then Return CType(c, T)
+            Dim r = Procura(Of T)(c, nome)
+            If r IsNot Nothing Then Return r
+        Next
+        Return Nothing
+    End Function
+
+    Private Shared Function Campo(obj As Object, nome As String) As Object
+        Dim f = obj.GetType().GetField(nome, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.IgnoreCase)
+        If f IsNot Nothing Then Return f.GetValue(obj)
+        Return obj.GetType().GetProperty(nome, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.IgnoreCase).GetValue(obj)
+    End Function
+
+    ''' <summary>Carrega num botão como o utilizador (dispara o Click).</summary>
+    Private Shared Sub Clica(botao As Object)
+        GetType(WF.Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(botao, New Object() {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>Carrega na célula (linha, coluna) de uma grelha.</summary>
+    Private Shared Sub ClicaCelula(grelha As WF.DataGridView, linha As Integer, coluna As Integer)
+        GetType(WF.DataGridView).GetMethod("OnCellContentClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grelha, New Object() {New WF.DataGridViewCellEventArgs(coluna, linha)})
+    End Sub
+
+    Private Function Separador(nome As String) As WF.TabPage
+        Dim tabs = Procura(Of WF.TabControl)(_menu, "tabPages")
+        Dim pagina = tabs.TabPages.Cast(Of WF.TabPage)().First(Function(p) p.Name = nome)
+        tabs.SelectedTab = pagina
+        WF.Application.DoEvents()
+        Return pagina
+    End Function
+
+    Private Shared Function TextoDe(c As WF.Control) As String
+        Dim s = c.Text
+        For Each f As WF.Control In c.Controls
+            s &= " " & TextoDe(f)
+        Next
+        Return s
+    End Function
+
+    ''' <summary>
+    ''' Enquanto corre, cada janela modal que se abre e se chama nome é passada a acao e fechada; o
+    ''' texto das outras (avisos, perguntas: respondidas com Sim) fica em _textos.
+    ''' </summary>
+    Private Sub Janelas(nome As String, acao As Action(Of WF.Form), corre As Action)
+        Janelas(New Dictionary(Of String, Action(Of WF.Form)) From {{nome, acao}}, corre)
+    End Sub
+
+    ''' <summary>Como a anterior, com uma ação por nome de janela.</summary>
+    Private Sub Janelas(acoes As Dictionary(Of String, Action(Of WF.Form)), corre As Action)
+        Dim tratadas As New HashSet(Of WF.Form)
+        Dim contexto = System.Web.HttpContext.Current
+        Dim tm As New WF.Timer With {.Interval = 50}
+        AddHandler tm.Tick,
+            Sub()
+                For Each f In WF.Application.OpenForms.Cast(Of WF.Form)().ToList()
+                    If f Is _janela OrElse Not f.Visible OrElse Not f.Modal OrElse tratadas.Contains(f) Then Continue For
+                    If TypeOf f Is TaskBarEx.FrmProgressBar Then Continue For
+                    tratadas.Add(f)
+                    ' Fora do Tick, para que as janelas que esta abrir sejam tratadas também.
+                    Dim janela = f
+                    f.BeginInvoke(New Action(
+                        Sub()
+                            System.Web.HttpContext.Current = contexto
+                            Try
+                                If acoes.ContainsKey(janela.GetType().Name) AndAlso acoes(janela.GetType().Name) IsNot Nothing Then
+                                    acoes(janela.GetType().Name)(janela)
+                                Else
+                                    _textos.Add(TextoDe(janela))
+                                    Dim sim = Procura(Of WF.Button)(janela, "btnSim")
+                                    If sim IsNot Nothing Then Clica(sim)
+                                End If
+                            Catch ex As Exception
+                                _textos.Add("ERRO " & ex.ToString())
+                            End Try
+                            If Not janela.IsDisposed AndAlso janela.Visible Then janela.Close()
+                        End Sub))
+                Next
+            End Sub
+        tm.Start()
+        Try
+            corre()
+        Finally
+            tm.Stop()
+        End Try
+    End Sub
+
+    Private Sub Avisos(corre As Action)
+        Janelas("", Nothing, corre)
+    End Sub
+
+    Private Shared Function Escalar(sql As String, ParamArray valores As Object()) As Object
+        Using c As New Npgsql.NpgsqlConnection(Faturacao.Web.ApplicationHelper.GetCnnStrIdent())
+            c.Open()
+            Using cmd As New Npgsql.NpgsqlCommand(sql, c)
+                For i = 0 To valores.Length - 1
+                    cmd.Parameters.AddWithValue("p" & i, valores(i))
+                Next
+                Return cmd.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
+#End Region
+
+    ''' <summary>Corre acao e repõe no fim os dados de acesso (registo 1) como estavam.</summary>
+    Private Shared Sub RepoeAcesso(acao As Action)
+        Dim original = Escalar("SELECT dados FROM acessoservico WHERE id = 1")
+        Try
+            acao()
+        Finally
+            Escalar("UPDATE acessoservico SET dados = @p0 WHERE id = 1", original)
+            Faturacao.Web.ApplicationHelper.SetDadosAcesso()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' SIGE da escola substituído, só durante o teste: um pequeno servidor HTTP em 127.0.0.1 que responde a
+    ''' cada pedido com o JSON que resposta dá para o caminho pedido. Devolve o endereço a usar em SIGE3Url.
+    ''' </summary>
+    Private Shared Function SigeLocal(resposta As Func(Of String, String), ByRef escuta As Net.Sockets.TcpListener) As String
+        Dim servidor As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        servidor.Start()
+        escuta = servidor
+        Dim t As New Threading.Thread(
+            Sub()
+                Try
+                    Do
+                        Using cli = servidor.AcceptTcpClient(), fluxo = cli.GetStream()
+                            Dim leitor As New StreamReader(fluxo, Text.Encoding.ASCII)
+                            Dim caminho = leitor.ReadLine().Split(" "c)(1)
+                            Do While leitor.ReadLine() <> ""
+                            Loop
+                            Dim corpo = Text.Encoding.UTF8.GetBytes(resposta(caminho))
+                            Dim cab = Text.Encoding.ASCII.GetBytes("HTTP/1.1 200 OK" & vbCrLf & "Content-Type: application/json; charset=utf-8" & vbCrLf &
+                                                                   "Content-Length: " & corpo.Length & vbCrLf & "Connection: close" & vbCrLf & vbCrLf)
+                            fluxo.Write(cab, 0, cab.Length)
+                            fluxo.Write(corpo, 0, corpo.Length)
+                        End Using
+                    Loop
+                Catch
+                    ' Servidor parado no fim do teste.
+                End Try
+            End Sub) With {.IsBackground = True}
+        t.Start()
+        Return "http://127.0.0.1:" & CType(servidor.LocalEndpoint, Net.IPEndPoint).Port & "/"
+    End Function
+
+    <Fact>
+    Public Sub J20_CriaTipoDeDocumento()
+        RepoeAcesso(
+            Sub()
+                Dim ctrl = Separador("TabDocumentosSeries").Controls(0)
+                Dim preenche As Action(Of WF.Form) =
+                    Sub(f)
+                        Procura(Of WF.TextBox)(f, "txtCodigo").Text = "KFT"
+                        Procura(Of WF.TextBox)(f, "txtDescricao").Text = "Fatura de teste"
+                        For Each nome In {"cmbTipo", "cmbModulo", "cmbNatureza"}
+                            Dim cb = Procura(Of WF.ComboBox)(f, nome)
+                            If cb.SelectedIndex < 0 Then cb.SelectedIndex = cb.Items.Count - 1
+                        Next
+                        Clica(Procura(Of WF.Button)(f, "btGravar"))
+                    End Sub
+                Janelas("JEditarTipoDocumentos", preenche, Sub() Clica(Procura(Of WF.Button)(ctrl, "btNovoTipoDoc")))
+                Assert.Contains("""CodTipoDoc"":""KFT""", CStr(Escalar("SELECT dados FROM acessoservico WHERE id = 1")))
+                ' O mesmo código outra vez: o aviso da verificação.
+                Janelas("JEditarTipoDocumentos", preenche, Sub() Clica(Procura(Of WF.Button)(ctrl, "btNovoTipoDoc")))
+                Assert.Contains(_textos, Function(t) t.Contains("Já existe um tipo de documento com este código KFT"))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub J21_VerificaTipoAUL()
+        Dim ctrl = Separador("TabDocumentosSeries").Controls(0)
+        Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "btVerificarAUL")))
+        Assert.Contains(_textos, Function(t) t.Contains("auto-liquidação"))
+    End Sub
+
+    <Fact>
+    Public Sub J25_MensagemDeEmailDeOutroTipo()
+        RepoeAcesso(
+            Sub()
+                Dim ctrl = Separador("TabEMAIL").Controls(0)
+                Dim preenche = Function(assunto As String) As Action(Of WF.Form)
+                                   Return Sub(f)
+                                              Dim cb = Procura(Of WF.ComboBox)(f, "cmbTipo")
+                                              If cb.SelectedIndex < 0 Then cb.SelectedIndex = 0
+                                              Procura(Of WF.TextBox)(f, "txtAssunto").Text = assunto
+                                              Procura(Of WF.TextBox)(f, "txtEmailMsg").Text = "Segue em anexo."
+                                              Clica(Procura(Of WF.Button)(f, "btGravar"))
+                                          End Sub
+                               End Function
+                Janelas("JConfigEmailTipoDocumentos", preenche(""), Sub() Clica(Procura(Of WF.Button)(ctrl, "btMensagensEmail")))
+                Assert.Contains(_textos, Function(t) t.Contains("Indique o assunto"))
+                Janelas("JConfigEmailTipoDocumentos", preenche("Regularização K25"), Sub() Clica(Procura(Of WF.Button)(ctrl, "btMensagensEmail")))
+                Assert.Contains("Regularização K25", CStr(Escalar("SELECT dados FROM acessoservico WHERE id = 1")))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub J27_TestaAcessoAoServico()
+        RepoeAcesso(
+            Sub()
+                Dim ctrl = Separador("TabServicosExternos").Controls(0)
+                Procura(Of WF.TextBox)(ctrl, "txtNIF").Text = ""
+                Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "BtGravar")))
+                Assert.Contains(_textos, Function(t) t.Contains("Indique o NIF"))
+                Procura(Of WF.TextBox)(ctrl, "txtNIF").Text = "999999001"
+                Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "BtTestar")))
+                Assert.Contains(_textos, Function(t) t.Contains("Ligado com Sucesso"))
+                Assert.Contains("999999001", CStr(Escalar("SELECT dados FROM acessoservico WHERE id = 1")))
+            End Sub)
+    End Sub
+
+    ''' <summary>Corre acao e repõe no fim as configurações gerais (registo 1) como estavam.</summary>
+    Private Shared Sub RepoeConfGerais(acao As Action)
+        Dim original = Escalar("SELECT dados FROM configuracoes_gerais WHERE id = 1")
+        Try
+            acao()
+        Finally
+            If original Is Nothing Then
+                Escalar("DELETE FROM configuracoes_gerais WHERE id = 1")
+            Else
+                Escalar("UPDATE configuracoes_gerais SET dados = @p0 WHERE id = 1", original)
+            End If
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J30_IbanDedicado()
+        RepoeAcesso(
+            Sub()
+                Dim ctrl = Separador("TabconfiguracoesGerais").Controls(0)
+                Procura(Of WF.CheckBox)(ctrl, "chkUtilizarIBANdedicado").Checked = True
+                Procura(Of WF.TextBox)(ctrl, "txtIBANDedicado").Text = ""
+                Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "btGravarIBANdedicado")))
+                Assert.Contains(_textos, Function(t) t.Contains("Indique o IBAN."))
+                Procura(Of WF.TextBox)(ctrl, "txtIBANDedicado").Text = "PT50000201231234567890154"
+                Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "btGravarIBANdedicado")))
+                Assert.Contains(_textos, Function(t) t.Contains("Dados gravados."))
+                Assert.Equal("PT50000201231234567890154", CStr(Escalar("SELECT dados::json->>'IBANdedicado' FROM acessoservico WHERE id = 1")))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub J33_ModosDePagamentoPorBanco()
+        RepoeConfGerais(
+            Sub()
+                Dim ctrl = Separador("TabconfiguracoesGerais").Controls(0)
+                Janelas("JConfigurarMovBanc",
+                        Sub(f)
+                            Dim grelha = Procura(Of WF.DataGridView)(f, "DGDados")
+                            Dim combo As Object = Campo(f, "dgCmbBanco")
+                            Dim contas As DataTable = combo.DataSource
+                            grelha.Rows(0).Cells(CInt(combo.Index)).Value = contas.Rows(contas.Rows.Count - 1)("ID")
+                            Avisos(Sub() Clica(Procura(Of WF.Button)(f, "BtGravar")))
+                        End Sub,
+                        Sub() Clica(Procura(Of WF.Button)(ctrl, "btConfContasBancos")))
+                Assert.Contains(_textos, Function(t) t.Contains("Gravado com sucesso"))
+                Assert.Equal(1L, CLng(Escalar("SELECT json_array_length(dados::json->'MovsBanc') FROM configuracoes_gerais WHERE id = 1")))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub J34_ListaDeIbans()
+        RepoeConfGerais(
+            Sub()
+                Dim ctrl = Separador("TabconfiguracoesGerais").Controls(0)
+                Janelas("JConfigIBAN",
+                        Sub(f)
+                            Dim grelha = Procura(Of WF.DataGridView)(f, "DGDados")
+                            Clica(Procura(Of WF.Button)(f, "btNovo"))
+                            Dim linha = grelha.Rows(grelha.Rows.Count - 1)
+                            linha.Cells(0).Value = "Banco K34"
+                            linha.Cells(1).Value = "PT50003300004531234567833"
+                            GetType(WF.DataGridView).GetMethod("OnCellEndEdit", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grelha, New Object() {New WF.DataGridViewCellEventArgs(1, linha.Index)})
+                            Clica(Procura(Of WF.Button)(f, "btGravar"))
+                        End Sub,
+                        Sub() Clica(Procura(Of WF.Button)(ctrl, "btListaIBAN")))
+                Assert.Contains("Banco K34", CStr(Escalar("SELECT dados FROM configuracoes_gerais WHERE id = 1")))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub J23_ComunicaSeriesAAT()
+        Dim series = CStr(Escalar("SELECT coalesce(json_agg(json_build_array(tipo_doc, serie, codigo_at, estado_com, resposta_at))::text, '[]') FROM ws_series"))
+        Try
+            RepoeAcesso(
+                Sub()
+                    Dim ctrl = Separador("TabComunicacaoAT").Controls(0)
+                    Procura(Of WF.DateTimePicker)(ctrl, "dpDataInicialSer").Value = New Date(2000, 1, 1)
+                    Procura(Of WF.DateTimePicker)(ctrl, "dpDataFinalSer").Value = New Date(2099, 12, 31)
+                    Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "btAtualizarListaSeries")))
+                    Dim grelha = Procura(Of WF.DataGridView)(ctrl, "DGseriesComunicacoes")
+                    Procura(Of WF.TextBox)(ctrl, "txtUsernameComSerie").Text = "999999001/1"
+                    Procura(Of WF.TextBox)(ctrl, "txtSerieComPass").Text = "segredo"
+                    Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "btComunicarSeries")))
+                    Assert.Contains(_textos, Function(t) t.Contains("Não indicou as séries que pretende comunicar"))
+                    Dim serie = grelha.Rows(0).Tag
+                    grelha.Rows(0).Cells(CInt(Campo(ctrl, "dgchkSelecionarSer").Index)).Value = True
+                    Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "btComunicarSeries")))
+                    Assert.Contains(_textos, Function(t) t.Contains("Concluido"))
+                    Assert.Equal(1, CInt(Escalar("SELECT estado_com FROM ws_series WHERE tipo_doc = @p0 AND serie = @p1", CStr(serie.TipoDoc), CStr(serie.Serie))))
+                End Sub)
+        Finally
+            Escalar("UPDATE ws_series w SET codigo_at = x.value->>2, estado_com = (x.value->>3)::int, resposta_at = x.value->>4 FROM json_array_elements(@p0::json) x WHERE w.tipo_doc = x.value->>0 AND w.serie = x.value->>1", series)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J05_EscolheProdutosExternos()
+        Try
+            RepoeAcesso(
+                Sub()
+                    Escalar("UPDATE acessoservico SET dados = jsonb_set(dados::jsonb, '{UsaProdutosExternos}', 'true')::text WHERE id = 1")
+                    Faturacao.Web.ApplicationHelper.SetDadosAcesso()
+                    Dim lista = Separador("TabProdutos").Controls(0)
+                    Janelas("JSyncProdutos",
+                            Sub(f)
+                                Clica(Procura(Of WF.Button)(f, "btObterProdutos"))
+                                Dim grelha = Procura(Of WF.DataGridView)(f, "dg")
+                                Dim linha = grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.Referencia = "EXT-NATACAO")
+                                linha.Cells(CInt(Campo(f, "colSel").Index)).Value = True
+                                Clica(Procura(Of WF.Button)(f, "btnGravar"))
+                            End Sub,
+                            Sub() Clica(Procura(Of WF.Button)(lista, "btReload")))
+                    Assert.Empty(_textos)
+                    ' Preço importado sem IVA: 20 com 23% dá 24,60.
+                    Assert.Equal(24.6D, CDec(Escalar("SELECT (dados::json->>'Preco')::numeric FROM artigos WHERE referencia = 'EXT-NATACAO'")))
+                    Assert.True(Procura(Of WF.DataGridView)(lista, "DGProdutos").Rows.Cast(Of WF.DataGridViewRow)().Any(Function(r) r.Tag IsNot Nothing AndAlso r.Tag.Referencia = "EXT-NATACAO"))
+                End Sub)
+        Finally
+            Escalar("DELETE FROM artigos WHERE referencia = 'EXT-NATACAO'")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J07_ProdutoDeAlimentacaoPorNivel()
+        Dim maximo = CLng(Escalar("SELECT coalesce(max(id), 0) FROM confprodutociclo"))
+        Dim acesso = Escalar("SELECT dados FROM acessoservico WHERE id = 1")
+        Dim sige As Net.Sockets.TcpListener = Nothing
+        Try
+            Dim url = SigeLocal(Function(c) "{""1"":""Almoço"",""2"":""Lanche""}", sige)
+            Escalar("UPDATE acessoservico SET dados = jsonb_set(dados::jsonb, '{SIGE3Url}', to_jsonb(@p0::text))::text WHERE id = 1", url)
+            Faturacao.Web.ApplicationHelper.SetDadosAcesso()
+            Dim lista = Separador("TabProdutos").Controls(0)
+            Dim edita As Action(Of WF.Form) =
+                Sub(f)
+                    For Each nome In {"cmbTipoRefeicaoSige", "cmbNivelEnsino", "CmbProdutos"}
+                        Dim cb = Procura(Of WF.ComboBox)(f, nome)
+                        If cb.SelectedIndex < 0 Then cb.SelectedIndex = 0
+                    Next
+                    Procura(Of WF.TextBox)(f, "txtValorMaximo").Text = "muito"
+                    Clica(Procura(Of WF.Button)(f, "BtGravar"))
+                    Procura(Of WF.TextBox)(f, "txtValorMaximo").Text = "4,5"
+                    Clica(Procura(Of WF.Button)(f, "BtGravar"))
+                End Sub
+            Janelas(New Dictionary(Of String, Action(Of WF.Form)) From {
+                        {"JListaConfProdutoCiclo", Sub(f) Clica(Procura(Of WF.Button)(f, "btAdicionar"))},
+                        {"JEditarProdutoCiclo", edita}},
+                    Sub() Clica(Procura(Of WF.Button)(lista, "btProdutoCiclo")))
+            Assert.True(_textos.Any(Function(t) t.Contains("O valor máximo não é válido")), String.Join(" | ", _textos))
+            Assert.Equal(1L, CLng(Escalar("SELECT count(*) FROM confprodutociclo WHERE id > @p0", maximo)))
+        Finally
+            Escalar("DELETE FROM confprodutociclo WHERE id > @p0", maximo)
+            Escalar("UPDATE acessoservico SET dados = @p0 WHERE id = 1", acesso)
+            Faturacao.Web.ApplicationHelper.SetDadosAcesso()
+            If sige IsNot Nothing Then sige.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J35_TabelaDeTaxasDeDesconto()
+        Dim maximo = CLng(Escalar("SELECT coalesce(max(id), 0) FROM tipostaxasdesconto"))
+        Try
+            Dim ctrl = Separador("TabconfiguracoesGerais").Controls(0)
+            Janelas("JConfigurarTaxasDesconto",
+                    Sub(f)
+                        Dim grelha = Procura(Of WF.DataGridView)(f, "DGDados")
+                        Clica(Procura(Of WF.Button)(f, "btNovo"))
+                        Dim linha = grelha.Rows(grelha.Rows.Count - 1)
+                        linha.Cells(CInt(Campo(f, "dgtAlimentacao").Index)).Value = "15"
+                        linha.Cells(CInt(Campo(f, "dgtMensalidade").Index)).Value = "10"
+                        linha.Cells(CInt(Campo(f, "dgChkAtivo").Index)).Value = True
+                        GetType(WF.DataGridView).GetMethod("OnCellValidated", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grelha, New Object() {New WF.DataGridViewCellEventArgs(CInt(Campo(f, "dgtAlimentacao").Index), linha.Index)})
+                        ' Sem o tipo de desconto 'Tabela' no ano, a aplicação em massa é recusada.
+                        Clica(Procura(Of WF.Button)(f, "btAplicarDescontos"))
+                        Clica(Procura(Of WF.Button)(f, "btGravar"))
+                    End Sub,
+                    Sub() Clica(Procura(Of WF.Button)(ctrl, "btConfigDescontos")))
+            Assert.True(_textos.Any(Function(t) t.Contains("Não tem configurado o tipo de desconto 'Tabela'")), String.Join(" | ", _textos))
+            Assert.Equal(15D, CDec(Escalar("SELECT (dados::json->>'TaxaAlimentacao')::numeric FROM tipostaxasdesconto WHERE id > @p0", maximo)))
+        Finally
+            Escalar("DELETE FROM tipostaxasdesconto WHERE id > @p0", maximo)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J09_AtividadeExtraNumPlano()
+        Dim api As New Global.Faturacao.API.V1.PlanosDePagamento(Faturacao.Web.ApplicationHelper.GetCnnStrIdent())
+        Dim plano As New Global.Faturacao.DBASE.Models.Planos.PlanoPagamento With {.Nome = "Plano K09 Natação", .AnoLetivo = 2026}
+        api.Save(plano)
+        Try
+            Dim lista = Separador("TabProdutos").Controls(0)
+            Janelas("JConfAtividadesExtraPlano",
+                    Sub(f)
+                        Dim grelha = Procura(Of WF.DataGridView)(f, "DGDados")
+                        Dim linha = grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.FkAtividade = 12)
+                        linha.Cells(CInt(Campo(f, "dgCmbPlano").Index)).Value = plano.Id
+                        Clica(Procura(Of WF.Button)(f, "btGravar"))
+                    End Sub,
+                    Sub() Clica(Procura(Of WF.Button)(lista, "btConfigurarAtividadesExtra")))
+            Assert.Empty(_textos)
+            Assert.Equal(plano.Id, CInt(Escalar("SELECT fkplano FROM atividadesextraplano WHERE anoletivo = 2026 AND fkatividade = 12")))
+        Finally
+            Escalar("UPDATE atividadesextraplano SET fkplano = 0 WHERE fkplano = @p0", plano.Id)
+            api.Delete(plano)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J31_DocumentosDeAdiantamento()
+        Dim tiposErp = CStr(Escalar("SELECT coalesce(json_agg(tipo_doc)::text, '[]') FROM ws_tipos_doc"))
+        Try
+            RepoeAcesso(
+                Sub()
+                    Dim ctrl = Separador("TabconfiguracoesGerais").Controls(0)
+                    Procura(Of WF.CheckBox)(ctrl, "chkUsarAdiantamentos").Checked = True
+                    Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "btGravarConfAdiantamento")))
+                    ' O tipo de recibo de adiantamento (RA) é criado no programa de faturação se ainda lá não existir.
+                    Assert.Contains(_textos, Function(t) t.Contains("Tipo de documento RA - Recibo de Adiantamento"))
+                    Assert.Equal("true", CStr(Escalar("SELECT dados::json->>'UsaDocsAdiantamentos' FROM acessoservico WHERE id = 1")))
+                    Assert.Equal(1L, CLng(Escalar("SELECT count(*) FROM ws_tipos_doc WHERE tipo_doc = 'RA'")))
+                End Sub)
+        Finally
+            Escalar("DELETE FROM ws_tipos_doc WHERE NOT (to_jsonb(tipo_doc) <@ @p0::jsonb)", tiposErp)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J32_PreInscricao()
+        RepoeAcesso(
+            Sub()
+                Dim ctrl = Separador("TabconfiguracoesGerais").Controls(0)
+                Procura(Of WF.CheckBox)(ctrl, "chkUsaRefeMB_PreInsc").Checked = True
+                Procura(Of WF.TextBox)(ctrl, "txtUrlAlunos").Text = "http://127.0.0.1:8090/alunos"
+                Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "btGravarConfPreInsc")))
+                Assert.Empty(_textos)
+                Assert.Equal("http://127.0.0.1:8090/alunos", CStr(Escalar("SELECT dados::json->>'EndPoint_Alunos' FROM acessoservico WHERE id = 1")))
+                Assert.Equal("true", CStr(Escalar("SELECT dados::json->>'UsaReferenciasPreInsc' FROM acessoservico WHERE id = 1")))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub J10_InscricoesNasAtividades()
+        Dim lista = Separador("TabProdutos").Controls(0)
+        Dim linhas As New List(Of String)
+        Janelas("JAtividadesExtra",
+                Sub(f)
+                    For Each r As WF.DataGridViewRow In Procura(Of WF.DataGridView)(f, "DGAtividades").Rows
+                        linhas.Add(String.Join("|", r.Cells.Cast(Of WF.DataGridViewCell)().Select(Function(c) CStr(c.Value))))
+                    Next
+                End Sub,
+                Sub() Clica(Procura(Of WF.Button)(lista, "btAtividades")))
+        Assert.Empty(_textos)
+        Assert.True(linhas.Count > 0 AndAlso linhas.All(Function(l) l.Contains("Teste")), String.Join(" / ", linhas))
+    End Sub
+
+End Class

@@ -1,0 +1,331 @@
+' Testes dos trabalhos próprios do menu geral (MenuFaturacaoDiversos) e dos ecrãs que só abrem a partir
+' da agenda (LAgenda) ou das Ferramentas, na base de dados PostgreSQL local. Os separadores só dos
+' utilizadores Inovar abrem-se chamando PopulateForm com UtilizadorInovar = True, como o programa da escola.
+Imports System.IO
+Imports System.Reflection
+Imports Xunit
+Imports WF = System.Windows.Forms
+
+Public Class DiversosTests
+
+    Private ReadOnly _textos As New List(Of String)
+    Private _janela As WF.Form
+
+    Public Sub New()
+        Host.Programa.CriaContexto()
+    End Sub
+
+#Region "Ajudas"
+
+    Private Shared Function Procura(Of T As WF.Control)(raiz As WF.Control, Optional nome As String = Nothing) As T
+        For Each c As WF.Control In raiz.Controls
+            If TypeOf c Is T AndAlso (nome Is Nothing OrElse c.Name = nome) Then Return CType(c, T)
+            Dim r = Procura(Of T)(c, nome)
+            If r IsNot Nothing Then Return r
+        Next
+        Return Nothing
+    End Function
+
+    Private Shared Function Campo(obj As Object, nome As String) As Object
+        Dim f = obj.GetType().GetField(nome, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.IgnoreCase)
+        If f IsNot Nothing Then Return f.GetValue(obj)
+        Return obj.GetType().GetProperty(nome, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.IgnoreCase).GetValue(obj)
+    End Function
+
+    Private Shared Sub Clica(botao As Object)
+        GetType(WF.Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(botao, New Object() {EventArgs.Empty})
+    End Sub
+
+    Private Shared Function TextoDe(c As WF.Control) As String
+        Dim s = c.Text
+        For Each f As WF.Control In c.Controls
+            s &= " " & TextoDe(f)
+        Next
+        Return s
+    End Function
+
+    ''' <summary>
+    ''' Enquanto corre, cada janela modal que se abre é passada à ação do seu nome (se houver) e
+    ''' fechada; o texto das outras (avisos, perguntas: respondidas com Sim) fica em _textos.
+    ''' </summary>
+    Private Sub Janelas(acoes As Dictionary(Of String, Action(Of WF.Form)), corre As Action)
+        Dim tratadas As New HashSet(Of WF.Form)
+        Dim contexto = System.Web.HttpContext.Current
+        Dim tm As New WF.Timer With {.Interval = 50}
+        AddHandler tm.Tick,
+            Sub()
+                For Each f In WF.Application.OpenForms.Cast(Of WF.Form)().ToList()
+                    If f Is _janela OrElse Not f.Visible OrElse Not f.Modal OrElse tratadas.Contains(f) Then Continue For
+                    If TypeOf f Is TaskBarEx.FrmProgressBar Then Continue For
+                    tratadas.Add(f)
+                    Dim janela = f
+                    f.BeginInvoke(New Action(
+                        Sub()
+                            System.Web.HttpContext.Current = contexto
+                            Try
+                                If acoes.ContainsKey(janela.GetType().Name) Then
+                                    acoes(janela.GetType().Name)(janela)
+                                Else
+                                    _textos.Add(TextoDe(janela))
+                                    Dim sim = Procura(Of WF.Button)(janela, "btnSim")
+                                    If sim IsNot Nothing Then Clica(sim)
+                                End If
+                            Catch ex As Exception
+                                _textos.Add("ERRO " & ex.ToString())
+                            End Try
+                            If Not janela.IsDisposed AndAlso janela.Visible Then janela.Close()
+                        End Sub))
+                Next
+            End Sub
+        tm.Start()
+        Try
+            corre()
+        Finally
+            tm.Stop()
+        End Try
+    End Sub
+
+    Private Sub Avisos(corre As Action)
+        Janelas(New Dictionary(Of String, Action(Of WF.Form)), corre)
+    End Sub
+
+    Private Shared Function Escalar(sql As String, ParamArray valores As Object()) As Object
+        Using c As New Npgsql.NpgsqlConnection(Faturacao.Web.ApplicationHelper.GetCnnStrIdent())
+            c.Open()
+            Using cmd As New Npgsql.NpgsqlCommand(sql, c)
+                For i = 0 To valores.Length - 1
+                    cmd.Parameters.AddWithValue("p" & i, valores(i))
+                Next
+                Return cmd.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' Abre o menu geral como o arranque, mas preenchido para um utilizador Inovar (os separadores
+    ''' Importar Pendentes Angola, Ferramentas, Serviços externos e Registo de e-mails).
+    ''' </summary>
+    Private Function AbreDiversosInovar(ano As Integer, anos As List(Of Integer)) As Object
+        Dim doArranque As Object = Host.Programa.AbreEntrada(New String() {"MenuFaturacaoDiversos"})
+        Dim menu As New Faturacao.Web.MenuFaturacaoDiversos
+        menu.DcAlunos = doArranque.DcAlunos
+        menu.PopulateForm(ano, anos, Faturacao.Web.SessionHelper.NIFEscola, "escola@escola.pt", True, System.Configuration.ConfigurationManager.ConnectionStrings("UtilizadoresCnnStr").ConnectionString, Faturacao.Web.SessionHelper.PKUtilizador, True,
+                          New Faturacao.ExternalServices.Domain.DadosEmailAlunos, 1.0, New List(Of Faturacao.DTOs.AtividadesExtraAluno))
+        _janela = New WF.Form With {.Width = 1280, .Height = 800}
+        menu.Dock = WF.DockStyle.Fill
+        _janela.Controls.Add(menu)
+        _janela.Show()
+        Return menu
+    End Function
+
+    Private Shared Sub Seleciona(menu As WF.Control, separador As String)
+        For Each tabs In {"TabControl1", "TabControl2"}
+            Dim t = Procura(Of WF.TabControl)(menu, tabs)
+            Dim p = t.TabPages.Cast(Of WF.TabPage)().FirstOrDefault(Function(x) x.Name = separador)
+            If p IsNot Nothing Then
+                t.SelectedTab = p
+                WF.Application.DoEvents()
+            End If
+        Next
+    End Sub
+
+#End Region
+
+    <Fact>
+    Public Sub D16_GravaETestaAcessoAoServicoExterno()
+        Dim original = CStr(Escalar("SELECT dados FROM acessoservico WHERE id = 1"))
+        Try
+            Dim menu As WF.Control = AbreDiversosInovar(Faturacao.Web.SessionHelper.AnoLetivoInteiro, New List(Of Integer))
+            Seleciona(menu, "TabServicos")
+            CType(Campo(menu, "txtNIF"), WF.TextBox).Text = ""
+            Avisos(Sub() Clica(Campo(menu, "BtGravar")))
+            Assert.Contains(_textos, Function(t) t.Contains("Indique o NIF"))
+            CType(Campo(menu, "txtNIF"), WF.TextBox).Text = "500000000"
+            CType(Campo(menu, "TxtSecret"), WF.TextBox).Text = "segredo-d16"
+            _textos.Clear()
+            Avisos(Sub() Clica(Campo(menu, "BtTestar")))
+            Assert.Contains(_textos, Function(t) t.Contains("Ligado com Sucesso"))
+            Assert.Equal("segredo-d16", CStr(Escalar("SELECT dados::json->>'Secret' FROM acessoservico WHERE id = 1")))
+        Finally
+            Escalar("UPDATE acessoservico SET dados = @p0 WHERE id = 1", original)
+            Faturacao.Web.ApplicationHelper.SetDadosAcesso()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub D12_ImportaPendentesAngolaDeExcel()
+        Dim menu As WF.Control = AbreDiversosInovar(2018, New List(Of Integer) From {2017, 2018})
+        Seleciona(menu, "TabProcDoc")
+        Seleciona(menu, "tabImportarPedentesAngola")
+        Dim ip As Object = Campo(menu, "ipendentesAngola")
+        Dim dlg = CType(Campo(ip, "OpenFileDialog1"), Gizmox.WebGUI.Forms.OpenFileDialog)
+        Dim escolhe = Sub(ficheiro As String)
+                          dlg.FileName = ficheiro
+                          Dim env = GetType(Gizmox.WebGUI.Forms.OpenFileDialog.FicheiroEnviado).GetConstructors(BindingFlags.Instance Or BindingFlags.NonPublic)(0).Invoke(New Object() {ficheiro})
+                          GetType(Gizmox.WebGUI.Forms.OpenFileDialog).GetField("_File", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(dlg, env)
+                          Avisos(Sub() ip.GetType().GetMethod("OpenFileDialog1_FileOk", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ip, New Object() {dlg, New ComponentModel.CancelEventArgs()}))
+                      End Sub
+        ' Um ficheiro que não é Excel: o aviso da verificação.
+        Dim txt = Path.Combine(Path.GetTempPath(), "dividas.txt")
+        File.WriteAllText(txt, "x")
+        escolhe(txt)
+        Assert.Contains(_textos, Function(t) t.Contains("São permitidos apenas Ficheiros do tipo Excel"))
+        ' O Excel do SIGE: processo, nome e os valores em dívida de 2017 e 2018.
+        Dim dt As New DataTable
+        For Each c In {"Processo", "Nome", "2017", "2018"}
+            dt.Columns.Add(c, GetType(String))
+        Next
+        dt.Rows.Add("101", "Ana Sofia Martins", "", "35")
+        dt.Rows.Add("102", "Bruno Miguel Costa", "", "-40")
+        Dim xlsx = Path.Combine(Path.GetTempPath(), "dividas.xlsx")
+        File.WriteAllBytes(xlsx, Faturacao.Helpers.Utils.ExportToNewByteArrayExcel2007(dt))
+        escolhe(xlsx)
+        Dim grelha = CType(Campo(ip, "DGPendentes"), WF.DataGridView)
+        Assert.Equal(2, grelha.Rows.Count)
+        ' Com as duas linhas o total é negativo: a verificação recusa.
+        For Each r As WF.DataGridViewRow In grelha.Rows : r.Cells(0).Value = True : Next
+        _textos.Clear()
+        Avisos(Sub() Clica(Campo(ip, "BtGravar")))
+        Assert.Contains(_textos, Function(t) t.Contains("O total deve ser superior a zero"))
+        ' Só a dívida da Ana: cria o documento pendente na agenda de 2018.
+        grelha.Rows(1).Cells(0).Value = False
+        _textos.Clear()
+        Dim antes = CLng(Escalar("SELECT count(*) FROM documentospendentescc"))
+        Try
+            Avisos(Sub() Clica(Campo(ip, "BtGravar")))
+            Assert.Contains(_textos, Function(t) t.Contains("Foram criados (1) documentos com sucesso"))
+            Assert.Equal(antes + 1, CLng(Escalar("SELECT count(*) FROM documentospendentescc")))
+        Finally
+            ' Os documentos criados no serviço de faturação, as suas linhas de pendente e as agendas de 2018.
+            Escalar("DELETE FROM documentospendentescc WHERE idagenda IN (SELECT id FROM agendas WHERE anoletivo = 2018)")
+            Escalar("CREATE TEMP TABLE docs_d12 AS SELECT DISTINCT id_doc FROM ws_linhas_documento WHERE descricao = @p0; " &
+                    "DELETE FROM ws_linhas_documento WHERE id_doc IN (SELECT id_doc FROM docs_d12); DELETE FROM ws_documentos WHERE id_doc IN (SELECT id_doc FROM docs_d12)", "importação sige 2018")
+            Escalar("DELETE FROM agendas WHERE anoletivo = 2018")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub D19_UtilizadoresNasConfiguracoes()
+        Dim original = Escalar("SELECT permite FROM permissoes_funcionario WHERE id_funcionario = 2 AND funcionalidade = 'AnularRc'")
+        Dim menu As WF.Control = AbreDiversosInovar(Faturacao.Web.SessionHelper.AnoLetivoInteiro, New List(Of Integer))
+        Try
+            Avisos(Sub() Seleciona(menu, "TabConfig"))
+            Dim conf As WF.Control = Campo(menu, "CtrConfiguracao1")
+            Dim tabs = Procura(Of WF.TabControl)(conf, "TabControlCofiguracoes")
+            Dim pagina = tabs.TabPages.Cast(Of WF.TabPage)().First(Function(p) p.Name = "tabPermissoes")
+            Avisos(Sub()
+                       tabs.SelectedTab = pagina
+                       WF.Application.DoEvents()
+                   End Sub)
+            Dim ctrl = pagina.Controls(0)
+            Procura(Of WF.CheckBox)(ctrl, "cbMostrarTodos").Checked = True
+            Dim grelha = Procura(Of WF.DataGridView)(ctrl, "dg")
+            Dim linha = grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) CStr(r.Cells(0).Value) = "Secretaria")
+            linha.Cells(CInt(Campo(ctrl, "colAnularRE").Index)).Value = True
+            Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "BtCriarDoc")))
+            Assert.Empty(_textos)
+            Assert.True(CBool(Escalar("SELECT permite FROM permissoes_funcionario WHERE id_funcionario = 2 AND funcionalidade = 'AnularRc'")))
+        Finally
+            Escalar("UPDATE permissoes_funcionario SET permite = @p0 WHERE id_funcionario = 2 AND funcionalidade = 'AnularRc'", If(original Is Nothing, False, CBool(original)))
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub D23_RegistoDeEnvioDeEmails()
+        Dim nome = "Cliente D23 " & DateTime.Now.ToString("HHmmssfff")
+        Dim docs As New List(Of Faturacao.Logs.Models.EnvioDeEmail.DocsEmail) From {New Faturacao.Logs.Models.EnvioDeEmail.DocsEmail With {.IDDoc = "D23-" & nome, .NumDoc = "FA A/23"}}
+        Dim logs As New Faturacao.Logs.LogsService()
+        logs.GravaLogEnvioDocumentoEmail(docs, "pais@escola.pt", "Não Enviado", "123456789", nome, "", "1", "Testes", "Administrador")
+        Dim menu As WF.Control = AbreDiversosInovar(Faturacao.Web.SessionHelper.AnoLetivoInteiro, New List(Of Integer))
+        Seleciona(menu, "TabLogEmails")
+        Dim ctrl As Object = Campo(menu, "ConsultaDeLogsEmail1")
+        CType(Campo(ctrl, "txtNome"), WF.TextBox).Text = nome
+        Avisos(Sub() Clica(Campo(ctrl, "tbnFiltrar")))
+        Assert.Contains(nome, TextoDeGrelhas(CType(Campo(ctrl, "listaEmails1"), WF.Control)))
+        ' Sem registos marcados: o aviso da verificação.
+        Avisos(Sub() Clica(Campo(ctrl, "btEnviarEmail")))
+        Assert.Contains(_textos, Function(t) t.Contains("Não existem registos selecionados para envio de e-mail"))
+    End Sub
+
+    Private Shared Function TextoDeGrelhas(raiz As WF.Control) As String
+        Dim s = ""
+        For Each c As WF.Control In raiz.Controls
+            If TypeOf c Is WF.DataGridView Then
+                For Each r As WF.DataGridViewRow In CType(c, WF.DataGridView).Rows
+                    For Each cel As WF.DataGridViewCell In r.Cells
+                        s &= " " & Convert.ToString(cel.Value)
+                    Next
+                Next
+            End If
+            s &= TextoDeGrelhas(c)
+        Next
+        Return s
+    End Function
+
+    <Fact>
+    Public Sub S4_FerramentasAbremOsSeusEcras()
+        Dim menu As WF.Control = AbreDiversosInovar(Faturacao.Web.SessionHelper.AnoLetivoInteiro, New List(Of Integer))
+        Avisos(Sub() Seleciona(menu, "TabFerramentas"))
+        Dim ferr As WF.Control = Campo(menu, "Ferramentas1")
+        Dim tabs = Procura(Of WF.TabControl)(ferr, "TabControlFerramentas")
+        For Each nome In {"TabCtrlCorrigeDocumentos", "TabCtrMovimentosTesouraria", "TabCtrAlterarEstadoCobranca", "TabCtrLogPagamentosMB"}
+            Dim p = tabs.TabPages.Cast(Of WF.TabPage)().First(Function(x) x.Name = nome)
+            Avisos(Sub()
+                       tabs.SelectedTab = p
+                       WF.Application.DoEvents()
+                   End Sub)
+            Assert.True(p.Controls.Count > 0, nome)
+        Next
+        ' Recuperar recibos abre a janela que contém CtrlCorrigeRecibos.
+        Dim abriu = False
+        Janelas(New Dictionary(Of String, Action(Of WF.Form)) From {{"JRecuperarRecibos", Sub(f) abriu = Procura(Of Faturacao.Web.CtrlCorrigeRecibos)(f) IsNot Nothing}},
+                Sub() Clica(Campo(ferr, "btRecuperarRecibos")))
+        Assert.True(abriu, String.Join(" | ", _textos))
+        Assert.Empty(_textos)
+    End Sub
+
+    <Fact>
+    Public Sub S4_AgendaAbreGestaoDeDocumentos()
+        Dim ano = Faturacao.Web.SessionHelper.AnoLetivoInteiro
+        Dim ag As New Faturacao.DBASE.Services.Agendas.AgendaService()
+        Dim criada As Faturacao.DBASE.Models.Agenda.Agenda = Nothing
+        If ag.GetAgenda(1, ano) Is Nothing Then criada = ag.SaveAgenda(New Faturacao.DBASE.Models.Agenda.Agenda(0, ano, 1, ""), "testes")
+        ' As notas de pagamento só aparecem a utilizadores Inovar (ou escolas de Moçambique).
+        Faturacao.Web.SessionHelper.TipoUtilizadorInovar = True
+        Try
+            Dim menu = Host.Programa.AbreEntrada(New String() {"MenuFaturacao", "1"})
+            _janela = New WF.Form With {.Width = 1280, .Height = 800}
+            menu.Dock = WF.DockStyle.Fill
+            _janela.Controls.Add(menu)
+            _janela.Show()
+            Dim tabs = CType(menu.Controls.Find("TabControl1", True).First(), WF.TabControl)
+            Avisos(Sub()
+                       tabs.SelectedIndex = 1
+                       WF.Application.DoEvents()
+                   End Sub)
+            Dim lg = menu.Controls.Find("LAgenda1", True).First()
+            ' "Documentos" da agenda: a gestão de documentos com os separadores de consulta.
+            Dim abertos As New List(Of String)
+            Janelas(New Dictionary(Of String, Action(Of WF.Form)) From {
+                    {"JGestaoDocumentos", Sub(f)
+                                              Dim t = Procura(Of WF.TabControl)(f, "TabControl1")
+                                              For Each p In t.TabPages.Cast(Of WF.TabPage)().ToList()
+                                                  t.SelectedTab = p
+                                                  WF.Application.DoEvents()
+                                                  For Each c As WF.Control In p.Controls
+                                                      abertos.Add(c.GetType().Name)
+                                                  Next
+                                              Next
+                                          End Sub}},
+                Sub() Clica(Campo(lg, "BtDocumentos")))
+            Assert.Empty(_textos)
+            For Each ecra In {"ConsultaLiquidacoes", "ConsultaNotasCredito", "ConsultaNotasDebito", "ConsultaNotasLancamento", "ConsultaNotasPagamento"}
+                Assert.Contains(ecra, abertos)
+            Next
+        Finally
+            Faturacao.Web.SessionHelper.TipoUtilizadorInovar = False
+            If criada IsNot Nothing Then Escalar("DELETE FROM agendas WHERE id = @p0", criada.ID)
+        End Try
+    End Sub
+
+End Class
