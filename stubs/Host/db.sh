@@ -14,5 +14,4 @@ su postgres -c "psql -qtAc \"SELECT 1 FROM pg_database WHERE datname='faturacao'
   su postgres -c "psql -qc 'CREATE DATABASE faturacao OWNER faturacao'"
 export PGPASSWORD=faturacao PGOPTIONS="--client-min-messages=warning"
 psql -q -h 127.0.0.1 -U faturacao -d faturacao -v ON_ERROR_STOP=1 -f ../../Faturacao/Database/schema.sql >/dev/null
-for f in ../../Faturacao/Database/parts/*.sql; do [ -e "$f" ] && psql -q -h 127.0.0.1 -U faturacao -d faturacao -v ON_ERROR_STOP=1 -f "$f" >/dev/null; done
 psql -q -h 127.0.0.1 -U faturacao -d faturacao -v ON_ERROR_STOP=1 -f escola.sql >/dev/null
