@@ -9,7 +9,7 @@ Imports Faturacao.ExternalServices.WebServiceFaturacao.Documentos
 Imports Xunit
 Imports WF = System.Windows.Forms
 
-Public Class ContasCorrentesTests
+Partial Public Class ContasCorrentesTests
 
     Private Const Cnn As String = "Host=127.0.0.1;Port=5432;Database=faturacao;Username=faturacao;Password=faturacao"
     Private ReadOnly _menu As Faturacao.Web.MenuContasCorrentes
