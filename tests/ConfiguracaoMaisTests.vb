@@ -171,7 +171,7 @@ Public Class ConfiguracaoMaisTests
         Return "http://127.0.0.1:" & CType(servidor.LocalEndpoint, Net.IPEndPoint).Port & "/"
     End Function
 
-    <Fact(Skip:="Depende de dados que uma base nova ainda não tem; por acertar")>
+    <Fact>
     Public Sub J20_CriaTipoDeDocumento()
         RepoeAcesso(
             Sub()
@@ -194,14 +194,14 @@ Public Class ConfiguracaoMaisTests
             End Sub)
     End Sub
 
-    <Fact(Skip:="Depende de dados que uma base nova ainda não tem; por acertar")>
+    <Fact>
     Public Sub J21_VerificaTipoAUL()
         Dim ctrl = Separador("TabDocumentosSeries").Controls(0)
         Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "btVerificarAUL")))
         Assert.Contains(_textos, Function(t) t.Contains("auto-liquidação"))
     End Sub
 
-    <Fact(Skip:="Depende de dados que uma base nova ainda não tem; por acertar")>
+    <Fact>
     Public Sub J25_MensagemDeEmailDeOutroTipo()
         RepoeAcesso(
             Sub()
@@ -222,7 +222,7 @@ Public Class ConfiguracaoMaisTests
             End Sub)
     End Sub
 
-    <Fact(Skip:="Depende de dados que uma base nova ainda não tem; por acertar")>
+    <Fact>
     Public Sub J27_TestaAcessoAoServico()
         RepoeAcesso(
             Sub()
@@ -248,7 +248,7 @@ Public Class ConfiguracaoMaisTests
         End Try
     End Sub
 
-    <Fact(Skip:="Depende de dados que uma base nova ainda não tem; por acertar")>
+    <Fact>
     Public Sub J30_IbanDedicado()
         RepoeAcesso(
             Sub()
@@ -264,7 +264,7 @@ Public Class ConfiguracaoMaisTests
             End Sub)
     End Sub
 
-    <Fact(Skip:="Depende de dados que uma base nova ainda não tem; por acertar")>
+    <Fact>
     Public Sub J33_ModosDePagamentoPorBanco()
         RepoeConfGerais(
             Sub()
@@ -283,7 +283,7 @@ Public Class ConfiguracaoMaisTests
             End Sub)
     End Sub
 
-    <Fact(Skip:="Depende de dados que uma base nova ainda não tem; por acertar")>
+    <Fact>
     Public Sub J34_ListaDeIbans()
         RepoeConfGerais(
             Sub()
@@ -303,7 +303,7 @@ Public Class ConfiguracaoMaisTests
             End Sub)
     End Sub
 
-    <Fact(Skip:="Depende de dados que uma base nova ainda não tem; por acertar")>
+    <Fact>
     Public Sub J23_ComunicaSeriesAAT()
         Dim series = CStr(Escalar("SELECT coalesce(json_agg(json_build_array(tipo_doc, serie, codigo_at, estado_com, resposta_at))::text, '[]') FROM ws_series"))
         Try
@@ -329,7 +329,7 @@ Public Class ConfiguracaoMaisTests
         End Try
     End Sub
 
-    <Fact(Skip:="Depende de dados que uma base nova ainda não tem; por acertar")>
+    <Fact>
     Public Sub J05_EscolheProdutosExternos()
         Try
             RepoeAcesso(
@@ -356,7 +356,7 @@ Public Class ConfiguracaoMaisTests
         End Try
     End Sub
 
-    <Fact(Skip:="Depende de dados que uma base nova ainda não tem; por acertar")>
+    <Fact>
     Public Sub J07_ProdutoDeAlimentacaoPorNivel()
         Dim maximo = CLng(Escalar("SELECT coalesce(max(id), 0) FROM confprodutociclo"))
         Dim acesso = Escalar("SELECT dados FROM acessoservico WHERE id = 1")
@@ -391,7 +391,7 @@ Public Class ConfiguracaoMaisTests
         End Try
     End Sub
 
-    <Fact(Skip:="Depende de dados que uma base nova ainda não tem; por acertar")>
+    <Fact>
     Public Sub J35_TabelaDeTaxasDeDesconto()
         Dim maximo = CLng(Escalar("SELECT coalesce(max(id), 0) FROM tipostaxasdesconto"))
         Try
@@ -440,7 +440,7 @@ Public Class ConfiguracaoMaisTests
         End Try
     End Sub
 
-    <Fact(Skip:="Depende de dados que uma base nova ainda não tem; por acertar")>
+    <Fact>
     Public Sub J31_DocumentosDeAdiantamento()
         Dim tiposErp = CStr(Escalar("SELECT coalesce(json_agg(tipo_doc)::text, '[]') FROM ws_tipos_doc"))
         Try
@@ -459,7 +459,7 @@ Public Class ConfiguracaoMaisTests
         End Try
     End Sub
 
-    <Fact(Skip:="Depende de dados que uma base nova ainda não tem; por acertar")>
+    <Fact>
     Public Sub J32_PreInscricao()
         RepoeAcesso(
             Sub()

@@ -432,7 +432,7 @@ Public Class ConfiguracaoTests
         Assert.Contains("AuditFile", File.ReadAllText(novos(0)))
     End Sub
 
-    <Fact(Skip:="Depende de dados que uma base nova ainda não tem; por acertar")>
+    <Fact>
     Public Sub J29_ConfiguracoesGerais()
         Dim original = Escalar("SELECT dados FROM configuracoes_gerais WHERE id = 1")
         Dim acesso = Escalar("SELECT dados FROM acessoservico WHERE id = 1")
@@ -503,7 +503,7 @@ Public Class ConfiguracaoTests
         End Try
     End Sub
 
-    <Fact(Skip:="Depende de dados que uma base nova ainda não tem; por acertar")>
+    <Fact>
     Public Sub J17_AplicaPlanoAosAlunos()
         Dim nome = "Plano K " & DateTime.Now.ToString("HHmmssfff")
         Dim ref = "TK" & DateTime.Now.ToString("HHmmssfff")
@@ -613,7 +613,7 @@ Public Class ConfiguracaoTests
         End Try
     End Sub
 
-    <Fact(Skip:="Depende de dados que uma base nova ainda não tem; por acertar")>
+    <Fact>
     Public Sub J19_SeriePorDefeitoDosTiposDeDocumento()
         Dim acesso = Escalar("SELECT dados FROM acessoservico WHERE id = 1")
         Dim planos = CStr(Escalar("SELECT coalesce(json_agg(json_build_array(id, dados))::text, '[]') FROM planospagamento"))

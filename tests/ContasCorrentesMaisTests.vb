@@ -60,7 +60,7 @@ Partial Public Class ContasCorrentesTests
 
 #End Region
 
-    <Fact(Skip:="Depende de dados que uma base nova ainda não tem; por acertar")>
+    <Fact>
     Public Sub CriaNovoDocumentoPendenteDoCliente()
         Dim nif = NovoNif()
         Dim msg As String = ""
@@ -83,7 +83,7 @@ Partial Public Class ContasCorrentesTests
         Assert.Equal(1, Campo(Of WF.DataGridView)(op, "DGPendentes").Rows.Count)
     End Sub
 
-    <Fact(Skip:="Depende de dados que uma base nova ainda não tem; por acertar")>
+    <Fact>
     Public Sub EmiteReciboDeUmaLinhaCobradaPelaAgenda()
         Dim ags As New Faturacao.DBASE.Services.Agendas.AgendaService()
         Dim ag = ags.GetAgendasAluno(1).FirstOrDefault()
@@ -151,7 +151,7 @@ Partial Public Class ContasCorrentesTests
         Return f
     End Function
 
-    <Fact(Skip:="Depende de dados que uma base nova ainda não tem; por acertar")>
+    <Fact>
     Public Sub ImportaPendentesDeUmFicheiroExcel()
         Dim proc = CStr(Escalar("SELECT numeroprocesso::text FROM i_identaluno WHERE pk_identaluno = 1"))
         Dim antes = CLng(Escalar("SELECT count(*) FROM ws_documentos WHERE tipo_doc = 'NL'"))

@@ -264,7 +264,7 @@ Partial Public Class ContasCorrentesTests
 
 #End Region
 
-    <Fact(Skip:="Depende de dados que uma base nova ainda não tem; por acertar")>
+    <Fact>
     Public Sub RegularizaPendentesDoClienteComRecibo()
         Dim nif = NovoNif()
         Dim fa = Fatura(nif, "Cliente CC recibo", 80D)
@@ -277,7 +277,7 @@ Partial Public Class ContasCorrentesTests
         Assert.Equal(1L, CLng(Escalar("SELECT count(*) FROM ws_documentos WHERE nif = @p0 AND tipo_doc = 'REC'", nif)))
     End Sub
 
-    <Fact(Skip:="Depende de dados que uma base nova ainda não tem; por acertar")>
+    <Fact>
     Public Sub RegularizarSemLinhasMarcadasAvisa()
         Dim nif = NovoNif()
         Fatura(nif, "Cliente CC sem linhas", 10D)
@@ -341,8 +341,9 @@ Partial Public Class ContasCorrentesTests
         Assert.Contains("""TotalmenteRejeitada"":true", DadosRemessa(id))
     End Sub
 
-    <Fact(Skip:="Depende de dados que uma base nova ainda não tem; por acertar")>
+    <Fact>
     Public Sub EmiteRecibosDasCobrancasEfetuadas()
+        Assert.True(New WsFaturacaoDocumentosV3(Nothing).ComunicarSeries(New Faturacao.API.V1.AcessoAoServico(Cnn).GetListaSeries(), "escola", "senha").Success)
         Dim fa = FaturaDD(NovoNif(), 41D)
         Dim id = NovaCobranca(DebitoDirecto(), fa)
         Dim cb = DebitoDirecto()
@@ -394,7 +395,7 @@ Partial Public Class ContasCorrentesTests
         Assert.True(CLng(Escalar("SELECT count(*) FROM linhasremessa WHERE iddocorig = @p0 AND idremessa > @p1", fa.IDdoc, id)) = 1, String.Join(" | ", _textos))
     End Sub
 
-    <Fact(Skip:="Depende de dados que uma base nova ainda não tem; por acertar")>
+    <Fact>
     Public Sub LancaPendenteOutros()
         Dim nif = NovoNif()
         Dim msg As String = ""

@@ -152,7 +152,7 @@ Public Class DiversosTests
         End Try
     End Sub
 
-    <Fact(Skip:="Depende de dados que uma base nova ainda não tem; por acertar")>
+    <Fact>
     Public Sub D12_ImportaPendentesAngolaDeExcel()
         Dim menu As WF.Control = AbreDiversosInovar(2018, New List(Of Integer) From {2017, 2018})
         Seleciona(menu, "TabProcDoc")

@@ -344,7 +344,7 @@ Public Class FaturacaoAlunoMaisTests
     End Sub
 
     ' C5: as linhas marcadas são faturadas: JDadosFaturar > DocumentosService.CriaDocumentoVendaAgenda > JResultadosFaturacao.
-    <Fact(Skip:="Depende de dados que uma base nova ainda não tem; por acertar")>
+    <Fact>
     Public Sub C5_FaturaAsLinhasMarcadasDaAgenda()
         ' o aluno 3 (NIF válido), que já tem agenda nos testes do processamento: o aluno 1 fica com linhas por faturar
         ' (as notas de crédito do C8 copiam-nas) e o aluno 2 sem agenda (validações do menu de vendas)

@@ -509,7 +509,7 @@ Public Class FaturacaoAlunoTests
     End Sub
 
     ' C7: no separador Faturação, "Adiantamento" > JCriarFaturasAdiantamentoAgenda cria a fatura com a linha indicada.
-    <Fact(Skip:="Depende de dados que uma base nova ainda não tem; por acertar")>
+    <Fact>
     Public Sub C7_EmiteFaturaDeAdiantamentoDaAgenda()
         Dim antes = MudaNifAluno(NifValido)
         Try
@@ -544,7 +544,7 @@ Public Class FaturacaoAlunoTests
     End Sub
 
     ' C8: "Nota de crédito" > JNotasCredito copia as linhas da agenda (JEscolherLinhas) e cria a nota de crédito.
-    <Fact(Skip:="Depende de dados que uma base nova ainda não tem; por acertar")>
+    <Fact>
     Public Sub C8_EmiteNotaDeCreditoComLinhasDaAgenda()
         Dim antes = MudaNifAluno(NifValido)
         Try

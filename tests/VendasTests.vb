@@ -240,7 +240,7 @@ Public Class VendasTests
         Return f
     End Function
 
-    <Fact(Skip:="Depende de dados que uma base nova ainda não tem; por acertar")>
+    <Fact>
     Public Sub EstatisticaDeVendasPedeTiposEGeraPdf()
         Fatura("213456788", "Bruno Miguel Costa", 50D)
         Dim antes = Date.Now.AddSeconds(-1)
@@ -337,7 +337,7 @@ Public Class VendasTests
         Assert.True(File.Exists(planos) AndAlso File.Exists(produtos), String.Join(" | ", _textos))
     End Sub
 
-    <Fact(Skip:="Depende de dados que uma base nova ainda não tem; por acertar")>
+    <Fact>
     Public Sub RelacaoDeDocumentosExportaImprimeEAnula()
         Dim doc = Fatura("213456788", "Bruno Miguel Costa", 61D)
         Dim xls = Novo("Documentos.xls")
@@ -363,7 +363,7 @@ Public Class VendasTests
         Assert.True(CBool(Valor("SELECT anulado FROM ws_documentos WHERE id_doc = @p", doc.IDdoc)), String.Join(" | ", _textos))
     End Sub
 
-    <Fact(Skip:="Depende de dados que uma base nova ainda não tem; por acertar")>
+    <Fact>
     Public Sub MultasSobreDocumentosEmAtrasoEResultadosImpressos()
         Dim pdf = Novo("Documentos.pdf")
         Ao(Of Faturacao.Web.JOcoesVia)(Sub(v) Clica(Procura(Of WF.Button)(v, "BtConfirmar")))
@@ -404,7 +404,7 @@ Public Class VendasTests
         Return doc
     End Function
 
-    <Fact(Skip:="Depende de dados que uma base nova ainda não tem; por acertar")>
+    <Fact>
     Public Sub ResultadosEnviamPorEmailEPedemDocumentosParaReferencias()
         Dim recebidas As New List(Of String)
         Dim recetor = RecetorSmtp(recebidas)
@@ -653,7 +653,7 @@ Public Class VendasTests
         Assert.NotEmpty(logs)
     End Sub
 
-    <Fact(Skip:="Depende de dados que uma base nova ainda não tem; por acertar")>
+    <Fact>
     Public Sub ProcessamentoDasAgendasEmiteDocumentosENotasDeCredito()
         ' A escola já comunicou à AT as séries da fatura e da nota de crédito.
         Assert.True(New WsFaturacaoDocumentosV3(Nothing).ComunicarSeries(New List(Of SeriesDocs) From {New SeriesDocs With {.TipoDoc = "FA", .Serie = "A"}, New SeriesDocs With {.TipoDoc = "NC", .Serie = "A"}}, "escola", "senha").Success)
@@ -715,7 +715,7 @@ Public Class VendasTests
         Assert.Equal(1L, CLng(Valor("SELECT count(*) FROM ws_linhas_documento l JOIN ws_documentos d ON d.id_doc = l.id_doc WHERE d.tipo_doc = 'NC' AND l.id_doc_origem = @p", gravada.IDdoc)))
     End Sub
 
-    <Fact(Skip:="Depende de dados que uma base nova ainda não tem; por acertar")>
+    <Fact>
     Public Sub VendaAvulsaEmiteODocumentoDoCliente()
         Dim artigos As New Faturacao.API.V1.ArtigosServicos(Faturacao.Web.ApplicationHelper.GetCnnStrIdent())
         Dim caderno = artigos.GetDcArtigos().Values.FirstOrDefault(Function(a) a.Referencia = "CADERNO")
