@@ -6,15 +6,16 @@ Imports System.Reflection
 Imports Xunit
 Imports WF = System.Windows.Forms
 
-Public Class ConfiguracaoTests
+' Abre o menu de configuração pelo arranque (com a entrada dada) e conduz os seus ecrãs; base das classes de testes deste menu.
+Public MustInherit Class TestesDoMenuConfiguracao
 
-    Private ReadOnly _janela As WF.Form
-    Private ReadOnly _menu As WF.Control
-    Private ReadOnly _textos As New List(Of String)
+    Protected ReadOnly _janela As WF.Form
+    Protected ReadOnly _menu As WF.Control
+    Protected ReadOnly _textos As New List(Of String)
 
-    Public Sub New()
+    Protected Sub New(ParamArray entrada As String())
         Host.Programa.CriaContexto()
-        _janela = CType(Host.Programa.AbreEntrada(New String() {"FormConf"}), WF.Form)
+        _janela = CType(Host.Programa.AbreEntrada(entrada), WF.Form)
         _janela.Show()
         _menu = Procura(Of WF.Control)(_janela, "MenuConfiguracao1")
     End Sub
@@ -22,7 +23,7 @@ Public Class ConfiguracaoTests
 #Region "Ajudas"
 
     ''' <summary>Primeiro controlo do tipo T (e com o nome dado, se dado) dentro de raiz.</summary>
-    Private Shared Function Procura(Of T As WF.Control)(raiz As WF.Control, Optional nome As String = Nothing) As T
+    Protected Shared Function Procura(Of T As WF.Control)(raiz As WF.Control, Optional nome As String = Nothing) As T
         For Each c As WF.Control In raiz.Controls
             If TypeOf c Is T AndAlso (nome Is Nothing OrElse c.Name = nome) Then Return CType(c, T)
             Dim r = Procura(Of T)(c, nome)
@@ -31,23 +32,23 @@ Public Class ConfiguracaoTests
         Return Nothing
     End Function
 
-    Private Shared Function Campo(obj As Object, nome As String) As Object
+    Protected Shared Function Campo(obj As Object, nome As String) As Object
         Dim f = obj.GetType().GetField(nome, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.IgnoreCase)
         If f IsNot Nothing Then Return f.GetValue(obj)
         Return obj.GetType().GetProperty(nome, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.IgnoreCase).GetValue(obj)
     End Function
 
     ''' <summary>Carrega num botão como o utilizador (dispara o Click).</summary>
-    Private Shared Sub Clica(botao As Object)
+    Protected Shared Sub Clica(botao As Object)
         GetType(WF.Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(botao, New Object() {EventArgs.Empty})
     End Sub
 
     ''' <summary>Carrega na célula (linha, coluna) de uma grelha.</summary>
-    Private Shared Sub ClicaCelula(grelha As WF.DataGridView, linha As Integer, coluna As Integer)
+    Protected Shared Sub ClicaCelula(grelha As WF.DataGridView, linha As Integer, coluna As Integer)
         GetType(WF.DataGridView).GetMethod("OnCellContentClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grelha, New Object() {New WF.DataGridViewCellEventArgs(coluna, linha)})
     End Sub
 
-    Private Function Separador(nome As String) As WF.TabPage
+    Protected Function Separador(nome As String) As WF.TabPage
         Dim tabs = Procura(Of WF.TabControl)(_menu, "tabPages")
         Dim pagina = tabs.TabPages.Cast(Of WF.TabPage)().First(Function(p) p.Name = nome)
         tabs.SelectedTab = pagina
@@ -55,7 +56,7 @@ Public Class ConfiguracaoTests
         Return pagina
     End Function
 
-    Private Shared Function TextoDe(c As WF.Control) As String
+    Protected Shared Function TextoDe(c As WF.Control) As String
         Dim s = c.Text
         For Each f As WF.Control In c.Controls
             s &= " " & TextoDe(f)
@@ -67,12 +68,12 @@ Public Class ConfiguracaoTests
     ''' Enquanto corre, cada janela modal que se abre e se chama nome é passada a acao e fechada; o
     ''' texto das outras (avisos, perguntas: respondidas com Sim) fica em _textos.
     ''' </summary>
-    Private Sub Janelas(nome As String, acao As Action(Of WF.Form), corre As Action)
+    Protected Sub Janelas(nome As String, acao As Action(Of WF.Form), corre As Action)
         Janelas(New Dictionary(Of String, Action(Of WF.Form)) From {{nome, acao}}, corre)
     End Sub
 
     ''' <summary>Como a anterior, com uma ação por nome de janela.</summary>
-    Private Sub Janelas(acoes As Dictionary(Of String, Action(Of WF.Form)), corre As Action)
+    Protected Sub Janelas(acoes As Dictionary(Of String, Action(Of WF.Form)), corre As Action)
         Dim tratadas As New HashSet(Of WF.Form)
         Dim contexto = System.Web.HttpContext.Current
         Dim tm As New WF.Timer With {.Interval = 50}
@@ -110,11 +111,11 @@ Public Class ConfiguracaoTests
         End Try
     End Sub
 
-    Private Sub Avisos(corre As Action)
+    Protected Sub Avisos(corre As Action)
         Janelas("", Nothing, corre)
     End Sub
 
-    Private Shared Function Escalar(sql As String, ParamArray valores As Object()) As Object
+    Protected Shared Function Escalar(sql As String, ParamArray valores As Object()) As Object
         Using c As New Npgsql.NpgsqlConnection(Faturacao.Web.ApplicationHelper.GetCnnStrIdent())
             c.Open()
             Using cmd As New Npgsql.NpgsqlCommand(sql, c)
@@ -127,6 +128,15 @@ Public Class ConfiguracaoTests
     End Function
 
 #End Region
+
+End Class
+
+Public Class ConfiguracaoTests
+    Inherits TestesDoMenuConfiguracao
+
+    Public Sub New()
+        MyBase.New("FormConf")
+    End Sub
 
     <Fact>
     Public Sub CadaSeparadorAbreSemErros()
@@ -448,7 +458,7 @@ Public Class ConfiguracaoTests
             Assert.Contains(_textos, Function(t) t.Contains("Gravado com sucesso"))
             Assert.Equal("true", CStr(Escalar("SELECT dados::json->>'PermitirAnularFASoNoMes' FROM configuracoes_gerais WHERE id = 1")))
         Finally
-            Escalar("UPDATE configuracoes_gerais SET dados = @p0 WHERE id = 1", original)
+            If original IsNot Nothing Then Escalar("UPDATE configuracoes_gerais SET dados = @p0 WHERE id = 1", original)
             Escalar("UPDATE acessoservico SET dados = @p0 WHERE id = 1", acesso)
             Faturacao.Web.ApplicationHelper.SetDadosAcesso()
         End Try

@@ -6,7 +6,7 @@ Imports Faturacao.ExternalServices.Domain
 Imports Xunit
 Imports WF = System.Windows.Forms
 
-Public Class FaturacaoAlunoTests
+Partial Public Class FaturacaoAlunoTests
 
     Private Const IdAluno As Integer = 1
     Private Const NifValido As String = "245831720"
@@ -109,9 +109,9 @@ Public Class FaturacaoAlunoTests
     End Sub
 
     ''' <summary>Abre o menu do aluno (MenuFaturacao) como o arranque o faz, numa janela.</summary>
-    Private Shared Function AbreMenu(Optional inovar As Boolean = False) As WF.Control
+    Private Shared Function AbreMenu(Optional inovar As Boolean = False, Optional idAluno As Integer = IdAluno) As WF.Control
         Faturacao.Web.SessionHelper.TipoUtilizadorInovar = inovar
-        Dim menu = Host.Programa.AbreEntrada(New String() {"MenuFaturacao", IdAluno.ToString()})
+        Dim menu = Host.Programa.AbreEntrada(New String() {"MenuFaturacao", idAluno.ToString()})
         Dim janela As New WF.Form With {.Width = 1280, .Height = 800}
         Janelas.Add(janela)
         menu.Dock = WF.DockStyle.Fill
