@@ -69,3 +69,10 @@ INSERT INTO artigos (referencia, dados) SELECT v.r, v.d FROM (VALUES
  ('MENSALIDADE', '{"Referencia":"MENSALIDADE","Descricao":"Mensalidade","Preco":250,"Iva":0,"CodIva":"ISE","IvaTexto":"0","TaxaIva":0,"Unidade":"UN","IvaIncluido":true,"MotivoIsencao":"M07","TipoDesc":1}'),
  ('ALMOCO', '{"Referencia":"ALMOCO","Descricao":"Almoço","Preco":3.5,"Iva":0,"CodIva":"ISE","IvaTexto":"0","TaxaIva":0,"Unidade":"UN","IvaIncluido":true,"MotivoIsencao":"M07","TipoDesc":1}')) v(r, d)
 WHERE NOT EXISTS (SELECT 1 FROM artigos WHERE referencia = v.r);
+
+-- Agendas do ano letivo da demonstração (2026), uma por aluno
+INSERT INTO agendas (id, idaluno, anoletivo, nif, dados) SELECT v.id, v.id, 2026, v.nif,
+ '{"ID":' || v.id || ',"AnoLetivo":2026,"IdAluno":' || v.id || ',"NIF":"' || v.nif || '","NumProcesso":"","IdDesconto":0,"Periodicidade":0}'
+FROM (VALUES (1, '245831720'), (2, '213456788'), (3, '232115478')) v(id, nif)
+WHERE NOT EXISTS (SELECT 1 FROM agendas a WHERE a.idaluno = v.id AND a.anoletivo = 2026);
+SELECT setval(pg_get_serial_sequence('agendas', 'id'), (SELECT MAX(id) FROM agendas));
