@@ -162,4 +162,53 @@ Partial Public Class FaturacaoAlunoTests
         End Using
     End Sub
 
+    ' C4 (utilizador Inovar): "M" > JMultiproduto recusa linhas sem referência, guarda o lançamento tipo
+    ' (JEditarDescricao), volta a carregá-lo (JLancTipoMultiProduto) e aplica as suas linhas à agenda.
+    <Fact>
+    Public Sub C4_AplicaVariosProdutosDeUmLancamentoTipo()
+        Dim antes = MudaNifAluno(NifValido)
+        Dim nome = "Lanche " & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Try
+            Dim almocos = LinhasComDescricao("Almoço").Count
+            Using resp As New Respondedor()
+                resp.Acoes("JEditarDescricao") = Sub(f)
+                                                     Ctl(f, "txtDescricao").Text = nome
+                                                     Clica(Ctl(f, "BtGravar"))
+                                                 End Sub
+                resp.Acoes("JLancTipoMultiProduto") = Sub(f)
+                                                          Dim cb = CType(Ctl(f, "cmbDescricao"), WF.ComboBox)
+                                                          cb.Focus()
+                                                          cb.SelectedIndex = cb.FindStringExact(nome)
+                                                          Clica(Ctl(f, "BtOk"))
+                                                      End Sub
+                resp.Acoes("JMultiproduto") = Sub(f)
+                                                  Dim g = CType(Ctl(f, "DGLinhas"), WF.DataGridView)
+                                                  Clica(Ctl(f, "btGravar"))
+                                                  Clica(Ctl(f, "btAdicionar"))
+                                                  Clica(Ctl(f, "btGravar"))
+                                                  g.Rows(0).Cells("dgtReferencia").Value = "ALMOCO"
+                                                  Clica(Ctl(f, "btGuardarLancamento"))
+                                                  g.Rows.Clear()
+                                                  Clica(Ctl(f, "btLancamentosGravados"))
+                                                  Assert.Equal(1, g.Rows.Count)
+                                                  Clica(Ctl(f, "btGravar"))
+                                              End Sub
+                Dim lg = Ctl(AbreSeparador(AbreMenu(inovar:=True), 1), "LAgenda1")
+                Clica(Ctl(lg, "BtMultiproduto"))
+                Espera()
+                Assert.True(resp.Mostrou("W: Não existem produtos para gravar na agenda"), String.Join(" / ", resp.Registo))
+                Assert.True(resp.Mostrou("W: Existem linhas com produtos sem referência"), String.Join(" / ", resp.Registo))
+                Assert.True(resp.Mostrou("W: Gravado com sucesso"), String.Join(" / ", resp.Registo))
+                Assert.True(LinhasComDescricao("Almoço").Count = almocos + 1, String.Join(" / ", resp.Registo))
+            End Using
+        Finally
+            Dim prods As New Faturacao.DBASE.Services.ProdutosGeralService
+            For Each lt In prods.GetListaLancTipoMultiProduto(Faturacao.Web.SessionHelper.AnoLetivoInteiro).FindAll(Function(x) x.Descricao = nome)
+                prods.RemoveLancTipoMultiProduto(lt.ID)
+            Next
+            Faturacao.Web.SessionHelper.TipoUtilizadorInovar = False
+            MudaNifAluno(antes)
+        End Try
+    End Sub
+
 End Class

@@ -95,9 +95,12 @@ Namespace Gizmox.WebGUI.Forms
             RaiseEvent CellValidated(Me, Args(e))
         End Sub
 
+        ''' <summary>Valores postos pelo código numa linha inteira (Rows.Add, SetValues): como no WebGUI, sem CellValueChanged.</summary>
+        Friend ValoresDaLinha As Boolean
+
         Protected Overrides Sub OnCellValueChanged(e As WF.DataGridViewCellEventArgs)
             MyBase.OnCellValueChanged(e)
-            RaiseEvent CellValueChanged(Me, Args(e))
+            If Not ValoresDaLinha Then RaiseEvent CellValueChanged(Me, Args(e))
         End Sub
 
         Protected Overrides Sub OnCellBeginEdit(e As WF.DataGridViewCellCancelEventArgs)
@@ -316,6 +319,16 @@ Namespace Gizmox.WebGUI.Forms
             Return n
         End Function
 
+        Public Shadows Function SetValues(ParamArray valores() As Object) As Boolean
+            Dim g = TryCast(DataGridView, DataGridView)
+            If g IsNot Nothing Then g.ValoresDaLinha = True
+            Try
+                Return MyBase.SetValues(valores)
+            Finally
+                If g IsNot Nothing Then g.ValoresDaLinha = False
+            End Try
+        End Function
+
         Private Property Band_DefaultHeaderCellType As Type Implements DataGridViewBand.DefaultHeaderCellType
             Get
                 Return DefaultHeaderCellType
@@ -342,7 +355,13 @@ Namespace Gizmox.WebGUI.Forms
             If valores IsNot Nothing AndAlso _grelha IsNot Nothing AndAlso valores.Length > _grelha.Columns.Count Then
                 ReDim Preserve valores(_grelha.Columns.Count - 1)
             End If
-            Return MyBase.Add(valores)
+            Dim g = TryCast(_grelha, DataGridView)
+            If g IsNot Nothing Then g.ValoresDaLinha = True
+            Try
+                Return MyBase.Add(valores)
+            Finally
+                If g IsNot Nothing Then g.ValoresDaLinha = False
+            End Try
         End Function
 
         Default Public Shadows ReadOnly Property Item(indice As Integer) As DataGridViewRow
