@@ -211,4 +211,61 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
+    ''' <summary>Fatura (FA) as linhas por faturar da agenda do aluno 3 pelo botão "F" (JDadosFaturar), como no C5.</summary>
+    Private Shared Sub FaturaLinhasLAgenda(resp As Respondedor, lg As Object)
+        SeriesComunicadas()
+        resp.Acoes("JDadosFaturar") = Sub(f)
+                                          f.Activate()
+                                          Dim tipo = CType(Ctl(f, "CmbTipoDoc"), WF.ComboBox)
+                                          tipo.Focus()
+                                          tipo.SelectedValue = "FA"
+                                          Dim cmb = CType(Ctl(f, "cmbSerie"), WF.ComboBox)
+                                          cmb.Focus()
+                                          cmb.SelectedIndex = 0
+                                          Clica(Ctl(f, "BtFaturar"))
+                                      End Sub
+        Clica(Ctl(lg, "BtSelecionar"))
+        Clica(Ctl(lg, "BtFaturar"))
+        Espera()
+    End Sub
+
+    ' C6: nos resultados da faturação da agenda, a impressora da linha (JOcoesImpressao) descarrega o PDF e envia-o por
+    ' e-mail, e "I" (JOcoesVia) junta os documentos marcados num só PDF.
+    <Fact>
+    Public Sub C6_ImprimeEEnviaOsDocumentosEmitidos()
+        Dim recebidas As New List(Of String)
+        Dim recetor = CType(GetType(VendasTests).GetMethod("RecetorSmtp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, {recebidas}), Net.Sockets.TcpListener)
+        Dim pasta = MilaLia.Core.Web.Descargas.Pasta()
+        For Each nome In {"Documento.pdf", "Documentos.pdf"}
+            IO.File.Delete(IO.Path.Combine(pasta, nome))
+        Next
+        Try
+            Using resp As New Respondedor()
+                resp.Acoes("JOcoesImpressao") = Sub(f)
+                                                    CType(Ctl(f, "ChkEnviarEmail"), WF.CheckBox).Checked = True
+                                                    Ctl(f, "TxtDE").Text = "secretaria@escola-demo.example.org"
+                                                    Ctl(f, "TxtPara").Text = ""
+                                                    Clica(Ctl(f, "BtImprimir"))
+                                                    Ctl(f, "TxtPara").Text = "encarregado.c6@example.org"
+                                                    Clica(Ctl(f, "BtImprimir"))
+                                                End Sub
+                resp.Acoes("JOcoesVia") = Sub(f) Clica(Ctl(f, "BtConfirmar"))
+                resp.Acoes("JResultadosFaturacao") = Sub(f)
+                                                         ClicaIcone(Ctl(f, "DGResultados"), 0, "dgImgImprimir")
+                                                         Clica(Ctl(f, "BtImprimirTodos"))
+                                                     End Sub
+                Dim lg = Ctl(AbreSeparador(AbreMenu(idAluno:=3), 1), "LAgenda1")
+                CriaLinha(resp, lg, "Transporte " & Guid.NewGuid().ToString("N").Substring(0, 6))
+                FaturaLinhasLAgenda(resp, lg)
+                Assert.True(resp.Mostrou("W: Existem destinatários sem email preenchido"), String.Join(" / ", resp.Registo))
+                Assert.True(resp.Mostrou("W: Email Enviado"), String.Join(" / ", resp.Registo))
+            End Using
+            Assert.True(IO.File.Exists(IO.Path.Combine(pasta, "Documento.pdf")))
+            Assert.True(IO.File.Exists(IO.Path.Combine(pasta, "Documentos.pdf")))
+            Assert.Contains(recebidas, Function(m) m.Contains("encarregado.c6@example.org"))
+        Finally
+            recetor.Stop()
+        End Try
+    End Sub
+
 End Class
