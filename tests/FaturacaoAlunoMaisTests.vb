@@ -268,4 +268,38 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
+    ' C9: "NV" > JProcessarNotasCredito cria, para a linha faturada marcada, a nota de crédito do valor indicado
+    ' (pré-visualizada no JListarGenerico) e marca a linha da agenda com ela.
+    <Fact>
+    Public Sub C9_EmiteNotaDeCreditoDeValorFixo()
+        Dim descr = "Prolongamento " & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Using resp As New Respondedor()
+            resp.Acoes("JListarGenerico") = Sub(f) Clica(Ctl(f, "btOk"))
+            resp.Acoes("JProcessarNotasCredito") = Sub(f)
+                                                       Clica(Ctl(f, "BtGravar"))
+                                                       For Each r As WF.DataGridViewRow In CType(Ctl(f, "DGLinhas"), WF.DataGridView).Rows
+                                                           r.Cells("dgChkProcessar").Value = (CStr(r.Cells("dgTDescricao").Value) = descr)
+                                                       Next
+                                                       Ctl(f, "txtValor").Text = "dez"
+                                                       Clica(Ctl(f, "BtGravar"))
+                                                       Ctl(f, "txtValor").Text = "10"
+                                                       Dim cmb = CType(Ctl(f, "cmbSerie"), WF.ComboBox)
+                                                       If cmb.SelectedIndex < 0 Then cmb.SelectedIndex = 0
+                                                       Clica(Ctl(f, "BtGravar"))
+                                                   End Sub
+            Dim lg = Ctl(AbreSeparador(AbreMenu(idAluno:=3), 1), "LAgenda1")
+            CriaLinha(resp, lg, descr)
+            FaturaLinhasLAgenda(resp, lg)
+            Clica(Ctl(lg, "BtNotasCreditoValor"))
+            Espera()
+            Assert.True(resp.Mostrou("W: Não indicou as linhas que pretende criar notas de crédito"), String.Join(" / ", resp.Registo))
+            Assert.True(resp.Mostrou("W: O valor não é válido"), String.Join(" / ", resp.Registo))
+            Assert.True(resp.Mostrou("Janela: JResultadosFaturacao"), String.Join(" / ", resp.Registo))
+            Dim ln = LinhasComDescricao(descr, 3).Single()
+            Assert.False(String.IsNullOrEmpty(ln.IdDocNC), String.Join(" / ", resp.Registo))
+            Assert.Equal(10.0, CDbl(MilaLia.Core.SQL.Q(Cnn, "SELECT total_documento FROM ws_documentos WHERE id_doc = @id AND tipo_doc = 'NC'",
+                                                       MilaLia.Core.SQL.Parameter("id", ln.IdDocNC)).Rows(0)(0)))
+        End Using
+    End Sub
+
 End Class
