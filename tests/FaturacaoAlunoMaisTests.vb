@@ -211,17 +211,19 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
-    ''' <summary>Fatura (FA) as linhas por faturar da agenda do aluno 3 pelo botão "F" (JDadosFaturar), como no C5.</summary>
-    Private Shared Sub FaturaLinhasLAgenda(resp As Respondedor, lg As Object)
+    ''' <summary>Emite (FA ou FR) as linhas por faturar da agenda pelo botão "F" (JDadosFaturar), como no C5.</summary>
+    Private Shared Sub FaturaLinhasLAgenda(resp As Respondedor, lg As Object, Optional tipoDoc As String = "FA")
         SeriesComunicadas()
         resp.Acoes("JDadosFaturar") = Sub(f)
                                           f.Activate()
                                           Dim tipo = CType(Ctl(f, "CmbTipoDoc"), WF.ComboBox)
                                           tipo.Focus()
-                                          tipo.SelectedValue = "FA"
+                                          tipo.SelectedValue = tipoDoc
                                           Dim cmb = CType(Ctl(f, "cmbSerie"), WF.ComboBox)
                                           cmb.Focus()
                                           cmb.SelectedIndex = 0
+                                          Dim modo = CType(Ctl(f, "cmbModoPag"), WF.ComboBox)
+                                          If modo.Items.Count > 0 Then modo.SelectedIndex = 0
                                           Clica(Ctl(f, "BtFaturar"))
                                       End Sub
         Clica(Ctl(lg, "BtSelecionar"))
@@ -268,30 +270,35 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
+    ''' <summary>"NV" > JProcessarNotasCredito: sem linhas, com valor inválido e, por fim, a nota de crédito de 10 para a linha faturada com esta descrição.</summary>
+    Private Shared Sub NotaCreditoDeValorLAgenda(resp As Respondedor, lg As Object, descr As String)
+        resp.Acoes("JListarGenerico") = Sub(f) Clica(Ctl(f, "btOk"))
+        resp.Acoes("JProcessarNotasCredito") = Sub(f)
+                                                   Clica(Ctl(f, "BtGravar"))
+                                                   For Each r As WF.DataGridViewRow In CType(Ctl(f, "DGLinhas"), WF.DataGridView).Rows
+                                                       r.Cells("dgChkProcessar").Value = (CStr(r.Cells("dgTDescricao").Value) = descr)
+                                                   Next
+                                                   Ctl(f, "txtValor").Text = "dez"
+                                                   Clica(Ctl(f, "BtGravar"))
+                                                   Ctl(f, "txtValor").Text = "10"
+                                                   Dim cmb = CType(Ctl(f, "cmbSerie"), WF.ComboBox)
+                                                   If cmb.SelectedIndex < 0 Then cmb.SelectedIndex = 0
+                                                   Clica(Ctl(f, "BtGravar"))
+                                               End Sub
+        Clica(Ctl(lg, "BtNotasCreditoValor"))
+        Espera()
+    End Sub
+
     ' C9: "NV" > JProcessarNotasCredito cria, para a linha faturada marcada, a nota de crédito do valor indicado
     ' (pré-visualizada no JListarGenerico) e marca a linha da agenda com ela.
     <Fact>
     Public Sub C9_EmiteNotaDeCreditoDeValorFixo()
         Dim descr = "Prolongamento " & Guid.NewGuid().ToString("N").Substring(0, 6)
         Using resp As New Respondedor()
-            resp.Acoes("JListarGenerico") = Sub(f) Clica(Ctl(f, "btOk"))
-            resp.Acoes("JProcessarNotasCredito") = Sub(f)
-                                                       Clica(Ctl(f, "BtGravar"))
-                                                       For Each r As WF.DataGridViewRow In CType(Ctl(f, "DGLinhas"), WF.DataGridView).Rows
-                                                           r.Cells("dgChkProcessar").Value = (CStr(r.Cells("dgTDescricao").Value) = descr)
-                                                       Next
-                                                       Ctl(f, "txtValor").Text = "dez"
-                                                       Clica(Ctl(f, "BtGravar"))
-                                                       Ctl(f, "txtValor").Text = "10"
-                                                       Dim cmb = CType(Ctl(f, "cmbSerie"), WF.ComboBox)
-                                                       If cmb.SelectedIndex < 0 Then cmb.SelectedIndex = 0
-                                                       Clica(Ctl(f, "BtGravar"))
-                                                   End Sub
             Dim lg = Ctl(AbreSeparador(AbreMenu(idAluno:=3), 1), "LAgenda1")
             CriaLinha(resp, lg, descr)
             FaturaLinhasLAgenda(resp, lg)
-            Clica(Ctl(lg, "BtNotasCreditoValor"))
-            Espera()
+            NotaCreditoDeValorLAgenda(resp, lg, descr)
             Assert.True(resp.Mostrou("W: Não indicou as linhas que pretende criar notas de crédito"), String.Join(" / ", resp.Registo))
             Assert.True(resp.Mostrou("W: O valor não é válido"), String.Join(" / ", resp.Registo))
             Assert.True(resp.Mostrou("Janela: JResultadosFaturacao"), String.Join(" / ", resp.Registo))
@@ -300,6 +307,68 @@ Partial Public Class FaturacaoAlunoTests
             Assert.Equal(10.0, CDbl(MilaLia.Core.SQL.Q(Cnn, "SELECT total_documento FROM ws_documentos WHERE id_doc = @id AND tipo_doc = 'NC'",
                                                        MilaLia.Core.SQL.Parameter("id", ln.IdDocNC)).Rows(0)(0)))
         End Using
+    End Sub
+
+    ''' <summary>O recibo que o programa de faturação passa para a fatura indicada (como o da conta corrente).</summary>
+    Private Shared Function ReciboDaFaturaLAgenda(idFatura As String) As Documento
+        Dim ws As New Faturacao.ExternalServices.WebServiceFaturacao.Documentos.WsFaturacaoDocumentosV2(New Faturacao.API.V1.AcessoAoServico(Cnn).Get(1))
+        Dim msg = ""
+        Dim rec = ws.CriaRecibo(New List(Of Documento) From {New Documento With {.IDdoc = idFatura, .TotalDocumento = 10}}, "NUM", "A", "REC", msg, "", Date.Today, "testes", "", "", "", "")
+        Assert.True(rec IsNot Nothing, msg)
+        Return rec
+    End Function
+
+    ' C10: "LN" > JListaNotasCredito e "R" > JLiquidacoes listam as notas de crédito e os recibos da agenda; a impressora
+    ' da linha (JOcoesImpressao) descarrega o PDF e o recibo segue por e-mail.
+    <Fact>
+    Public Sub C10_ListaEImprimeNotasDeCreditoERecibos()
+        Dim recebidas As New List(Of String)
+        Dim recetor = CType(GetType(VendasTests).GetMethod("RecetorSmtp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, {recebidas}), Net.Sockets.TcpListener)
+        Dim pasta = MilaLia.Core.Web.Descargas.Pasta()
+        Dim descr = "Ginástica " & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim nc As Faturacao.DBASE.Models.Documentos.DocumentoDeVenda = Nothing
+        Dim rec As Recibos = Nothing
+        Try
+            Using resp As New Respondedor()
+                Dim lg = Ctl(AbreSeparador(AbreMenu(idAluno:=3), 1), "LAgenda1")
+                CriaLinha(resp, lg, descr)
+                FaturaLinhasLAgenda(resp, lg)
+                NotaCreditoDeValorLAgenda(resp, lg, descr)
+                Dim ln = LinhasComDescricao(descr, 3).Single()
+                Dim idNc = ln.IdDocNC
+                ' o recibo da fatura, passado na conta corrente (FormCC) e registado na agenda
+                Dim recibo = ReciboDaFaturaLAgenda(ln.IDdoc)
+                Call New Faturacao.DBASE.Services.Documentos.DocumentosLiquidacaoService().GravaReciboLinhas(recibo, ln.AgendaID, False, New Faturacao.API.V1.AcessoAoServico(Cnn).Get(1), "testes")
+                resp.Acoes("JOcoesImpressao") = Sub(f)
+                                                    If rec Is Nothing Then Clica(Ctl(f, "BtImprimir")) : Exit Sub
+                                                    CType(Ctl(f, "ChkEnviarEmail"), WF.CheckBox).Checked = True
+                                                    Ctl(f, "TxtDE").Text = "secretaria@escola-demo.example.org"
+                                                    Ctl(f, "TxtPara").Text = "recibos.c10@example.org"
+                                                    Clica(Ctl(f, "BtImprimir"))
+                                                End Sub
+                resp.Acoes("JListaNotasCredito") = Sub(f)
+                                                       Dim g = CType(Ctl(f, "DGNotasCredito"), WF.DataGridView)
+                                                       Dim i = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) CType(r.Tag, Faturacao.DBASE.Models.Documentos.DocumentoDeVenda).ExternalIDdoc = idNc).Index
+                                                       nc = CType(g.Rows(i).Tag, Faturacao.DBASE.Models.Documentos.DocumentoDeVenda)
+                                                       ClicaIcone(g, i, "dgImgImprimir")
+                                                   End Sub
+                resp.Acoes("JLiquidacoes") = Sub(f)
+                                                 Dim g = CType(Ctl(f, "DGLiquidacoes"), WF.DataGridView)
+                                                 rec = CType(g.Rows(g.Rows.Count - 1).Tag, Recibos)
+                                                 ClicaIcone(g, g.Rows.Count - 1, "dgImgImprimir")
+                                             End Sub
+                Clica(Ctl(lg, "BtListaNotasCredito"))
+                Clica(Ctl(lg, "BtRecibos"))
+                Espera()
+                Assert.True(nc IsNot Nothing AndAlso rec IsNot Nothing, String.Join(" / ", resp.Registo))
+                Assert.True(resp.Mostrou("W: Email Enviado"), String.Join(" / ", resp.Registo))
+            End Using
+            Assert.True(IO.File.Exists(IO.Path.Combine(pasta, "NotaCredito.pdf")))
+            Assert.True(IO.File.Exists(IO.Path.Combine(pasta, rec.NifEntidade & "-" & rec.TipoDoc & rec.Serie & rec.Numero & ".pdf")))
+            Assert.Contains(recebidas, Function(m) m.Contains("recibos.c10@example.org"))
+        Finally
+            recetor.Stop()
+        End Try
     End Sub
 
 End Class
