@@ -371,4 +371,35 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
+    ' C11 (utilizador Inovar): "D" > JGestaoDocumentos pede o documento a anular, anula a fatura escolhida depois de
+    ' confirmado, no programa de faturação e na agenda (a linha volta a estar por faturar).
+    <Fact>
+    Public Sub C11_AnulaFaturaNaGestaoDeDocumentos()
+        Dim descr = "Explicações " & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Try
+            Using resp As New Respondedor()
+                Dim lg = Ctl(AbreSeparador(AbreMenu(inovar:=True, idAluno:=3), 1), "LAgenda1")
+                CriaLinha(resp, lg, descr)
+                FaturaLinhasLAgenda(resp, lg)
+                Dim idFa = LinhasComDescricao(descr, 3).Single().IDdoc
+                resp.Acoes("JGestaoDocumentos") = Sub(f)
+                                                      Dim g = CType(Ctl(f, "DGDocumentos"), WF.DataGridView)
+                                                      g.CurrentCell = Nothing
+                                                      Clica(Ctl(f, "btnAnularDocumento"))
+                                                      Dim i = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) CType(r.Tag, Faturacao.DBASE.Models.Documentos.DocumentoDeVenda).ExternalIDdoc = idFa).Index
+                                                      g.CurrentCell = g.Rows(i).Cells(1)
+                                                      Clica(Ctl(f, "btnAnularDocumento"))
+                                                  End Sub
+                Clica(Ctl(lg, "BtDocumentos"))
+                Espera()
+                Assert.True(resp.Mostrou("W: Indique o Documento que pretende Anular"), String.Join(" / ", resp.Registo))
+                Assert.True(resp.Mostrou("YN: Deseja Anular o Documento "), String.Join(" / ", resp.Registo))
+                Assert.True(CBool(MilaLia.Core.SQL.Q(Cnn, "SELECT anulado FROM ws_documentos WHERE id_doc = @id", MilaLia.Core.SQL.Parameter("id", idFa)).Rows(0)(0)))
+                Assert.True(String.IsNullOrEmpty(LinhasComDescricao(descr, 3).Single().IDdoc), String.Join(" / ", resp.Registo))
+            End Using
+        Finally
+            Faturacao.Web.SessionHelper.TipoUtilizadorInovar = False
+        End Try
+    End Sub
+
 End Class
