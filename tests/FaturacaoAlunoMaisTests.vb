@@ -402,4 +402,38 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
+    ' C12: "DD" > JDadosDocumento corrige o registo do documento da linha faturada escolhida na agenda, depois de
+    ' recusar a data mal escrita.
+    <Fact>
+    Public Sub C12_CorrigeORegistoDoDocumentoDaLinha()
+        Dim descr = "Visita " & Guid.NewGuid().ToString("N").Substring(0, 6)
+        ' o ecrã lê as datas dd-MM-yyyy com a cultura corrente: a da escola (pt-PT)
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-PT")
+        Try
+            Using resp As New Respondedor()
+                resp.Acoes("JDadosDocumento") = Sub(f)
+                                                    Dim data = Ctl(f, "txtDataDoc").Text
+                                                    Ctl(f, "txtDataDoc").Text = "31-02-2026"
+                                                    Clica(Ctl(f, "BtGravar"))
+                                                    Ctl(f, "txtDataDoc").Text = data
+                                                    Ctl(f, "txtNomeCli").Text = "Cliente corrigido"
+                                                    Clica(Ctl(f, "BtGravar"))
+                                                End Sub
+                Dim lg = Ctl(AbreSeparador(AbreMenu(idAluno:=3), 1), "LAgenda1")
+                CriaLinha(resp, lg, descr)
+                FaturaLinhasLAgenda(resp, lg)
+                Dim idFa = LinhasComDescricao(descr, 3).Single().IDdoc
+                Dim lv = CType(Ctl(CType(lg, WF.Control), "LVAgenda"), WF.ListView)
+                lv.Items.Cast(Of WF.ListViewItem)().First(Function(it) TypeOf it.Tag Is Faturacao.DBASE.Services.Agendas.LinhaAgendaAgrupada AndAlso
+                                                             CType(it.Tag, Faturacao.DBASE.Services.Agendas.LinhaAgendaAgrupada).Linhas(0).IDdoc = idFa).Selected = True
+                Clica(Ctl(lg, "BtDadosDocumento"))
+                Espera()
+                Assert.True(resp.Mostrou("W: A data de documento não é válida"), String.Join(" / ", resp.Registo))
+                Assert.Equal("Cliente corrigido", New Faturacao.DBASE.Services.Documentos.DocumentosVendaService().GetDocumento(idFa).NomeEntidade)
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.InvariantCulture
+        End Try
+    End Sub
+
 End Class
