@@ -436,4 +436,40 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
+    ' C13: "T" > JErrosTotalLinhaAgendaDocumento lista a linha faturada cujo valor já não bate com o documento, sugere o
+    ' valor do documento e grava-o depois de confirmado.
+    <Fact>
+    Public Sub C13_CorrigeOValorDaLinhaPeloTotalDoDocumento()
+        Dim descr = "Teatro " & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Using resp As New Respondedor()
+            Dim lg = Ctl(AbreSeparador(AbreMenu(idAluno:=3), 1), "LAgenda1")
+            CriaLinha(resp, lg, descr)
+            FaturaLinhasLAgenda(resp, lg)
+            ' o valor da linha faturada deixa de bater com o do documento
+            Dim ln = LinhasComDescricao(descr, 3).Single()
+            Dim certo = ln.Valor
+            ln.Valor = certo + 7
+            Call New Faturacao.DBASE.Services.Agendas.AgendaService().SaveLinhaAgenda(ln, "testes")
+            resp.Acoes("JErrosTotalLinhaAgendaDocumento") = Sub(f)
+                                                                Dim marca = Sub()
+                                                                                For Each r As WF.DataGridViewRow In CType(Ctl(f, "DGDados"), WF.DataGridView).Rows
+                                                                                    If TypeOf r.Tag Is Faturacao.DBASE.Models.Agenda.LinhaAgenda AndAlso CType(r.Tag, Faturacao.DBASE.Models.Agenda.LinhaAgenda).ID = ln.ID Then r.Cells("dgChkSelProd").Value = True
+                                                                                Next
+                                                                            End Sub
+                                                                Clica(Ctl(f, "btAtualizar"))
+                                                                Clica(Ctl(f, "btGravar"))
+                                                                marca()
+                                                                Clica(Ctl(f, "btSugerirCorrecao"))
+                                                                ' a grelha refeita com as sugestões volta a ter as linhas por marcar
+                                                                marca()
+                                                                Clica(Ctl(f, "btGravar"))
+                                                            End Sub
+            Clica(Ctl(lg, "BtErrosTotais"))
+            Espera()
+            Assert.True(resp.Mostrou("W: Indique os produtos que pretende corrigir o valor para que o valor fique correto com o total do documento"), String.Join(" / ", resp.Registo))
+            Assert.True(resp.Mostrou("YN: Confirma que pretende corrigir o valor dos produtos selecionados?"), String.Join(" / ", resp.Registo))
+            Assert.Equal(certo, LinhasComDescricao(descr, 3).Single().Valor)
+        End Using
+    End Sub
+
 End Class
