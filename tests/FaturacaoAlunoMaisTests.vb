@@ -472,4 +472,36 @@ Partial Public Class FaturacaoAlunoTests
         End Using
     End Sub
 
+    ' C14 (utilizador Inovar): o recibo que só o programa de faturação tem (passado para uma fatura da agenda) é
+    ' recuperado em Ferramentas > "Recuperar recibos" (JRecuperarRecibos) e fica registado na faturação da escola.
+    <Fact>
+    Public Sub C14_RecuperaReciboQueSoExisteNoProgramaDeFaturacao()
+        Dim descr = "Xadrez " & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Try
+            Using resp As New Respondedor()
+                Dim lg = Ctl(AbreSeparador(AbreMenu(idAluno:=3), 1), "LAgenda1")
+                CriaLinha(resp, lg, descr)
+                FaturaLinhasLAgenda(resp, lg)
+                Dim recibo = ReciboDaFaturaLAgenda(LinhasComDescricao(descr, 3).Single().IDdoc)
+                resp.Acoes("JRecuperarRecibos") = Sub(f)
+                                                      For Each r As WF.DataGridViewRow In CType(Ctl(f, "dg"), WF.DataGridView).Rows
+                                                          r.Cells("colSel").Value = (CType(r.Tag, Faturacao.Web.DocumentosARetificar).Historico.Iddoc = recibo.IDdoc)
+                                                      Next
+                                                      Clica(Ctl(f, "BtGravar"))
+                                                  End Sub
+                Dim conf = CType(Host.Programa.AbreEntrada(New String() {"FormConf", "inovar"}), WF.Form)
+                Janelas.Add(conf)
+                conf.Show()
+                Dim tabs = CType(Ctl(conf, "tabPages"), WF.TabControl)
+                tabs.SelectedTab = CType(Ctl(conf, "TabFerramentas"), WF.TabPage)
+                Espera()
+                Clica(Ctl(conf, "btRecuperarRecibos"))
+                Espera()
+                Assert.True(New Faturacao.DBASE.Services.Documentos.DocumentosLiquidacaoService().ExisteDoc(recibo.IDdoc), String.Join(" / ", resp.Registo))
+            End Using
+        Finally
+            Faturacao.Web.SessionHelper.TipoUtilizadorInovar = False
+        End Try
+    End Sub
+
 End Class
