@@ -504,4 +504,21 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
+    ' C15: a impressora de uma linha faturada da agenda (GrupoLinhaAgenda > JOcoesImpressao) descarrega o documento
+    ' da linha (Fatura.pdf).
+    <Fact>
+    Public Sub C15_DescarregaODocumentoDaLinhaFaturada()
+        Dim descr = "Robótica " & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim fatura = IO.Path.Combine(MilaLia.Core.Web.Descargas.Pasta(), "Fatura.pdf")
+        IO.File.Delete(fatura)
+        Using resp As New Respondedor()
+            resp.Acoes("JOcoesImpressao") = Sub(f) Clica(Ctl(f, "BtImprimir"))
+            Dim lg = Ctl(AbreSeparador(AbreMenu(idAluno:=3), 1), "LAgenda1")
+            CriaLinha(resp, lg, descr)
+            FaturaLinhasLAgenda(resp, lg)
+            ClicaBotaoDaLinha(lg, descr, 10)
+            Assert.True(IO.File.Exists(fatura), String.Join(" / ", resp.Registo))
+        End Using
+    End Sub
+
 End Class
