@@ -169,7 +169,6 @@ Partial Public Class FaturacaoAlunoTests
         Dim antes = MudaNifAluno(NifValido)
         Dim nome = "Lanche " & Guid.NewGuid().ToString("N").Substring(0, 6)
         Try
-            Dim almocos = LinhasComDescricao("Almoço").Count
             Using resp As New Respondedor()
                 resp.Acoes("JEditarDescricao") = Sub(f)
                                                      Ctl(f, "txtDescricao").Text = nome
@@ -194,6 +193,8 @@ Partial Public Class FaturacaoAlunoTests
                                                   Clica(Ctl(f, "btGravar"))
                                               End Sub
                 Dim lg = Ctl(AbreSeparador(AbreMenu(inovar:=True), 1), "LAgenda1")
+                ' a agenda do ano existe desde que o separador Financeiro abriu
+                Dim almocos = LinhasComDescricao("Almoço").Count
                 Clica(Ctl(lg, "BtMultiproduto"))
                 Espera()
                 Assert.True(resp.Mostrou("W: Não existem produtos para gravar na agenda"), String.Join(" / ", resp.Registo))
