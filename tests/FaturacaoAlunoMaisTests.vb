@@ -162,4 +162,364 @@ Partial Public Class FaturacaoAlunoTests
         End Using
     End Sub
 
+    ' C4 (utilizador Inovar): "M" > JMultiproduto recusa linhas sem referência, guarda o lançamento tipo
+    ' (JEditarDescricao), volta a carregá-lo (JLancTipoMultiProduto) e aplica as suas linhas à agenda.
+    <Fact>
+    Public Sub C4_AplicaVariosProdutosDeUmLancamentoTipo()
+        Dim antes = MudaNifAluno(NifValido)
+        Dim nome = "Lanche " & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Try
+            Using resp As New Respondedor()
+                resp.Acoes("JEditarDescricao") = Sub(f)
+                                                     Ctl(f, "txtDescricao").Text = nome
+                                                     Clica(Ctl(f, "BtGravar"))
+                                                 End Sub
+                resp.Acoes("JLancTipoMultiProduto") = Sub(f)
+                                                          Dim cb = CType(Ctl(f, "cmbDescricao"), WF.ComboBox)
+                                                          cb.Focus()
+                                                          cb.SelectedIndex = cb.FindStringExact(nome)
+                                                          Clica(Ctl(f, "BtOk"))
+                                                      End Sub
+                resp.Acoes("JMultiproduto") = Sub(f)
+                                                  Dim g = CType(Ctl(f, "DGLinhas"), WF.DataGridView)
+                                                  Clica(Ctl(f, "btGravar"))
+                                                  Clica(Ctl(f, "btAdicionar"))
+                                                  Clica(Ctl(f, "btGravar"))
+                                                  g.Rows(0).Cells("dgtReferencia").Value = "ALMOCO"
+                                                  Clica(Ctl(f, "btGuardarLancamento"))
+                                                  g.Rows.Clear()
+                                                  Clica(Ctl(f, "btLancamentosGravados"))
+                                                  Assert.Equal(1, g.Rows.Count)
+                                                  Clica(Ctl(f, "btGravar"))
+                                              End Sub
+                Dim lg = Ctl(AbreSeparador(AbreMenu(inovar:=True), 1), "LAgenda1")
+                ' a agenda do ano existe desde que o separador Financeiro abriu
+                Dim almocos = LinhasComDescricao("Almoço").Count
+                Clica(Ctl(lg, "BtMultiproduto"))
+                Espera()
+                Assert.True(resp.Mostrou("W: Não existem produtos para gravar na agenda"), String.Join(" / ", resp.Registo))
+                Assert.True(resp.Mostrou("W: Existem linhas com produtos sem referência"), String.Join(" / ", resp.Registo))
+                Assert.True(resp.Mostrou("W: Gravado com sucesso"), String.Join(" / ", resp.Registo))
+                Assert.True(LinhasComDescricao("Almoço").Count = almocos + 1, String.Join(" / ", resp.Registo))
+            End Using
+        Finally
+            Dim prods As New Faturacao.DBASE.Services.ProdutosGeralService
+            For Each lt In prods.GetListaLancTipoMultiProduto(Faturacao.Web.SessionHelper.AnoLetivoInteiro).FindAll(Function(x) x.Descricao = nome)
+                prods.RemoveLancTipoMultiProduto(lt.ID)
+            Next
+            Faturacao.Web.SessionHelper.TipoUtilizadorInovar = False
+            MudaNifAluno(antes)
+        End Try
+    End Sub
+
+    ''' <summary>Emite (FA ou FR) as linhas por faturar da agenda pelo botão "F" (JDadosFaturar), como no C5.</summary>
+    Private Shared Sub FaturaLinhasLAgenda(resp As Respondedor, lg As Object, Optional tipoDoc As String = "FA")
+        SeriesComunicadas()
+        resp.Acoes("JDadosFaturar") = Sub(f)
+                                          f.Activate()
+                                          Dim tipo = CType(Ctl(f, "CmbTipoDoc"), WF.ComboBox)
+                                          tipo.Focus()
+                                          tipo.SelectedValue = tipoDoc
+                                          Dim cmb = CType(Ctl(f, "cmbSerie"), WF.ComboBox)
+                                          cmb.Focus()
+                                          cmb.SelectedIndex = 0
+                                          Dim modo = CType(Ctl(f, "cmbModoPag"), WF.ComboBox)
+                                          If modo.Items.Count > 0 Then modo.SelectedIndex = 0
+                                          Clica(Ctl(f, "BtFaturar"))
+                                      End Sub
+        Clica(Ctl(lg, "BtSelecionar"))
+        Clica(Ctl(lg, "BtFaturar"))
+        Espera()
+    End Sub
+
+    ' C6: nos resultados da faturação da agenda, a impressora da linha (JOcoesImpressao) descarrega o PDF e envia-o por
+    ' e-mail, e "I" (JOcoesVia) junta os documentos marcados num só PDF.
+    <Fact>
+    Public Sub C6_ImprimeEEnviaOsDocumentosEmitidos()
+        Dim recebidas As New List(Of String)
+        Dim recetor = CType(GetType(VendasTests).GetMethod("RecetorSmtp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, {recebidas}), Net.Sockets.TcpListener)
+        Dim pasta = MilaLia.Core.Web.Descargas.Pasta()
+        For Each nome In {"Documento.pdf", "Documentos.pdf"}
+            IO.File.Delete(IO.Path.Combine(pasta, nome))
+        Next
+        Try
+            Using resp As New Respondedor()
+                resp.Acoes("JOcoesImpressao") = Sub(f)
+                                                    CType(Ctl(f, "ChkEnviarEmail"), WF.CheckBox).Checked = True
+                                                    Ctl(f, "TxtDE").Text = "secretaria@escola-demo.example.org"
+                                                    Ctl(f, "TxtPara").Text = ""
+                                                    Clica(Ctl(f, "BtImprimir"))
+                                                    Ctl(f, "TxtPara").Text = "encarregado.c6@example.org"
+                                                    Clica(Ctl(f, "BtImprimir"))
+                                                End Sub
+                resp.Acoes("JOcoesVia") = Sub(f) Clica(Ctl(f, "BtConfirmar"))
+                resp.Acoes("JResultadosFaturacao") = Sub(f)
+                                                         ClicaIcone(Ctl(f, "DGResultados"), 0, "dgImgImprimir")
+                                                         Clica(Ctl(f, "BtImprimirTodos"))
+                                                     End Sub
+                Dim lg = Ctl(AbreSeparador(AbreMenu(idAluno:=3), 1), "LAgenda1")
+                CriaLinha(resp, lg, "Transporte " & Guid.NewGuid().ToString("N").Substring(0, 6))
+                FaturaLinhasLAgenda(resp, lg)
+                Assert.True(resp.Mostrou("W: Existem destinatários sem email preenchido"), String.Join(" / ", resp.Registo))
+                Assert.True(resp.Mostrou("W: Email Enviado"), String.Join(" / ", resp.Registo))
+            End Using
+            Assert.True(IO.File.Exists(IO.Path.Combine(pasta, "Documento.pdf")))
+            Assert.True(IO.File.Exists(IO.Path.Combine(pasta, "Documentos.pdf")))
+            Assert.Contains(recebidas, Function(m) m.Contains("encarregado.c6@example.org"))
+        Finally
+            recetor.Stop()
+        End Try
+    End Sub
+
+    ''' <summary>"NV" > JProcessarNotasCredito: sem linhas, com valor inválido e, por fim, a nota de crédito de 10 para a linha faturada com esta descrição.</summary>
+    Private Shared Sub NotaCreditoDeValorLAgenda(resp As Respondedor, lg As Object, descr As String)
+        resp.Acoes("JListarGenerico") = Sub(f) Clica(Ctl(f, "btOk"))
+        resp.Acoes("JProcessarNotasCredito") = Sub(f)
+                                                   Clica(Ctl(f, "BtGravar"))
+                                                   For Each r As WF.DataGridViewRow In CType(Ctl(f, "DGLinhas"), WF.DataGridView).Rows
+                                                       r.Cells("dgChkProcessar").Value = (CStr(r.Cells("dgTDescricao").Value) = descr)
+                                                   Next
+                                                   Ctl(f, "txtValor").Text = "dez"
+                                                   Clica(Ctl(f, "BtGravar"))
+                                                   Ctl(f, "txtValor").Text = "10"
+                                                   Dim cmb = CType(Ctl(f, "cmbSerie"), WF.ComboBox)
+                                                   If cmb.SelectedIndex < 0 Then cmb.SelectedIndex = 0
+                                                   Clica(Ctl(f, "BtGravar"))
+                                               End Sub
+        Clica(Ctl(lg, "BtNotasCreditoValor"))
+        Espera()
+    End Sub
+
+    ' C9: "NV" > JProcessarNotasCredito cria, para a linha faturada marcada, a nota de crédito do valor indicado
+    ' (pré-visualizada no JListarGenerico) e marca a linha da agenda com ela.
+    <Fact>
+    Public Sub C9_EmiteNotaDeCreditoDeValorFixo()
+        Dim descr = "Prolongamento " & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Using resp As New Respondedor()
+            Dim lg = Ctl(AbreSeparador(AbreMenu(idAluno:=3), 1), "LAgenda1")
+            CriaLinha(resp, lg, descr)
+            FaturaLinhasLAgenda(resp, lg)
+            NotaCreditoDeValorLAgenda(resp, lg, descr)
+            Assert.True(resp.Mostrou("W: Não indicou as linhas que pretende criar notas de crédito"), String.Join(" / ", resp.Registo))
+            Assert.True(resp.Mostrou("W: O valor não é válido"), String.Join(" / ", resp.Registo))
+            Assert.True(resp.Mostrou("Janela: JResultadosFaturacao"), String.Join(" / ", resp.Registo))
+            Dim ln = LinhasComDescricao(descr, 3).Single()
+            Assert.False(String.IsNullOrEmpty(ln.IdDocNC), String.Join(" / ", resp.Registo))
+            Assert.Equal(10.0, CDbl(MilaLia.Core.SQL.Q(Cnn, "SELECT total_documento FROM ws_documentos WHERE id_doc = @id AND tipo_doc = 'NC'",
+                                                       MilaLia.Core.SQL.Parameter("id", ln.IdDocNC)).Rows(0)(0)))
+        End Using
+    End Sub
+
+    ''' <summary>O recibo que o programa de faturação passa para a fatura indicada (como o da conta corrente).</summary>
+    Private Shared Function ReciboDaFaturaLAgenda(idFatura As String) As Documento
+        Dim ws As New Faturacao.ExternalServices.WebServiceFaturacao.Documentos.WsFaturacaoDocumentosV2(New Faturacao.API.V1.AcessoAoServico(Cnn).Get(1))
+        Dim msg = ""
+        Dim rec = ws.CriaRecibo(New List(Of Documento) From {New Documento With {.IDdoc = idFatura, .TotalDocumento = 10}}, "NUM", "A", "REC", msg, "", Date.Today, "testes", "", "", "", "")
+        Assert.True(rec IsNot Nothing, msg)
+        Return rec
+    End Function
+
+    ' C10: "LN" > JListaNotasCredito e "R" > JLiquidacoes listam as notas de crédito e os recibos da agenda; a impressora
+    ' da linha (JOcoesImpressao) descarrega o PDF e o recibo segue por e-mail.
+    <Fact>
+    Public Sub C10_ListaEImprimeNotasDeCreditoERecibos()
+        Dim recebidas As New List(Of String)
+        Dim recetor = CType(GetType(VendasTests).GetMethod("RecetorSmtp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, {recebidas}), Net.Sockets.TcpListener)
+        Dim pasta = MilaLia.Core.Web.Descargas.Pasta()
+        Dim descr = "Ginástica " & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim nc As Faturacao.DBASE.Models.Documentos.DocumentoDeVenda = Nothing
+        Dim rec As Recibos = Nothing
+        Try
+            Using resp As New Respondedor()
+                Dim lg = Ctl(AbreSeparador(AbreMenu(idAluno:=3), 1), "LAgenda1")
+                CriaLinha(resp, lg, descr)
+                FaturaLinhasLAgenda(resp, lg)
+                NotaCreditoDeValorLAgenda(resp, lg, descr)
+                Dim ln = LinhasComDescricao(descr, 3).Single()
+                Dim idNc = ln.IdDocNC
+                ' o recibo da fatura, passado na conta corrente (FormCC) e registado na agenda
+                Dim recibo = ReciboDaFaturaLAgenda(ln.IDdoc)
+                Call New Faturacao.DBASE.Services.Documentos.DocumentosLiquidacaoService().GravaReciboLinhas(recibo, ln.AgendaID, False, New Faturacao.API.V1.AcessoAoServico(Cnn).Get(1), "testes")
+                resp.Acoes("JOcoesImpressao") = Sub(f)
+                                                    If rec Is Nothing Then Clica(Ctl(f, "BtImprimir")) : Exit Sub
+                                                    CType(Ctl(f, "ChkEnviarEmail"), WF.CheckBox).Checked = True
+                                                    Ctl(f, "TxtDE").Text = "secretaria@escola-demo.example.org"
+                                                    Ctl(f, "TxtPara").Text = "recibos.c10@example.org"
+                                                    Clica(Ctl(f, "BtImprimir"))
+                                                End Sub
+                resp.Acoes("JListaNotasCredito") = Sub(f)
+                                                       Dim g = CType(Ctl(f, "DGNotasCredito"), WF.DataGridView)
+                                                       Dim i = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) CType(r.Tag, Faturacao.DBASE.Models.Documentos.DocumentoDeVenda).ExternalIDdoc = idNc).Index
+                                                       nc = CType(g.Rows(i).Tag, Faturacao.DBASE.Models.Documentos.DocumentoDeVenda)
+                                                       ClicaIcone(g, i, "dgImgImprimir")
+                                                   End Sub
+                resp.Acoes("JLiquidacoes") = Sub(f)
+                                                 Dim g = CType(Ctl(f, "DGLiquidacoes"), WF.DataGridView)
+                                                 rec = CType(g.Rows(g.Rows.Count - 1).Tag, Recibos)
+                                                 ClicaIcone(g, g.Rows.Count - 1, "dgImgImprimir")
+                                             End Sub
+                Clica(Ctl(lg, "BtListaNotasCredito"))
+                Clica(Ctl(lg, "BtRecibos"))
+                Espera()
+                Assert.True(nc IsNot Nothing AndAlso rec IsNot Nothing, String.Join(" / ", resp.Registo))
+                Assert.True(resp.Mostrou("W: Email Enviado"), String.Join(" / ", resp.Registo))
+            End Using
+            Assert.True(IO.File.Exists(IO.Path.Combine(pasta, "NotaCredito.pdf")))
+            Assert.True(IO.File.Exists(IO.Path.Combine(pasta, rec.NifEntidade & "-" & rec.TipoDoc & rec.Serie & rec.Numero & ".pdf")))
+            Assert.Contains(recebidas, Function(m) m.Contains("recibos.c10@example.org"))
+        Finally
+            recetor.Stop()
+        End Try
+    End Sub
+
+    ' C11 (utilizador Inovar): "D" > JGestaoDocumentos pede o documento a anular, anula a fatura escolhida depois de
+    ' confirmado, no programa de faturação e na agenda (a linha volta a estar por faturar).
+    <Fact>
+    Public Sub C11_AnulaFaturaNaGestaoDeDocumentos()
+        Dim descr = "Explicações " & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Try
+            Using resp As New Respondedor()
+                Dim lg = Ctl(AbreSeparador(AbreMenu(inovar:=True, idAluno:=3), 1), "LAgenda1")
+                CriaLinha(resp, lg, descr)
+                FaturaLinhasLAgenda(resp, lg)
+                Dim idFa = LinhasComDescricao(descr, 3).Single().IDdoc
+                resp.Acoes("JGestaoDocumentos") = Sub(f)
+                                                      Dim g = CType(Ctl(f, "DGDocumentos"), WF.DataGridView)
+                                                      g.CurrentCell = Nothing
+                                                      Clica(Ctl(f, "btnAnularDocumento"))
+                                                      Dim i = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) CType(r.Tag, Faturacao.DBASE.Models.Documentos.DocumentoDeVenda).ExternalIDdoc = idFa).Index
+                                                      g.CurrentCell = g.Rows(i).Cells(1)
+                                                      Clica(Ctl(f, "btnAnularDocumento"))
+                                                  End Sub
+                Clica(Ctl(lg, "BtDocumentos"))
+                Espera()
+                Assert.True(resp.Mostrou("W: Indique o Documento que pretende Anular"), String.Join(" / ", resp.Registo))
+                Assert.True(resp.Mostrou("YN: Deseja Anular o Documento "), String.Join(" / ", resp.Registo))
+                Assert.True(CBool(MilaLia.Core.SQL.Q(Cnn, "SELECT anulado FROM ws_documentos WHERE id_doc = @id", MilaLia.Core.SQL.Parameter("id", idFa)).Rows(0)(0)))
+                Assert.True(String.IsNullOrEmpty(LinhasComDescricao(descr, 3).Single().IDdoc), String.Join(" / ", resp.Registo))
+            End Using
+        Finally
+            Faturacao.Web.SessionHelper.TipoUtilizadorInovar = False
+        End Try
+    End Sub
+
+    ' C12: "DD" > JDadosDocumento corrige o registo do documento da linha faturada escolhida na agenda, depois de
+    ' recusar a data mal escrita.
+    <Fact>
+    Public Sub C12_CorrigeORegistoDoDocumentoDaLinha()
+        Dim descr = "Visita " & Guid.NewGuid().ToString("N").Substring(0, 6)
+        ' o ecrã lê as datas dd-MM-yyyy com a cultura corrente: a da escola (pt-PT)
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-PT")
+        Try
+            Using resp As New Respondedor()
+                resp.Acoes("JDadosDocumento") = Sub(f)
+                                                    Dim data = Ctl(f, "txtDataDoc").Text
+                                                    Ctl(f, "txtDataDoc").Text = "31-02-2026"
+                                                    Clica(Ctl(f, "BtGravar"))
+                                                    Ctl(f, "txtDataDoc").Text = data
+                                                    Ctl(f, "txtNomeCli").Text = "Cliente corrigido"
+                                                    Clica(Ctl(f, "BtGravar"))
+                                                End Sub
+                Dim lg = Ctl(AbreSeparador(AbreMenu(idAluno:=3), 1), "LAgenda1")
+                CriaLinha(resp, lg, descr)
+                FaturaLinhasLAgenda(resp, lg)
+                Dim idFa = LinhasComDescricao(descr, 3).Single().IDdoc
+                Dim lv = CType(Ctl(CType(lg, WF.Control), "LVAgenda"), WF.ListView)
+                lv.Items.Cast(Of WF.ListViewItem)().First(Function(it) TypeOf it.Tag Is Faturacao.DBASE.Services.Agendas.LinhaAgendaAgrupada AndAlso
+                                                             CType(it.Tag, Faturacao.DBASE.Services.Agendas.LinhaAgendaAgrupada).Linhas(0).IDdoc = idFa).Selected = True
+                Clica(Ctl(lg, "BtDadosDocumento"))
+                Espera()
+                Assert.True(resp.Mostrou("W: A data de documento não é válida"), String.Join(" / ", resp.Registo))
+                Assert.Equal("Cliente corrigido", New Faturacao.DBASE.Services.Documentos.DocumentosVendaService().GetDocumento(idFa).NomeEntidade)
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.InvariantCulture
+        End Try
+    End Sub
+
+    ' C13: "T" > JErrosTotalLinhaAgendaDocumento lista a linha faturada cujo valor já não bate com o documento, sugere o
+    ' valor do documento e grava-o depois de confirmado.
+    <Fact>
+    Public Sub C13_CorrigeOValorDaLinhaPeloTotalDoDocumento()
+        Dim descr = "Teatro " & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Using resp As New Respondedor()
+            Dim lg = Ctl(AbreSeparador(AbreMenu(idAluno:=3), 1), "LAgenda1")
+            CriaLinha(resp, lg, descr)
+            FaturaLinhasLAgenda(resp, lg)
+            ' o valor da linha faturada deixa de bater com o do documento
+            Dim ln = LinhasComDescricao(descr, 3).Single()
+            Dim certo = ln.Valor
+            ln.Valor = certo + 7
+            Call New Faturacao.DBASE.Services.Agendas.AgendaService().SaveLinhaAgenda(ln, "testes")
+            resp.Acoes("JErrosTotalLinhaAgendaDocumento") = Sub(f)
+                                                                Dim marca = Sub()
+                                                                                For Each r As WF.DataGridViewRow In CType(Ctl(f, "DGDados"), WF.DataGridView).Rows
+                                                                                    If TypeOf r.Tag Is Faturacao.DBASE.Models.Agenda.LinhaAgenda AndAlso CType(r.Tag, Faturacao.DBASE.Models.Agenda.LinhaAgenda).ID = ln.ID Then r.Cells("dgChkSelProd").Value = True
+                                                                                Next
+                                                                            End Sub
+                                                                Clica(Ctl(f, "btAtualizar"))
+                                                                Clica(Ctl(f, "btGravar"))
+                                                                marca()
+                                                                Clica(Ctl(f, "btSugerirCorrecao"))
+                                                                ' a grelha refeita com as sugestões volta a ter as linhas por marcar
+                                                                marca()
+                                                                Clica(Ctl(f, "btGravar"))
+                                                            End Sub
+            Clica(Ctl(lg, "BtErrosTotais"))
+            Espera()
+            Assert.True(resp.Mostrou("W: Indique os produtos que pretende corrigir o valor para que o valor fique correto com o total do documento"), String.Join(" / ", resp.Registo))
+            Assert.True(resp.Mostrou("YN: Confirma que pretende corrigir o valor dos produtos selecionados?"), String.Join(" / ", resp.Registo))
+            Assert.Equal(certo, LinhasComDescricao(descr, 3).Single().Valor)
+        End Using
+    End Sub
+
+    ' C14 (utilizador Inovar): o recibo que só o programa de faturação tem (passado para uma fatura da agenda) é
+    ' recuperado em Ferramentas > "Recuperar recibos" (JRecuperarRecibos) e fica registado na faturação da escola.
+    <Fact>
+    Public Sub C14_RecuperaReciboQueSoExisteNoProgramaDeFaturacao()
+        Dim descr = "Xadrez " & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Try
+            Using resp As New Respondedor()
+                Dim lg = Ctl(AbreSeparador(AbreMenu(idAluno:=3), 1), "LAgenda1")
+                CriaLinha(resp, lg, descr)
+                FaturaLinhasLAgenda(resp, lg)
+                Dim recibo = ReciboDaFaturaLAgenda(LinhasComDescricao(descr, 3).Single().IDdoc)
+                resp.Acoes("JRecuperarRecibos") = Sub(f)
+                                                      For Each r As WF.DataGridViewRow In CType(Ctl(f, "dg"), WF.DataGridView).Rows
+                                                          r.Cells("colSel").Value = (CType(r.Tag, Faturacao.Web.DocumentosARetificar).Historico.Iddoc = recibo.IDdoc)
+                                                      Next
+                                                      Clica(Ctl(f, "BtGravar"))
+                                                  End Sub
+                Dim conf = CType(Host.Programa.AbreEntrada(New String() {"FormConf", "inovar"}), WF.Form)
+                Janelas.Add(conf)
+                conf.Show()
+                Dim tabs = CType(Ctl(conf, "tabPages"), WF.TabControl)
+                tabs.SelectedTab = CType(Ctl(conf, "TabFerramentas"), WF.TabPage)
+                Espera()
+                Clica(Ctl(conf, "btRecuperarRecibos"))
+                Espera()
+                Assert.True(New Faturacao.DBASE.Services.Documentos.DocumentosLiquidacaoService().ExisteDoc(recibo.IDdoc), String.Join(" / ", resp.Registo))
+            End Using
+        Finally
+            Faturacao.Web.SessionHelper.TipoUtilizadorInovar = False
+        End Try
+    End Sub
+
+    ' C15: a impressora de uma linha faturada da agenda (GrupoLinhaAgenda > JOcoesImpressao) descarrega o documento
+    ' da linha (Fatura.pdf).
+    <Fact>
+    Public Sub C15_DescarregaODocumentoDaLinhaFaturada()
+        Dim descr = "Robótica " & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim fatura = IO.Path.Combine(MilaLia.Core.Web.Descargas.Pasta(), "Fatura.pdf")
+        IO.File.Delete(fatura)
+        Using resp As New Respondedor()
+            resp.Acoes("JOcoesImpressao") = Sub(f) Clica(Ctl(f, "BtImprimir"))
+            Dim lg = Ctl(AbreSeparador(AbreMenu(idAluno:=3), 1), "LAgenda1")
+            CriaLinha(resp, lg, descr)
+            FaturaLinhasLAgenda(resp, lg)
+            ClicaBotaoDaLinha(lg, descr, 10)
+            Assert.True(IO.File.Exists(fatura), String.Join(" / ", resp.Registo))
+        End Using
+    End Sub
+
 End Class
