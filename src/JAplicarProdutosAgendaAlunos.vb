@@ -152,7 +152,7 @@ Partial Public Class JAplicarProdutosAgendaAlunos
 
         ServCli = New WsFaturacaoClientes(DadosAcesso)
 
-        ListaDeProdutos = listaDeProdutos.ToList
+        Me.ListaDeProdutos = listaDeProdutos.ToList
 
         selecaoProduto.PopulateForm(AddressOf Produtos_SelectedValueChanged, True)
 

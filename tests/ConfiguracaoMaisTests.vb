@@ -373,4 +373,36 @@ Public Class ConfiguracaoMaisTests
         Assert.True(linhas.Count > 0 AndAlso linhas.All(Function(l) l.Contains("Teste")), String.Join(" / ", linhas))
     End Sub
 
+    <Fact>
+    Public Sub J06_ProdutoNaAgendaDeVariosAlunos()
+        Dim maximo = CLng(Escalar("SELECT coalesce(max(id), 0) FROM linhasagenda"))
+        Dim agendas = CLng(Escalar("SELECT coalesce(max(id), 0) FROM agendas"))
+        Try
+            Dim lista = Separador("TabProdutos").Controls(0)
+            Janelas("JAplicarProdutosAgendaAlunos",
+                    Sub(f)
+                        Dim idAlmoco = CInt(Escalar("SELECT id FROM artigos WHERE referencia = 'ALMOCO'"))
+                        Campo(f, "selecaoProduto").SetProdutoSelecionado(idAlmoco)
+                        ' Cada "G" que muda os valores calculados só os mostra; o seguinte continua.
+                        Dim grava = Sub(quantidade As String)
+                                        Procura(Of WF.TextBox)(f, "txtQuantidade").Text = quantidade
+                                        Clica(Procura(Of WF.Button)(f, "BtGravar"))
+                                        Clica(Procura(Of WF.Button)(f, "BtGravar"))
+                                    End Sub
+                        grava("x")
+                        Dim grelha = Procura(Of WF.DataGridView)(f, "DGAlunos")
+                        Dim linha = grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) CStr(r.Cells(2).Value) = "Bruno Miguel Costa")
+                        linha.Cells(CInt(Campo(f, "dgChkAplicar").Index)).Value = True
+                        ClicaCelula(grelha, linha.Index, CInt(Campo(f, "dgChkAplicar").Index))
+                        grava("2")
+                    End Sub,
+                    Sub() Clica(Procura(Of WF.Button)(lista, "btAplicarProdutosAlunos")))
+            Assert.True(_textos.Any(Function(t) t.Contains("A quantidade não é válida")), String.Join(" | ", _textos))
+            Assert.True(1L = CLng(Escalar("SELECT count(*) FROM linhasagenda l JOIN agendas a ON a.id = l.idagenda WHERE l.id > @p0 AND a.idaluno = 2", maximo)), String.Join(" | ", _textos))
+        Finally
+            Escalar("DELETE FROM linhasagenda WHERE id > @p0", maximo)
+            Escalar("DELETE FROM agendas WHERE id > @p0", agendas)
+        End Try
+    End Sub
+
 End Class
