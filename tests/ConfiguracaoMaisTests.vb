@@ -405,4 +405,50 @@ Public Class ConfiguracaoMaisTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub J35_AplicaDescontoEmMassa()
+        Dim maximo = CLng(Escalar("SELECT coalesce(max(id), 0) FROM tipostaxasdesconto"))
+        Dim agendas = CLng(Escalar("SELECT coalesce(max(id), 0) FROM agendas"))
+        Dim agendaBruno = Escalar("SELECT dados FROM agendas WHERE idaluno = 2 AND anoletivo = 2026")
+        Try
+            RepoeAcesso(
+                Sub()
+                    ' O ano usa o desconto por 'Tabela' (Configurações Gerais).
+                    Escalar("UPDATE acessoservico SET dados = jsonb_set(dados::jsonb, '{DescAplicAnosLetivos}', '""2026=2""')::text WHERE id = 1")
+                    Dim ctrl = Separador("TabconfiguracoesGerais").Controls(0)
+                    Dim aplica As Action(Of WF.Form) =
+                        Sub(f)
+                            Clica(Procura(Of WF.Button)(f, "BtGravar"))
+                            Dim combo = Procura(Of WF.ComboBox)(f, "cmbDesconto")
+                            combo.SelectedIndex = combo.Items.Count - 1
+                            Dim grelha = Procura(Of WF.DataGridView)(f, "DGAlunos")
+                            Dim linha = grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) CStr(r.Cells(2).Value) = "Bruno Miguel Costa")
+                            linha.Cells(CInt(Campo(f, "dgChkAplicar").Index)).Value = True
+                            ClicaCelula(grelha, linha.Index, CInt(Campo(f, "dgChkAplicar").Index))
+                            Clica(Procura(Of WF.Button)(f, "BtGravar"))
+                        End Sub
+                    Janelas(New Dictionary(Of String, Action(Of WF.Form)) From {
+                                {"JConfigurarTaxasDesconto",
+                                 Sub(f)
+                                     Dim grelha = Procura(Of WF.DataGridView)(f, "DGDados")
+                                     Clica(Procura(Of WF.Button)(f, "btNovo"))
+                                     Dim linha = grelha.Rows(grelha.Rows.Count - 1)
+                                     linha.Cells(CInt(Campo(f, "dgtMensalidade").Index)).Value = "10"
+                                     linha.Cells(CInt(Campo(f, "dgChkAtivo").Index)).Value = True
+                                     GetType(WF.DataGridView).GetMethod("OnCellValidated", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grelha, New Object() {New WF.DataGridViewCellEventArgs(CInt(Campo(f, "dgtMensalidade").Index), linha.Index)})
+                                     Clica(Procura(Of WF.Button)(f, "btAplicarDescontos"))
+                                 End Sub},
+                                {"JAplicarProdutosDescontosAlunos", aplica}},
+                            Sub() Clica(Procura(Of WF.Button)(ctrl, "btConfigDescontos")))
+                End Sub)
+            Assert.True(_textos.Any(Function(t) t.Contains("Indique o desconto")), String.Join(" | ", _textos))
+            Dim idDesconto = CLng(Escalar("SELECT id FROM tipostaxasdesconto WHERE id > @p0", maximo))
+            Assert.Equal(idDesconto, CLng(Escalar("SELECT (dados::json->>'IdDesconto')::int FROM agendas WHERE idaluno = 2 AND anoletivo = 2026")))
+        Finally
+            Escalar("DELETE FROM tipostaxasdesconto WHERE id > @p0", maximo)
+            Escalar("DELETE FROM agendas WHERE id > @p0", agendas)
+            If agendaBruno IsNot Nothing Then Escalar("UPDATE agendas SET dados = @p0 WHERE idaluno = 2 AND anoletivo = 2026", agendaBruno)
+        End Try
+    End Sub
+
 End Class
