@@ -451,4 +451,31 @@ Public Class ConfiguracaoMaisTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub J37_ServicoDeReferenciasMultibanco()
+        Dim original = CStr(Escalar("SELECT json_agg(json_build_array(id, ativo, dados))::text FROM configmultibanco"))
+        Try
+            Dim ctrl = Separador("TabNultibancoPage").Controls(0)
+            Dim paineis As New Dictionary(Of String, WF.Control)
+            For Each item In CType(Campo(ctrl, "LVDados"), WF.ListView).Items
+                paineis(item.Tag.Servicename) = item.Panel
+            Next
+            Dim ifthen = paineis("IfThenPay")
+            Procura(Of WF.CheckBox)(ifthen, "chkAtivo").Checked = True
+            Procura(Of WF.CheckBox)(paineis("Eupago"), "chkAtivo").Checked = True
+            Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "btnGravar")))
+            Assert.Contains(_textos, Function(t) t.Contains("Só pode ter um serviço ativo"))
+            Procura(Of WF.CheckBox)(paineis("Eupago"), "chkAtivo").Checked = False
+            Procura(Of WF.TextBox)(ifthen, "txtEntidade").Text = "12345"
+            Procura(Of WF.TextBox)(ifthen, "txtSubentidade").Text = "123"
+            Procura(Of WF.TextBox)(ifthen, "txtApiKey").Text = "CHAVE-K37"
+            Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "btnGravar")))
+            Assert.Equal(1, _textos.Count)
+            Assert.True(CBool(Escalar("SELECT ativo FROM configmultibanco WHERE classname = 'IFTHENPAYConfigNew'")))
+            Assert.Contains("12345", CStr(Escalar("SELECT dados::json->>'JsonModel' FROM configmultibanco WHERE classname = 'IFTHENPAYConfigNew'")))
+        Finally
+            Escalar("UPDATE configmultibanco c SET ativo = (x.value->>1)::boolean, dados = x.value->>2 FROM json_array_elements(@p0::json) x WHERE c.id = (x.value->>0)::int", original)
+        End Try
+    End Sub
+
 End Class

@@ -61,8 +61,9 @@ Namespace Host
                 Case "FormCC"
                     ecra.PopulateForm(emailEscola, False, ano, anos)
                 Case "FormConf"
-                    ' "FormConf inovar" abre-o como utilizador Inovar (separadores e botões só desse perfil).
-                    ecra.PopulateForm(args.Length > 1 AndAlso args(1) = "inovar", emailEscola, anos, ano, alunos, 1.0)
+                    ' "FormConf inovar" abre-o como utilizador Inovar (separadores e botões só desse perfil); o tipo fica na sessão, como o anfitrião o põe.
+                    SessionHelper.TipoUtilizadorInovar = args.Length > 1 AndAlso args(1) = "inovar"
+                    ecra.PopulateForm(SessionHelper.TipoUtilizadorInovar, emailEscola, anos, ano, alunos, 1.0)
                 Case "MenuFaturacao"
                     Dim aluno = alunos(CInt(args(1)))
                     Dim filiacao = New Faturacao.API.V1.ResponsaveisFinanceiros(ApplicationHelper.GetCnnStrIdent()).GetResponsaveisAluno(aluno.IdAluno)

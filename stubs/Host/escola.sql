@@ -69,3 +69,9 @@ INSERT INTO artigos (referencia, dados) SELECT v.r, v.d FROM (VALUES
  ('MENSALIDADE', '{"Referencia":"MENSALIDADE","Descricao":"Mensalidade","Preco":250,"Iva":0,"CodIva":"ISE","IvaTexto":"0","TaxaIva":0,"Unidade":"UN","IvaIncluido":true,"MotivoIsencao":"M07","TipoDesc":1}'),
  ('ALMOCO', '{"Referencia":"ALMOCO","Descricao":"Almoço","Preco":3.5,"Iva":0,"CodIva":"ISE","IvaTexto":"0","TaxaIva":0,"Unidade":"UN","IvaIncluido":true,"MotivoIsencao":"M07","TipoDesc":1}')) v(r, d)
 WHERE NOT EXISTS (SELECT 1 FROM artigos WHERE referencia = v.r);
+
+-- Serviços de pagamento por referência que a escola tem contratados (ainda inativos, por configurar)
+INSERT INTO configmultibanco (classname, ativo, dados) SELECT v.c, false, v.d FROM (VALUES
+ ('IFTHENPAYConfigNew', '{"Servicename":"IfThenPay","Classname":"IFTHENPAYConfigNew","JsonModel":"","Ativo":false}'),
+ ('EupagoConfig', '{"Servicename":"Eupago","Classname":"EupagoConfig","JsonModel":"","Ativo":false}')) v(c, d)
+WHERE NOT EXISTS (SELECT 1 FROM configmultibanco WHERE classname = v.c);
