@@ -478,4 +478,47 @@ Public Class ConfiguracaoMaisTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub J08_ImportaRefeicoesDoSige()
+        Dim maxConf = CLng(Escalar("SELECT coalesce(max(id), 0) FROM confprodutociclo"))
+        Dim maxLinhas = CLng(Escalar("SELECT coalesce(max(id), 0) FROM linhasagenda"))
+        Dim maxAgendas = CLng(Escalar("SELECT coalesce(max(id), 0) FROM agendas"))
+        Dim sige As Net.Sockets.TcpListener = Nothing
+        Try
+            RepoeAcesso(
+                Sub()
+                    ' O SIGE da escola: o Bruno (processo 102, 6.º ano) consumiu 20 almoços (tipo de refeição 1) no mês.
+                    Dim url = SigeLocal(Function(c) "[{""processo"":""102"",""Marcadas"":21,""consumidas"":20,""ComMulta"":false,""IdAgrupamentoRefeicao"":""1""}]", sige)
+                    Escalar("UPDATE acessoservico SET dados = jsonb_set(dados::jsonb, '{SIGE3Url}', to_jsonb(@p0::text))::text WHERE id = 1", url)
+                    Dim idAlmoco = CInt(Escalar("SELECT id FROM artigos WHERE referencia = 'ALMOCO'"))
+                    Call New Global.Faturacao.DBASE.Services.ConfProdutoCicloService().SaveConf(New Global.Faturacao.DBASE.Models.ConfProdutoCiclo(0, 3, idAlmoco, 100, 1, False, 0), "testes")
+                    Dim ag As New Global.Faturacao.DBASE.Services.Agendas.AgendaService()
+                    If ag.GetAgenda(2, 2026) Is Nothing Then ag.SaveAgenda(New Global.Faturacao.DBASE.Models.Agenda.Agenda(0, 2026, 2, "213456788"), "testes")
+                    Dim lista = Separador("TabProdutos").Controls(0)
+                    Janelas("JImportarRefeicoesSIGE",
+                            Sub(f)
+                                Procura(Of WF.ComboBox)(f, "cmbAnoSIGE").SelectedValue = 2026
+                                Procura(Of WF.CheckBox)(f, "chkEntreDatas").Checked = True
+                                Procura(Of WF.MaskedTextBox)(f, "txtDataInicio").Text = "01-12-2026"
+                                Procura(Of WF.MaskedTextBox)(f, "txtDataFim").Text = "01-01-2027"
+                                Clica(Procura(Of WF.Button)(f, "btSincronizar"))
+                                Procura(Of WF.CheckBox)(f, "chkEntreDatas").Checked = False
+                                Procura(Of WF.CheckedListBox)(f, "chkListaMeses").SetItemChecked(9, True)
+                                Clica(Procura(Of WF.Button)(f, "btSincronizar"))
+                                Dim grelha = Procura(Of WF.DataGridView)(f, "DGDados")
+                                grelha.Rows(0).Cells(CInt(Campo(f, "chkSel").Index)).Value = True
+                                Clica(Procura(Of WF.Button)(f, "BtGravar"))
+                            End Sub,
+                            Sub() Clica(Procura(Of WF.Button)(lista, "btSincRefeicoes")))
+                End Sub)
+            Assert.True(_textos.Any(Function(t) t.Contains("O intervalo de datas tem que pertencer ao ano 2026")), String.Join(" | ", _textos))
+            Assert.Equal(70D, CDec(Escalar("SELECT (l.dados::json->>'Valor')::numeric FROM linhasagenda l JOIN agendas a ON a.id = l.idagenda WHERE l.id > @p0 AND a.idaluno = 2 AND l.dados LIKE '%outubro (20 dias)%'", maxLinhas)))
+        Finally
+            Escalar("DELETE FROM linhasagenda WHERE id > @p0", maxLinhas)
+            Escalar("DELETE FROM agendas WHERE id > @p0", maxAgendas)
+            Escalar("DELETE FROM confprodutociclo WHERE id > @p0", maxConf)
+            If sige IsNot Nothing Then sige.Stop()
+        End Try
+    End Sub
+
 End Class

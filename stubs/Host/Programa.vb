@@ -45,11 +45,12 @@ Namespace Host
             Dim cnnUtilizadores = ConfigurationManager.ConnectionStrings("UtilizadoresCnnStr").ConnectionString
             Dim alunos = New Services.AlunosService().GetDcAlunos(nifEscola)
             ' O programa da escola entrega os alunos com o ano escolar e a turma da matrícula.
-            For Each r As System.Data.DataRow In MilaLia.Core.SQL.Q(ApplicationHelper.GetCnnStrIdent(), "SELECT PK_IdentAluno, AnoEscolar, Turma FROM I_IdentAluno").Rows
+            For Each r As System.Data.DataRow In MilaLia.Core.SQL.Q(ApplicationHelper.GetCnnStrIdent(), "SELECT PK_IdentAluno, AnoEscolar, AnoEscolarDescricao, Turma FROM I_IdentAluno").Rows
                 Dim id = CInt(r("PK_IdentAluno"))
                 If Not alunos.ContainsKey(id) Then Continue For
                 alunos(id).AnoEscolar = If(TypeOf r("AnoEscolar") Is DBNull, "", CStr(r("AnoEscolar")))
                 alunos(id).Turma = If(TypeOf r("Turma") Is DBNull, "", CStr(r("Turma")))
+                alunos(id).AnoEscolarDescricao = If(TypeOf r("AnoEscolarDescricao") Is DBNull, "", CStr(r("AnoEscolarDescricao")))
             Next
             ' Os ecrãs são criados pelo nome e preenchidos por chamada tardia, como o anfitrião os abre.
             Dim tipo = GetType(SessionHelper).Assembly.GetType("Faturacao.Web." & args(0))

@@ -24,6 +24,7 @@ CREATE TABLE IF NOT EXISTS I_IdentAluno (
     PAI varchar(200),
     MAE varchar(200),
     AnoEscolar varchar(20),
+    AnoEscolarDescricao varchar(50),
     Turma varchar(20)
 );
 CREATE TABLE IF NOT EXISTS D_Escola (
@@ -49,10 +50,10 @@ CREATE TABLE IF NOT EXISTS I_FamiliaAluno (
 
 INSERT INTO T_CODIGOS_POSTAIS VALUES (1, '1000', '123', 'Lisboa'), (2, '4000', '322', 'Porto')
 ON CONFLICT DO NOTHING;
-INSERT INTO I_IdentAluno (PK_IdentAluno, NOME, NFiscal, NumeroProcesso, EMAIL, RESIDENCIA, ID_Codigo_Postal, IBAN, SWIFT_BIC, SEXO, NASCIMENTO, PAI, MAE, AnoEscolar, Turma) VALUES
- (1, 'Ana Sofia Martins', '245831720', 101, 'ana.martins@example.org', 'Rua das Flores 10', 1, 'PT50000201231234567890154', 'CGDIPTPL', 'F', '2015-03-02', 'Rui Martins', 'Sofia Martins', '5.º ano', '5A'),
- (2, 'Bruno Miguel Costa', '213456788', 102, 'bruno.costa@example.org', 'Av. da Boavista 200', 2, '', '', 'M', '2014-07-19', 'Miguel Costa', 'Rita Costa', '6.º ano', '6B'),
- (3, 'Carla Martins', '232115478', 103, 'carla.martins@example.org', 'Rua das Flores 10', 1, '', '', 'F', '2017-11-05', 'Rui Martins', 'Sofia Martins', '3.º ano', '3A')
+INSERT INTO I_IdentAluno (PK_IdentAluno, NOME, NFiscal, NumeroProcesso, EMAIL, RESIDENCIA, ID_Codigo_Postal, IBAN, SWIFT_BIC, SEXO, NASCIMENTO, PAI, MAE, AnoEscolar, AnoEscolarDescricao, Turma) VALUES
+ (1, 'Ana Sofia Martins', '245831720', 101, 'ana.martins@example.org', 'Rua das Flores 10', 1, 'PT50000201231234567890154', 'CGDIPTPL', 'F', '2015-03-02', 'Rui Martins', 'Sofia Martins', '5', '5.º ano', 'A'),
+ (2, 'Bruno Miguel Costa', '213456788', 102, 'bruno.costa@example.org', 'Av. da Boavista 200', 2, '', '', 'M', '2014-07-19', 'Miguel Costa', 'Rita Costa', '6', '6.º ano', 'B'),
+ (3, 'Carla Martins', '232115478', 103, 'carla.martins@example.org', 'Rua das Flores 10', 1, '', '', 'F', '2017-11-05', 'Rui Martins', 'Sofia Martins', '3', '3.º ano', 'A')
 ON CONFLICT DO NOTHING;
 INSERT INTO D_Escola (NomeEscola, NIF) SELECT 'Escola de Demonstração', '500000000' WHERE NOT EXISTS (SELECT 1 FROM D_Escola);
 INSERT INTO D_NomeAnoEscolar SELECT * FROM (VALUES ('Terceiro ano', 1, '3.º ano', 'Terceiro ano'), ('Quinto ano', 2, '5.º ano', 'Quinto ano'), ('Sexto ano', 2, '6.º ano', 'Sexto ano')) v

@@ -368,11 +368,10 @@ Namespace ExternalServices.WebServiceFaturacao.Familias
         Public Property IdAgrupamentoRefeicao As String = ""
         Public Property TipoRefeicao As String = ""
 
-        ''' <summary>Chave do agrupamento de refeições segundo o critério configurado.</summary>
+        ''' <summary>Id do SIGE do agrupamento de refeições (tipo de refeição ou escalão), o mesmo que a configuração por nível guarda.</summary>
         Public Function GetIdAgrupamento(agrupamento As Object) As String
-            Dim criterio = If(agrupamento Is Nothing, "", agrupamento.ToString())
-            If IdAgrupamentoRefeicao <> "" Then Return criterio & "#" & IdAgrupamentoRefeicao
-            Return criterio & "#" & TipoRefeicao
+            If IdAgrupamentoRefeicao <> "" Then Return IdAgrupamentoRefeicao
+            Return TipoRefeicao
         End Function
     End Class
 
