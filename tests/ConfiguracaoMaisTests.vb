@@ -521,4 +521,47 @@ Public Class ConfiguracaoMaisTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub J09_PlanoPorNumeroDeRepeticoes()
+        Dim api As New Global.Faturacao.API.V1.PlanosDePagamento(Faturacao.Web.ApplicationHelper.GetCnnStrIdent())
+        Dim plano As New Global.Faturacao.DBASE.Models.Planos.PlanoPagamento With {.Nome = "Plano K09 Música", .AnoLetivo = 2026}
+        Dim repetido As New Global.Faturacao.DBASE.Models.Planos.PlanoPagamento With {.Nome = "Plano K09 Música x3", .AnoLetivo = 2026}
+        api.Save(plano)
+        api.Save(repetido)
+        Try
+            Dim lista = Separador("TabProdutos").Controls(0)
+            Dim repeticoes As Action(Of WF.Form) =
+                Sub(f)
+                    Dim grelha = Procura(Of WF.DataGridView)(f, "DGDados")
+                    Dim preenche = Sub(linha As Integer, vezes As String)
+                                       grelha.Rows(linha).Cells(CInt(Campo(f, "dgtRepeticoes").Index)).Value = vezes
+                                       grelha.Rows(linha).Cells(CInt(Campo(f, "dgCmbPlano").Index)).Value = repetido.Id
+                                   End Sub
+                    Clica(Procura(Of WF.Button)(f, "btAdicionar"))
+                    Clica(Procura(Of WF.Button)(f, "btAdicionar"))
+                    preenche(0, "3")
+                    preenche(1, "3")
+                    Clica(Procura(Of WF.Button)(f, "btGravar"))
+                    preenche(1, "6")
+                    Clica(Procura(Of WF.Button)(f, "btGravar"))
+                End Sub
+            Janelas(New Dictionary(Of String, Action(Of WF.Form)) From {
+                        {"JConfAtividadesExtraPlano", Sub(f) Clica(Procura(Of WF.Button)(f, "btConfigurar"))},
+                        {"JListaPlanoRepeticoes",
+                         Sub(f)
+                             Dim grelha = Procura(Of WF.DataGridView)(f, "DGDados")
+                             Dim linha = grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) CInt(r.Tag) = plano.Id)
+                             ClicaCelula(grelha, linha.Index, CInt(Campo(f, "dgImgConfig").Index))
+                         End Sub},
+                        {"JConfPlanoAtividadesRepeticoes", repeticoes}},
+                    Sub() Clica(Procura(Of WF.Button)(lista, "btConfigurarAtividadesExtra")))
+            Assert.True(_textos.Any(Function(t) t.Contains("Existem linhas com o número de repetições repetido")), String.Join(" | ", _textos))
+            Assert.Equal("3,6", CStr(Escalar("SELECT string_agg(dados::json->>'NumRepeticoes', ',' ORDER BY id) FROM planoatividadesrepeticoes WHERE fkplano = @p0", plano.Id)))
+        Finally
+            Escalar("DELETE FROM planoatividadesrepeticoes WHERE fkplano = @p0", plano.Id)
+            api.Delete(plano)
+            api.Delete(repetido)
+        End Try
+    End Sub
+
 End Class
