@@ -122,6 +122,12 @@ Public Class ConfiguracaoMaisTests
             End Sub)
     End Sub
 
+    ''' <summary>Apaga as agendas criadas depois de maximo e repõe a numeração (outros testes contam com a agenda 1 do aluno 1).</summary>
+    Private Shared Sub ApagaAgendasNovasConfiguracao(maximo As Long)
+        Escalar("DELETE FROM agendas WHERE id > @p0", maximo)
+        Escalar("SELECT setval(pg_get_serial_sequence('agendas', 'id'), greatest(@p0, 1), @p0 > 0)", maximo)
+    End Sub
+
     ''' <summary>Corre acao e repõe no fim as configurações gerais (registo 1) como estavam.</summary>
     Private Shared Sub RepoeConfGerais(acao As Action)
         Dim original = Escalar("SELECT dados FROM configuracoes_gerais WHERE id = 1")
@@ -401,7 +407,7 @@ Public Class ConfiguracaoMaisTests
             Assert.True(1L = CLng(Escalar("SELECT count(*) FROM linhasagenda l JOIN agendas a ON a.id = l.idagenda WHERE l.id > @p0 AND a.idaluno = 2", maximo)), String.Join(" | ", _textos))
         Finally
             Escalar("DELETE FROM linhasagenda WHERE id > @p0", maximo)
-            Escalar("DELETE FROM agendas WHERE id > @p0", agendas)
+            ApagaAgendasNovasConfiguracao(agendas)
         End Try
     End Sub
 
@@ -446,7 +452,7 @@ Public Class ConfiguracaoMaisTests
             Assert.Equal(idDesconto, CLng(Escalar("SELECT (dados::json->>'IdDesconto')::int FROM agendas WHERE idaluno = 2 AND anoletivo = 2026")))
         Finally
             Escalar("DELETE FROM tipostaxasdesconto WHERE id > @p0", maximo)
-            Escalar("DELETE FROM agendas WHERE id > @p0", agendas)
+            ApagaAgendasNovasConfiguracao(agendas)
             If agendaBruno IsNot Nothing Then Escalar("UPDATE agendas SET dados = @p0 WHERE idaluno = 2 AND anoletivo = 2026", agendaBruno)
         End Try
     End Sub
@@ -515,7 +521,7 @@ Public Class ConfiguracaoMaisTests
             Assert.Equal(70D, CDec(Escalar("SELECT (l.dados::json->>'Valor')::numeric FROM linhasagenda l JOIN agendas a ON a.id = l.idagenda WHERE l.id > @p0 AND a.idaluno = 2 AND l.dados LIKE '%outubro (20 dias)%'", maxLinhas)))
         Finally
             Escalar("DELETE FROM linhasagenda WHERE id > @p0", maxLinhas)
-            Escalar("DELETE FROM agendas WHERE id > @p0", maxAgendas)
+            ApagaAgendasNovasConfiguracao(maxAgendas)
             Escalar("DELETE FROM confprodutociclo WHERE id > @p0", maxConf)
             If sige IsNot Nothing Then sige.Stop()
         End Try
