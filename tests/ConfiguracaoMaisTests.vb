@@ -570,4 +570,35 @@ Public Class ConfiguracaoMaisTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub J10_ObtemRequisicoesParaAsAgendas()
+        Dim maxLinhas = CLng(Escalar("SELECT coalesce(max(id), 0) FROM linhasagenda"))
+        Dim maxAgendas = CLng(Escalar("SELECT coalesce(max(id), 0) FROM agendas"))
+        ' Requisição feita no programa de faturação pelo aluno 102 (Bruno) e outra de um cliente que não é aluno.
+        Escalar("INSERT INTO ws_documentos (id_doc, tipo_doc, serie, numero, data_doc, cod_entidade, nome_cliente) VALUES ('K10-1', 'REQ', 'K10', 1, '2026-10-05', '102', 'Bruno Miguel Costa'), ('K10-2', 'REQ', 'K10', 2, '2026-10-06', '999', 'Outro')")
+        Escalar("INSERT INTO ws_linhas_documento (id_doc, num_linha, artigo, descricao, total_linha) VALUES ('K10-1', 1, 'ALMOCO', 'Almoço', 7), ('K10-2', 1, 'ALMOCO', 'Almoço', 3.5)")
+        Try
+            Dim ag As New Global.Faturacao.DBASE.Services.Agendas.AgendaService()
+            If ag.GetAgenda(2, 2026) Is Nothing Then ag.SaveAgenda(New Global.Faturacao.DBASE.Models.Agenda.Agenda(0, 2026, 2, "213456788"), "testes")
+            Dim lista = Separador("TabProdutos").Controls(0)
+            Dim avisos As String = ""
+            Janelas("JImportarRequisicoes",
+                    Sub(f)
+                        Procura(Of WF.ComboBox)(f, "CmbMes").SelectedValue = "2026-10-01"
+                        Clica(Procura(Of WF.Button)(f, "BtObter"))
+                        avisos = String.Join(" / ", Procura(Of WF.ListView)(f, "LVLinhas").Items.Cast(Of WF.ListViewItem)().Select(Function(i) i.SubItems(5).Text))
+                        Clica(Procura(Of WF.Button)(f, "BtGravar"))
+                    End Sub,
+                    Sub() Clica(Procura(Of WF.Button)(lista, "btObterRequis")))
+            Assert.Contains("Aluno como cliente 999, não foi encontrado", avisos)
+            Assert.True(_textos.Any(Function(t) t.Contains("Concluido")), String.Join(" | ", _textos))
+            Assert.Equal(1L, CLng(Escalar("SELECT count(*) FROM linhasagenda l JOIN agendas a ON a.id = l.idagenda WHERE l.id > @p0 AND a.idaluno = 2", maxLinhas)))
+        Finally
+            Escalar("DELETE FROM linhasagenda WHERE id > @p0", maxLinhas)
+            ApagaAgendasNovasConfiguracao(maxAgendas)
+            Escalar("DELETE FROM ws_linhas_documento WHERE id_doc LIKE 'K10-%'")
+            Escalar("DELETE FROM ws_documentos WHERE id_doc LIKE 'K10-%'")
+        End Try
+    End Sub
+
 End Class
