@@ -122,6 +122,15 @@ Public Class ConfiguracaoMaisTests
             End Sub)
     End Sub
 
+    ''' <summary>Abre o separador Ferramentas e nele o separador da ferramenta dada; devolve o controlo da ferramenta.</summary>
+    Private Function FerramentaConfiguracao(nome As String) As WF.Control
+        Dim tabs = Procura(Of WF.TabControl)(Separador("TabFerramentas"), "TabControlFerramentas")
+        Dim pagina = tabs.TabPages.Cast(Of WF.TabPage)().First(Function(p) p.Name = nome)
+        tabs.SelectedTab = pagina
+        WF.Application.DoEvents()
+        Return pagina.Controls(0)
+    End Function
+
     ''' <summary>Apaga as agendas criadas depois de maximo e repõe a numeração (outros testes contam com a agenda 1 do aluno 1).</summary>
     Private Shared Sub ApagaAgendasNovasConfiguracao(maximo As Long)
         Escalar("DELETE FROM agendas WHERE id > @p0", maximo)
@@ -598,6 +607,36 @@ Public Class ConfiguracaoMaisTests
             ApagaAgendasNovasConfiguracao(maxAgendas)
             Escalar("DELETE FROM ws_linhas_documento WHERE id_doc LIKE 'K10-%'")
             Escalar("DELETE FROM ws_documentos WHERE id_doc LIKE 'K10-%'")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Ferramentas_RetiraProdutoDasAgendas()
+        Dim maxLinhas = CLng(Escalar("SELECT coalesce(max(id), 0) FROM linhasagenda"))
+        Dim maxAgendas = CLng(Escalar("SELECT coalesce(max(id), 0) FROM agendas"))
+        Try
+            Dim ag As New Global.Faturacao.DBASE.Services.Agendas.AgendaService()
+            Dim agenda = ag.GetAgenda(2, 2026)
+            If agenda Is Nothing Then agenda = ag.SaveAgenda(New Global.Faturacao.DBASE.Models.Agenda.Agenda(0, 2026, 2, "213456788"), "testes")
+            Dim idAlmoco = CInt(Escalar("SELECT id FROM artigos WHERE referencia = 'ALMOCO'"))
+            ag.SaveLinhaAgenda(New Global.Faturacao.DBASE.Models.Agenda.LinhaAgenda With {.AgendaID = agenda.ID, .IdProduto = idAlmoco, .NomeProd = "Almoço", .Descricao = "Almoço da visita K",
+                                                                                         .Referencia = "ALMOCO", .Valor = 3.5, .DataFaturacaoEsperada = New Date(2026, 10, 1)}, "testes")
+            Dim ctrl = FerramentaConfiguracao("TabCtrRetirarProdutosAgenda")
+            Dim ano = Procura(Of WF.ComboBox)(ctrl, "CmbAnoLetivo")
+            ano.Focus()
+            ano.SelectedValue = 2026
+            Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "btApagar")))
+            Assert.Contains(_textos, Function(t) t.Contains("Indique os produtos que pretende remover"))
+            Dim grelha = Procura(Of WF.DataGridView)(ctrl, "DGAgenda")
+            grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) CStr(r.Cells(1).Value) = "Almoço da visita K").Cells(CInt(Campo(ctrl, "dgChkUsar").Index)).Value = True
+            Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "btApagar")))
+            Assert.Contains(_textos, Function(t) t.Contains("Concluido"))
+            Assert.Equal(0L, CLng(Escalar("SELECT count(*) FROM linhasagenda WHERE id > @p0", maxLinhas)))
+            Assert.Equal(1L, CLng(Escalar("SELECT count(*) FROM produtosagendaremovidos WHERE descricao = 'Almoço da visita K'")))
+        Finally
+            Escalar("DELETE FROM produtosagendaremovidos WHERE descricao = 'Almoço da visita K'")
+            Escalar("DELETE FROM linhasagenda WHERE id > @p0", maxLinhas)
+            ApagaAgendasNovasConfiguracao(maxAgendas)
         End Try
     End Sub
 
