@@ -131,6 +131,16 @@ Public Class ConfiguracaoMaisTests
         Return pagina.Controls(0)
     End Function
 
+    ''' <summary>Uma linha de almoço (ainda por faturar) na agenda de 2026 do Bruno (aluno 2), criada se preciso.</summary>
+    Private Shared Sub AlmocoNaAgendaConfiguracao(descricao As String)
+        Dim ag As New Global.Faturacao.DBASE.Services.Agendas.AgendaService()
+        Dim agenda = ag.GetAgenda(2, 2026)
+        If agenda Is Nothing Then agenda = ag.SaveAgenda(New Global.Faturacao.DBASE.Models.Agenda.Agenda(0, 2026, 2, "213456788"), "testes")
+        Dim idAlmoco = CInt(Escalar("SELECT id FROM artigos WHERE referencia = 'ALMOCO'"))
+        ag.SaveLinhaAgenda(New Global.Faturacao.DBASE.Models.Agenda.LinhaAgenda With {.AgendaID = agenda.ID, .IdProduto = idAlmoco, .NomeProd = "Almoço", .Descricao = descricao,
+                                                                                     .Referencia = "ALMOCO", .Valor = 3.5, .DataFaturacaoEsperada = New Date(2026, 10, 1)}, "testes")
+    End Sub
+
     ''' <summary>Apaga as agendas criadas depois de maximo e repõe a numeração (outros testes contam com a agenda 1 do aluno 1).</summary>
     Private Shared Sub ApagaAgendasNovasConfiguracao(maximo As Long)
         Escalar("DELETE FROM agendas WHERE id > @p0", maximo)
@@ -615,12 +625,7 @@ Public Class ConfiguracaoMaisTests
         Dim maxLinhas = CLng(Escalar("SELECT coalesce(max(id), 0) FROM linhasagenda"))
         Dim maxAgendas = CLng(Escalar("SELECT coalesce(max(id), 0) FROM agendas"))
         Try
-            Dim ag As New Global.Faturacao.DBASE.Services.Agendas.AgendaService()
-            Dim agenda = ag.GetAgenda(2, 2026)
-            If agenda Is Nothing Then agenda = ag.SaveAgenda(New Global.Faturacao.DBASE.Models.Agenda.Agenda(0, 2026, 2, "213456788"), "testes")
-            Dim idAlmoco = CInt(Escalar("SELECT id FROM artigos WHERE referencia = 'ALMOCO'"))
-            ag.SaveLinhaAgenda(New Global.Faturacao.DBASE.Models.Agenda.LinhaAgenda With {.AgendaID = agenda.ID, .IdProduto = idAlmoco, .NomeProd = "Almoço", .Descricao = "Almoço da visita K",
-                                                                                         .Referencia = "ALMOCO", .Valor = 3.5, .DataFaturacaoEsperada = New Date(2026, 10, 1)}, "testes")
+            AlmocoNaAgendaConfiguracao("Almoço da visita K")
             Dim ctrl = FerramentaConfiguracao("TabCtrRetirarProdutosAgenda")
             Dim ano = Procura(Of WF.ComboBox)(ctrl, "CmbAnoLetivo")
             ano.Focus()
@@ -635,6 +640,29 @@ Public Class ConfiguracaoMaisTests
             Assert.Equal(1L, CLng(Escalar("SELECT count(*) FROM produtosagendaremovidos WHERE descricao = 'Almoço da visita K'")))
         Finally
             Escalar("DELETE FROM produtosagendaremovidos WHERE descricao = 'Almoço da visita K'")
+            Escalar("DELETE FROM linhasagenda WHERE id > @p0", maxLinhas)
+            ApagaAgendasNovasConfiguracao(maxAgendas)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Ferramentas_ListagemDeProdutosDosAlunos()
+        Dim maxLinhas = CLng(Escalar("SELECT coalesce(max(id), 0) FROM linhasagenda"))
+        Dim maxAgendas = CLng(Escalar("SELECT coalesce(max(id), 0) FROM agendas"))
+        Try
+            AlmocoNaAgendaConfiguracao("Almoço de outubro")
+            Dim ctrl = FerramentaConfiguracao("TabCtrlListagemProdutosDeAlunos")
+            ' O combo já mostra 2026 ao abrir (sem a listagem): escolhe-se outro ano e de novo 2026.
+            Procura(Of WF.ComboBox)(ctrl, "CmbAnoLetivo").SelectedValue = 2025
+            Procura(Of WF.ComboBox)(ctrl, "CmbAnoLetivo").SelectedValue = 2026
+            Dim dados = CType(Procura(Of WF.DataGridView)(ctrl, "dgLista").DataSource, DataTable)
+            Assert.Contains(dados.Rows.Cast(Of DataRow)(), Function(r) CStr(r("Aluno")) = "Bruno Miguel Costa" AndAlso CStr(r("Produto")) = "Almoço" AndAlso CDbl(r("Valor")) = 3.5)
+            Dim ficheiro = Path.Combine(MilaLia.Core.Web.Descargas.Pasta(), "ListagemProdutosAlunos.xls")
+            If File.Exists(ficheiro) Then File.Delete(ficheiro)
+            Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "btnExcel")))
+            Assert.Empty(_textos)
+            Assert.True(File.Exists(ficheiro))
+        Finally
             Escalar("DELETE FROM linhasagenda WHERE id > @p0", maxLinhas)
             ApagaAgendasNovasConfiguracao(maxAgendas)
         End Try
