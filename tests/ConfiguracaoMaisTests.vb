@@ -668,4 +668,42 @@ Public Class ConfiguracaoMaisTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub Ferramentas_RegistoDePagamentosMultibanco()
+        ' Pagamento por referência recebido hoje (registado pelo tratamento dos pagamentos do serviço Multibanco).
+        Call New Global.Faturacao.DBASE.Services.Multibanco.LogPagamentoMBService().Save("123456789", Date.Now, 24.6D, "", "K-MB", "K-DOC-1", "FA K/1")
+        Try
+            Dim ctrl = FerramentaConfiguracao("TabCtrLogPagamentosMB")
+            Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "btPesquisar")))
+            Assert.Empty(_textos)
+            Dim linhas = Procura(Of WF.DataGridView)(ctrl, "DGLogs").Rows.Cast(Of WF.DataGridViewRow)()
+            Assert.Contains(linhas, Function(r) CStr(r.Cells(0).Value) = "123456789" AndAlso CStr(r.Cells(6).Value) = "FA K/1")
+        Finally
+            Escalar("DELETE FROM logpagamentosmb WHERE origem = 'K-MB'")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Ferramentas_ReciclaAppPoolDoServico()
+        Dim ferr = Separador("TabFerramentas").Controls(0)
+        Try
+            Janelas("JOpcoesReciclar",
+                    Sub(f)
+                        Procura(Of WF.TextBox)(f, "txtUrlOrdemReciclar").Text = "http://127.0.0.1:8085/WebApiEscola"
+                        Procura(Of WF.TextBox)(f, "txtAppPool").Text = ""
+                        Clica(Procura(Of WF.Button)(f, "btGravarOutro"))
+                        ' O nome da app pool lê-se do endereço do serviço.
+                        Procura(Of WF.TextBox)(f, "txtUrlReciclar").Text = "http://127.0.0.1:8085/WebApiEscola"
+                        Clica(Procura(Of WF.Button)(f, "btVerificar"))
+                        Clica(Procura(Of WF.Button)(f, "btGravarOutro"))
+                    End Sub,
+                    Sub() Clica(Procura(Of WF.Button)(ferr, "btReciclarWebAPI")))
+            Assert.True(_textos.Any(Function(t) t.Contains("Indique a app pool")), String.Join(" | ", _textos))
+            Assert.Contains(_textos, Function(t) t.Contains("Concluido"))
+            Assert.StartsWith("WebApiEscola|http://127.0.0.1:8085/WebApiEscola|", CStr(Escalar("SELECT valor FROM ws_config WHERE chave = 'UltimaReciclagemAppPool'")))
+        Finally
+            Escalar("DELETE FROM ws_config WHERE chave = 'UltimaReciclagemAppPool'")
+        End Try
+    End Sub
+
 End Class
