@@ -706,4 +706,31 @@ Public Class ConfiguracaoMaisTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub Ferramentas_CorrigeDatasDosDocumentos()
+        ' Fatura-recibo emitida hoje no programa de faturação, com a cópia local (documentosvenda) datada de há 40 dias.
+        Escalar("INSERT INTO ws_documentos (id_doc, tipo_doc, serie, numero, data_doc, data_vencimento, cod_entidade, nome_cliente) VALUES ('K-COR-1', 'FR', 'KC', 1, current_date, current_date, '102', 'Bruno Miguel Costa')")
+        Dim local As New Global.Faturacao.DBASE.Models.Documentos.DocumentoDeVenda With {.ExternalIDdoc = "K-COR-1", .TipoDoc = "FR", .Serie = "KC", .Numero = "1", .CodEntidade = "102",
+            .NomeEntidade = "Bruno Miguel Costa", .DataDocumento = Date.Today.AddDays(-40), .DataVencimento = Date.Today.AddDays(-40)}
+        Call New Global.Faturacao.DBASE.Services.Documentos.DocumentosVendaService().SaveDocumento(local, "testes")
+        Try
+            Dim ferr = Separador("TabFerramentas").Controls(0)
+            Janelas("JCorrigeDadosDocumentos",
+                    Sub(f)
+                        Clica(Procura(Of WF.Button)(f, "btCorrigir"))
+                        Clica(Procura(Of WF.Button)(f, "btRefrescar"))
+                        Dim grelha = Procura(Of WF.DataGridView)(f, "DGDocumentos")
+                        Dim linha = grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.DocVenda.ExternalIDdoc = "K-COR-1")
+                        linha.Cells(CInt(Campo(f, "dgChkSel").Index)).Value = True
+                        Clica(Procura(Of WF.Button)(f, "btCorrigir"))
+                    End Sub,
+                    Sub() Clica(Procura(Of WF.Button)(ferr, "btCorrigirDatasDocumentos")))
+            Assert.True(_textos.Any(Function(t) t.Contains("Indique os documentos que pretende corrigir")), String.Join(" | ", _textos))
+            Assert.True(Date.Today = CDate(Escalar("SELECT datadoc FROM documentosvenda WHERE iddoc = 'K-COR-1'")), String.Join(" | ", _textos) & CStr(Escalar("SELECT dados FROM documentosvenda WHERE iddoc = 'K-COR-1'")))
+        Finally
+            Escalar("DELETE FROM documentosvenda WHERE iddoc = 'K-COR-1'")
+            Escalar("DELETE FROM ws_documentos WHERE id_doc = 'K-COR-1'")
+        End Try
+    End Sub
+
 End Class
