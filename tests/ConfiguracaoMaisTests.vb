@@ -733,4 +733,29 @@ Public Class ConfiguracaoMaisTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub Ferramentas_RecuperaRecibosDoProgramaDeFaturacao()
+        ' Recibo emitido no programa de faturação que a faturação da escola não registou.
+        Escalar("INSERT INTO ws_documentos (id_doc, tipo_doc, serie, numero, data_doc, cod_entidade, nif, nome_cliente, total_documento, natureza) VALUES ('K-REC-1', 'REC', 'KR', 1, current_date, '102', '213456788', 'Bruno Miguel Costa', 10, 'C')")
+        Try
+            Dim ferr = Separador("TabFerramentas").Controls(0)
+            Janelas("JRecuperarRecibos",
+                    Sub(f)
+                        Dim grelha = Procura(Of WF.DataGridView)(f, "dg")
+                        Dim linha = grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.Historico.Iddoc = "K-REC-1")
+                        linha.Cells(CInt(Campo(Procura(Of Faturacao.Web.CtrlCorrigeRecibos)(f), "colSel").Index)).Value = True
+                        Clica(Procura(Of WF.Button)(f, "BtGravar"))
+                        ' Registado, o recibo sai da lista.
+                        Assert.DoesNotContain(grelha.Rows.Cast(Of WF.DataGridViewRow)(), Function(r) r.Tag.Historico.Iddoc = "K-REC-1")
+                    End Sub,
+                    Sub() Clica(Procura(Of WF.Button)(ferr, "btRecuperarRecibos")))
+            Assert.Empty(_textos)
+            Assert.Equal(1L, CLng(Escalar("SELECT count(*) FROM documentosliquidacao WHERE iddoc = 'K-REC-1'")))
+        Finally
+            Escalar("DELETE FROM linhasdocliquidacao WHERE iddocliquidacao IN (SELECT id FROM documentosliquidacao WHERE iddoc = 'K-REC-1')")
+            Escalar("DELETE FROM documentosliquidacao WHERE iddoc = 'K-REC-1'")
+            Escalar("DELETE FROM ws_documentos WHERE id_doc = 'K-REC-1'")
+        End Try
+    End Sub
+
 End Class
