@@ -758,4 +758,27 @@ Public Class ConfiguracaoMaisTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub J01_PesquisaEPermissoesPeloMenuUtilizadores()
+        Dim original = Escalar("SELECT permite FROM permissoes_funcionario WHERE id_funcionario = 2 AND funcionalidade = 'AnularRc'")
+        ' O programa da escola abre também o menu de utilizadores sozinho.
+        Dim menu = Host.Programa.AbreEntrada(New String() {"MenuUtilizadores"})
+        Using janela As New WF.Form With {.Width = 1000, .Height = 600}
+            janela.Controls.Add(menu)
+            janela.Show()
+            Try
+                Procura(Of WF.TextBox)(menu, "txtNome").Text = "SECR"
+                Avisos(Sub() Clica(Procura(Of WF.Button)(menu, "btnPesquisar")))
+                Dim grelha = Procura(Of WF.DataGridView)(menu, "dg")
+                Assert.Equal({"Secretaria"}, grelha.Rows.Cast(Of WF.DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value)).ToArray())
+                grelha.Rows(0).Cells(CInt(Campo(menu, "colAnularRE").Index)).Value = True
+                Avisos(Sub() Clica(Procura(Of WF.Button)(menu, "BtCriarDoc")))
+                Assert.Empty(_textos)
+                Assert.True(CBool(Escalar("SELECT permite FROM permissoes_funcionario WHERE id_funcionario = 2 AND funcionalidade = 'AnularRc'")))
+            Finally
+                Escalar("UPDATE permissoes_funcionario SET permite = @p0 WHERE id_funcionario = 2 AND funcionalidade = 'AnularRc'", If(original Is Nothing, False, CBool(original)))
+            End Try
+        End Using
+    End Sub
+
 End Class
