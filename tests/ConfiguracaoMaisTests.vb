@@ -781,4 +781,45 @@ Public Class ConfiguracaoMaisTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub J09_ReprocessaAgendasComOutroPlanoDaAtividade()
+        Dim cnn = Faturacao.Web.ApplicationHelper.GetCnnStrIdent()
+        Dim api As New Global.Faturacao.API.V1.PlanosDePagamento(cnn)
+        Dim idMensalidade = CInt(Escalar("SELECT id FROM artigos WHERE referencia = 'MENSALIDADE'"))
+        Dim novoPlano = Function(nome As String, valor As Double)
+                            Dim p As New Global.Faturacao.DBASE.Models.Planos.PlanoPagamento With {.Nome = nome, .AnoLetivo = 2026}
+                            p.LinhasPlano.Add(New Global.Faturacao.DBASE.Models.Planos.LinhasPlano With {.IdProduto = idMensalidade, .NomeProduto = "Mensalidade", .Referencia = "MENSALIDADE",
+                                              .Descricao = nome & " (maio)", .DataFaturacaoEsperada = New Date(2027, 5, 1), .AplicavelAte = New Date(2027, 5, 31), .PrSD = valor, .Valor = valor})
+                            api.Save(p)
+                            Return p
+                        End Function
+        Dim antigo = novoPlano("Plano K09 Natação 1x", 20)
+        Dim novo = novoPlano("Plano K09 Natação 2x", 35)
+        Dim maxAgendas = CLng(Escalar("SELECT coalesce(max(id), 0) FROM agendas"))
+        Try
+            ' O Bruno já tem na agenda o plano antigo da atividade 12 (Natação).
+            Escalar("UPDATE atividadesextraplano SET fkplano = @p0 WHERE anoletivo = 2026 AND fkatividade = 12", antigo.Id)
+            Dim ag As New Global.Faturacao.DBASE.Services.Agendas.AgendaService()
+            Dim agenda = ag.AplicarPlano(antigo.Id, 2, 2026, Date.Today, "213456788", False, True, cnn, "testes", New Global.Faturacao.API.V1.AcessoAoServico(cnn).Get(1))
+            Dim lista = Separador("TabProdutos").Controls(0)
+            Janelas("JConfAtividadesExtraPlano",
+                    Sub(f)
+                        Dim grelha = Procura(Of WF.DataGridView)(f, "DGDados")
+                        grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.FkAtividade = 12).Cells(CInt(Campo(f, "dgCmbPlano").Index)).Value = novo.Id
+                        Clica(Procura(Of WF.Button)(f, "btGravar"))
+                    End Sub,
+                    Sub() Clica(Procura(Of WF.Button)(lista, "btConfigurarAtividadesExtra")))
+            Assert.True(_textos.Count = 1 AndAlso _textos(0).Contains("Foram alteradas configurações nos planos das atividades"), String.Join(" | ", _textos))
+            Assert.Equal(CStr(novo.Id), CStr(Escalar("SELECT string_agg(DISTINCT idplano::text, ',') FROM linhasagenda WHERE idagenda = @p0", agenda.ID)))
+        Finally
+            Escalar("UPDATE atividadesextraplano SET fkplano = 0 WHERE anoletivo = 2026 AND fkatividade = 12")
+            For Each p In {antigo, novo}
+                Escalar("DELETE FROM linhasagenda WHERE idplano = @p0", p.Id)
+                Escalar("DELETE FROM linhasplano WHERE idplano = @p0", p.Id)
+                api.Delete(p)
+            Next
+            ApagaAgendasNovasConfiguracao(maxAgendas)
+        End Try
+    End Sub
+
 End Class
