@@ -122,6 +122,31 @@ Public Class ConfiguracaoMaisTests
             End Sub)
     End Sub
 
+    ''' <summary>Abre o separador Ferramentas e nele o separador da ferramenta dada; devolve o controlo da ferramenta.</summary>
+    Private Function FerramentaConfiguracao(nome As String) As WF.Control
+        Dim tabs = Procura(Of WF.TabControl)(Separador("TabFerramentas"), "TabControlFerramentas")
+        Dim pagina = tabs.TabPages.Cast(Of WF.TabPage)().First(Function(p) p.Name = nome)
+        tabs.SelectedTab = pagina
+        WF.Application.DoEvents()
+        Return pagina.Controls(0)
+    End Function
+
+    ''' <summary>Uma linha de almoço (ainda por faturar) na agenda de 2026 do Bruno (aluno 2), criada se preciso.</summary>
+    Private Shared Sub AlmocoNaAgendaConfiguracao(descricao As String)
+        Dim ag As New Global.Faturacao.DBASE.Services.Agendas.AgendaService()
+        Dim agenda = ag.GetAgenda(2, 2026)
+        If agenda Is Nothing Then agenda = ag.SaveAgenda(New Global.Faturacao.DBASE.Models.Agenda.Agenda(0, 2026, 2, "213456788"), "testes")
+        Dim idAlmoco = CInt(Escalar("SELECT id FROM artigos WHERE referencia = 'ALMOCO'"))
+        ag.SaveLinhaAgenda(New Global.Faturacao.DBASE.Models.Agenda.LinhaAgenda With {.AgendaID = agenda.ID, .IdProduto = idAlmoco, .NomeProd = "Almoço", .Descricao = descricao,
+                                                                                     .Referencia = "ALMOCO", .Valor = 3.5, .DataFaturacaoEsperada = New Date(2026, 10, 1)}, "testes")
+    End Sub
+
+    ''' <summary>Apaga as agendas criadas depois de maximo e repõe a numeração (outros testes contam com a agenda 1 do aluno 1).</summary>
+    Private Shared Sub ApagaAgendasNovasConfiguracao(maximo As Long)
+        Escalar("DELETE FROM agendas WHERE id > @p0", maximo)
+        Escalar("SELECT setval(pg_get_serial_sequence('agendas', 'id'), greatest(@p0, 1), @p0 > 0)", maximo)
+    End Sub
+
     ''' <summary>Corre acao e repõe no fim as configurações gerais (registo 1) como estavam.</summary>
     Private Shared Sub RepoeConfGerais(acao As Action)
         Dim original = Escalar("SELECT dados FROM configuracoes_gerais WHERE id = 1")
@@ -371,6 +396,431 @@ Public Class ConfiguracaoMaisTests
                 Sub() Clica(Procura(Of WF.Button)(lista, "btAtividades")))
         Assert.Empty(_textos)
         Assert.True(linhas.Count > 0 AndAlso linhas.All(Function(l) l.Contains("Teste")), String.Join(" / ", linhas))
+    End Sub
+
+    <Fact>
+    Public Sub J06_ProdutoNaAgendaDeVariosAlunos()
+        Dim maximo = CLng(Escalar("SELECT coalesce(max(id), 0) FROM linhasagenda"))
+        Dim agendas = CLng(Escalar("SELECT coalesce(max(id), 0) FROM agendas"))
+        Try
+            Dim lista = Separador("TabProdutos").Controls(0)
+            Janelas("JAplicarProdutosAgendaAlunos",
+                    Sub(f)
+                        Dim idAlmoco = CInt(Escalar("SELECT id FROM artigos WHERE referencia = 'ALMOCO'"))
+                        Campo(f, "selecaoProduto").SetProdutoSelecionado(idAlmoco)
+                        ' Cada "G" que muda os valores calculados só os mostra; o seguinte continua.
+                        Dim grava = Sub(quantidade As String)
+                                        Procura(Of WF.TextBox)(f, "txtQuantidade").Text = quantidade
+                                        Clica(Procura(Of WF.Button)(f, "BtGravar"))
+                                        Clica(Procura(Of WF.Button)(f, "BtGravar"))
+                                    End Sub
+                        grava("x")
+                        Dim grelha = Procura(Of WF.DataGridView)(f, "DGAlunos")
+                        Dim linha = grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) CStr(r.Cells(2).Value) = "Bruno Miguel Costa")
+                        linha.Cells(CInt(Campo(f, "dgChkAplicar").Index)).Value = True
+                        ClicaCelula(grelha, linha.Index, CInt(Campo(f, "dgChkAplicar").Index))
+                        grava("2")
+                    End Sub,
+                    Sub() Clica(Procura(Of WF.Button)(lista, "btAplicarProdutosAlunos")))
+            Assert.True(_textos.Any(Function(t) t.Contains("A quantidade não é válida")), String.Join(" | ", _textos))
+            Assert.True(1L = CLng(Escalar("SELECT count(*) FROM linhasagenda l JOIN agendas a ON a.id = l.idagenda WHERE l.id > @p0 AND a.idaluno = 2", maximo)), String.Join(" | ", _textos))
+        Finally
+            Escalar("DELETE FROM linhasagenda WHERE id > @p0", maximo)
+            ApagaAgendasNovasConfiguracao(agendas)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J35_AplicaDescontoEmMassa()
+        Dim maximo = CLng(Escalar("SELECT coalesce(max(id), 0) FROM tipostaxasdesconto"))
+        Dim agendas = CLng(Escalar("SELECT coalesce(max(id), 0) FROM agendas"))
+        Dim agendaBruno = Escalar("SELECT dados FROM agendas WHERE idaluno = 2 AND anoletivo = 2026")
+        Try
+            RepoeAcesso(
+                Sub()
+                    ' O ano usa o desconto por 'Tabela' (Configurações Gerais).
+                    Escalar("UPDATE acessoservico SET dados = jsonb_set(dados::jsonb, '{DescAplicAnosLetivos}', '""2026=2""')::text WHERE id = 1")
+                    Dim ctrl = Separador("TabconfiguracoesGerais").Controls(0)
+                    Dim aplica As Action(Of WF.Form) =
+                        Sub(f)
+                            Clica(Procura(Of WF.Button)(f, "BtGravar"))
+                            Dim combo = Procura(Of WF.ComboBox)(f, "cmbDesconto")
+                            combo.SelectedIndex = combo.Items.Count - 1
+                            Dim grelha = Procura(Of WF.DataGridView)(f, "DGAlunos")
+                            Dim linha = grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) CStr(r.Cells(2).Value) = "Bruno Miguel Costa")
+                            linha.Cells(CInt(Campo(f, "dgChkAplicar").Index)).Value = True
+                            ClicaCelula(grelha, linha.Index, CInt(Campo(f, "dgChkAplicar").Index))
+                            Clica(Procura(Of WF.Button)(f, "BtGravar"))
+                        End Sub
+                    Janelas(New Dictionary(Of String, Action(Of WF.Form)) From {
+                                {"JConfigurarTaxasDesconto",
+                                 Sub(f)
+                                     Dim grelha = Procura(Of WF.DataGridView)(f, "DGDados")
+                                     Clica(Procura(Of WF.Button)(f, "btNovo"))
+                                     Dim linha = grelha.Rows(grelha.Rows.Count - 1)
+                                     linha.Cells(CInt(Campo(f, "dgtMensalidade").Index)).Value = "10"
+                                     linha.Cells(CInt(Campo(f, "dgChkAtivo").Index)).Value = True
+                                     GetType(WF.DataGridView).GetMethod("OnCellValidated", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grelha, New Object() {New WF.DataGridViewCellEventArgs(CInt(Campo(f, "dgtMensalidade").Index), linha.Index)})
+                                     Clica(Procura(Of WF.Button)(f, "btAplicarDescontos"))
+                                 End Sub},
+                                {"JAplicarProdutosDescontosAlunos", aplica}},
+                            Sub() Clica(Procura(Of WF.Button)(ctrl, "btConfigDescontos")))
+                End Sub)
+            Assert.True(_textos.Any(Function(t) t.Contains("Indique o desconto")), String.Join(" | ", _textos))
+            Dim idDesconto = CLng(Escalar("SELECT id FROM tipostaxasdesconto WHERE id > @p0", maximo))
+            Assert.Equal(idDesconto, CLng(Escalar("SELECT (dados::json->>'IdDesconto')::int FROM agendas WHERE idaluno = 2 AND anoletivo = 2026")))
+        Finally
+            Escalar("DELETE FROM tipostaxasdesconto WHERE id > @p0", maximo)
+            ApagaAgendasNovasConfiguracao(agendas)
+            If agendaBruno IsNot Nothing Then Escalar("UPDATE agendas SET dados = @p0 WHERE idaluno = 2 AND anoletivo = 2026", agendaBruno)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J37_ServicoDeReferenciasMultibanco()
+        Dim original = CStr(Escalar("SELECT json_agg(json_build_array(id, ativo, dados))::text FROM configmultibanco"))
+        Try
+            Dim ctrl = Separador("TabNultibancoPage").Controls(0)
+            Dim paineis As New Dictionary(Of String, WF.Control)
+            For Each item In CType(Campo(ctrl, "LVDados"), WF.ListView).Items
+                paineis(item.Tag.Servicename) = item.Panel
+            Next
+            Dim ifthen = paineis("IfThenPay")
+            Procura(Of WF.CheckBox)(ifthen, "chkAtivo").Checked = True
+            Procura(Of WF.CheckBox)(paineis("Eupago"), "chkAtivo").Checked = True
+            Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "btnGravar")))
+            Assert.Contains(_textos, Function(t) t.Contains("Só pode ter um serviço ativo"))
+            Procura(Of WF.CheckBox)(paineis("Eupago"), "chkAtivo").Checked = False
+            Procura(Of WF.TextBox)(ifthen, "txtEntidade").Text = "12345"
+            Procura(Of WF.TextBox)(ifthen, "txtSubentidade").Text = "123"
+            Procura(Of WF.TextBox)(ifthen, "txtApiKey").Text = "CHAVE-K37"
+            Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "btnGravar")))
+            Assert.Equal(1, _textos.Count)
+            Assert.True(CBool(Escalar("SELECT ativo FROM configmultibanco WHERE classname = 'IFTHENPAYConfigNew'")))
+            Assert.Contains("12345", CStr(Escalar("SELECT dados::json->>'JsonModel' FROM configmultibanco WHERE classname = 'IFTHENPAYConfigNew'")))
+        Finally
+            Escalar("UPDATE configmultibanco c SET ativo = (x.value->>1)::boolean, dados = x.value->>2 FROM json_array_elements(@p0::json) x WHERE c.id = (x.value->>0)::int", original)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J08_ImportaRefeicoesDoSige()
+        Dim maxConf = CLng(Escalar("SELECT coalesce(max(id), 0) FROM confprodutociclo"))
+        Dim maxLinhas = CLng(Escalar("SELECT coalesce(max(id), 0) FROM linhasagenda"))
+        Dim maxAgendas = CLng(Escalar("SELECT coalesce(max(id), 0) FROM agendas"))
+        Dim sige As Net.Sockets.TcpListener = Nothing
+        Try
+            RepoeAcesso(
+                Sub()
+                    ' O SIGE da escola: o Bruno (processo 102, 6.º ano) consumiu 20 almoços (tipo de refeição 1) no mês.
+                    Dim url = SigeLocal(Function(c) "[{""processo"":""102"",""Marcadas"":21,""consumidas"":20,""ComMulta"":false,""IdAgrupamentoRefeicao"":""1""}]", sige)
+                    Escalar("UPDATE acessoservico SET dados = jsonb_set(dados::jsonb, '{SIGE3Url}', to_jsonb(@p0::text))::text WHERE id = 1", url)
+                    Dim idAlmoco = CInt(Escalar("SELECT id FROM artigos WHERE referencia = 'ALMOCO'"))
+                    Call New Global.Faturacao.DBASE.Services.ConfProdutoCicloService().SaveConf(New Global.Faturacao.DBASE.Models.ConfProdutoCiclo(0, 3, idAlmoco, 100, 1, False, 0), "testes")
+                    Dim ag As New Global.Faturacao.DBASE.Services.Agendas.AgendaService()
+                    If ag.GetAgenda(2, 2026) Is Nothing Then ag.SaveAgenda(New Global.Faturacao.DBASE.Models.Agenda.Agenda(0, 2026, 2, "213456788"), "testes")
+                    Dim lista = Separador("TabProdutos").Controls(0)
+                    Janelas("JImportarRefeicoesSIGE",
+                            Sub(f)
+                                Procura(Of WF.ComboBox)(f, "cmbAnoSIGE").SelectedValue = 2026
+                                Procura(Of WF.CheckBox)(f, "chkEntreDatas").Checked = True
+                                Procura(Of WF.MaskedTextBox)(f, "txtDataInicio").Text = "01-12-2026"
+                                Procura(Of WF.MaskedTextBox)(f, "txtDataFim").Text = "01-01-2027"
+                                Clica(Procura(Of WF.Button)(f, "btSincronizar"))
+                                Procura(Of WF.CheckBox)(f, "chkEntreDatas").Checked = False
+                                Procura(Of WF.CheckedListBox)(f, "chkListaMeses").SetItemChecked(9, True)
+                                Clica(Procura(Of WF.Button)(f, "btSincronizar"))
+                                Dim grelha = Procura(Of WF.DataGridView)(f, "DGDados")
+                                grelha.Rows(0).Cells(CInt(Campo(f, "chkSel").Index)).Value = True
+                                Clica(Procura(Of WF.Button)(f, "BtGravar"))
+                            End Sub,
+                            Sub() Clica(Procura(Of WF.Button)(lista, "btSincRefeicoes")))
+                End Sub)
+            Assert.True(_textos.Any(Function(t) t.Contains("O intervalo de datas tem que pertencer ao ano 2026")), String.Join(" | ", _textos))
+            Assert.Equal(70D, CDec(Escalar("SELECT (l.dados::json->>'Valor')::numeric FROM linhasagenda l JOIN agendas a ON a.id = l.idagenda WHERE l.id > @p0 AND a.idaluno = 2 AND l.dados LIKE '%outubro (20 dias)%'", maxLinhas)))
+        Finally
+            Escalar("DELETE FROM linhasagenda WHERE id > @p0", maxLinhas)
+            ApagaAgendasNovasConfiguracao(maxAgendas)
+            Escalar("DELETE FROM confprodutociclo WHERE id > @p0", maxConf)
+            If sige IsNot Nothing Then sige.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J09_PlanoPorNumeroDeRepeticoes()
+        Dim api As New Global.Faturacao.API.V1.PlanosDePagamento(Faturacao.Web.ApplicationHelper.GetCnnStrIdent())
+        Dim plano As New Global.Faturacao.DBASE.Models.Planos.PlanoPagamento With {.Nome = "Plano K09 Música", .AnoLetivo = 2026}
+        Dim repetido As New Global.Faturacao.DBASE.Models.Planos.PlanoPagamento With {.Nome = "Plano K09 Música x3", .AnoLetivo = 2026}
+        api.Save(plano)
+        api.Save(repetido)
+        Try
+            Dim lista = Separador("TabProdutos").Controls(0)
+            Dim repeticoes As Action(Of WF.Form) =
+                Sub(f)
+                    Dim grelha = Procura(Of WF.DataGridView)(f, "DGDados")
+                    Dim preenche = Sub(linha As Integer, vezes As String)
+                                       grelha.Rows(linha).Cells(CInt(Campo(f, "dgtRepeticoes").Index)).Value = vezes
+                                       grelha.Rows(linha).Cells(CInt(Campo(f, "dgCmbPlano").Index)).Value = repetido.Id
+                                   End Sub
+                    Clica(Procura(Of WF.Button)(f, "btAdicionar"))
+                    Clica(Procura(Of WF.Button)(f, "btAdicionar"))
+                    preenche(0, "3")
+                    preenche(1, "3")
+                    Clica(Procura(Of WF.Button)(f, "btGravar"))
+                    preenche(1, "6")
+                    Clica(Procura(Of WF.Button)(f, "btGravar"))
+                End Sub
+            Janelas(New Dictionary(Of String, Action(Of WF.Form)) From {
+                        {"JConfAtividadesExtraPlano", Sub(f) Clica(Procura(Of WF.Button)(f, "btConfigurar"))},
+                        {"JListaPlanoRepeticoes",
+                         Sub(f)
+                             Dim grelha = Procura(Of WF.DataGridView)(f, "DGDados")
+                             Dim linha = grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) CInt(r.Tag) = plano.Id)
+                             ClicaCelula(grelha, linha.Index, CInt(Campo(f, "dgImgConfig").Index))
+                         End Sub},
+                        {"JConfPlanoAtividadesRepeticoes", repeticoes}},
+                    Sub() Clica(Procura(Of WF.Button)(lista, "btConfigurarAtividadesExtra")))
+            Assert.True(_textos.Any(Function(t) t.Contains("Existem linhas com o número de repetições repetido")), String.Join(" | ", _textos))
+            Assert.Equal("3,6", CStr(Escalar("SELECT string_agg(dados::json->>'NumRepeticoes', ',' ORDER BY id) FROM planoatividadesrepeticoes WHERE fkplano = @p0", plano.Id)))
+        Finally
+            Escalar("DELETE FROM planoatividadesrepeticoes WHERE fkplano = @p0", plano.Id)
+            api.Delete(plano)
+            api.Delete(repetido)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J10_ObtemRequisicoesParaAsAgendas()
+        Dim maxLinhas = CLng(Escalar("SELECT coalesce(max(id), 0) FROM linhasagenda"))
+        Dim maxAgendas = CLng(Escalar("SELECT coalesce(max(id), 0) FROM agendas"))
+        ' Requisição feita no programa de faturação pelo aluno 102 (Bruno) e outra de um cliente que não é aluno.
+        Escalar("INSERT INTO ws_documentos (id_doc, tipo_doc, serie, numero, data_doc, cod_entidade, nome_cliente) VALUES ('K10-1', 'REQ', 'K10', 1, '2026-10-05', '102', 'Bruno Miguel Costa'), ('K10-2', 'REQ', 'K10', 2, '2026-10-06', '999', 'Outro')")
+        Escalar("INSERT INTO ws_linhas_documento (id_doc, num_linha, artigo, descricao, total_linha) VALUES ('K10-1', 1, 'ALMOCO', 'Almoço', 7), ('K10-2', 1, 'ALMOCO', 'Almoço', 3.5)")
+        Try
+            Dim ag As New Global.Faturacao.DBASE.Services.Agendas.AgendaService()
+            If ag.GetAgenda(2, 2026) Is Nothing Then ag.SaveAgenda(New Global.Faturacao.DBASE.Models.Agenda.Agenda(0, 2026, 2, "213456788"), "testes")
+            Dim lista = Separador("TabProdutos").Controls(0)
+            Dim avisos As String = ""
+            Janelas("JImportarRequisicoes",
+                    Sub(f)
+                        Procura(Of WF.ComboBox)(f, "CmbMes").SelectedValue = "2026-10-01"
+                        Clica(Procura(Of WF.Button)(f, "BtObter"))
+                        avisos = String.Join(" / ", Procura(Of WF.ListView)(f, "LVLinhas").Items.Cast(Of WF.ListViewItem)().Select(Function(i) i.SubItems(5).Text))
+                        Clica(Procura(Of WF.Button)(f, "BtGravar"))
+                    End Sub,
+                    Sub() Clica(Procura(Of WF.Button)(lista, "btObterRequis")))
+            Assert.Contains("Aluno como cliente 999, não foi encontrado", avisos)
+            Assert.True(_textos.Any(Function(t) t.Contains("Concluido")), String.Join(" | ", _textos))
+            Assert.Equal(1L, CLng(Escalar("SELECT count(*) FROM linhasagenda l JOIN agendas a ON a.id = l.idagenda WHERE l.id > @p0 AND a.idaluno = 2", maxLinhas)))
+        Finally
+            Escalar("DELETE FROM linhasagenda WHERE id > @p0", maxLinhas)
+            ApagaAgendasNovasConfiguracao(maxAgendas)
+            Escalar("DELETE FROM ws_linhas_documento WHERE id_doc LIKE 'K10-%'")
+            Escalar("DELETE FROM ws_documentos WHERE id_doc LIKE 'K10-%'")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Ferramentas_RetiraProdutoDasAgendas()
+        Dim maxLinhas = CLng(Escalar("SELECT coalesce(max(id), 0) FROM linhasagenda"))
+        Dim maxAgendas = CLng(Escalar("SELECT coalesce(max(id), 0) FROM agendas"))
+        Try
+            AlmocoNaAgendaConfiguracao("Almoço da visita K")
+            Dim ctrl = FerramentaConfiguracao("TabCtrRetirarProdutosAgenda")
+            Dim ano = Procura(Of WF.ComboBox)(ctrl, "CmbAnoLetivo")
+            ano.Focus()
+            ano.SelectedValue = 2026
+            Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "btApagar")))
+            Assert.Contains(_textos, Function(t) t.Contains("Indique os produtos que pretende remover"))
+            Dim grelha = Procura(Of WF.DataGridView)(ctrl, "DGAgenda")
+            grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) CStr(r.Cells(1).Value) = "Almoço da visita K").Cells(CInt(Campo(ctrl, "dgChkUsar").Index)).Value = True
+            Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "btApagar")))
+            Assert.Contains(_textos, Function(t) t.Contains("Concluido"))
+            Assert.Equal(0L, CLng(Escalar("SELECT count(*) FROM linhasagenda WHERE id > @p0", maxLinhas)))
+            Assert.Equal(1L, CLng(Escalar("SELECT count(*) FROM produtosagendaremovidos WHERE descricao = 'Almoço da visita K'")))
+        Finally
+            Escalar("DELETE FROM produtosagendaremovidos WHERE descricao = 'Almoço da visita K'")
+            Escalar("DELETE FROM linhasagenda WHERE id > @p0", maxLinhas)
+            ApagaAgendasNovasConfiguracao(maxAgendas)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Ferramentas_ListagemDeProdutosDosAlunos()
+        Dim maxLinhas = CLng(Escalar("SELECT coalesce(max(id), 0) FROM linhasagenda"))
+        Dim maxAgendas = CLng(Escalar("SELECT coalesce(max(id), 0) FROM agendas"))
+        Try
+            AlmocoNaAgendaConfiguracao("Almoço de outubro")
+            Dim ctrl = FerramentaConfiguracao("TabCtrlListagemProdutosDeAlunos")
+            ' O combo já mostra 2026 ao abrir (sem a listagem): escolhe-se outro ano e de novo 2026.
+            Procura(Of WF.ComboBox)(ctrl, "CmbAnoLetivo").SelectedValue = 2025
+            Procura(Of WF.ComboBox)(ctrl, "CmbAnoLetivo").SelectedValue = 2026
+            Dim dados = CType(Procura(Of WF.DataGridView)(ctrl, "dgLista").DataSource, DataTable)
+            Assert.Contains(dados.Rows.Cast(Of DataRow)(), Function(r) CStr(r("Aluno")) = "Bruno Miguel Costa" AndAlso CStr(r("Produto")) = "Almoço" AndAlso CDbl(r("Valor")) = 3.5)
+            Dim ficheiro = Path.Combine(MilaLia.Core.Web.Descargas.Pasta(), "ListagemProdutosAlunos.xls")
+            If File.Exists(ficheiro) Then File.Delete(ficheiro)
+            Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "btnExcel")))
+            Assert.Empty(_textos)
+            Assert.True(File.Exists(ficheiro))
+        Finally
+            Escalar("DELETE FROM linhasagenda WHERE id > @p0", maxLinhas)
+            ApagaAgendasNovasConfiguracao(maxAgendas)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Ferramentas_RegistoDePagamentosMultibanco()
+        ' Pagamento por referência recebido hoje (registado pelo tratamento dos pagamentos do serviço Multibanco).
+        Call New Global.Faturacao.DBASE.Services.Multibanco.LogPagamentoMBService().Save("123456789", Date.Now, 24.6D, "", "K-MB", "K-DOC-1", "FA K/1")
+        Try
+            Dim ctrl = FerramentaConfiguracao("TabCtrLogPagamentosMB")
+            Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "btPesquisar")))
+            Assert.Empty(_textos)
+            Dim linhas = Procura(Of WF.DataGridView)(ctrl, "DGLogs").Rows.Cast(Of WF.DataGridViewRow)()
+            Assert.Contains(linhas, Function(r) CStr(r.Cells(0).Value) = "123456789" AndAlso CStr(r.Cells(6).Value) = "FA K/1")
+        Finally
+            Escalar("DELETE FROM logpagamentosmb WHERE origem = 'K-MB'")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Ferramentas_ReciclaAppPoolDoServico()
+        Dim ferr = Separador("TabFerramentas").Controls(0)
+        Try
+            Janelas("JOpcoesReciclar",
+                    Sub(f)
+                        Procura(Of WF.TextBox)(f, "txtUrlOrdemReciclar").Text = "http://127.0.0.1:8085/WebApiEscola"
+                        Procura(Of WF.TextBox)(f, "txtAppPool").Text = ""
+                        Clica(Procura(Of WF.Button)(f, "btGravarOutro"))
+                        ' O nome da app pool lê-se do endereço do serviço.
+                        Procura(Of WF.TextBox)(f, "txtUrlReciclar").Text = "http://127.0.0.1:8085/WebApiEscola"
+                        Clica(Procura(Of WF.Button)(f, "btVerificar"))
+                        Clica(Procura(Of WF.Button)(f, "btGravarOutro"))
+                    End Sub,
+                    Sub() Clica(Procura(Of WF.Button)(ferr, "btReciclarWebAPI")))
+            Assert.True(_textos.Any(Function(t) t.Contains("Indique a app pool")), String.Join(" | ", _textos))
+            Assert.Contains(_textos, Function(t) t.Contains("Concluido"))
+            Assert.StartsWith("WebApiEscola|http://127.0.0.1:8085/WebApiEscola|", CStr(Escalar("SELECT valor FROM ws_config WHERE chave = 'UltimaReciclagemAppPool'")))
+        Finally
+            Escalar("DELETE FROM ws_config WHERE chave = 'UltimaReciclagemAppPool'")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Ferramentas_CorrigeDatasDosDocumentos()
+        ' Fatura-recibo emitida hoje no programa de faturação, com a cópia local (documentosvenda) datada de há 40 dias.
+        Escalar("INSERT INTO ws_documentos (id_doc, tipo_doc, serie, numero, data_doc, data_vencimento, cod_entidade, nome_cliente) VALUES ('K-COR-1', 'FR', 'KC', 1, current_date, current_date, '102', 'Bruno Miguel Costa')")
+        Dim local As New Global.Faturacao.DBASE.Models.Documentos.DocumentoDeVenda With {.ExternalIDdoc = "K-COR-1", .TipoDoc = "FR", .Serie = "KC", .Numero = "1", .CodEntidade = "102",
+            .NomeEntidade = "Bruno Miguel Costa", .DataDocumento = Date.Today.AddDays(-40), .DataVencimento = Date.Today.AddDays(-40)}
+        Call New Global.Faturacao.DBASE.Services.Documentos.DocumentosVendaService().SaveDocumento(local, "testes")
+        Try
+            Dim ferr = Separador("TabFerramentas").Controls(0)
+            Janelas("JCorrigeDadosDocumentos",
+                    Sub(f)
+                        Clica(Procura(Of WF.Button)(f, "btCorrigir"))
+                        Clica(Procura(Of WF.Button)(f, "btRefrescar"))
+                        Dim grelha = Procura(Of WF.DataGridView)(f, "DGDocumentos")
+                        Dim linha = grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.DocVenda.ExternalIDdoc = "K-COR-1")
+                        linha.Cells(CInt(Campo(f, "dgChkSel").Index)).Value = True
+                        Clica(Procura(Of WF.Button)(f, "btCorrigir"))
+                    End Sub,
+                    Sub() Clica(Procura(Of WF.Button)(ferr, "btCorrigirDatasDocumentos")))
+            Assert.True(_textos.Any(Function(t) t.Contains("Indique os documentos que pretende corrigir")), String.Join(" | ", _textos))
+            Assert.True(Date.Today = CDate(Escalar("SELECT datadoc FROM documentosvenda WHERE iddoc = 'K-COR-1'")), String.Join(" | ", _textos) & CStr(Escalar("SELECT dados FROM documentosvenda WHERE iddoc = 'K-COR-1'")))
+        Finally
+            Escalar("DELETE FROM documentosvenda WHERE iddoc = 'K-COR-1'")
+            Escalar("DELETE FROM ws_documentos WHERE id_doc = 'K-COR-1'")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Ferramentas_RecuperaRecibosDoProgramaDeFaturacao()
+        ' C14 do menu do aluno: o recibo que só o programa de faturação tem fica registado na faturação da escola.
+        ' Recibo emitido no programa de faturação que a faturação da escola não registou.
+        Escalar("INSERT INTO ws_documentos (id_doc, tipo_doc, serie, numero, data_doc, cod_entidade, nif, nome_cliente, total_documento, natureza) VALUES ('K-REC-1', 'REC', 'KR', 1, current_date, '102', '213456788', 'Bruno Miguel Costa', 10, 'C')")
+        Try
+            Dim ferr = Separador("TabFerramentas").Controls(0)
+            Janelas("JRecuperarRecibos",
+                    Sub(f)
+                        Dim grelha = Procura(Of WF.DataGridView)(f, "dg")
+                        Dim linha = grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.Historico.Iddoc = "K-REC-1")
+                        linha.Cells(CInt(Campo(Procura(Of Faturacao.Web.CtrlCorrigeRecibos)(f), "colSel").Index)).Value = True
+                        Clica(Procura(Of WF.Button)(f, "BtGravar"))
+                        ' Registado, o recibo sai da lista.
+                        Assert.DoesNotContain(grelha.Rows.Cast(Of WF.DataGridViewRow)(), Function(r) r.Tag.Historico.Iddoc = "K-REC-1")
+                    End Sub,
+                    Sub() Clica(Procura(Of WF.Button)(ferr, "btRecuperarRecibos")))
+            Assert.Empty(_textos)
+            Assert.Equal(1L, CLng(Escalar("SELECT count(*) FROM documentosliquidacao WHERE iddoc = 'K-REC-1'")))
+        Finally
+            Escalar("DELETE FROM linhasdocliquidacao WHERE iddocliquidacao IN (SELECT id FROM documentosliquidacao WHERE iddoc = 'K-REC-1')")
+            Escalar("DELETE FROM documentosliquidacao WHERE iddoc = 'K-REC-1'")
+            Escalar("DELETE FROM ws_documentos WHERE id_doc = 'K-REC-1'")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J01_PesquisaEPermissoesPeloMenuUtilizadores()
+        Dim original = Escalar("SELECT permite FROM permissoes_funcionario WHERE id_funcionario = 2 AND funcionalidade = 'AnularRc'")
+        ' O programa da escola abre também o menu de utilizadores sozinho.
+        Dim menu = Host.Programa.AbreEntrada(New String() {"MenuUtilizadores"})
+        Using janela As New WF.Form With {.Width = 1000, .Height = 600}
+            janela.Controls.Add(menu)
+            janela.Show()
+            Try
+                Procura(Of WF.TextBox)(menu, "txtNome").Text = "SECR"
+                Avisos(Sub() Clica(Procura(Of WF.Button)(menu, "btnPesquisar")))
+                Dim grelha = Procura(Of WF.DataGridView)(menu, "dg")
+                Assert.Equal({"Secretaria"}, grelha.Rows.Cast(Of WF.DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value)).ToArray())
+                grelha.Rows(0).Cells(CInt(Campo(menu, "colAnularRE").Index)).Value = True
+                Avisos(Sub() Clica(Procura(Of WF.Button)(menu, "BtCriarDoc")))
+                Assert.Empty(_textos)
+                Assert.True(CBool(Escalar("SELECT permite FROM permissoes_funcionario WHERE id_funcionario = 2 AND funcionalidade = 'AnularRc'")))
+            Finally
+                Escalar("UPDATE permissoes_funcionario SET permite = @p0 WHERE id_funcionario = 2 AND funcionalidade = 'AnularRc'", If(original Is Nothing, False, CBool(original)))
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub J09_ReprocessaAgendasComOutroPlanoDaAtividade()
+        Dim cnn = Faturacao.Web.ApplicationHelper.GetCnnStrIdent()
+        Dim api As New Global.Faturacao.API.V1.PlanosDePagamento(cnn)
+        Dim idMensalidade = CInt(Escalar("SELECT id FROM artigos WHERE referencia = 'MENSALIDADE'"))
+        Dim novoPlano = Function(nome As String, valor As Double)
+                            Dim p As New Global.Faturacao.DBASE.Models.Planos.PlanoPagamento With {.Nome = nome, .AnoLetivo = 2026}
+                            p.LinhasPlano.Add(New Global.Faturacao.DBASE.Models.Planos.LinhasPlano With {.IdProduto = idMensalidade, .NomeProduto = "Mensalidade", .Referencia = "MENSALIDADE",
+                                              .Descricao = nome & " (maio)", .DataFaturacaoEsperada = New Date(2027, 5, 1), .AplicavelAte = New Date(2027, 5, 31), .PrSD = valor, .Valor = valor})
+                            api.Save(p)
+                            Return p
+                        End Function
+        Dim antigo = novoPlano("Plano K09 Natação 1x", 20)
+        Dim novo = novoPlano("Plano K09 Natação 2x", 35)
+        Dim maxAgendas = CLng(Escalar("SELECT coalesce(max(id), 0) FROM agendas"))
+        Try
+            ' O Bruno já tem na agenda o plano antigo da atividade 12 (Natação).
+            Escalar("UPDATE atividadesextraplano SET fkplano = @p0 WHERE anoletivo = 2026 AND fkatividade = 12", antigo.Id)
+            Dim ag As New Global.Faturacao.DBASE.Services.Agendas.AgendaService()
+            Dim agenda = ag.AplicarPlano(antigo.Id, 2, 2026, Date.Today, "213456788", False, True, cnn, "testes", New Global.Faturacao.API.V1.AcessoAoServico(cnn).Get(1))
+            Dim lista = Separador("TabProdutos").Controls(0)
+            Janelas("JConfAtividadesExtraPlano",
+                    Sub(f)
+                        Dim grelha = Procura(Of WF.DataGridView)(f, "DGDados")
+                        grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.FkAtividade = 12).Cells(CInt(Campo(f, "dgCmbPlano").Index)).Value = novo.Id
+                        Clica(Procura(Of WF.Button)(f, "btGravar"))
+                    End Sub,
+                    Sub() Clica(Procura(Of WF.Button)(lista, "btConfigurarAtividadesExtra")))
+            Assert.True(_textos.Count = 1 AndAlso _textos(0).Contains("Foram alteradas configurações nos planos das atividades"), String.Join(" | ", _textos))
+            Assert.Equal(CStr(novo.Id), CStr(Escalar("SELECT string_agg(DISTINCT idplano::text, ',') FROM linhasagenda WHERE idagenda = @p0", agenda.ID)))
+        Finally
+            Escalar("UPDATE atividadesextraplano SET fkplano = 0 WHERE anoletivo = 2026 AND fkatividade = 12")
+            For Each p In {antigo, novo}
+                Escalar("DELETE FROM linhasagenda WHERE idplano = @p0", p.Id)
+                Escalar("DELETE FROM linhasplano WHERE idplano = @p0", p.Id)
+                api.Delete(p)
+            Next
+            ApagaAgendasNovasConfiguracao(maxAgendas)
+        End Try
     End Sub
 
 End Class

@@ -45,11 +45,12 @@ Namespace Host
             Dim cnnUtilizadores = ConfigurationManager.ConnectionStrings("UtilizadoresCnnStr").ConnectionString
             Dim alunos = New Services.AlunosService().GetDcAlunos(nifEscola)
             ' O programa da escola entrega os alunos com o ano escolar e a turma da matrícula.
-            For Each r As System.Data.DataRow In MilaLia.Core.SQL.Q(ApplicationHelper.GetCnnStrIdent(), "SELECT PK_IdentAluno, AnoEscolar, Turma FROM I_IdentAluno").Rows
+            For Each r As System.Data.DataRow In MilaLia.Core.SQL.Q(ApplicationHelper.GetCnnStrIdent(), "SELECT PK_IdentAluno, AnoEscolar, AnoEscolarDescricao, Turma FROM I_IdentAluno").Rows
                 Dim id = CInt(r("PK_IdentAluno"))
                 If Not alunos.ContainsKey(id) Then Continue For
                 alunos(id).AnoEscolar = If(TypeOf r("AnoEscolar") Is DBNull, "", CStr(r("AnoEscolar")))
                 alunos(id).Turma = If(TypeOf r("Turma") Is DBNull, "", CStr(r("Turma")))
+                alunos(id).AnoEscolarDescricao = If(TypeOf r("AnoEscolarDescricao") Is DBNull, "", CStr(r("AnoEscolarDescricao")))
             Next
             ' Os ecrãs são criados pelo nome e preenchidos por chamada tardia, como o anfitrião os abre.
             Dim tipo = GetType(SessionHelper).Assembly.GetType("Faturacao.Web." & args(0))
@@ -61,8 +62,9 @@ Namespace Host
                 Case "FormCC"
                     ecra.PopulateForm(emailEscola, False, ano, anos)
                 Case "FormConf"
-                    ' "FormConf inovar" abre-o como utilizador Inovar (separadores e botões só desse perfil).
-                    ecra.PopulateForm(args.Length > 1 AndAlso args(1) = "inovar", emailEscola, anos, ano, alunos, 1.0)
+                    ' "FormConf inovar" abre-o como utilizador Inovar (separadores e botões só desse perfil); o tipo fica na sessão, como o anfitrião o põe.
+                    SessionHelper.TipoUtilizadorInovar = args.Length > 1 AndAlso args(1) = "inovar"
+                    ecra.PopulateForm(SessionHelper.TipoUtilizadorInovar, emailEscola, anos, ano, alunos, 1.0)
                 Case "MenuFaturacao"
                     Dim aluno = alunos(CInt(args(1)))
                     Dim filiacao = New Faturacao.API.V1.ResponsaveisFinanceiros(ApplicationHelper.GetCnnStrIdent()).GetResponsaveisAluno(aluno.IdAluno)
