@@ -11,7 +11,7 @@ Imports WF = System.Windows.Forms
 
 Partial Public Class ContasCorrentesTests
 
-    Private Const Cnn As String = "Host=127.0.0.1;Port=5432;Database=faturacao;Username=faturacao;Password=faturacao"
+    Private Shared ReadOnly Cnn As String = System.Configuration.ConfigurationManager.ConnectionStrings("IdentificacaoCnnStr").ConnectionString
     Private ReadOnly _menu As Faturacao.Web.MenuContasCorrentes
     Private ReadOnly _janela As WF.Form
     Private ReadOnly _textos As New List(Of String)
