@@ -70,13 +70,13 @@ Namespace API
                 Return lista
             End Function
 
-            ''' <summary>Séries dos tipos de documento de recibo configurados.</summary>
+            ''' <summary>Séries dos tipos de documento de recibo e de estorno de recibo configurados.</summary>
             Public Function GetListaSeriesRecibos() As List(Of SeriesDocs)
                 Dim acesso = Me.Get(1)
                 Dim tiposRecibo As New HashSet(Of String)
                 If acesso IsNot Nothing AndAlso acesso.TipoDocs IsNot Nothing Then
                     For Each t In acesso.TipoDocs
-                        If t.TipoIdent = TipoDoc.Recibo Then tiposRecibo.Add(CStr(t.CodTipoDoc))
+                        If t.TipoIdent = TipoDoc.Recibo OrElse t.TipoIdent = TipoDoc.Anular Then tiposRecibo.Add(CStr(t.CodTipoDoc))
                     Next
                 End If
                 Return GetListaSeries().FindAll(Function(x) tiposRecibo.Contains(x.TipoDoc))

@@ -287,8 +287,13 @@ Namespace ExternalServices.WebServiceFaturacao.Documentos
             Return AnulaDoc(idDoc, msg)
         End Function
 
+        ''' <summary>Só o último recibo da série pode ser anulado; os outros são estornados.</summary>
         Public Function AnularRecibo(recibo As Object, ByRef msg As String) As Boolean
             Dim id = MotorFaturacao.Texto(Membro(recibo, "IDdoc"))
+            If BdQ("SELECT 1 FROM ws_documentos d JOIN ws_documentos o ON o.tipo_doc = d.tipo_doc AND o.serie = d.serie AND o.numero > d.numero WHERE d.id_doc = @id", Par("id", id)).Rows.Count > 0 Then
+                msg = "Não é permitido estornar um documento que não seja o último da série correspondente."
+                Return False
+            End If
             Return AnulaDoc(id, msg)
         End Function
 
