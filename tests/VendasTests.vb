@@ -427,6 +427,63 @@ Public Class VendasTests
         Assert.NotEmpty(resultados)
     End Sub
 
+    ''' <summary>Abre o menu de configuração do utilizador Inovar no separador Ferramentas e carrega no botão dado, tratando a janela T.</summary>
+    Private Sub FerramentaVendas(Of T As WF.Form)(botao As String, acao As Action(Of T))
+        Dim janela = CType(Host.Programa.AbreEntrada(New String() {"FormConf", "inovar"}), WF.Form)
+        janela.Show()
+        Try
+            Separador(Procura(Of WF.TabControl)(janela, "tabPages"), "TabFerramentas")
+            Janelas(Of T)(acao, Sub() Clica(Procura(Of WF.Button)(Procura(Of Faturacao.Web.Ferramentas)(janela), botao)))
+        Finally
+            janela.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FerramentaReciclaAAppPoolDoServico()
+        Dim url = "http://127.0.0.1/WebApiFaturacao"
+        FerramentaVendas(Of Faturacao.Web.JOpcoesReciclar)("btReciclarWebAPI",
+            Sub(j)
+                Procura(Of WF.TextBox)(j, "txtUrlOrdemReciclar").Text = ""
+                Clica(Procura(Of WF.Button)(j, "btGravarOutro"))
+                Assert.Contains(_textos, Function(x) x.Contains("Indique o URL responsável por reciclar a app pool"))
+                Procura(Of WF.TextBox)(j, "txtUrlReciclar").Text = url
+                Clica(Procura(Of WF.Button)(j, "btVerificar"))
+                Procura(Of WF.TextBox)(j, "txtUrlOrdemReciclar").Text = url
+                Clica(Procura(Of WF.Button)(j, "btGravarOutro"))
+            End Sub)
+        Assert.Contains(_textos, Function(x) x.Contains("Concluido"))
+        Assert.StartsWith("WebApiFaturacao|" & url & "|", CStr(Valor("SELECT valor FROM ws_config WHERE chave = @p", "UltimaReciclagemAppPool")))
+    End Sub
+
+    <Fact>
+    Public Sub FerramentaCorrigeADataDosDocumentosDeVenda()
+        ' Fatura-recibo no programa de faturação cujo registo local ficou com outra data.
+        Dim msg As String = ""
+        Dim cli = New WsFaturacaoClientes(Nothing).GuardarCliente(New DadosCliente With {.Nif = "213456788", .Nome = "Bruno Miguel Costa"}, msg)
+        Dim r = New WsFaturacaoDocumentosV3(Nothing).CriaDocumento(New Documento With {.TipoDocumento = "FR", .Serie = "A", .DataDoc = Date.Today, .DataVencimento = Date.Today, .Cliente = cli,
+            .LinhasDoc = New List(Of LinhasDocumento) From {New LinhasDocumento With {.Descricao = "Visita de estudo", .Valor = 12D, .Quantidade = 1, .Iva = 0}}}, "", "testes")
+        Assert.True(r.Success, r.Message)
+        Dim vendas As New Faturacao.DBASE.Services.Documentos.DocumentosVendaService()
+        vendas.SaveDocumento(New Faturacao.DBASE.Models.Documentos.DocumentoDeVenda With {.ExternalIDdoc = r.Dados.IDdoc, .TipoDoc = "FR", .Serie = "A", .Numero = r.Dados.Numero.ToString(),
+            .NomeEntidade = "Bruno Miguel Costa", .NIFEntidade = "213456788", .DataDocumento = Date.Today.AddDays(-5), .DataVencimento = Date.Today.AddDays(-5), .ValorTotal = 12}, "testes")
+        Try
+            FerramentaVendas(Of Faturacao.Web.JCorrigeDadosDocumentos)("btCorrigirDatasDocumentos",
+                Sub(j)
+                    Clica(Procura(Of WF.Button)(j, "btCorrigir"))
+                    Assert.Contains(_textos, Function(x) x.Contains("Indique os documentos que pretende corrigir"))
+                    Clica(Procura(Of WF.Button)(j, "btRefrescar"))
+                    Dim g = Procura(Of WF.DataGridView)(j, "DGDocumentos")
+                    g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(x) Campo(Of Object)(x.Tag, "DocVenda").ExternalIDdoc = r.Dados.IDdoc).Cells("dgChkSel").Value = True
+                    Ao(Of Faturacao.Web.MyYesOrNoMessageBox)(Sub(m) Clica(Procura(Of WF.Button)(m, "btnSim")))
+                    Clica(Procura(Of WF.Button)(j, "btCorrigir"))
+                End Sub)
+            Assert.Equal(Date.Today, vendas.GetDocumentosIds(New List(Of String) From {r.Dados.IDdoc}).First().DataDocumento.Value.Date)
+        Finally
+            Valor("DELETE FROM documentosvenda WHERE iddoc = @p", r.Dados.IDdoc)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub MultasSobreDocumentosEmAtrasoEResultadosImpressos()
         Dim pdf = Novo("Documentos.pdf")
