@@ -427,16 +427,55 @@ Public Class VendasTests
         Assert.NotEmpty(resultados)
     End Sub
 
-    ''' <summary>Abre o menu de configuração do utilizador Inovar no separador Ferramentas e carrega no botão dado, tratando a janela T.</summary>
-    Private Sub FerramentaVendas(Of T As WF.Form)(botao As String, acao As Action(Of T))
+    ''' <summary>Abre o menu de configuração do utilizador Inovar no separador Ferramentas e corre a ação nas ferramentas.</summary>
+    Private Sub FerramentasVendas(corre As Action(Of Faturacao.Web.Ferramentas))
         Dim janela = CType(Host.Programa.AbreEntrada(New String() {"FormConf", "inovar"}), WF.Form)
         janela.Show()
         Try
             Separador(Procura(Of WF.TabControl)(janela, "tabPages"), "TabFerramentas")
-            Janelas(Of T)(acao, Sub() Clica(Procura(Of WF.Button)(Procura(Of Faturacao.Web.Ferramentas)(janela), botao)))
+            corre(Procura(Of Faturacao.Web.Ferramentas)(janela))
         Finally
             janela.Close()
         End Try
+    End Sub
+
+    ''' <summary>Carrega no botão dado das Ferramentas, tratando a janela T.</summary>
+    Private Sub FerramentaVendas(Of T As WF.Form)(botao As String, acao As Action(Of T))
+        FerramentasVendas(Sub(f) Janelas(Of T)(acao, Sub() Clica(Procura(Of WF.Button)(f, botao))))
+    End Sub
+
+    <Fact>
+    Public Sub FerramentaListaOsProdutosDosAlunosEExportaExcel()
+        Dim ano = Faturacao.Web.SessionHelper.AnoLetivoInteiro
+        Dim ag As New Faturacao.DBASE.Services.Agendas.AgendaService()
+        Dim agenda = ag.GetAgenda(2, ano)
+        Dim criada = agenda Is Nothing
+        If criada Then agenda = ag.SaveAgenda(New Faturacao.DBASE.Models.Agenda.Agenda With {.IdAluno = 2, .AnoLetivo = ano, .NIF = "213456788"}, "testes")
+        Dim desc = "Natação " & Guid.NewGuid().ToString("N").Substring(0, 6)
+        ag.SaveLinhaAgenda(New Faturacao.DBASE.Models.Agenda.LinhaAgenda With {.AgendaID = agenda.ID, .Descricao = desc, .NomeProd = desc, .Valor = 25, .PrecoUnitario = 25, .Quantidade = 1,
+                                                                              .DataFaturacaoEsperada = Date.Today, .DataAplicavel = Date.Today}, "testes")
+        Dim xls = Novo("ListagemProdutosAlunos.xls")
+        Dim produtos As New List(Of String)
+        Try
+            FerramentasVendas(
+                Sub(f)
+                    Avisos(Sub() Separador(Procura(Of WF.TabControl)(f, "TabControlFerramentas"), "TabCtrlListagemProdutosDeAlunos"))
+                    Dim ctrl = Procura(Of Faturacao.Web.CtrlListagemProdutosDeAlunos)(f)
+                    Dim anos = Procura(Of WF.ComboBox)(ctrl, "CmbAnoLetivo")
+                    ' O ano anterior não tem agendas.
+                    anos.SelectedValue = ano - 1
+                    Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "btnExcel")))
+                    Assert.Contains(_textos, Function(x) x.Contains("Não há dados a exportar"))
+                    anos.SelectedValue = ano
+                    produtos.AddRange(Procura(Of WF.DataGridView)(ctrl, "dgLista").Rows.Cast(Of WF.DataGridViewRow)().Select(Function(r) CStr(r.Cells("dgtProduto").Value)))
+                    Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "btnExcel")))
+                End Sub)
+        Finally
+            Valor("DELETE FROM linhasagenda WHERE dados LIKE '%' || @p || '%'", desc)
+            If criada Then Valor("DELETE FROM agendas WHERE id = @p", agenda.ID)
+        End Try
+        Assert.Contains(desc, produtos)
+        Assert.True(File.Exists(xls), String.Join(" | ", _textos))
     End Sub
 
     <Fact>
