@@ -479,6 +479,43 @@ Public Class VendasTests
     End Sub
 
     <Fact>
+    Public Sub FerramentaListaDocumentosForaDasAgendasEPedeAPassword()
+        Dim ano = Faturacao.Web.SessionHelper.AnoLetivoInteiro
+        Dim ag As New Faturacao.DBASE.Services.Agendas.AgendaService()
+        Dim criada = ag.GetAgenda(1, ano) Is Nothing
+        Dim agenda = If(criada, ag.SaveAgenda(New Faturacao.DBASE.Models.Agenda.Agenda With {.IdAluno = 1, .AnoLetivo = ano, .NIF = "245831720"}, "testes"), ag.GetAgenda(1, ano))
+        ' Fatura emitida no programa de faturação sem passar pela agenda do aluno.
+        Dim doc = Fatura(agenda.NIF, "Ana Sofia Martins", 17D)
+        Dim xls = Novo("Documentos.xls")
+        Try
+            FerramentaVendas(Of Faturacao.Web.JRelacaoDocumentosV3)("btColocarDocumentosAgenda",
+                Sub(j)
+                    Procura(Of WF.ComboBox)(j, "CmbAnoLetivo").SelectedValue = ano
+                    Clica(Procura(Of WF.Button)(j, "BtRefrescar"))
+                    Dim g = Procura(Of WF.DataGridView)(j, "DGAgendasSemDoc")
+                    Dim linha = g.Rows.Cast(Of WF.DataGridViewRow)().FirstOrDefault(Function(r) Campo(Of Object)(r.Tag, "Doc").Iddoc = doc.IDdoc)
+                    Assert.True(linha IsNot Nothing, String.Join(" | ", _textos))
+                    Assert.Equal(agenda.ID, CInt(Campo(Of Object)(linha.Tag, "IdAgenda")))
+                    Clica(Procura(Of WF.Button)(j, "BtExportarDados"))
+                    Clica(Procura(Of WF.Button)(j, "BtGravar"))
+                    Assert.Contains(_textos, Function(x) x.Contains("Indique os documentos que pretende associar na agenda de pagamento"))
+                    ' Associar pede a password do utilizador Inovar, que a escola não tem.
+                    linha.Cells("dgChkDocSel").Value = True
+                    Ao(Of Faturacao.Web.JPassUtilizadorInovar)(
+                        Sub(p)
+                            Procura(Of WF.TextBox)(p, "TxtPassword").Text = "errada"
+                            Clica(Procura(Of WF.Button)(p, "BtGravar"))
+                        End Sub)
+                    Clica(Procura(Of WF.Button)(j, "BtGravar"))
+                End Sub)
+        Finally
+            If criada Then Valor("DELETE FROM agendas WHERE id = @p", agenda.ID)
+        End Try
+        Assert.True(File.Exists(xls), String.Join(" | ", _textos))
+        Assert.Contains(_textos, Function(x) x.Contains("Password incorrecta."))
+    End Sub
+
+    <Fact>
     Public Sub FerramentaReciclaAAppPoolDoServico()
         Dim url = "http://127.0.0.1/WebApiFaturacao"
         FerramentaVendas(Of Faturacao.Web.JOpcoesReciclar)("btReciclarWebAPI",
