@@ -279,6 +279,26 @@ Public Class VendasTests
     End Sub
 
     <Fact>
+    Public Sub PendentesEnviadosPorEmailAosClientesEscolhidos()
+        Fatura("232115478", "Carla Martins", 21D, 0, "carla.martins@example.org")
+        Dim recebidas As New List(Of String)
+        Dim recetor = RecetorSmtp(recebidas)
+        Ao(Of Faturacao.Web.JOpcoesEnvioEmail)(Sub(o) Clica(Procura(Of WF.Button)(o, "BtOk")))
+        Try
+            Mapa(Of Faturacao.Web.JMapaPendentes)("Documentos pendentes",
+                Sub(j)
+                    Clica(Procura(Of WF.Button)(j, "btFiltrar"))
+                    For Each it As WF.ListViewItem In Procura(Of WF.ListView)(j, "LVPendentes").Items : it.Checked = CType(it.Tag, DocumentosPendentes).Nif = "232115478" : Next
+                    Clica(Procura(Of WF.Button)(j, "btnEnviarPorEmail"))
+                End Sub)
+        Finally
+            recetor.Stop()
+        End Try
+        Assert.True(recebidas.Any(Function(m) m.Contains("carla.martins@example.org") AndAlso m.Contains("Pendentes.pdf")), String.Join(" | ", _textos))
+        Assert.Contains(_textos, Function(x) x.Contains("Concluido"))
+    End Sub
+
+    <Fact>
     Public Sub MapaDeIvaDoPeriodo()
         Fatura("245831720", "Ana Sofia Martins", 10D)
         Dim pdf = Novo("MapaIVA.pdf")
