@@ -780,6 +780,38 @@ Public Class VendasTests
     End Sub
 
     <Fact>
+    Public Sub ExtratoDeContaCorrenteEnviadoPorEmailAoCliente()
+        ' A aluna com agenda é cliente da escola com o seu e-mail.
+        Dim ano = Faturacao.Web.SessionHelper.AnoLetivoInteiro
+        Dim ag As New Faturacao.DBASE.Services.Agendas.AgendaService()
+        Dim criada = ag.GetAgenda(1, ano) Is Nothing
+        Dim agenda = If(criada, ag.SaveAgenda(New Faturacao.DBASE.Models.Agenda.Agenda With {.IdAluno = 1, .AnoLetivo = ano, .NIF = "245831720"}, "testes"), ag.GetAgenda(1, ano))
+        Fatura("245831720", "Ana Sofia Martins", 14D)
+        Dim recebidas As New List(Of String)
+        Dim recetor = RecetorSmtp(recebidas)
+        Dim registo = False
+        Ao(Of Faturacao.Web.MyYesOrNoMessageBox)(Sub(m) Clica(Procura(Of WF.Button)(m, "btnSim")))
+        Ao(Of Faturacao.Web.JMapasImprimir)(Sub(m) Clica(Procura(Of WF.Button)(m, "BtEnviarEmail")))
+        Ao(Of Faturacao.Web.JListarGenerico)(Sub(l) registo = True)
+        Try
+            Mapa(Of Faturacao.Web.JExtratoContaCorrente)("Extrato de conta corrente",
+                Sub(j)
+                    Clica(Procura(Of WF.Button)(j, "BtAtualizarPesquisa"))
+                    For Each it As WF.ListViewItem In Procura(Of WF.ListView)(j, "LVDocumentos").Items
+                        Dim usar = it.SubItems.Cast(Of Object)().OfType(Of Gizmox.WebGUI.Forms.ListViewItem.ListViewSubControlItem)().Select(Function(x) x.Control).OfType(Of WF.CheckBox)().First()
+                        usar.Checked = Campo(Of Object)(it.Tag, "LinhaCabecalho").NifCliente = "245831720"
+                    Next
+                    Clica(Procura(Of WF.Button)(j, "BtEnviarEmail"))
+                End Sub)
+        Finally
+            recetor.Stop()
+            If criada Then Valor("DELETE FROM agendas WHERE id = @p", agenda.ID)
+        End Try
+        Assert.True(recebidas.Any(Function(m) m.Contains("ana.martins@example.org") AndAlso m.Contains("ECC245831720.pdf")), String.Join(" | ", _textos))
+        Assert.True(registo)
+    End Sub
+
+    <Fact>
     Public Sub PendentesOutrosMapasEExportacaoParaImportar()
         ' "Outros mapas" só aparece aos utilizadores Inovar.
         Faturacao.Web.SessionHelper.TipoUtilizadorInovar = True
