@@ -321,6 +321,47 @@ Public Class VendasTests
     End Sub
 
     <Fact>
+    Public Sub DocumentosEmitidosCriaONovoClienteNaProcura()
+        Dim nif = "286050366"
+        Valor("DELETE FROM ws_clientes WHERE nif = @p", nif)
+        Valor("DELETE FROM clientecontacto WHERE codentidade = @p", "CLI-DAVID")
+        Ao(Of Faturacao.Web.JDadosCliente)(
+            Sub(d)
+                Procura(Of WF.TextBox)(d, "txtCodCli").Text = "CLI-DAVID"
+                Procura(Of WF.TextBox)(d, "txtNome").Text = "David Ferreira"
+                Procura(Of WF.TextBox)(d, "txtEmail").Text = "david.ferreira@example.org"
+                Dim pais = Procura(Of WF.ComboBox)(d, "cmbCodigoPais")
+                pais.SelectedIndex = pais.FindString("PT - ")
+                Procura(Of WF.TextBox)(d, "txtNIF").Text = "286050360"
+                Clica(Procura(Of WF.Button)(d, "btGravar"))
+                Assert.Contains(_textos, Function(x) x.Contains("NIF inválido"))
+                Procura(Of WF.TextBox)(d, "txtNIF").Text = nif
+                Procura(Of WF.Control)(d, "mTxtCodPostal").Text = "1000"
+                Clica(Procura(Of WF.Button)(d, "btGravar"))
+                Assert.Contains(_textos, Function(x) x.Contains("O Codigo Postal é inválido. Tem que respeitar o formato 0000-000"))
+                Procura(Of WF.Control)(d, "mTxtCodPostal").Text = "1000-123"
+                Clica(Procura(Of WF.Button)(d, "btGravar"))
+            End Sub)
+        Ao(Of Faturacao.Web.JListaClientes)(
+            Sub(l)
+                Clica(Procura(Of WF.Button)(l, "btAdicionarCliente"))
+                Dim g = Procura(Of WF.DataGridView)(l, "DGClientes")
+                g.CurrentCell = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) Campo(Of String)(r.Tag, "Nif") = nif).Cells.Cast(Of WF.DataGridViewCell)().First(Function(c) c.Visible)
+                Clica(Procura(Of WF.Button)(l, "BtAplicar"))
+            End Sub)
+        Dim escolhido As String = ""
+        Mapa(Of Faturacao.Web.JOpcoesDocsEmitidos)("Documentos de venda emitidos",
+            Sub(j)
+                Clica(Procura(Of WF.Button)(j, "btProcurar"))
+                escolhido = Procura(Of WF.TextBox)(j, "txtCliente").Text
+            End Sub)
+        Dim msg As String = ""
+        Assert.Equal("David Ferreira", New WsFaturacaoClientes(Nothing).GetClienteNif(nif, msg).Nome)
+        Assert.Equal("david.ferreira@example.org", CStr(Valor("SELECT email FROM clientecontacto WHERE codentidade = @p", "CLI-DAVID")))
+        Assert.Contains("David Ferreira", escolhido)
+    End Sub
+
+    <Fact>
     Public Sub RecebimentosPorMeioDePagamento()
         Dim fa = Fatura("213456788", "Bruno Miguel Costa", 30D)
         Dim msg As String = ""
