@@ -799,6 +799,41 @@ Public Class VendasTests
     End Sub
 
     <Fact>
+    Public Sub ResponsaveisFinanceirosCorrigidosPeloUtilizadorInovar()
+        Dim nome = "Pai do Bruno"
+        Dim api As New Faturacao.API.V1.ResponsaveisFinanceiros(Faturacao.Web.ApplicationHelper.GetCnnStrIdent())
+        If Not api.GetResponsaveisAluno(2).Any(Function(r) r.NomeResponsavel = nome) Then
+            api.Save(New Responsavel With {.IdAluno = 2, .NomeResponsavel = nome, .Nif = "213456788", .Email = "bruno.pai@example.org", .Parentesco = "Pai", .ContribuicaoPerc = 100}, "testes")
+        End If
+        Dim telefone = "91" & Date.Now.ToString("HHmmssf")
+        Ao(Of Faturacao.Web.JCorrigirDadosResponsaveis)(
+            Sub(c)
+                Procura(Of WF.TextBox)(c, "TxtNome").Text = ""
+                Clica(Procura(Of WF.Button)(c, "BtGravar"))
+                Assert.Contains(_textos, Function(x) x.Contains("Indique um nome para o Responsável"))
+                Procura(Of WF.TextBox)(c, "TxtNome").Text = nome
+                Procura(Of WF.TextBox)(c, "TxtTelefone").Text = telefone
+                Procura(Of WF.TextBox)(c, "txtNIFfaturacao").Text = "213456788"
+                Clica(Procura(Of WF.Button)(c, "BtGravar"))
+            End Sub)
+        ' A correção por duplo clique é só dos utilizadores Inovar.
+        Faturacao.Web.SessionHelper.TipoUtilizadorInovar = True
+        Try
+            Mapa(Of Faturacao.Web.JGenerico)("Responsáveis financeiros",
+                Sub(j)
+                    Dim ctrl = Procura(Of Faturacao.Web.ResponsaveisCtrl)(j)
+                    Procura(Of WF.TextBox)(ctrl, "txtPesquisa").Text = nome
+                    Clica(Procura(Of WF.Button)(ctrl, "btnPesquisa"))
+                    Dim g = Procura(Of WF.DataGridView)(ctrl, "DGResponsaveis")
+                    GetType(WF.DataGridView).GetMethod("OnCellContentDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(g, New Object() {New WF.DataGridViewCellEventArgs(3, 0)})
+                End Sub)
+        Finally
+            Faturacao.Web.SessionHelper.TipoUtilizadorInovar = False
+        End Try
+        Assert.True(api.GetResponsaveisAluno(2).Any(Function(r) r.NomeResponsavel = nome AndAlso r.Telefone = telefone), String.Join(" | ", _textos))
+    End Sub
+
+    <Fact>
     Public Sub ExtratoDeContaCorrenteImprimeEExportaOsEscolhidos()
         Fatura("232115478", "Carla Martins", 25D)
         Dim pdf = Novo("ExtratoContaCorrente.pdf")
