@@ -226,6 +226,33 @@ Public Class VendasTests
         Assert.True(File.Exists(Descarga("VendasLiquidacao.xls")), String.Join(" | ", _textos))
     End Sub
 
+    <Fact>
+    Public Sub AnaliseDeVendasMostraOsLiquidadosEGeraAEstatisticaDeReceitas()
+        Dim doc = Fatura("232115478", "Carla Martins", 36.5D)
+        Dim msg As String = ""
+        Assert.NotNull(New WsFaturacaoDocumentosV3(Nothing).CriaRecibo(New List(Of Documento) From {New Documento With {.IDdoc = doc.IDdoc, .TotalDocumento = 36.5}}, "NUM", "A", "RE", msg, "", Date.Today, "testes", "", "", "", ""))
+        Dim analise = Procura(Of Faturacao.Web.AnaliseVendasLiquidacao)(Consulta("TabEstatistica"))
+        Procura(Of WF.DateTimePicker)(analise, "DpDataInicio").Value = Date.Today
+        Procura(Of WF.DateTimePicker)(analise, "DpDataFim").Value = Date.Today
+        Avisos(Sub() Clica(Procura(Of WF.Button)(analise, "BtAtualizarPesquisa")))
+        Dim pdf = Novo("EstatReceitas.pdf")
+        Dim documentos As New List(Of String)
+        Ao(Of Faturacao.Web.JOpcoesEstatisticasVendasLiquid)(
+            Sub(o)
+                Dim mapa = Procura(Of WF.ComboBox)(o, "cmbMapa")
+                mapa.SelectedIndex = mapa.FindStringExact("Estatística de receitas (PDF)")
+                Clica(Procura(Of WF.Button)(o, "BtImprimir"))
+            End Sub)
+        Janelas(Of Faturacao.Web.JGrelhaAnaliseVendasLiquidacao)(
+            Sub(j)
+                documentos.AddRange(Procura(Of WF.DataGridView)(j, "DGDocumentos").Rows.Cast(Of WF.DataGridViewRow)().Select(Function(r) CStr(r.Cells("dgtDocumento").Value)))
+                Clica(Procura(Of WF.Button)(j, "BtExcel"))
+            End Sub,
+            Sub() Clica(Procura(Of WF.Button)(analise, "btVerLiquidado")))
+        Assert.Contains(documentos, Function(d) d.EndsWith("FA A/" & doc.Numero))
+        Assert.True(File.Exists(pdf), String.Join(" | ", _textos))
+    End Sub
+
     ''' <summary>Carrega no ícone de imprimir do mapa com a descrição dada e trata a janela de opções T.</summary>
     Private Sub Mapa(Of T As WF.Form)(descricao As String, acao As Action(Of T))
         Dim lista = Procura(Of Faturacao.Web.ListaMapasCtrl)(Consulta("TabMapas"))
