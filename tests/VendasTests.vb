@@ -500,6 +500,11 @@ Public Class VendasTests
                     For i = 1 To 2
                         Clica(Procura(Of WF.Button)(j, "BtRefrescar"))
                         Dim g = Procura(Of WF.DataGridView)(j, "DGDocumentos")
+                        If i = 1 Then
+                            g.CurrentCell = Nothing
+                            Clica(Procura(Of WF.Button)(j, "btnAnularDocumento"))
+                            Assert.Contains(_textos, Function(x) x.Contains("Indique o Documento que pretende Anular"))
+                        End If
                         Dim linha = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) Campo(Of Object)(r.Tag, "Documento").IdDoc = rec.IDdoc)
                         g.CurrentCell = linha.Cells.Cast(Of WF.DataGridViewCell)().First(Function(c) c.Visible)
                         Clica(Procura(Of WF.Button)(j, "btnAnularDocumento"))
