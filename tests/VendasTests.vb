@@ -452,6 +452,27 @@ Public Class VendasTests
     End Sub
 
     <Fact>
+    Public Sub RelacaoDeDocumentosImprimeODocumentoEORecibo()
+        Dim fa = Fatura("245831720", "Ana Sofia Martins", 26D)
+        Dim msg As String = ""
+        Dim rec = New WsFaturacaoDocumentosV3(Nothing).CriaRecibo(New List(Of Documento) From {New Documento With {.IDdoc = fa.IDdoc, .TotalDocumento = 26}}, "NUM", "A", "REC", msg, "", Date.Today, "testes", "", "", "", "")
+        Assert.True(rec IsNot Nothing, msg)
+        Dim pdf = Novo("Documento.pdf")
+        Dim recibo = Novo("245831720-RECA" & rec.Numero & ".pdf")
+        Ao(Of Faturacao.Web.JOcoesImpressao)(Sub(o) Clica(Procura(Of WF.Button)(o, "BtImprimir")))
+        Mapa(Of Faturacao.Web.JRelacaoDocumentos)("Relação de documentos emitidos",
+            Sub(j)
+                Clica(Procura(Of WF.Button)(j, "BtRefrescar"))
+                Dim g = Procura(Of WF.DataGridView)(j, "DGDocumentos")
+                For Each id In {fa.IDdoc, rec.IDdoc}
+                    Dim linha = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) Campo(Of Object)(r.Tag, "Documento").IdDoc = id)
+                    GetType(WF.DataGridView).GetMethod("OnCellClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(g, New Object() {New WF.DataGridViewCellEventArgs(g.Columns("dgImgImprimir").Index, linha.Index)})
+                Next
+            End Sub)
+        Assert.True(File.Exists(pdf) AndAlso File.Exists(recibo), String.Join(" | ", _textos))
+    End Sub
+
+    <Fact>
     Public Sub RelacaoDeDocumentosEstornaOReciboQueNaoEOUltimoDaSerie()
         ' Dois recibos na série: o primeiro já não pode ser anulado e é estornado.
         Dim ws As New WsFaturacaoDocumentosV3(Nothing)
