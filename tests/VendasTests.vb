@@ -683,6 +683,36 @@ Public Class VendasTests
         Assert.Equal(1L, CLng(Valor("SELECT count(*) FROM ws_linhas_documento WHERE id_doc_origem = @p AND descricao LIKE 'Multa%'", doc.IDdoc)))
     End Sub
 
+    <Fact>
+    Public Sub MultasExportaOsDocumentosEscolhidosParaExcel()
+        Dim srv As New Faturacao.Services.MultasServices(Faturacao.Web.ApplicationHelper.GetCnnStrIdent())
+        If Not srv.ExisteConfig() Then srv.SaveMulta(New Multa With {.DiaDe = 1, .DiaAte = 0, .ByMontante = True, .Montante = 5})
+        Dim doc = Fatura("245831720", "Ana Sofia Martins", 64D, 45)
+        Dim janela = CType(Host.Programa.AbreEntrada(New String() {"FormVendas"}), WF.Form)
+        janela.Show()
+        Dim xls = Novo("MapaDeMultas_" & Date.Now.ToString("ddMMyyyy") & ".xls")
+        Try
+            Dim menu = Procura(Of Faturacao.Web.MenuVendas)(janela)
+            Separador(Procura(Of WF.TabControl)(menu, "TabControl1"), "TabPageMultas")
+            Dim uc = Procura(Of Faturacao.Web.UCMarcarMultas)(menu)
+            Procura(Of WF.DateTimePicker)(uc, "dpDataInicio").Value = Date.Today.AddDays(-60)
+            Avisos(Sub() Clica(Procura(Of WF.Button)(uc, "btRefrescar")))
+            Procura(Of WF.ComboBox)(uc, "cmbTipoDoc").SelectedIndex = -1
+            Avisos(Sub() Clica(Procura(Of WF.Button)(uc, "btnGerar")))
+            Assert.Contains(_textos, Function(x) x.Contains("Indique o tipo de documento"))
+            Procura(Of WF.DataGridView)(uc, "dg").Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) Campo(Of String)(r.Tag, "IdDoc") = doc.IDdoc).Cells("colSel").Value = True
+            Janelas(Of Faturacao.Web.JPopupExcel)(
+                Sub(p)
+                    Procura(Of WF.RadioButton)(p, "rbImprimirSelec").Checked = True
+                    Clica(Procura(Of WF.Button)(p, "BtExcel"))
+                End Sub,
+                Sub() Clica(Procura(Of WF.Button)(uc, "BtExcel")))
+        Finally
+            janela.Close()
+        End Try
+        Assert.True(File.Exists(xls), String.Join(" | ", _textos))
+    End Sub
+
     ''' <summary>Gera pelo separador Multas a multa de uma fatura vencida e trata a janela de resultados com acao.</summary>
     Private Function GeraMulta(acao As Action(Of Faturacao.Web.JResultadosFaturacao), Optional verificaSelecao As Boolean = False) As Documento
         Dim srv As New Faturacao.Services.MultasServices(Faturacao.Web.ApplicationHelper.GetCnnStrIdent())
