@@ -562,9 +562,8 @@ Public Class VendasTests
     Public Sub FerramentaListaOsProdutosDosAlunosEExportaExcel()
         Dim ano = Faturacao.Web.SessionHelper.AnoLetivoInteiro
         Dim ag As New Faturacao.DBASE.Services.Agendas.AgendaService()
-        Dim agenda = ag.GetAgenda(2, ano)
-        Dim criada = agenda Is Nothing
-        If criada Then agenda = ag.SaveAgenda(New Faturacao.DBASE.Models.Agenda.Agenda With {.IdAluno = 2, .AnoLetivo = ano, .NIF = "213456788"}, "testes")
+        Dim agenda = ag.GetAgenda(1, ano)
+        If agenda Is Nothing Then agenda = ag.SaveAgenda(New Faturacao.DBASE.Models.Agenda.Agenda With {.IdAluno = 1, .AnoLetivo = ano, .NIF = "245831720"}, "testes")
         Dim desc = "Natação " & Guid.NewGuid().ToString("N").Substring(0, 6)
         ag.SaveLinhaAgenda(New Faturacao.DBASE.Models.Agenda.LinhaAgenda With {.AgendaID = agenda.ID, .Descricao = desc, .NomeProd = desc, .Valor = 25, .PrecoUnitario = 25, .Quantidade = 1,
                                                                               .DataFaturacaoEsperada = Date.Today, .DataAplicavel = Date.Today}, "testes")
@@ -586,7 +585,6 @@ Public Class VendasTests
                 End Sub)
         Finally
             Valor("DELETE FROM linhasagenda WHERE dados LIKE '%' || @p || '%'", desc)
-            If criada Then Valor("DELETE FROM agendas WHERE id = @p", agenda.ID)
         End Try
         Assert.Contains(desc, produtos)
         Assert.True(File.Exists(xls), String.Join(" | ", _textos))
@@ -596,35 +594,31 @@ Public Class VendasTests
     Public Sub FerramentaListaDocumentosForaDasAgendasEPedeAPassword()
         Dim ano = Faturacao.Web.SessionHelper.AnoLetivoInteiro
         Dim ag As New Faturacao.DBASE.Services.Agendas.AgendaService()
-        Dim criada = ag.GetAgenda(1, ano) Is Nothing
-        Dim agenda = If(criada, ag.SaveAgenda(New Faturacao.DBASE.Models.Agenda.Agenda With {.IdAluno = 1, .AnoLetivo = ano, .NIF = "245831720"}, "testes"), ag.GetAgenda(1, ano))
+        Dim agenda = ag.GetAgenda(1, ano)
+        If agenda Is Nothing Then agenda = ag.SaveAgenda(New Faturacao.DBASE.Models.Agenda.Agenda With {.IdAluno = 1, .AnoLetivo = ano, .NIF = "245831720"}, "testes")
         ' Fatura emitida no programa de faturação sem passar pela agenda do aluno.
         Dim doc = Fatura(agenda.NIF, "Ana Sofia Martins", 17D)
         Dim xls = Novo("Documentos.xls")
-        Try
-            FerramentaVendas(Of Faturacao.Web.JRelacaoDocumentosV3)("btColocarDocumentosAgenda",
-                Sub(j)
-                    Procura(Of WF.ComboBox)(j, "CmbAnoLetivo").SelectedValue = ano
-                    Clica(Procura(Of WF.Button)(j, "BtRefrescar"))
-                    Dim g = Procura(Of WF.DataGridView)(j, "DGAgendasSemDoc")
-                    Dim linha = g.Rows.Cast(Of WF.DataGridViewRow)().FirstOrDefault(Function(r) Campo(Of Object)(r.Tag, "Doc").Iddoc = doc.IDdoc)
-                    Assert.True(linha IsNot Nothing, String.Join(" | ", _textos))
-                    Assert.Equal(agenda.ID, CInt(Campo(Of Object)(linha.Tag, "IdAgenda")))
-                    Clica(Procura(Of WF.Button)(j, "BtExportarDados"))
-                    Clica(Procura(Of WF.Button)(j, "BtGravar"))
-                    Assert.Contains(_textos, Function(x) x.Contains("Indique os documentos que pretende associar na agenda de pagamento"))
-                    ' Associar pede a password do utilizador Inovar, que a escola não tem.
-                    linha.Cells("dgChkDocSel").Value = True
-                    Ao(Of Faturacao.Web.JPassUtilizadorInovar)(
-                        Sub(p)
-                            Procura(Of WF.TextBox)(p, "TxtPassword").Text = "errada"
-                            Clica(Procura(Of WF.Button)(p, "BtGravar"))
-                        End Sub)
-                    Clica(Procura(Of WF.Button)(j, "BtGravar"))
-                End Sub)
-        Finally
-            If criada Then Valor("DELETE FROM agendas WHERE id = @p", agenda.ID)
-        End Try
+        FerramentaVendas(Of Faturacao.Web.JRelacaoDocumentosV3)("btColocarDocumentosAgenda",
+            Sub(j)
+                Procura(Of WF.ComboBox)(j, "CmbAnoLetivo").SelectedValue = ano
+                Clica(Procura(Of WF.Button)(j, "BtRefrescar"))
+                Dim g = Procura(Of WF.DataGridView)(j, "DGAgendasSemDoc")
+                Dim linha = g.Rows.Cast(Of WF.DataGridViewRow)().FirstOrDefault(Function(r) Campo(Of Object)(r.Tag, "Doc").Iddoc = doc.IDdoc)
+                Assert.True(linha IsNot Nothing, String.Join(" | ", _textos))
+                Assert.Equal(agenda.ID, CInt(Campo(Of Object)(linha.Tag, "IdAgenda")))
+                Clica(Procura(Of WF.Button)(j, "BtExportarDados"))
+                Clica(Procura(Of WF.Button)(j, "BtGravar"))
+                Assert.Contains(_textos, Function(x) x.Contains("Indique os documentos que pretende associar na agenda de pagamento"))
+                ' Associar pede a password do utilizador Inovar, que a escola não tem.
+                linha.Cells("dgChkDocSel").Value = True
+                Ao(Of Faturacao.Web.JPassUtilizadorInovar)(
+                    Sub(p)
+                        Procura(Of WF.TextBox)(p, "TxtPassword").Text = "errada"
+                        Clica(Procura(Of WF.Button)(p, "BtGravar"))
+                    End Sub)
+                Clica(Procura(Of WF.Button)(j, "BtGravar"))
+            End Sub)
         Assert.True(File.Exists(xls), String.Join(" | ", _textos))
         Assert.Contains(_textos, Function(x) x.Contains("Password incorrecta."))
     End Sub
@@ -943,8 +937,8 @@ Public Class VendasTests
         ' A aluna com agenda é cliente da escola com o seu e-mail.
         Dim ano = Faturacao.Web.SessionHelper.AnoLetivoInteiro
         Dim ag As New Faturacao.DBASE.Services.Agendas.AgendaService()
-        Dim criada = ag.GetAgenda(1, ano) Is Nothing
-        Dim agenda = If(criada, ag.SaveAgenda(New Faturacao.DBASE.Models.Agenda.Agenda With {.IdAluno = 1, .AnoLetivo = ano, .NIF = "245831720"}, "testes"), ag.GetAgenda(1, ano))
+        Dim agenda = ag.GetAgenda(1, ano)
+        If agenda Is Nothing Then agenda = ag.SaveAgenda(New Faturacao.DBASE.Models.Agenda.Agenda With {.IdAluno = 1, .AnoLetivo = ano, .NIF = "245831720"}, "testes")
         Fatura("245831720", "Ana Sofia Martins", 14D)
         Dim recebidas As New List(Of String)
         Dim recetor = RecetorSmtp(recebidas)
@@ -964,7 +958,6 @@ Public Class VendasTests
                 End Sub)
         Finally
             recetor.Stop()
-            If criada Then Valor("DELETE FROM agendas WHERE id = @p", agenda.ID)
         End Try
         Assert.True(recebidas.Any(Function(m) m.Contains("ana.martins@example.org") AndAlso m.Contains("ECC245831720.pdf")), String.Join(" | ", _textos))
         Assert.True(registo)
