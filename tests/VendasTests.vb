@@ -459,17 +459,37 @@ Public Class VendasTests
         Assert.True(rec IsNot Nothing, msg)
         Dim pdf = Novo("Documento.pdf")
         Dim recibo = Novo("245831720-RECA" & rec.Numero & ".pdf")
-        Ao(Of Faturacao.Web.JOcoesImpressao)(Sub(o) Clica(Procura(Of WF.Button)(o, "BtImprimir")))
-        Mapa(Of Faturacao.Web.JRelacaoDocumentos)("Relação de documentos emitidos",
-            Sub(j)
-                Clica(Procura(Of WF.Button)(j, "BtRefrescar"))
-                Dim g = Procura(Of WF.DataGridView)(j, "DGDocumentos")
-                For Each id In {fa.IDdoc, rec.IDdoc}
-                    Dim linha = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) Campo(Of Object)(r.Tag, "Documento").IdDoc = id)
-                    GetType(WF.DataGridView).GetMethod("OnCellClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(g, New Object() {New WF.DataGridViewCellEventArgs(g.Columns("dgImgImprimir").Index, linha.Index)})
-                Next
+        Dim recebidas As New List(Of String)
+        Dim recetor = RecetorSmtp(recebidas)
+        ' A fatura (primeira) também segue por e-mail; o recibo só é impresso.
+        Dim vez = 0
+        Ao(Of Faturacao.Web.JOcoesImpressao)(
+            Sub(o)
+                vez += 1
+                If vez = 1 Then
+                    Procura(Of WF.CheckBox)(o, "ChkEnviarEmail").Checked = True
+                    Procura(Of WF.TextBox)(o, "TxtPara").Text = ""
+                    Clica(Procura(Of WF.Button)(o, "BtImprimir"))
+                    Assert.Contains(_textos, Function(x) x.Contains("Existem destinatários sem email preenchido"))
+                    Procura(Of WF.TextBox)(o, "TxtPara").Text = "ana.martins@example.org"
+                End If
+                Clica(Procura(Of WF.Button)(o, "BtImprimir"))
             End Sub)
+        Try
+            Mapa(Of Faturacao.Web.JRelacaoDocumentos)("Relação de documentos emitidos",
+                Sub(j)
+                    Clica(Procura(Of WF.Button)(j, "BtRefrescar"))
+                    Dim g = Procura(Of WF.DataGridView)(j, "DGDocumentos")
+                    For Each id In {fa.IDdoc, rec.IDdoc}
+                        Dim linha = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) Campo(Of Object)(r.Tag, "Documento").IdDoc = id)
+                        GetType(WF.DataGridView).GetMethod("OnCellClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(g, New Object() {New WF.DataGridViewCellEventArgs(g.Columns("dgImgImprimir").Index, linha.Index)})
+                    Next
+                End Sub)
+        Finally
+            recetor.Stop()
+        End Try
         Assert.True(File.Exists(pdf) AndAlso File.Exists(recibo), String.Join(" | ", _textos))
+        Assert.True(recebidas.Any(Function(m) m.Contains("ana.martins@example.org")), String.Join(" | ", _textos))
     End Sub
 
     <Fact>
