@@ -226,6 +226,33 @@ Public Class VendasTests
         Assert.True(File.Exists(Descarga("VendasLiquidacao.xls")), String.Join(" | ", _textos))
     End Sub
 
+    <Fact>
+    Public Sub AnaliseDeVendasMostraOsLiquidadosEGeraAEstatisticaDeReceitas()
+        Dim doc = Fatura("232115478", "Carla Martins", 36.5D)
+        Dim msg As String = ""
+        Assert.NotNull(New WsFaturacaoDocumentosV3(Nothing).CriaRecibo(New List(Of Documento) From {New Documento With {.IDdoc = doc.IDdoc, .TotalDocumento = 36.5}}, "NUM", "A", "RE", msg, "", Date.Today, "testes", "", "", "", ""))
+        Dim analise = Procura(Of Faturacao.Web.AnaliseVendasLiquidacao)(Consulta("TabEstatistica"))
+        Procura(Of WF.DateTimePicker)(analise, "DpDataInicio").Value = Date.Today
+        Procura(Of WF.DateTimePicker)(analise, "DpDataFim").Value = Date.Today
+        Avisos(Sub() Clica(Procura(Of WF.Button)(analise, "BtAtualizarPesquisa")))
+        Dim pdf = Novo("EstatReceitas.pdf")
+        Dim documentos As New List(Of String)
+        Ao(Of Faturacao.Web.JOpcoesEstatisticasVendasLiquid)(
+            Sub(o)
+                Dim mapa = Procura(Of WF.ComboBox)(o, "cmbMapa")
+                mapa.SelectedIndex = mapa.FindStringExact("Estatística de receitas (PDF)")
+                Clica(Procura(Of WF.Button)(o, "BtImprimir"))
+            End Sub)
+        Janelas(Of Faturacao.Web.JGrelhaAnaliseVendasLiquidacao)(
+            Sub(j)
+                documentos.AddRange(Procura(Of WF.DataGridView)(j, "DGDocumentos").Rows.Cast(Of WF.DataGridViewRow)().Select(Function(r) CStr(r.Cells("dgtDocumento").Value)))
+                Clica(Procura(Of WF.Button)(j, "BtExcel"))
+            End Sub,
+            Sub() Clica(Procura(Of WF.Button)(analise, "btVerLiquidado")))
+        Assert.Contains(documentos, Function(d) d.EndsWith("FA A/" & doc.Numero))
+        Assert.True(File.Exists(pdf), String.Join(" | ", _textos))
+    End Sub
+
     ''' <summary>Carrega no ícone de imprimir do mapa com a descrição dada e trata a janela de opções T.</summary>
     Private Sub Mapa(Of T As WF.Form)(descricao As String, acao As Action(Of T))
         Dim lista = Procura(Of Faturacao.Web.ListaMapasCtrl)(Consulta("TabMapas"))
@@ -279,6 +306,26 @@ Public Class VendasTests
     End Sub
 
     <Fact>
+    Public Sub PendentesEnviadosPorEmailAosClientesEscolhidos()
+        Fatura("232115478", "Carla Martins", 21D, 0, "carla.martins@example.org")
+        Dim recebidas As New List(Of String)
+        Dim recetor = RecetorSmtp(recebidas)
+        Ao(Of Faturacao.Web.JOpcoesEnvioEmail)(Sub(o) Clica(Procura(Of WF.Button)(o, "BtOk")))
+        Try
+            Mapa(Of Faturacao.Web.JMapaPendentes)("Documentos pendentes",
+                Sub(j)
+                    Clica(Procura(Of WF.Button)(j, "btFiltrar"))
+                    For Each it As WF.ListViewItem In Procura(Of WF.ListView)(j, "LVPendentes").Items : it.Checked = CType(it.Tag, DocumentosPendentes).Nif = "232115478" : Next
+                    Clica(Procura(Of WF.Button)(j, "btnEnviarPorEmail"))
+                End Sub)
+        Finally
+            recetor.Stop()
+        End Try
+        Assert.True(recebidas.Any(Function(m) m.Contains("carla.martins@example.org") AndAlso m.Contains("Pendentes.pdf")), String.Join(" | ", _textos))
+        Assert.Contains(_textos, Function(x) x.Contains("Concluido"))
+    End Sub
+
+    <Fact>
     Public Sub MapaDeIvaDoPeriodo()
         Fatura("245831720", "Ana Sofia Martins", 10D)
         Dim pdf = Novo("MapaIVA.pdf")
@@ -298,6 +345,47 @@ Public Class VendasTests
         Dim liq = Novo("AnaliseLiquidacoesVendas_" & Date.Today.Year & "_.pdf")
         Mapa(Of Faturacao.Web.JOpcoesDocsEmitidosAno)("Análise de liquidações das vendas", Sub(j) Clica(Procura(Of WF.Button)(j, "BtImprimir")))
         Assert.True(File.Exists(liq), String.Join(" | ", _textos))
+    End Sub
+
+    <Fact>
+    Public Sub DocumentosEmitidosCriaONovoClienteNaProcura()
+        Dim nif = "286050366"
+        Valor("DELETE FROM ws_clientes WHERE nif = @p", nif)
+        Valor("DELETE FROM clientecontacto WHERE codentidade = @p", "CLI-DAVID")
+        Ao(Of Faturacao.Web.JDadosCliente)(
+            Sub(d)
+                Procura(Of WF.TextBox)(d, "txtCodCli").Text = "CLI-DAVID"
+                Procura(Of WF.TextBox)(d, "txtNome").Text = "David Ferreira"
+                Procura(Of WF.TextBox)(d, "txtEmail").Text = "david.ferreira@example.org"
+                Dim pais = Procura(Of WF.ComboBox)(d, "cmbCodigoPais")
+                pais.SelectedIndex = pais.FindString("PT - ")
+                Procura(Of WF.TextBox)(d, "txtNIF").Text = "286050360"
+                Clica(Procura(Of WF.Button)(d, "btGravar"))
+                Assert.Contains(_textos, Function(x) x.Contains("NIF inválido"))
+                Procura(Of WF.TextBox)(d, "txtNIF").Text = nif
+                Procura(Of WF.Control)(d, "mTxtCodPostal").Text = "1000"
+                Clica(Procura(Of WF.Button)(d, "btGravar"))
+                Assert.Contains(_textos, Function(x) x.Contains("O Codigo Postal é inválido. Tem que respeitar o formato 0000-000"))
+                Procura(Of WF.Control)(d, "mTxtCodPostal").Text = "1000-123"
+                Clica(Procura(Of WF.Button)(d, "btGravar"))
+            End Sub)
+        Ao(Of Faturacao.Web.JListaClientes)(
+            Sub(l)
+                Clica(Procura(Of WF.Button)(l, "btAdicionarCliente"))
+                Dim g = Procura(Of WF.DataGridView)(l, "DGClientes")
+                g.CurrentCell = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) Campo(Of String)(r.Tag, "Nif") = nif).Cells.Cast(Of WF.DataGridViewCell)().First(Function(c) c.Visible)
+                Clica(Procura(Of WF.Button)(l, "BtAplicar"))
+            End Sub)
+        Dim escolhido As String = ""
+        Mapa(Of Faturacao.Web.JOpcoesDocsEmitidos)("Documentos de venda emitidos",
+            Sub(j)
+                Clica(Procura(Of WF.Button)(j, "btProcurar"))
+                escolhido = Procura(Of WF.TextBox)(j, "txtCliente").Text
+            End Sub)
+        Dim msg As String = ""
+        Assert.Equal("David Ferreira", New WsFaturacaoClientes(Nothing).GetClienteNif(nif, msg).Nome)
+        Assert.Equal("david.ferreira@example.org", CStr(Valor("SELECT email FROM clientecontacto WHERE codentidade = @p", "CLI-DAVID")))
+        Assert.Contains("David Ferreira", escolhido)
     End Sub
 
     <Fact>
@@ -364,12 +452,279 @@ Public Class VendasTests
     End Sub
 
     <Fact>
+    Public Sub RelacaoDeDocumentosImprimeODocumentoEORecibo()
+        Dim fa = Fatura("245831720", "Ana Sofia Martins", 26D)
+        Dim msg As String = ""
+        Dim rec = New WsFaturacaoDocumentosV3(Nothing).CriaRecibo(New List(Of Documento) From {New Documento With {.IDdoc = fa.IDdoc, .TotalDocumento = 26}}, "NUM", "A", "REC", msg, "", Date.Today, "testes", "", "", "", "")
+        Assert.True(rec IsNot Nothing, msg)
+        Dim pdf = Novo("Documento.pdf")
+        Dim recibo = Novo("245831720-RECA" & rec.Numero & ".pdf")
+        Dim recebidas As New List(Of String)
+        Dim recetor = RecetorSmtp(recebidas)
+        ' A fatura (primeira) também segue por e-mail; o recibo só é impresso.
+        Dim vez = 0
+        Ao(Of Faturacao.Web.JOcoesImpressao)(
+            Sub(o)
+                vez += 1
+                If vez = 1 Then
+                    Procura(Of WF.CheckBox)(o, "ChkEnviarEmail").Checked = True
+                    Procura(Of WF.TextBox)(o, "TxtPara").Text = ""
+                    Clica(Procura(Of WF.Button)(o, "BtImprimir"))
+                    Assert.Contains(_textos, Function(x) x.Contains("Existem destinatários sem email preenchido"))
+                    Procura(Of WF.TextBox)(o, "TxtPara").Text = "ana.martins@example.org"
+                End If
+                Clica(Procura(Of WF.Button)(o, "BtImprimir"))
+            End Sub)
+        Try
+            Mapa(Of Faturacao.Web.JRelacaoDocumentos)("Relação de documentos emitidos",
+                Sub(j)
+                    Clica(Procura(Of WF.Button)(j, "BtRefrescar"))
+                    Dim g = Procura(Of WF.DataGridView)(j, "DGDocumentos")
+                    For Each id In {fa.IDdoc, rec.IDdoc}
+                        Dim linha = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) Campo(Of Object)(r.Tag, "Documento").IdDoc = id)
+                        GetType(WF.DataGridView).GetMethod("OnCellClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(g, New Object() {New WF.DataGridViewCellEventArgs(g.Columns("dgImgImprimir").Index, linha.Index)})
+                    Next
+                End Sub)
+        Finally
+            recetor.Stop()
+        End Try
+        Assert.True(File.Exists(pdf) AndAlso File.Exists(recibo), String.Join(" | ", _textos))
+        Assert.True(recebidas.Any(Function(m) m.Contains("ana.martins@example.org")), String.Join(" | ", _textos))
+    End Sub
+
+    <Fact>
+    Public Sub RelacaoDeDocumentosEstornaOReciboQueNaoEOUltimoDaSerie()
+        ' Dois recibos na série: o primeiro já não pode ser anulado e é estornado.
+        Dim ws As New WsFaturacaoDocumentosV3(Nothing)
+        Dim msg As String = ""
+        Dim fa = Fatura("245831720", "Ana Sofia Martins", 52D)
+        Dim rec = ws.CriaRecibo(New List(Of Documento) From {New Documento With {.IDdoc = fa.IDdoc, .TotalDocumento = 52}}, "NUM", "A", "REC", msg, "", Date.Today, "testes", "", "", "", "")
+        Assert.True(rec IsNot Nothing, msg)
+        Dim fb = Fatura("245831720", "Ana Sofia Martins", 8D)
+        Assert.NotNull(ws.CriaRecibo(New List(Of Documento) From {New Documento With {.IDdoc = fb.IDdoc, .TotalDocumento = 8}}, "NUM", "A", "REC", msg, "", Date.Today, "testes", "", "", "", ""))
+        Dim api As New Faturacao.API.V1.AcessoAoServico(Faturacao.Web.ApplicationHelper.GetCnnStrIdent())
+        Dim original = api.Get(1)
+        Dim vezes = 0
+        Dim resultados As New List(Of String)
+        Ao(Of Faturacao.Web.MyYesOrNoMessageBox)(Sub(m) Clica(Procura(Of WF.Button)(m, "btnSim")))
+        ' Sem tipo de documento de estorno, o utilizador cria-o em "Configurar séries" > "+".
+        Ao(Of Faturacao.Web.JConfigurarTipoDocs)(Sub(c) Clica(Procura(Of WF.Button)(c, "btNovoTipoDoc")))
+        Ao(Of Faturacao.Web.JEditarTipoDocumentos)(
+            Sub(t)
+                Procura(Of WF.TextBox)(t, "txtCodigo").Text = "ES"
+                Procura(Of WF.TextBox)(t, "txtDescricao").Text = "Estorno de Recibo"
+                For Each escolha In {"cmbTipo:Anular", "cmbModulo:Recibo", "cmbNatureza:Débito"}
+                    Dim cmb = Procura(Of WF.ComboBox)(t, escolha.Split(":"c)(0))
+                    cmb.SelectedIndex = cmb.FindStringExact(escolha.Split(":"c)(1))
+                Next
+                Clica(Procura(Of WF.Button)(t, "btGravar"))
+            End Sub)
+        Ao(Of Faturacao.Web.JEstornoRecibos)(
+            Sub(e)
+                vezes += 1
+                If vezes = 1 Then
+                    Dim linha = Procura(Of WF.DataGridView)(e, "DGDocumentos").Rows(0)
+                    linha.Cells("dgChkDoc").Value = False
+                    Clica(Procura(Of WF.Button)(e, "BtGravar"))
+                    Assert.Contains(_textos, Function(x) x.Contains("Indique o(s) documento(s) que pretende estornar"))
+                    Clica(Procura(Of WF.Button)(e, "btConfigurarSeries"))
+                Else
+                    Clica(Procura(Of WF.Button)(e, "BtGravar"))
+                End If
+            End Sub)
+        Ao(Of Faturacao.Web.JResultadosFaturacao)(Sub(r) resultados.AddRange(Procura(Of WF.DataGridView)(r, "DGResultados").Rows.Cast(Of WF.DataGridViewRow)().Select(Function(x) CStr(x.Cells("dgtMensagem").Value))))
+        Faturacao.Web.SessionHelper.TipoUtilizadorInovar = True
+        Try
+            Mapa(Of Faturacao.Web.JRelacaoDocumentos)("Relação de documentos emitidos",
+                Sub(j)
+                    ' A segunda vez já há o tipo de estorno para escolher.
+                    For i = 1 To 2
+                        Clica(Procura(Of WF.Button)(j, "BtRefrescar"))
+                        Dim g = Procura(Of WF.DataGridView)(j, "DGDocumentos")
+                        If i = 1 Then
+                            g.CurrentCell = Nothing
+                            Clica(Procura(Of WF.Button)(j, "btnAnularDocumento"))
+                            Assert.Contains(_textos, Function(x) x.Contains("Indique o Documento que pretende Anular"))
+                        End If
+                        Dim linha = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) Campo(Of Object)(r.Tag, "Documento").IdDoc = rec.IDdoc)
+                        g.CurrentCell = linha.Cells.Cast(Of WF.DataGridViewCell)().First(Function(c) c.Visible)
+                        Clica(Procura(Of WF.Button)(j, "btnAnularDocumento"))
+                    Next
+                End Sub)
+        Finally
+            Faturacao.Web.SessionHelper.TipoUtilizadorInovar = False
+            api.Save(original)
+        End Try
+        Assert.True(vezes = 2, String.Join(" | ", _textos))
+        Assert.Equal("ES", CStr(Valor("SELECT e.tipo_doc FROM ws_documentos r JOIN ws_documentos e ON e.id_doc = r.id_doc_estorno WHERE r.id_doc = @p", rec.IDdoc)))
+        Assert.Equal(52D, CDec(Valor("SELECT valor_pendente FROM ws_documentos WHERE id_doc = @p", fa.IDdoc)))
+        Assert.NotEmpty(resultados)
+    End Sub
+
+    ''' <summary>Abre o menu de configuração do utilizador Inovar no separador Ferramentas e corre a ação nas ferramentas.</summary>
+    Private Sub FerramentasVendas(corre As Action(Of Faturacao.Web.Ferramentas))
+        Dim janela = CType(Host.Programa.AbreEntrada(New String() {"FormConf", "inovar"}), WF.Form)
+        janela.Show()
+        Try
+            Separador(Procura(Of WF.TabControl)(janela, "tabPages"), "TabFerramentas")
+            corre(Procura(Of Faturacao.Web.Ferramentas)(janela))
+        Finally
+            janela.Close()
+        End Try
+    End Sub
+
+    ''' <summary>Carrega no botão dado das Ferramentas, tratando a janela T.</summary>
+    Private Sub FerramentaVendas(Of T As WF.Form)(botao As String, acao As Action(Of T))
+        FerramentasVendas(Sub(f) Janelas(Of T)(acao, Sub() Clica(Procura(Of WF.Button)(f, botao))))
+    End Sub
+
+    <Fact>
+    Public Sub FerramentaListaOsProdutosDosAlunosEExportaExcel()
+        Dim ano = Faturacao.Web.SessionHelper.AnoLetivoInteiro
+        Dim ag As New Faturacao.DBASE.Services.Agendas.AgendaService()
+        Dim agenda = ag.GetAgenda(1, ano)
+        If agenda Is Nothing Then agenda = ag.SaveAgenda(New Faturacao.DBASE.Models.Agenda.Agenda With {.IdAluno = 1, .AnoLetivo = ano, .NIF = "245831720"}, "testes")
+        Dim desc = "Natação " & Guid.NewGuid().ToString("N").Substring(0, 6)
+        ag.SaveLinhaAgenda(New Faturacao.DBASE.Models.Agenda.LinhaAgenda With {.AgendaID = agenda.ID, .Descricao = desc, .NomeProd = desc, .Valor = 25, .PrecoUnitario = 25, .Quantidade = 1,
+                                                                              .DataFaturacaoEsperada = Date.Today, .DataAplicavel = Date.Today}, "testes")
+        Dim xls = Novo("ListagemProdutosAlunos.xls")
+        Dim produtos As New List(Of String)
+        Try
+            FerramentasVendas(
+                Sub(f)
+                    Avisos(Sub() Separador(Procura(Of WF.TabControl)(f, "TabControlFerramentas"), "TabCtrlListagemProdutosDeAlunos"))
+                    Dim ctrl = Procura(Of Faturacao.Web.CtrlListagemProdutosDeAlunos)(f)
+                    Dim anos = Procura(Of WF.ComboBox)(ctrl, "CmbAnoLetivo")
+                    ' O ano anterior não tem agendas.
+                    anos.SelectedValue = ano - 1
+                    Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "btnExcel")))
+                    Assert.Contains(_textos, Function(x) x.Contains("Não há dados a exportar"))
+                    anos.SelectedValue = ano
+                    produtos.AddRange(Procura(Of WF.DataGridView)(ctrl, "dgLista").Rows.Cast(Of WF.DataGridViewRow)().Select(Function(r) CStr(r.Cells("dgtProduto").Value)))
+                    Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "btnExcel")))
+                End Sub)
+        Finally
+            Valor("DELETE FROM linhasagenda WHERE dados LIKE '%' || @p || '%'", desc)
+        End Try
+        Assert.Contains(desc, produtos)
+        Assert.True(File.Exists(xls), String.Join(" | ", _textos))
+    End Sub
+
+    <Fact>
+    Public Sub FerramentaListaDocumentosForaDasAgendasEPedeAPassword()
+        Dim ano = Faturacao.Web.SessionHelper.AnoLetivoInteiro
+        Dim ag As New Faturacao.DBASE.Services.Agendas.AgendaService()
+        Dim agenda = ag.GetAgenda(1, ano)
+        If agenda Is Nothing Then agenda = ag.SaveAgenda(New Faturacao.DBASE.Models.Agenda.Agenda With {.IdAluno = 1, .AnoLetivo = ano, .NIF = "245831720"}, "testes")
+        ' Fatura emitida no programa de faturação sem passar pela agenda do aluno.
+        Dim doc = Fatura(agenda.NIF, "Ana Sofia Martins", 17D)
+        Dim xls = Novo("Documentos.xls")
+        FerramentaVendas(Of Faturacao.Web.JRelacaoDocumentosV3)("btColocarDocumentosAgenda",
+            Sub(j)
+                Procura(Of WF.ComboBox)(j, "CmbAnoLetivo").SelectedValue = ano
+                Clica(Procura(Of WF.Button)(j, "BtRefrescar"))
+                Dim g = Procura(Of WF.DataGridView)(j, "DGAgendasSemDoc")
+                Dim linha = g.Rows.Cast(Of WF.DataGridViewRow)().FirstOrDefault(Function(r) Campo(Of Object)(r.Tag, "Doc").Iddoc = doc.IDdoc)
+                Assert.True(linha IsNot Nothing, String.Join(" | ", _textos))
+                Assert.Equal(agenda.ID, CInt(Campo(Of Object)(linha.Tag, "IdAgenda")))
+                Clica(Procura(Of WF.Button)(j, "BtExportarDados"))
+                Clica(Procura(Of WF.Button)(j, "BtGravar"))
+                Assert.Contains(_textos, Function(x) x.Contains("Indique os documentos que pretende associar na agenda de pagamento"))
+                ' Associar pede a password do utilizador Inovar, que a escola não tem.
+                linha.Cells("dgChkDocSel").Value = True
+                Ao(Of Faturacao.Web.JPassUtilizadorInovar)(
+                    Sub(p)
+                        Procura(Of WF.TextBox)(p, "TxtPassword").Text = "errada"
+                        Clica(Procura(Of WF.Button)(p, "BtGravar"))
+                    End Sub)
+                Clica(Procura(Of WF.Button)(j, "BtGravar"))
+            End Sub)
+        Assert.True(File.Exists(xls), String.Join(" | ", _textos))
+        Assert.Contains(_textos, Function(x) x.Contains("Password incorrecta."))
+    End Sub
+
+    <Fact>
+    Public Sub FerramentaReciclaAAppPoolDoServico()
+        Dim url = "http://127.0.0.1/WebApiFaturacao"
+        FerramentaVendas(Of Faturacao.Web.JOpcoesReciclar)("btReciclarWebAPI",
+            Sub(j)
+                Procura(Of WF.TextBox)(j, "txtUrlOrdemReciclar").Text = ""
+                Clica(Procura(Of WF.Button)(j, "btGravarOutro"))
+                Assert.Contains(_textos, Function(x) x.Contains("Indique o URL responsável por reciclar a app pool"))
+                Procura(Of WF.TextBox)(j, "txtUrlReciclar").Text = url
+                Clica(Procura(Of WF.Button)(j, "btVerificar"))
+                Procura(Of WF.TextBox)(j, "txtUrlOrdemReciclar").Text = url
+                Clica(Procura(Of WF.Button)(j, "btGravarOutro"))
+            End Sub)
+        Assert.Contains(_textos, Function(x) x.Contains("Concluido"))
+        Assert.StartsWith("WebApiFaturacao|" & url & "|", CStr(Valor("SELECT valor FROM ws_config WHERE chave = @p", "UltimaReciclagemAppPool")))
+    End Sub
+
+    <Fact>
+    Public Sub FerramentaCorrigeADataDosDocumentosDeVenda()
+        ' Fatura-recibo no programa de faturação cujo registo local ficou com outra data.
+        Dim msg As String = ""
+        Dim cli = New WsFaturacaoClientes(Nothing).GuardarCliente(New DadosCliente With {.Nif = "213456788", .Nome = "Bruno Miguel Costa"}, msg)
+        Dim r = New WsFaturacaoDocumentosV3(Nothing).CriaDocumento(New Documento With {.TipoDocumento = "FR", .Serie = "A", .DataDoc = Date.Today, .DataVencimento = Date.Today, .Cliente = cli,
+            .LinhasDoc = New List(Of LinhasDocumento) From {New LinhasDocumento With {.Descricao = "Visita de estudo", .Valor = 12D, .Quantidade = 1, .Iva = 0}}}, "", "testes")
+        Assert.True(r.Success, r.Message)
+        Dim vendas As New Faturacao.DBASE.Services.Documentos.DocumentosVendaService()
+        vendas.SaveDocumento(New Faturacao.DBASE.Models.Documentos.DocumentoDeVenda With {.ExternalIDdoc = r.Dados.IDdoc, .TipoDoc = "FR", .Serie = "A", .Numero = r.Dados.Numero.ToString(),
+            .NomeEntidade = "Bruno Miguel Costa", .NIFEntidade = "213456788", .DataDocumento = Date.Today.AddDays(-5), .DataVencimento = Date.Today.AddDays(-5), .ValorTotal = 12}, "testes")
+        Try
+            FerramentaVendas(Of Faturacao.Web.JCorrigeDadosDocumentos)("btCorrigirDatasDocumentos",
+                Sub(j)
+                    Clica(Procura(Of WF.Button)(j, "btCorrigir"))
+                    Assert.Contains(_textos, Function(x) x.Contains("Indique os documentos que pretende corrigir"))
+                    Clica(Procura(Of WF.Button)(j, "btRefrescar"))
+                    Dim g = Procura(Of WF.DataGridView)(j, "DGDocumentos")
+                    g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(x) Campo(Of Object)(x.Tag, "DocVenda").ExternalIDdoc = r.Dados.IDdoc).Cells("dgChkSel").Value = True
+                    Ao(Of Faturacao.Web.MyYesOrNoMessageBox)(Sub(m) Clica(Procura(Of WF.Button)(m, "btnSim")))
+                    Clica(Procura(Of WF.Button)(j, "btCorrigir"))
+                End Sub)
+            Assert.Equal(Date.Today, vendas.GetDocumentosIds(New List(Of String) From {r.Dados.IDdoc}).First().DataDocumento.Value.Date)
+        Finally
+            Valor("DELETE FROM documentosvenda WHERE iddoc = @p", r.Dados.IDdoc)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub MultasSobreDocumentosEmAtrasoEResultadosImpressos()
         Dim pdf = Novo("Documentos.pdf")
         Ao(Of Faturacao.Web.JOcoesVia)(Sub(v) Clica(Procura(Of WF.Button)(v, "BtConfirmar")))
         Dim doc = GeraMulta(Sub(r) Clica(Procura(Of WF.Button)(r, "BtImprimirTodos")), True)
         Assert.True(File.Exists(pdf), String.Join(" | ", _textos))
         Assert.Equal(1L, CLng(Valor("SELECT count(*) FROM ws_linhas_documento WHERE id_doc_origem = @p AND descricao LIKE 'Multa%'", doc.IDdoc)))
+    End Sub
+
+    <Fact>
+    Public Sub MultasExportaOsDocumentosEscolhidosParaExcel()
+        Dim srv As New Faturacao.Services.MultasServices(Faturacao.Web.ApplicationHelper.GetCnnStrIdent())
+        If Not srv.ExisteConfig() Then srv.SaveMulta(New Multa With {.DiaDe = 1, .DiaAte = 0, .ByMontante = True, .Montante = 5})
+        Dim doc = Fatura("245831720", "Ana Sofia Martins", 64D, 45)
+        Dim janela = CType(Host.Programa.AbreEntrada(New String() {"FormVendas"}), WF.Form)
+        janela.Show()
+        Dim xls = Novo("MapaDeMultas_" & Date.Now.ToString("ddMMyyyy") & ".xls")
+        Try
+            Dim menu = Procura(Of Faturacao.Web.MenuVendas)(janela)
+            Separador(Procura(Of WF.TabControl)(menu, "TabControl1"), "TabPageMultas")
+            Dim uc = Procura(Of Faturacao.Web.UCMarcarMultas)(menu)
+            Procura(Of WF.DateTimePicker)(uc, "dpDataInicio").Value = Date.Today.AddDays(-60)
+            Avisos(Sub() Clica(Procura(Of WF.Button)(uc, "btRefrescar")))
+            Procura(Of WF.ComboBox)(uc, "cmbTipoDoc").SelectedIndex = -1
+            Avisos(Sub() Clica(Procura(Of WF.Button)(uc, "btnGerar")))
+            Assert.Contains(_textos, Function(x) x.Contains("Indique o tipo de documento"))
+            Procura(Of WF.DataGridView)(uc, "dg").Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) Campo(Of String)(r.Tag, "IdDoc") = doc.IDdoc).Cells("colSel").Value = True
+            Janelas(Of Faturacao.Web.JPopupExcel)(
+                Sub(p)
+                    Procura(Of WF.RadioButton)(p, "rbImprimirSelec").Checked = True
+                    Clica(Procura(Of WF.Button)(p, "BtExcel"))
+                End Sub,
+                Sub() Clica(Procura(Of WF.Button)(uc, "BtExcel")))
+        Finally
+            janela.Close()
+        End Try
+        Assert.True(File.Exists(xls), String.Join(" | ", _textos))
     End Sub
 
     ''' <summary>Gera pelo separador Multas a multa de uma fatura vencida e trata a janela de resultados com acao.</summary>
@@ -541,6 +896,41 @@ Public Class VendasTests
     End Sub
 
     <Fact>
+    Public Sub ResponsaveisFinanceirosCorrigidosPeloUtilizadorInovar()
+        Dim nome = "Pai do Bruno"
+        Dim api As New Faturacao.API.V1.ResponsaveisFinanceiros(Faturacao.Web.ApplicationHelper.GetCnnStrIdent())
+        If Not api.GetResponsaveisAluno(2).Any(Function(r) r.NomeResponsavel = nome) Then
+            api.Save(New Responsavel With {.IdAluno = 2, .NomeResponsavel = nome, .Nif = "213456788", .Email = "bruno.pai@example.org", .Parentesco = "Pai", .ContribuicaoPerc = 100}, "testes")
+        End If
+        Dim telefone = "91" & Date.Now.ToString("HHmmssf")
+        Ao(Of Faturacao.Web.JCorrigirDadosResponsaveis)(
+            Sub(c)
+                Procura(Of WF.TextBox)(c, "TxtNome").Text = ""
+                Clica(Procura(Of WF.Button)(c, "BtGravar"))
+                Assert.Contains(_textos, Function(x) x.Contains("Indique um nome para o Responsável"))
+                Procura(Of WF.TextBox)(c, "TxtNome").Text = nome
+                Procura(Of WF.TextBox)(c, "TxtTelefone").Text = telefone
+                Procura(Of WF.TextBox)(c, "txtNIFfaturacao").Text = "213456788"
+                Clica(Procura(Of WF.Button)(c, "BtGravar"))
+            End Sub)
+        ' A correção por duplo clique é só dos utilizadores Inovar.
+        Faturacao.Web.SessionHelper.TipoUtilizadorInovar = True
+        Try
+            Mapa(Of Faturacao.Web.JGenerico)("Responsáveis financeiros",
+                Sub(j)
+                    Dim ctrl = Procura(Of Faturacao.Web.ResponsaveisCtrl)(j)
+                    Procura(Of WF.TextBox)(ctrl, "txtPesquisa").Text = nome
+                    Clica(Procura(Of WF.Button)(ctrl, "btnPesquisa"))
+                    Dim g = Procura(Of WF.DataGridView)(ctrl, "DGResponsaveis")
+                    GetType(WF.DataGridView).GetMethod("OnCellContentDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(g, New Object() {New WF.DataGridViewCellEventArgs(3, 0)})
+                End Sub)
+        Finally
+            Faturacao.Web.SessionHelper.TipoUtilizadorInovar = False
+        End Try
+        Assert.True(api.GetResponsaveisAluno(2).Any(Function(r) r.NomeResponsavel = nome AndAlso r.Telefone = telefone), String.Join(" | ", _textos))
+    End Sub
+
+    <Fact>
     Public Sub ExtratoDeContaCorrenteImprimeEExportaOsEscolhidos()
         Fatura("232115478", "Carla Martins", 25D)
         Dim pdf = Novo("ExtratoContaCorrente.pdf")
@@ -560,6 +950,37 @@ Public Class VendasTests
                 Clica(Procura(Of WF.Button)(j, "BtExcel"))
             End Sub)
         Assert.True(File.Exists(pdf) AndAlso File.Exists(xls), String.Join(" | ", _textos))
+    End Sub
+
+    <Fact>
+    Public Sub ExtratoDeContaCorrenteEnviadoPorEmailAoCliente()
+        ' A aluna com agenda é cliente da escola com o seu e-mail.
+        Dim ano = Faturacao.Web.SessionHelper.AnoLetivoInteiro
+        Dim ag As New Faturacao.DBASE.Services.Agendas.AgendaService()
+        Dim agenda = ag.GetAgenda(1, ano)
+        If agenda Is Nothing Then agenda = ag.SaveAgenda(New Faturacao.DBASE.Models.Agenda.Agenda With {.IdAluno = 1, .AnoLetivo = ano, .NIF = "245831720"}, "testes")
+        Fatura("245831720", "Ana Sofia Martins", 14D)
+        Dim recebidas As New List(Of String)
+        Dim recetor = RecetorSmtp(recebidas)
+        Dim registo = False
+        Ao(Of Faturacao.Web.MyYesOrNoMessageBox)(Sub(m) Clica(Procura(Of WF.Button)(m, "btnSim")))
+        Ao(Of Faturacao.Web.JMapasImprimir)(Sub(m) Clica(Procura(Of WF.Button)(m, "BtEnviarEmail")))
+        Ao(Of Faturacao.Web.JListarGenerico)(Sub(l) registo = True)
+        Try
+            Mapa(Of Faturacao.Web.JExtratoContaCorrente)("Extrato de conta corrente",
+                Sub(j)
+                    Clica(Procura(Of WF.Button)(j, "BtAtualizarPesquisa"))
+                    For Each it As WF.ListViewItem In Procura(Of WF.ListView)(j, "LVDocumentos").Items
+                        Dim usar = it.SubItems.Cast(Of Object)().OfType(Of Gizmox.WebGUI.Forms.ListViewItem.ListViewSubControlItem)().Select(Function(x) x.Control).OfType(Of WF.CheckBox)().First()
+                        usar.Checked = Campo(Of Object)(it.Tag, "LinhaCabecalho").NifCliente = "245831720"
+                    Next
+                    Clica(Procura(Of WF.Button)(j, "BtEnviarEmail"))
+                End Sub)
+        Finally
+            recetor.Stop()
+        End Try
+        Assert.True(recebidas.Any(Function(m) m.Contains("ana.martins@example.org") AndAlso m.Contains("ECC245831720.pdf")), String.Join(" | ", _textos))
+        Assert.True(registo)
     End Sub
 
     <Fact>
