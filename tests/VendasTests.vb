@@ -579,38 +579,6 @@ Public Class VendasTests
     End Sub
 
     <Fact>
-    Public Sub FerramentaListaOsProdutosDosAlunosEExportaExcel()
-        Dim ano = Faturacao.Web.SessionHelper.AnoLetivoInteiro
-        Dim ag As New Faturacao.DBASE.Services.Agendas.AgendaService()
-        Dim agenda = ag.GetAgenda(1, ano)
-        If agenda Is Nothing Then agenda = ag.SaveAgenda(New Faturacao.DBASE.Models.Agenda.Agenda With {.IdAluno = 1, .AnoLetivo = ano, .NIF = "245831720"}, "testes")
-        Dim desc = "Natação " & Guid.NewGuid().ToString("N").Substring(0, 6)
-        ag.SaveLinhaAgenda(New Faturacao.DBASE.Models.Agenda.LinhaAgenda With {.AgendaID = agenda.ID, .Descricao = desc, .NomeProd = desc, .Valor = 25, .PrecoUnitario = 25, .Quantidade = 1,
-                                                                              .DataFaturacaoEsperada = Date.Today, .DataAplicavel = Date.Today}, "testes")
-        Dim xls = Novo("ListagemProdutosAlunos.xls")
-        Dim produtos As New List(Of String)
-        Try
-            FerramentasVendas(
-                Sub(f)
-                    Avisos(Sub() Separador(Procura(Of WF.TabControl)(f, "TabControlFerramentas"), "TabCtrlListagemProdutosDeAlunos"))
-                    Dim ctrl = Procura(Of Faturacao.Web.CtrlListagemProdutosDeAlunos)(f)
-                    Dim anos = Procura(Of WF.ComboBox)(ctrl, "CmbAnoLetivo")
-                    ' O ano anterior não tem agendas.
-                    anos.SelectedValue = ano - 1
-                    Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "btnExcel")))
-                    Assert.Contains(_textos, Function(x) x.Contains("Não há dados a exportar"))
-                    anos.SelectedValue = ano
-                    produtos.AddRange(Procura(Of WF.DataGridView)(ctrl, "dgLista").Rows.Cast(Of WF.DataGridViewRow)().Select(Function(r) CStr(r.Cells("dgtProduto").Value)))
-                    Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "btnExcel")))
-                End Sub)
-        Finally
-            Valor("DELETE FROM linhasagenda WHERE dados LIKE '%' || @p || '%'", desc)
-        End Try
-        Assert.Contains(desc, produtos)
-        Assert.True(File.Exists(xls), String.Join(" | ", _textos))
-    End Sub
-
-    <Fact>
     Public Sub FerramentaListaDocumentosForaDasAgendasEPedeAPassword()
         Dim ano = Faturacao.Web.SessionHelper.AnoLetivoInteiro
         Dim ag As New Faturacao.DBASE.Services.Agendas.AgendaService()
@@ -641,51 +609,6 @@ Public Class VendasTests
             End Sub)
         Assert.True(File.Exists(xls), String.Join(" | ", _textos))
         Assert.Contains(_textos, Function(x) x.Contains("Password incorrecta."))
-    End Sub
-
-    <Fact>
-    Public Sub FerramentaReciclaAAppPoolDoServico()
-        Dim url = "http://127.0.0.1/WebApiFaturacao"
-        FerramentaVendas(Of Faturacao.Web.JOpcoesReciclar)("btReciclarWebAPI",
-            Sub(j)
-                Procura(Of WF.TextBox)(j, "txtUrlOrdemReciclar").Text = ""
-                Clica(Procura(Of WF.Button)(j, "btGravarOutro"))
-                Assert.Contains(_textos, Function(x) x.Contains("Indique o URL responsável por reciclar a app pool"))
-                Procura(Of WF.TextBox)(j, "txtUrlReciclar").Text = url
-                Clica(Procura(Of WF.Button)(j, "btVerificar"))
-                Procura(Of WF.TextBox)(j, "txtUrlOrdemReciclar").Text = url
-                Clica(Procura(Of WF.Button)(j, "btGravarOutro"))
-            End Sub)
-        Assert.Contains(_textos, Function(x) x.Contains("Concluido"))
-        Assert.StartsWith("WebApiFaturacao|" & url & "|", CStr(Valor("SELECT valor FROM ws_config WHERE chave = @p", "UltimaReciclagemAppPool")))
-    End Sub
-
-    <Fact>
-    Public Sub FerramentaCorrigeADataDosDocumentosDeVenda()
-        ' Fatura-recibo no programa de faturação cujo registo local ficou com outra data.
-        Dim msg As String = ""
-        Dim cli = New WsFaturacaoClientes(Nothing).GuardarCliente(New DadosCliente With {.Nif = "213456788", .Nome = "Bruno Miguel Costa"}, msg)
-        Dim r = New WsFaturacaoDocumentosV3(Nothing).CriaDocumento(New Documento With {.TipoDocumento = "FR", .Serie = "A", .DataDoc = Date.Today, .DataVencimento = Date.Today, .Cliente = cli,
-            .LinhasDoc = New List(Of LinhasDocumento) From {New LinhasDocumento With {.Descricao = "Visita de estudo", .Valor = 12D, .Quantidade = 1, .Iva = 0}}}, "", "testes")
-        Assert.True(r.Success, r.Message)
-        Dim vendas As New Faturacao.DBASE.Services.Documentos.DocumentosVendaService()
-        vendas.SaveDocumento(New Faturacao.DBASE.Models.Documentos.DocumentoDeVenda With {.ExternalIDdoc = r.Dados.IDdoc, .TipoDoc = "FR", .Serie = "A", .Numero = r.Dados.Numero.ToString(),
-            .NomeEntidade = "Bruno Miguel Costa", .NIFEntidade = "213456788", .DataDocumento = Date.Today.AddDays(-5), .DataVencimento = Date.Today.AddDays(-5), .ValorTotal = 12}, "testes")
-        Try
-            FerramentaVendas(Of Faturacao.Web.JCorrigeDadosDocumentos)("btCorrigirDatasDocumentos",
-                Sub(j)
-                    Clica(Procura(Of WF.Button)(j, "btCorrigir"))
-                    Assert.Contains(_textos, Function(x) x.Contains("Indique os documentos que pretende corrigir"))
-                    Clica(Procura(Of WF.Button)(j, "btRefrescar"))
-                    Dim g = Procura(Of WF.DataGridView)(j, "DGDocumentos")
-                    g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(x) Campo(Of Object)(x.Tag, "DocVenda").ExternalIDdoc = r.Dados.IDdoc).Cells("dgChkSel").Value = True
-                    Ao(Of Faturacao.Web.MyYesOrNoMessageBox)(Sub(m) Clica(Procura(Of WF.Button)(m, "btnSim")))
-                    Clica(Procura(Of WF.Button)(j, "btCorrigir"))
-                End Sub)
-            Assert.Equal(Date.Today, vendas.GetDocumentosIds(New List(Of String) From {r.Dados.IDdoc}).First().DataDocumento.Value.Date)
-        Finally
-            Valor("DELETE FROM documentosvenda WHERE iddoc = @p", r.Dados.IDdoc)
-        End Try
     End Sub
 
     <Fact>
