@@ -645,4 +645,300 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
+    ' E1: Consultas > "Estatísticas de vendas" pede os tipos de documento e gera o PDF das vendas do período.
+    <Fact>
+    Public Sub E1_EstatisticaDeVendas()
+        Dim antes = MudaNifAluno(NifValido)
+        Try
+            FaturaMapas(30D)
+            Dim desde = Date.Now.AddSeconds(-1)
+            Using resp As New Respondedor()
+                resp.Acoes("JOpcoesEstatisticas") = Sub(f)
+                                                        Dim tipos = CType(Ctl(f, "chkLstTiposDoc"), WF.CheckedListBox)
+                                                        For i = 0 To tipos.Items.Count - 1 : tipos.SetItemChecked(i, False) : Next
+                                                        Clica(Ctl(f, "BtImprimir"))
+                                                        For i = 0 To tipos.Items.Count - 1 : tipos.SetItemChecked(i, True) : Next
+                                                        Clica(Ctl(f, "BtImprimir"))
+                                                    End Sub
+                AbreMapaMapas("Estatisticas")
+                Assert.True(resp.Mostrou("Indique os tipos de documento a considerar para o mapa"), String.Join(" / ", resp.Registo))
+                Assert.True(IO.Directory.GetFiles(MilaLia.Core.Web.Descargas.Pasta(), "EstatVendas_*.pdf").Any(Function(x) IO.File.GetLastWriteTime(x) >= desde), String.Join(" / ", resp.Registo))
+            End Using
+        Finally
+            MudaNifAluno(antes)
+        End Try
+    End Sub
+
+    ' E2: "Documentos pendentes" abre o JMapaPendentes já filtrado no aluno; pede registos marcados e imprime a lista.
+    <Fact>
+    Public Sub E2_PendentesDoAluno()
+        Dim antes = MudaNifAluno(NifValido)
+        Try
+            FaturaMapas(45D)
+            Dim pdf = DescargaMapas("ListaPendentes.pdf")
+            Using resp As New Respondedor()
+                resp.Acoes("JMapaPendentes") = Sub(f)
+                                                   Clica(Ctl(f, "btFiltrar"))
+                                                   Dim lv = CType(Ctl(f, "LVPendentes"), WF.ListView)
+                                                   resp.Registo.Add("pendentes: " & String.Join(",", lv.Items.Cast(Of WF.ListViewItem)().Select(Function(it) CType(it.Tag, DocumentosPendentes).Nif).Distinct()))
+                                                   For Each it As WF.ListViewItem In lv.Items : it.Checked = False : Next
+                                                   Clica(Ctl(f, "BtImprimir"))
+                                                   For Each it As WF.ListViewItem In lv.Items : it.Checked = True : Next
+                                                   Clica(Ctl(f, "BtImprimir"))
+                                               End Sub
+                AbreMapaMapas("DocumentosPendentes")
+                Assert.True(resp.Mostrou("pendentes: " & NifValido), String.Join(" / ", resp.Registo))
+                Assert.True(resp.Mostrou("Selecione um ou mais registos para continuar."), String.Join(" / ", resp.Registo))
+                Assert.True(IO.File.Exists(pdf), String.Join(" / ", resp.Registo))
+            End Using
+        Finally
+            MudaNifAluno(antes)
+        End Try
+    End Sub
+
+    ' E3: "Documentos de venda emitidos" > JOpcoesDocsEmitidos gera o PDF dos documentos do ano.
+    <Fact>
+    Public Sub E3_DocumentosDeVendaEmitidos()
+        Dim antes = MudaNifAluno(NifValido)
+        Try
+            FaturaMapas(12D)
+            Dim pdf = DescargaMapas("DocsVendaEmitidos_" & Date.Today.Year & "_.pdf")
+            Using resp As New Respondedor()
+                resp.Acoes("JOpcoesDocsEmitidos") = Sub(f) Clica(Ctl(f, "BtImprimir"))
+                AbreMapaMapas("DocumentosVendaEmitidos")
+                Assert.True(IO.File.Exists(pdf), String.Join(" / ", resp.Registo))
+            End Using
+        Finally
+            MudaNifAluno(antes)
+        End Try
+    End Sub
+
+    ' E4: "Análise de liquidações das vendas" > JOpcoesDocsEmitidosAno gera o PDF do ano.
+    <Fact>
+    Public Sub E4_AnaliseDeLiquidacoesDasVendas()
+        Dim antes = MudaNifAluno(NifValido)
+        Try
+            FaturaMapas(13D)
+            Dim pdf = DescargaMapas("AnaliseLiquidacoesVendas_" & Date.Today.Year & "_.pdf")
+            Using resp As New Respondedor()
+                resp.Acoes("JOpcoesDocsEmitidosAno") = Sub(f) Clica(Ctl(f, "BtImprimir"))
+                AbreMapaMapas("AnaliseLiquidacoesVendas")
+                Assert.True(IO.File.Exists(pdf), String.Join(" / ", resp.Registo))
+            End Using
+        Finally
+            MudaNifAluno(antes)
+        End Try
+    End Sub
+
+    ' E5: "Documentos em conta corrente" > JOpcoesDocsEmitidos gera o PDF dos documentos em conta corrente.
+    <Fact>
+    Public Sub E5_DocumentosEmContaCorrente()
+        Dim antes = MudaNifAluno(NifValido)
+        Try
+            FaturaMapas(14D)
+            Dim pdf = DescargaMapas("DocsEmContaCorrente_" & Date.Today.Year & "_.pdf")
+            Using resp As New Respondedor()
+                resp.Acoes("JOpcoesDocsEmitidos") = Sub(f) Clica(Ctl(f, "BtImprimir"))
+                AbreMapaMapas("DocsEmContaCorrente")
+                Assert.True(IO.File.Exists(pdf), String.Join(" / ", resp.Registo))
+            End Using
+        Finally
+            MudaNifAluno(antes)
+        End Try
+    End Sub
+
+    ' E6: "Extrato de conta corrente" > JExtratoContaCorrente mostra a conta do aluno, pede registos marcados e imprime o extrato.
+    <Fact>
+    Public Sub E6_ExtratoDeContaCorrente()
+        Dim antes = MudaNifAluno(NifValido)
+        Try
+            FaturaMapas(15D)
+            Dim pdf = DescargaMapas("ExtratoContaCorrente.pdf")
+            Using resp As New Respondedor()
+                resp.Acoes("JExtratoContaCorrente") = Sub(f)
+                                                          Clica(Ctl(f, "BtAtualizarPesquisa"))
+                                                          Dim lv = CType(Ctl(f, "LVDocumentos"), WF.ListView)
+                                                          resp.Registo.Add("linhas: " & lv.Items.Count)
+                                                          Clica(Ctl(f, "BtImprimir"))
+                                                          For Each item As WF.ListViewItem In lv.Items
+                                                              For Each chk In item.SubItems.Cast(Of WF.ListViewItem.ListViewSubItem)().OfType(Of Gizmox.WebGUI.Forms.ListViewItem.ListViewSubControlItem)().Select(Function(x) x.Control).OfType(Of WF.CheckBox)()
+                                                                  chk.Checked = True
+                                                              Next
+                                                          Next
+                                                          Clica(Ctl(f, "BtImprimir"))
+                                                      End Sub
+                AbreMapaMapas("ExtratoContaCorrente")
+                Assert.False(resp.Mostrou("linhas: 0"), String.Join(" / ", resp.Registo))
+                Assert.True(resp.Mostrou("Não há registos selecionados"), String.Join(" / ", resp.Registo))
+                Assert.True(IO.File.Exists(pdf), String.Join(" / ", resp.Registo))
+            End Using
+        Finally
+            MudaNifAluno(antes)
+        End Try
+    End Sub
+
+    ' E7: "Recebimentos por meio de pagamento" > JOpcoesDataPeriodo gera o PDF dos recebimentos do período.
+    <Fact>
+    Public Sub E7_RecebimentosPorMeioDePagamento()
+        Dim antes = MudaNifAluno(NifValido)
+        Try
+            ReciboMapas(FaturaMapas(21D))
+            Dim pdf = DescargaMapas("Recebimentos.pdf")
+            Using resp As New Respondedor()
+                resp.Acoes("JOpcoesDataPeriodo") = Sub(f)
+                                                       Dim lst = CType(Ctl(f, "chkLstModosPagamento"), WF.CheckedListBox)
+                                                       For i = 0 To lst.Items.Count - 1 : lst.SetItemChecked(i, True) : Next
+                                                       Clica(Ctl(f, "BtImprimir"))
+                                                   End Sub
+                AbreMapaMapas("RecebimentosPorMeioDePagamento")
+                Assert.True(IO.File.Exists(pdf), String.Join(" / ", resp.Registo))
+            End Using
+        Finally
+            MudaNifAluno(antes)
+        End Try
+    End Sub
+
+    ' E8: "Planos de pagamento por aluno" abre o JOpcoesClienteAno já com o aluno e gera o PDF dos seus planos.
+    <Fact>
+    Public Sub E8_PlanosDePagamentoDoAluno()
+        Dim antes = MudaNifAluno(NifValido)
+        Try
+            Dim ano = Faturacao.Web.SessionHelper.AnoLetivoInteiro
+            Call New Faturacao.DBASE.Services.Agendas.AgendaService().AplicarPlano(PlanoDeTeste().Id, IdAluno, ano, Date.Now, NifValido, False, True, Cnn, "testes", New Faturacao.API.V1.AcessoAoServico(Cnn).Get(1))
+            Dim pdf = DescargaMapas("PlanoPagamentos.pdf")
+            Using resp As New Respondedor()
+                resp.Acoes("JOpcoesClienteAno") = Sub(f)
+                                                      resp.Registo.Add("cliente: " & Ctl(f, "txtCliente").Text)
+                                                      Ctl(f, "txtAno").Text = ano.ToString()
+                                                      Clica(Ctl(f, "BtImprimir"))
+                                                  End Sub
+                AbreMapaMapas("PlanosPagamentosPorAluno")
+                Assert.True(resp.Mostrou("cliente: Ana Sofia Martins"), String.Join(" / ", resp.Registo))
+                Assert.True(IO.File.Exists(pdf), String.Join(" / ", resp.Registo))
+            End Using
+        Finally
+            MudaNifAluno(antes)
+        End Try
+    End Sub
+
+    ' E9: "Relação de documentos emitidos" > JRelacaoDocumentos lista os documentos do aluno e exporta-os para Excel.
+    <Fact>
+    Public Sub E9_RelacaoDeDocumentosDoAluno()
+        Dim antes = MudaNifAluno(NifValido)
+        Try
+            Dim fa = FaturaMapas(16D)
+            Dim xls = DescargaMapas("Documentos.xls")
+            Using resp As New Respondedor()
+                resp.Acoes("JRelacaoDocumentos") = Sub(f)
+                                                       Clica(Ctl(f, "BtRefrescar"))
+                                                       Dim g = CType(Ctl(f, "DGDocumentos"), WF.DataGridView)
+                                                       resp.Registo.Add("documentos: " & String.Join(",", g.Rows.Cast(Of WF.DataGridViewRow)().Select(Function(r) CStr(CallByName(CallByName(r.Tag, "Documento", CallType.Get), "IdDoc", CallType.Get)))))
+                                                       Clica(Ctl(f, "BtExportarDados"))
+                                                   End Sub
+                AbreMapaMapas("RelacaoDocumentos")
+                Assert.True(resp.Mostrou(fa.IDdoc), String.Join(" / ", resp.Registo))
+                Assert.Contains("Ana Sofia Martins", IO.File.ReadAllText(xls))
+            End Using
+        Finally
+            MudaNifAluno(antes)
+        End Try
+    End Sub
+
+    ' E10: as exportações "Alunos associados aos planos" e "Produtos por aluno" gravam os seus Excel.
+    <Fact>
+    Public Sub E10_ExportaAlunosDosPlanosEProdutosPorAluno()
+        Dim antes = MudaNifAluno(NifValido)
+        Try
+            Dim planos = DescargaMapas("AlunosAssocPlano.xlsx")
+            Dim produtos = DescargaMapas("ProdutosPorAluno.xlsx")
+            Using resp As New Respondedor()
+                AbreMapaMapas("ExportAlunosAssociadosAosPlanos")
+                AbreMapaMapas("ExportProdutosPorAluno")
+                Assert.True(IO.File.Exists(planos) AndAlso IO.File.Exists(produtos), String.Join(" / ", resp.Registo))
+            End Using
+        Finally
+            MudaNifAluno(antes)
+        End Try
+    End Sub
+
+    ' E11: "Mapa de IVA" > JOpcoesData gera o PDF do IVA do período.
+    <Fact>
+    Public Sub E11_MapaDeIva()
+        Dim antes = MudaNifAluno(NifValido)
+        Try
+            FaturaMapas(17D)
+            Dim pdf = DescargaMapas("MapaIVA.pdf")
+            Using resp As New Respondedor()
+                resp.Acoes("JOpcoesData") = Sub(f) Clica(Ctl(f, "BtImprimir"))
+                AbreMapaMapas("MapaDeIVA")
+                Assert.True(IO.File.Exists(pdf), String.Join(" / ", resp.Registo))
+            End Using
+        Finally
+            MudaNifAluno(antes)
+        End Try
+    End Sub
+
+    ' E13: "Declaração anual de rendimentos" só lista o NIF do aluno; pede o cliente marcado e gera a declaração.
+    <Fact>
+    Public Sub E13_DeclaracaoAnualDeRendimentosDoAluno()
+        Dim antes = MudaNifAluno(NifValido)
+        Try
+            ReciboMapas(FaturaMapas(35D))
+            Dim pdf = DescargaMapas("DeclaracaoRendimentos.pdf")
+            Using resp As New Respondedor()
+                resp.Acoes("JOpcoesDeclaracaoRend") = Sub(f)
+                                                          Clica(Ctl(f, "BtAplicar"))
+                                                          Dim g = CType(Ctl(f, "DGClientes"), WF.DataGridView)
+                                                          resp.Registo.Add("clientes: " & String.Join(",", g.Rows.Cast(Of WF.DataGridViewRow)().Select(Function(r) CType(r.Tag, DadosCliente).Nif)) & ".")
+                                                          For Each r As WF.DataGridViewRow In g.Rows : r.Cells("dgChkSel").Value = True : Next
+                                                          Clica(Ctl(f, "BtAplicar"))
+                                                      End Sub
+                AbreMapaMapas("DeclaracaoRendimentosAnual")
+                Assert.True(resp.Mostrou("Não indicou o(s) Cliente(s)"), String.Join(" / ", resp.Registo))
+                Assert.True(resp.Mostrou("clientes: " & NifValido & "."), String.Join(" / ", resp.Registo))
+                Assert.True(IO.File.Exists(pdf), String.Join(" / ", resp.Registo))
+            End Using
+        Finally
+            MudaNifAluno(antes)
+        End Try
+    End Sub
+
+#Region "Consultas (mapas)"
+
+    ''' <summary>Fatura do aluno (NIF válido) emitida no serviço de faturação, para os mapas terem dados.</summary>
+    Private Shared Function FaturaMapas(valor As Decimal) As Documento
+        If Clientes().GetClienteNif(NifValido, "") Is Nothing Then
+            Clientes().GuardarCliente(New DadosCliente With {.Nif = NifValido, .Nome = "Ana Sofia Martins", .Country = "PT", .Moeda = "EUR"}, "")
+        End If
+        Dim d As New Documento With {.TipoDocumento = "FA", .Serie = "A", .DataDoc = Date.Today, .DataVencimento = Date.Today, .Cliente = Clientes().GetClienteNif(NifValido, ""),
+            .LinhasDoc = New List(Of LinhasDocumento) From {New LinhasDocumento With {.Descricao = "Propina (mapas)", .Referencia = "PROP", .Valor = valor, .Quantidade = 1, .Iva = 0}}}
+        Dim r = New Faturacao.ExternalServices.WebServiceFaturacao.Documentos.WsFaturacaoDocumentosV3(Nothing).CriaDocumento(d, "", "testes")
+        Assert.True(r.Success, r.Message)
+        Return r.Dados
+    End Function
+
+    ''' <summary>Recibo da fatura, passado pelo serviço de faturação.</summary>
+    Private Shared Sub ReciboMapas(fa As Documento)
+        Dim msg As String = ""
+        Dim ws As New Faturacao.ExternalServices.WebServiceFaturacao.Documentos.WsFaturacaoDocumentosV2(New Faturacao.API.V1.AcessoAoServico(Cnn).Get(1))
+        Assert.True(ws.CriaRecibo(New List(Of Documento) From {fa}, "NUM", "A", "REC", msg, "", Date.Today, "testes", "", "", "", "") IsNot Nothing, msg)
+    End Sub
+
+    ''' <summary>Separador Consultas do menu do aluno: carrega no ícone de imprimir do mapa deste tipo (as janelas ficam com o Respondedor).</summary>
+    Private Shared Sub AbreMapaMapas(tipo As String, Optional inovar As Boolean = False)
+        Dim gm = CType(Ctl(AbreSeparador(AbreMenu(inovar), 3), "DGMapas"), WF.DataGridView)
+        Dim linha = gm.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag IsNot Nothing AndAlso CallByName(r.Tag, "Tipo", CallType.Get).ToString() = tipo)
+        ClicaIcone(gm, linha.Index, "dgImgImprimir")
+        Espera()
+    End Sub
+
+    ''' <summary>O caminho do ficheiro na pasta de descargas, apagado antes do mapa.</summary>
+    Private Shared Function DescargaMapas(nome As String) As String
+        Dim f = IO.Path.Combine(MilaLia.Core.Web.Descargas.Pasta(), nome)
+        IO.File.Delete(f)
+        Return f
+    End Function
+
+#End Region
+
 End Class

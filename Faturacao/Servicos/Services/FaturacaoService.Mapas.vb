@@ -119,12 +119,14 @@ Namespace Services
         End Sub
 
         ''' <summary>Recebimentos (documentos de liquidação e pagos no ato) entre as datas, do utilizador indicado ("0" = todos).
-        ''' Resumido: um registo por recibo; senão também o documento liquidado em cada linha.</summary>
+        ''' Resumido: um registo por recibo; senão também o documento liquidado em cada linha. ModoPag é a descrição do modo
+        ''' (a que o ecrã de opções lista e o mapa agrupa).</summary>
         Public Function GetMapaRecebimentosModoPagamento(CnnStr As String, DataInicio As Date, DataFim As Date, IdUtilizador As String,
                                                          Resumido As Boolean) As List(Of RecebimentoModoPagamento)
             Dim res As New List(Of RecebimentoModoPagamento)
             Dim dt = BaseDados.Q(CnnStr, "SELECT d.*, (SELECT string_agg(o.tipo_doc || ' ' || o.serie || '/' || o.numero, ', ') FROM ws_liquidacoes l JOIN ws_documentos o ON o.id_doc = l.id_doc " &
-                               "WHERE l.id_recibo = d.id_doc AND NOT l.anulada) AS liquidados FROM ws_documentos d JOIN ws_tipos_doc t ON t.tipo_doc = d.tipo_doc " &
+                               "WHERE l.id_recibo = d.id_doc AND NOT l.anulada) AS liquidados, COALESCE(m.descricao, d.modo_pag) AS desc_modo FROM ws_documentos d JOIN ws_tipos_doc t ON t.tipo_doc = d.tipo_doc " &
+                               "LEFT JOIN ws_modos_pagamento m ON m.cod_mov = d.modo_pag " &
                                "WHERE NOT d.anulado AND (t.liquidacao OR d.tipo_doc IN ('FR', 'FS')) AND d.data_doc BETWEEN @p0 AND @p1 ORDER BY d.modo_pag, d.data_doc, d.numero",
                        DataInicio.Date, DataFim.Date)
             For Each r As DataRow In dt.Rows
@@ -135,7 +137,7 @@ Namespace Services
                 If Not Resumido AndAlso liquidados <> "" Then documento &= " (" & liquidados & ")"
                 res.Add(New RecebimentoModoPagamento With {
                     .IdDoc = Val(r, "id_doc", ""), .DataDoc = Val(r, "data_doc", Date.MinValue), .Documento = documento,
-                    .ModoPag = Val(r, "modo_pag", ""), .Nif = If(Val(r, "nif", "") = "", Val(r, "cod_entidade", ""), Val(r, "nif", "")),
+                    .ModoPag = Val(r, "desc_modo", ""), .Nif = If(Val(r, "nif", "") = "", Val(r, "cod_entidade", ""), Val(r, "nif", "")),
                     .NomeCliente = Val(r, "nome_cliente", ""), .IdUtilizador = utilizador, .Total = Val(r, "total_documento", 0D)})
             Next
             Return res

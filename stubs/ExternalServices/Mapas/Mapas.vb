@@ -543,7 +543,7 @@ Namespace ExternalServices.WebServiceFaturacao.Mapas
                 New InfoMapas("MAPA_IVA", "Mapa de IVA", TipoMapa.MapaDeIVA),
                 New InfoMapas("RELACAO_DOCS", "Relação de documentos emitidos", TipoMapa.RelacaoDocumentos)}
             ' A consulta de vendas tem também os mapas de conta corrente e de alunos.
-            Return lst.Concat(GetListaMapasCCDisponiveis()).Concat(GetListaMapasAlunosDisponiveis()).ToList()
+            Return lst.Concat(GetListaMapasCCDisponiveis()).Concat(MapasDosAlunos()).ToList()
         End Function
 
         Public Function GetListaMapasCCDisponiveis() As List(Of InfoMapas)
@@ -555,7 +555,12 @@ Namespace ExternalServices.WebServiceFaturacao.Mapas
                 New InfoMapas("DECL_RENDIMENTOS", "Declaração anual de rendimentos", TipoMapa.DeclaracaoRendimentosAnual)}
         End Function
 
+        ''' <summary>O separador Consultas do menu de um aluno tem todos os mapas: os de vendas, os de conta corrente e os de alunos.</summary>
         Public Function GetListaMapasAlunosDisponiveis() As List(Of InfoMapas)
+            Return GetListaMapasVendasDisponiveis()
+        End Function
+
+        Private Function MapasDosAlunos() As List(Of InfoMapas)
             Return New List(Of InfoMapas) From {
                 New InfoMapas("PLANOS_ALUNO", "Planos de pagamento por aluno", TipoMapa.PlanosPagamentosPorAluno),
                 New InfoMapas("ALUNOS_PLANOS", "Alunos associados aos planos (Excel)", TipoMapa.ExportAlunosAssociadosAosPlanos),

@@ -182,6 +182,7 @@ Namespace ExternalServices.WebServiceFaturacao
                 p.Numero = LeI(r, "numero").ToString()
                 p.Documento = LeS(r, "tipo_doc") & " " & LeS(r, "serie") & "/" & LeI(r, "numero").ToString()
                 p.DataDoc = LeDt(r, "data_doc")
+                p.DataVenc = LeDt(r, "data_vencimento")
                 p.CodEntidade = LeS(r, "cod_entidade")
                 p.Nif = LeS(r, "nif")
                 p.NomeCliente = LeS(r, "nome_cliente")
