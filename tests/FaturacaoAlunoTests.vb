@@ -699,52 +699,22 @@ Partial Public Class FaturacaoAlunoTests
     ' E3: "Documentos de venda emitidos" > JOpcoesDocsEmitidos gera o PDF dos documentos do ano.
     <Fact>
     Public Sub E3_DocumentosDeVendaEmitidos()
-        Dim antes = MudaNifAluno(NifValido)
-        Try
-            FaturaMapas(12D)
-            Dim pdf = DescargaMapas("DocsVendaEmitidos_" & Date.Today.Year & "_.pdf")
-            Using resp As New Respondedor()
-                resp.Acoes("JOpcoesDocsEmitidos") = Sub(f) Clica(Ctl(f, "BtImprimir"))
-                AbreMapaMapas("DocumentosVendaEmitidos")
-                Assert.True(IO.File.Exists(pdf), String.Join(" / ", resp.Registo))
-            End Using
-        Finally
-            MudaNifAluno(antes)
-        End Try
+        FaturaMapas(12D)
+        FicheiroDoMapaMapas("DocumentosVendaEmitidos", "JOpcoesDocsEmitidos", "DocsVendaEmitidos_" & Date.Today.Year & "_.pdf")
     End Sub
 
     ' E4: "Análise de liquidações das vendas" > JOpcoesDocsEmitidosAno gera o PDF do ano.
     <Fact>
     Public Sub E4_AnaliseDeLiquidacoesDasVendas()
-        Dim antes = MudaNifAluno(NifValido)
-        Try
-            FaturaMapas(13D)
-            Dim pdf = DescargaMapas("AnaliseLiquidacoesVendas_" & Date.Today.Year & "_.pdf")
-            Using resp As New Respondedor()
-                resp.Acoes("JOpcoesDocsEmitidosAno") = Sub(f) Clica(Ctl(f, "BtImprimir"))
-                AbreMapaMapas("AnaliseLiquidacoesVendas")
-                Assert.True(IO.File.Exists(pdf), String.Join(" / ", resp.Registo))
-            End Using
-        Finally
-            MudaNifAluno(antes)
-        End Try
+        FaturaMapas(13D)
+        FicheiroDoMapaMapas("AnaliseLiquidacoesVendas", "JOpcoesDocsEmitidosAno", "AnaliseLiquidacoesVendas_" & Date.Today.Year & "_.pdf")
     End Sub
 
     ' E5: "Documentos em conta corrente" > JOpcoesDocsEmitidos gera o PDF dos documentos em conta corrente.
     <Fact>
     Public Sub E5_DocumentosEmContaCorrente()
-        Dim antes = MudaNifAluno(NifValido)
-        Try
-            FaturaMapas(14D)
-            Dim pdf = DescargaMapas("DocsEmContaCorrente_" & Date.Today.Year & "_.pdf")
-            Using resp As New Respondedor()
-                resp.Acoes("JOpcoesDocsEmitidos") = Sub(f) Clica(Ctl(f, "BtImprimir"))
-                AbreMapaMapas("DocsEmContaCorrente")
-                Assert.True(IO.File.Exists(pdf), String.Join(" / ", resp.Registo))
-            End Using
-        Finally
-            MudaNifAluno(antes)
-        End Try
+        FaturaMapas(14D)
+        FicheiroDoMapaMapas("DocsEmContaCorrente", "JOpcoesDocsEmitidos", "DocsEmContaCorrente_" & Date.Today.Year & "_.pdf")
     End Sub
 
     ' E6: "Extrato de conta corrente" > JExtratoContaCorrente mostra a conta do aluno, pede registos marcados e imprime o extrato.
@@ -780,45 +750,21 @@ Partial Public Class FaturacaoAlunoTests
     ' E7: "Recebimentos por meio de pagamento" > JOpcoesDataPeriodo gera o PDF dos recebimentos do período.
     <Fact>
     Public Sub E7_RecebimentosPorMeioDePagamento()
-        Dim antes = MudaNifAluno(NifValido)
-        Try
-            ReciboMapas(FaturaMapas(21D))
-            Dim pdf = DescargaMapas("Recebimentos.pdf")
-            Using resp As New Respondedor()
-                resp.Acoes("JOpcoesDataPeriodo") = Sub(f)
-                                                       Dim lst = CType(Ctl(f, "chkLstModosPagamento"), WF.CheckedListBox)
-                                                       For i = 0 To lst.Items.Count - 1 : lst.SetItemChecked(i, True) : Next
-                                                       Clica(Ctl(f, "BtImprimir"))
-                                                   End Sub
-                AbreMapaMapas("RecebimentosPorMeioDePagamento")
-                Assert.True(IO.File.Exists(pdf), String.Join(" / ", resp.Registo))
-            End Using
-        Finally
-            MudaNifAluno(antes)
-        End Try
+        ReciboMapas(FaturaMapas(21D))
+        ' os modos de pagamento vêm todos marcados
+        FicheiroDoMapaMapas("RecebimentosPorMeioDePagamento", "JOpcoesDataPeriodo", "Recebimentos.pdf")
     End Sub
 
     ' E8: "Planos de pagamento por aluno" abre o JOpcoesClienteAno já com o aluno e gera o PDF dos seus planos.
     <Fact>
     Public Sub E8_PlanosDePagamentoDoAluno()
-        Dim antes = MudaNifAluno(NifValido)
-        Try
-            Dim ano = Faturacao.Web.SessionHelper.AnoLetivoInteiro
-            Call New Faturacao.DBASE.Services.Agendas.AgendaService().AplicarPlano(PlanoDeTeste().Id, IdAluno, ano, Date.Now, NifValido, False, True, Cnn, "testes", New Faturacao.API.V1.AcessoAoServico(Cnn).Get(1))
-            Dim pdf = DescargaMapas("PlanoPagamentos.pdf")
-            Using resp As New Respondedor()
-                resp.Acoes("JOpcoesClienteAno") = Sub(f)
-                                                      resp.Registo.Add("cliente: " & Ctl(f, "txtCliente").Text)
-                                                      Ctl(f, "txtAno").Text = ano.ToString()
-                                                      Clica(Ctl(f, "BtImprimir"))
-                                                  End Sub
-                AbreMapaMapas("PlanosPagamentosPorAluno")
-                Assert.True(resp.Mostrou("cliente: Ana Sofia Martins"), String.Join(" / ", resp.Registo))
-                Assert.True(IO.File.Exists(pdf), String.Join(" / ", resp.Registo))
-            End Using
-        Finally
-            MudaNifAluno(antes)
-        End Try
+        Dim ano = Faturacao.Web.SessionHelper.AnoLetivoInteiro
+        Call New Faturacao.DBASE.Services.Agendas.AgendaService().AplicarPlano(PlanoDeTeste().Id, IdAluno, ano, Date.Now, NifValido, False, True, Cnn, "testes", New Faturacao.API.V1.AcessoAoServico(Cnn).Get(1))
+        FicheiroDoMapaMapas("PlanosPagamentosPorAluno", "JOpcoesClienteAno", "PlanoPagamentos.pdf",
+                            Sub(f)
+                                Assert.Equal("Ana Sofia Martins", Ctl(f, "txtCliente").Text)
+                                Ctl(f, "txtAno").Text = ano.ToString()
+                            End Sub)
     End Sub
 
     ' E9: "Relação de documentos emitidos" > JRelacaoDocumentos lista os documentos do aluno e exporta-os para Excel.
@@ -864,18 +810,8 @@ Partial Public Class FaturacaoAlunoTests
     ' E11: "Mapa de IVA" > JOpcoesData gera o PDF do IVA do período.
     <Fact>
     Public Sub E11_MapaDeIva()
-        Dim antes = MudaNifAluno(NifValido)
-        Try
-            FaturaMapas(17D)
-            Dim pdf = DescargaMapas("MapaIVA.pdf")
-            Using resp As New Respondedor()
-                resp.Acoes("JOpcoesData") = Sub(f) Clica(Ctl(f, "BtImprimir"))
-                AbreMapaMapas("MapaDeIVA")
-                Assert.True(IO.File.Exists(pdf), String.Join(" / ", resp.Registo))
-            End Using
-        Finally
-            MudaNifAluno(antes)
-        End Try
+        FaturaMapas(17D)
+        FicheiroDoMapaMapas("MapaDeIVA", "JOpcoesData", "MapaIVA.pdf")
     End Sub
 
     ' E13: "Declaração anual de rendimentos" só lista o NIF do aluno; pede o cliente marcado e gera a declaração.
@@ -930,6 +866,24 @@ Partial Public Class FaturacaoAlunoTests
         Dim linha = gm.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag IsNot Nothing AndAlso CallByName(r.Tag, "Tipo", CallType.Get).ToString() = tipo)
         ClicaIcone(gm, linha.Index, "dgImgImprimir")
         Espera()
+    End Sub
+
+    ''' <summary>Abre o mapa deste tipo no menu do aluno; na janela de opções (depois de prepara) carrega em imprimir; o ficheiro fica nas descargas.</summary>
+    Private Shared Sub FicheiroDoMapaMapas(tipo As String, janela As String, ficheiro As String, Optional prepara As Action(Of WF.Form) = Nothing)
+        Dim antes = MudaNifAluno(NifValido)
+        Try
+            Dim caminho = DescargaMapas(ficheiro)
+            Using resp As New Respondedor()
+                resp.Acoes(janela) = Sub(f)
+                                         If prepara IsNot Nothing Then prepara(f)
+                                         Clica(Ctl(f, "BtImprimir"))
+                                     End Sub
+                AbreMapaMapas(tipo)
+                Assert.True(IO.File.Exists(caminho), String.Join(" / ", resp.Registo))
+            End Using
+        Finally
+            MudaNifAluno(antes)
+        End Try
     End Sub
 
     ''' <summary>O caminho do ficheiro na pasta de descargas, apagado antes do mapa.</summary>
