@@ -345,7 +345,7 @@ Public Class CobrancasBancarias
         Dim fact As New Faturacao.Services.FaturacaoService
         Dim PathBase As String = Utils.GetPhysicalWebPath(Me)
         Dim Fich = fact.GerarSepaCobranca(remessa, PathBase, ApplicationHelper.GetCnnStrIdent, SessionHelper.NIFEscola)
-        Dim Validador As New Services.SEPAValidator
+        Dim Validador As New Faturacao.Services.SEPAValidator
         AddHandler Validador.MostraResultados, AddressOf ResultadoValidacao
         ' Validation results arrive through ResultadoValidacao. The file is sent whatever the
         ' validation outcome.
@@ -441,7 +441,7 @@ Public Class CobrancasBancarias
         Dim ApiSepa As New Faturacao.API.V2.FichSEPA(ApplicationHelper.GetCnnStrIdent)
         Dim Fich = ApiSepa.Get(Remessa.IdFicheiro)
 
-        Dim Validador As New Services.SEPAValidator
+        Dim Validador As New Faturacao.Services.SEPAValidator
         AddHandler Validador.MostraResultados, AddressOf ResultadoValidacao
         Dim PathBase As String = Utils.GetPhysicalWebPath(Me)
         Validador.ValidarSEPA(Fich.PathFile)

@@ -368,7 +368,7 @@ Public Class ConsultaDeLogsEmail
     Private Function EnvioEmailsAnexos(ByVal Anexos As List(Of Web.DALDTOs.DTOAnexoEmail), ByVal EmailDe As String,
                         ByVal EmailPara As String, ByVal Assunto As String, ByVal Mensagem As String) As String
 
-        Dim Sendemail As New Services.EmailService(_DadosEmail)
+        Dim Sendemail As New EmailService(_DadosEmail)
         Try
             Dim ErroEnvio As String = EnviaEmail(EmailDe, EmailPara, Assunto, Mensagem, Anexos, _DadosAcesso, _DadosEmail)
             ' An empty string from EnviaEmail means success.

@@ -222,7 +222,7 @@ Public Class ConsultaNotasCredito
     ''' only when IdDoc is in _ListaDocs. The result is true only on success.
     ''' </summary>
     Private Function EnviaEmailIndividual(IdDoc As String, Doc As Byte(), EmailDe As String, EmailPara As String, Assunto As String, Mensagem As String) As Boolean
-        Dim srvServices As New Services.EmailService(dadosEmail)
+        Dim srvServices As New EmailService(dadosEmail)
 
         Dim erroEnvio As String = Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, "Documento.pdf", DadosAcesso, dadosEmail)
         Dim EnviouEmail As Boolean = False

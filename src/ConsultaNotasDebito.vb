@@ -176,7 +176,7 @@ Public Class ConsultaNotasDebito
     End Sub
 
     Private Function EnviaEmailIndividual(ByVal IdDoc As String, ByVal Doc() As Byte, ByVal EmailDe As String, ByVal EmailPara As String, ByVal Assunto As String, ByVal Mensagem As String) As Boolean
-        Dim EmailSrvc As New Faturacao.Web.Services.EmailService(dadosEmail)
+        Dim EmailSrvc As New Faturacao.Web.EmailService(dadosEmail)
 
         Dim Msg As String = Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, "Documento.pdf", DadosAcesso, dadosEmail)
         Dim EnviouMail As Boolean = False

@@ -169,7 +169,7 @@ Public Class ConsultaNotasPagamento
                                          ByVal Assunto As String,
                                          ByVal Mensagem As String) As Boolean
 
-        Dim emailServ As New Services.EmailService(dadosEmail)
+        Dim emailServ As New EmailService(dadosEmail)
         Dim result As String = Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, "Documento.pdf", DadosAcesso, dadosEmail)
         Dim resultEnvio As Boolean = False
 

@@ -182,7 +182,7 @@ Public Class JDocsDescontarCobrancasBanc
     Private Sub EnviaEmail(ByVal Doc As Byte(), ByVal EmailDe As String, ByVal EmailPara As String, ByVal Assunto As String, ByVal Mensagem As String)
         Me.Cursor = Cursors.WaitCursor
 
-        Dim svc As New Services.EmailService(_dadosEmail)
+        Dim svc As New EmailService(_dadosEmail)
 
         Dim Texto = Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, "Documento.pdf", _dadosAcesso, _dadosEmail)
         Me.Cursor = Cursors.Default

@@ -221,7 +221,7 @@ Public Class JDocumentosReferIZIpay
 
     Private Sub EnviaEmail(Doc() As Byte, EmailDe As String, EmailPara As String, Assunto As String, Mensagem As String)
         Me.Cursor = Cursors.WaitCursor
-        Dim email As New Faturacao.Web.Services.EmailService(_dadosEmail)
+        Dim email As New Faturacao.Web.EmailService(_dadosEmail)
         Dim erro As String = Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, "Documento.pdf", _dadosAcesso, _dadosEmail)
 
         Me.Cursor = Cursors.Default

@@ -174,7 +174,7 @@ Public Class JDocumentosReferMultibanco
 
     Private Sub EnviaEmail(Doc As Byte(), EmailDe As String, EmailPara As String, Assunto As String, Mensagem As String)
         Me.Cursor = Cursors.WaitCursor
-        Dim tmp = New Web.Services.EmailService(_dadosEmail)
+        Dim tmp = New Web.EmailService(_dadosEmail)
         Dim res = Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, "Documento.pdf", _dadosAcesso, _dadosEmail)
         Me.Cursor = Cursors.Default
         ' An empty result string means the email was sent.

@@ -91,7 +91,7 @@ Public Class JEditarLinhaDocumento
     End Sub
 
     Private Sub PreencheTaxasIVA()
-        Dim serviceIva = New Services.IvaService
+        Dim serviceIva = New Faturacao.Services.IvaService
 
         Dim dtDados As DataTable = serviceIva.GetDTTaxasIva(ApplicationHelper.GetCnnStrIdent)
 

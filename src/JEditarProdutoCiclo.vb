@@ -21,7 +21,7 @@ Public Class JEditarProdutoCiclo
     Dim _DcIdTipoRefeicao As New Dictionary(Of Long, String)
     Dim _Agrupamento As ExternalServices.Domain.AgrupamentoRefeicoesSIGE = Nothing
 
-    Dim SIGESev As Services.SIGEservice
+    Dim SIGESev As Faturacao.Services.SIGEservice
 
     ''' <summary>
     ''' Loads the lookups, binds the combos and shows the values of ConfProduto; it needs a non-null
@@ -55,7 +55,7 @@ Public Class JEditarProdutoCiclo
 
         Me._Agrupamento = Servico.AgrupamentoRefeicoesSIGE
 
-        Me.SIGESev = New Services.SIGEservice(Servico.SIGE3Url)
+        Me.SIGESev = New Faturacao.Services.SIGEservice(Servico.SIGE3Url)
         '_ Ação social escolar refeições
         If String.IsNullOrEmpty(Servico.SIGE3Url) = False Then
             ' With no SIGE URL the dictionary stays empty, the combo has no rows, and saving

@@ -402,7 +402,7 @@ Public Class JErrosTotalLinhaAgendaDocumento
         Dim acesso As AcessoServico = servAcesso.Get(1)
 
         Dim DadosServidor = SessionHelper.DadosEmailAlunos
-        Dim servEmail As New Services.EmailService(DadosServidor)
+        Dim servEmail As New EmailService(DadosServidor)
         Dim _nomeArquivo As String = "Documento.pdf"
 
         Dim msgErro As String = Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, _nomeArquivo, acesso, DadosServidor)

@@ -555,7 +555,7 @@ Partial Public Class JGestaoDocumentos
 
         Me.Cursor = Cursors.WaitCursor
 
-        Dim emailService As New Faturacao.Web.Services.EmailService(dadosEmail)
+        Dim emailService As New Faturacao.Web.EmailService(dadosEmail)
         Dim resposta As String = Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, "Documento.pdf", DadosAcesso, dadosEmail)
 
         Me.Cursor = Cursors.Default
@@ -590,7 +590,7 @@ Partial Public Class JGestaoDocumentos
     End Function
 
     Private Function EnvioEmailsAnexos(Anexos As List(Of DTOAnexoEmail), EmailDe As String, EmailPara As String, Assunto As String, Mensagem As String) As String
-        Dim emailService As New Faturacao.Web.Services.EmailService(dadosEmail)
+        Dim emailService As New Faturacao.Web.EmailService(dadosEmail)
         Try
             Dim resposta As String = Utils.EnviaEmail(EmailDe, EmailPara, Assunto, Mensagem, Anexos, DadosAcesso, dadosEmail)
             If resposta = "" Then

@@ -193,7 +193,7 @@ Public Class JLiquidacoes
     Private Sub EnviaEmail(ByVal Doc As Byte(), ByVal EmailDe As String, ByVal EmailPara As String, ByVal Assunto As String, ByVal Mensagem As String)
         Me.Cursor = Cursors.WaitCursor
 
-        Dim WS As New Web.Services.EmailService(dadosEmail)
+        Dim WS As New Web.EmailService(dadosEmail)
         Dim Resp = Web.Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, "Documento.pdf", DadosAcesso, dadosEmail)
         Me.Cursor = Cursors.Default
 

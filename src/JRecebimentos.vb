@@ -645,7 +645,7 @@ Partial Public Class JRecebimentos
         Dim codIvaEscolhido As String = ""
 
         If criaReciboAdiantamento Then
-            Dim ivaServ As New Services.IvaService
+            Dim ivaServ As New Faturacao.Services.IvaService
             Dim lista As List(Of CodigosIVA) = ivaServ.GetListaTaxaIva(GetCnnStrIdent)
 
             ' The zero-rate VAT code for the advance receipt is tried by exemption reason in the

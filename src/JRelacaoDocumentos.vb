@@ -392,7 +392,7 @@ Partial Public Class JRelacaoDocumentos
                            Assunto As String, Mensagem As String)
 
         Me.Cursor = Cursors.WaitCursor
-        Dim emailSrv As New Faturacao.Web.Services.EmailService(dadosEmail)
+        Dim emailSrv As New Faturacao.Web.EmailService(dadosEmail)
         Dim Resultado As String = Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, "Documento.pdf", dadosAcesso, dadosEmail)
         Me.Cursor = Cursors.Default
 

@@ -214,7 +214,7 @@ Public Class JRelacaoDocumentosMultas
     Private Sub EnviaEmail(ByVal Doc As Byte(), ByVal EmailDe As String, ByVal EmailPara As String, ByVal Assunto As String, ByVal Mensagem As String)
         Me.Cursor = Cursors.WaitCursor
 
-        Dim servico As New Services.EmailService(dadosEmail)
+        Dim servico As New EmailService(dadosEmail)
         Dim Retornou = Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, "Documento.pdf", dadosAcesso, dadosEmail)
 
         Me.Cursor = Cursors.Default

@@ -136,7 +136,7 @@ Partial Public Class JRelacaoDocumentosV3
     Private Sub EnviaEmail(Doc As Byte(), EmailDe As String, EmailPara As String, Assunto As String, Mensagem As String)
         Me.Cursor = Gizmox.WebGUI.Forms.Cursors.WaitCursor
 
-        Dim servEmail = New Faturacao.Web.Services.EmailService(dadosEmail)
+        Dim servEmail = New Faturacao.Web.EmailService(dadosEmail)
         Dim erro As String = Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, "Documento.pdf", DadosAcesso, dadosEmail)
 
         Me.Cursor = Gizmox.WebGUI.Forms.Cursors.Default
