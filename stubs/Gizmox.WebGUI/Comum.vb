@@ -1,5 +1,6 @@
 ' Substituto do Visual WebGUI (Gizmox) sobre System.Windows.Forms.
-' Membros do WebGUI comuns a todos os controlos e a interface Control (cada membro da interface passa ao do WinForms).
+' Membros do WebGUI comuns a todos os controlos e a interface Control (cada membro da interface passa ao do WinForms:
+' os que só leem ou chamam, uma vez no módulo MembrosControl; os que também se escrevem, em cada classe).
 Imports System.Drawing
 Imports WF = System.Windows.Forms
 
@@ -7,20 +8,51 @@ Namespace Gizmox.WebGUI.Forms
 
     Partial Public Interface Control
         Property BorderColor As BorderColor
-        Sub UnregisterClientAction()
         Property Name As String
         Property Location As Point
         Property Left As Integer
         Property Size As Size
         Property TabIndex As Integer
-        ReadOnly Property Controls As WF.Control.ControlCollection
-        ReadOnly Property HasChildren As Boolean
-        Sub SuspendLayout()
-        Sub ResumeLayout()
-        Sub ResumeLayout(performLayout As Boolean)
-        Sub Update()
-        Sub Dispose()
     End Interface
+
+    ''' <summary>
+    ''' Os membros da interface Control que só leem ou chamam o controlo do WinForms: iguais em todos os controlos,
+    ''' por isso estão aqui uma só vez (as propriedades que também se escrevem ficam em cada classe, abaixo).
+    ''' </summary>
+    Public Module MembrosControl
+        <System.Runtime.CompilerServices.Extension>
+        Public Function Controls(c As Control) As WF.Control.ControlCollection
+            Return DirectCast(c, WF.Control).Controls
+        End Function
+        <System.Runtime.CompilerServices.Extension>
+        Public Function HasChildren(c As Control) As Boolean
+            Return DirectCast(c, WF.Control).HasChildren
+        End Function
+        <System.Runtime.CompilerServices.Extension>
+        Public Sub SuspendLayout(c As Control)
+            DirectCast(c, WF.Control).SuspendLayout()
+        End Sub
+        <System.Runtime.CompilerServices.Extension>
+        Public Sub ResumeLayout(c As Control)
+            DirectCast(c, WF.Control).ResumeLayout()
+        End Sub
+        <System.Runtime.CompilerServices.Extension>
+        Public Sub ResumeLayout(c As Control, performLayout As Boolean)
+            DirectCast(c, WF.Control).ResumeLayout(performLayout)
+        End Sub
+        <System.Runtime.CompilerServices.Extension>
+        Public Sub Update(c As Control)
+            DirectCast(c, WF.Control).Update()
+        End Sub
+        <System.Runtime.CompilerServices.Extension>
+        Public Sub Dispose(c As Control)
+            DirectCast(c, WF.Control).Dispose()
+        End Sub
+        ''' <summary>No browser retira as ações do cliente; no ambiente de trabalho não há nenhuma.</summary>
+        <System.Runtime.CompilerServices.Extension>
+        Public Sub UnregisterClientAction(c As Control)
+        End Sub
+    End Module
 
     Partial Public Class Form
         Implements Control
@@ -55,10 +87,6 @@ Namespace Gizmox.WebGUI.Forms
                 Invalidate()
             End Set
         End Property
-
-        ''' <summary>No browser retira as ações do cliente; no ambiente de trabalho não há nenhuma.</summary>
-        Public Sub UnregisterClientAction() Implements Control.UnregisterClientAction
-        End Sub
 
         Private Property Control_Name As String Implements Control.Name
             Get
@@ -100,31 +128,6 @@ Namespace Gizmox.WebGUI.Forms
                 MyBase.TabIndex = value
             End Set
         End Property
-        Private ReadOnly Property Control_Controls As WF.Control.ControlCollection Implements Control.Controls
-            Get
-                Return MyBase.Controls
-            End Get
-        End Property
-        Private ReadOnly Property Control_HasChildren As Boolean Implements Control.HasChildren
-            Get
-                Return MyBase.HasChildren
-            End Get
-        End Property
-        Private Sub Control_SuspendLayout() Implements Control.SuspendLayout
-            MyBase.SuspendLayout()
-        End Sub
-        Private Sub Control_ResumeLayout() Implements Control.ResumeLayout
-            MyBase.ResumeLayout()
-        End Sub
-        Private Sub Control_ResumeLayout2(performLayout As Boolean) Implements Control.ResumeLayout
-            MyBase.ResumeLayout(performLayout)
-        End Sub
-        Private Sub Control_Update() Implements Control.Update
-            MyBase.Update()
-        End Sub
-        Private Sub Control_Dispose() Implements Control.Dispose
-            MyBase.Dispose()
-        End Sub
     End Class
 
     Partial Public Class UserControl
@@ -161,10 +164,6 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>No browser retira as ações do cliente; no ambiente de trabalho não há nenhuma.</summary>
-        Public Sub UnregisterClientAction() Implements Control.UnregisterClientAction
-        End Sub
-
         Private Property Control_Name As String Implements Control.Name
             Get
                 Return MyBase.Name
@@ -205,31 +204,6 @@ Namespace Gizmox.WebGUI.Forms
                 MyBase.TabIndex = value
             End Set
         End Property
-        Private ReadOnly Property Control_Controls As WF.Control.ControlCollection Implements Control.Controls
-            Get
-                Return MyBase.Controls
-            End Get
-        End Property
-        Private ReadOnly Property Control_HasChildren As Boolean Implements Control.HasChildren
-            Get
-                Return MyBase.HasChildren
-            End Get
-        End Property
-        Private Sub Control_SuspendLayout() Implements Control.SuspendLayout
-            MyBase.SuspendLayout()
-        End Sub
-        Private Sub Control_ResumeLayout() Implements Control.ResumeLayout
-            MyBase.ResumeLayout()
-        End Sub
-        Private Sub Control_ResumeLayout2(performLayout As Boolean) Implements Control.ResumeLayout
-            MyBase.ResumeLayout(performLayout)
-        End Sub
-        Private Sub Control_Update() Implements Control.Update
-            MyBase.Update()
-        End Sub
-        Private Sub Control_Dispose() Implements Control.Dispose
-            MyBase.Dispose()
-        End Sub
     End Class
 
     Partial Public Class Button
@@ -266,10 +240,6 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>No browser retira as ações do cliente; no ambiente de trabalho não há nenhuma.</summary>
-        Public Sub UnregisterClientAction() Implements Control.UnregisterClientAction
-        End Sub
-
         Private Property Control_Name As String Implements Control.Name
             Get
                 Return MyBase.Name
@@ -310,31 +280,6 @@ Namespace Gizmox.WebGUI.Forms
                 MyBase.TabIndex = value
             End Set
         End Property
-        Private ReadOnly Property Control_Controls As WF.Control.ControlCollection Implements Control.Controls
-            Get
-                Return MyBase.Controls
-            End Get
-        End Property
-        Private ReadOnly Property Control_HasChildren As Boolean Implements Control.HasChildren
-            Get
-                Return MyBase.HasChildren
-            End Get
-        End Property
-        Private Sub Control_SuspendLayout() Implements Control.SuspendLayout
-            MyBase.SuspendLayout()
-        End Sub
-        Private Sub Control_ResumeLayout() Implements Control.ResumeLayout
-            MyBase.ResumeLayout()
-        End Sub
-        Private Sub Control_ResumeLayout2(performLayout As Boolean) Implements Control.ResumeLayout
-            MyBase.ResumeLayout(performLayout)
-        End Sub
-        Private Sub Control_Update() Implements Control.Update
-            MyBase.Update()
-        End Sub
-        Private Sub Control_Dispose() Implements Control.Dispose
-            MyBase.Dispose()
-        End Sub
     End Class
 
     Partial Public Class Label
@@ -371,10 +316,6 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>No browser retira as ações do cliente; no ambiente de trabalho não há nenhuma.</summary>
-        Public Sub UnregisterClientAction() Implements Control.UnregisterClientAction
-        End Sub
-
         Private Property Control_Name As String Implements Control.Name
             Get
                 Return MyBase.Name
@@ -415,31 +356,6 @@ Namespace Gizmox.WebGUI.Forms
                 MyBase.TabIndex = value
             End Set
         End Property
-        Private ReadOnly Property Control_Controls As WF.Control.ControlCollection Implements Control.Controls
-            Get
-                Return MyBase.Controls
-            End Get
-        End Property
-        Private ReadOnly Property Control_HasChildren As Boolean Implements Control.HasChildren
-            Get
-                Return MyBase.HasChildren
-            End Get
-        End Property
-        Private Sub Control_SuspendLayout() Implements Control.SuspendLayout
-            MyBase.SuspendLayout()
-        End Sub
-        Private Sub Control_ResumeLayout() Implements Control.ResumeLayout
-            MyBase.ResumeLayout()
-        End Sub
-        Private Sub Control_ResumeLayout2(performLayout As Boolean) Implements Control.ResumeLayout
-            MyBase.ResumeLayout(performLayout)
-        End Sub
-        Private Sub Control_Update() Implements Control.Update
-            MyBase.Update()
-        End Sub
-        Private Sub Control_Dispose() Implements Control.Dispose
-            MyBase.Dispose()
-        End Sub
     End Class
 
     Partial Public Class TextBox
@@ -476,10 +392,6 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>No browser retira as ações do cliente; no ambiente de trabalho não há nenhuma.</summary>
-        Public Sub UnregisterClientAction() Implements Control.UnregisterClientAction
-        End Sub
-
         Private Property Control_Name As String Implements Control.Name
             Get
                 Return MyBase.Name
@@ -520,31 +432,6 @@ Namespace Gizmox.WebGUI.Forms
                 MyBase.TabIndex = value
             End Set
         End Property
-        Private ReadOnly Property Control_Controls As WF.Control.ControlCollection Implements Control.Controls
-            Get
-                Return MyBase.Controls
-            End Get
-        End Property
-        Private ReadOnly Property Control_HasChildren As Boolean Implements Control.HasChildren
-            Get
-                Return MyBase.HasChildren
-            End Get
-        End Property
-        Private Sub Control_SuspendLayout() Implements Control.SuspendLayout
-            MyBase.SuspendLayout()
-        End Sub
-        Private Sub Control_ResumeLayout() Implements Control.ResumeLayout
-            MyBase.ResumeLayout()
-        End Sub
-        Private Sub Control_ResumeLayout2(performLayout As Boolean) Implements Control.ResumeLayout
-            MyBase.ResumeLayout(performLayout)
-        End Sub
-        Private Sub Control_Update() Implements Control.Update
-            MyBase.Update()
-        End Sub
-        Private Sub Control_Dispose() Implements Control.Dispose
-            MyBase.Dispose()
-        End Sub
     End Class
 
     Partial Public Class MaskedTextBox
@@ -581,10 +468,6 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>No browser retira as ações do cliente; no ambiente de trabalho não há nenhuma.</summary>
-        Public Sub UnregisterClientAction() Implements Control.UnregisterClientAction
-        End Sub
-
         Private Property Control_Name As String Implements Control.Name
             Get
                 Return MyBase.Name
@@ -625,31 +508,6 @@ Namespace Gizmox.WebGUI.Forms
                 MyBase.TabIndex = value
             End Set
         End Property
-        Private ReadOnly Property Control_Controls As WF.Control.ControlCollection Implements Control.Controls
-            Get
-                Return MyBase.Controls
-            End Get
-        End Property
-        Private ReadOnly Property Control_HasChildren As Boolean Implements Control.HasChildren
-            Get
-                Return MyBase.HasChildren
-            End Get
-        End Property
-        Private Sub Control_SuspendLayout() Implements Control.SuspendLayout
-            MyBase.SuspendLayout()
-        End Sub
-        Private Sub Control_ResumeLayout() Implements Control.ResumeLayout
-            MyBase.ResumeLayout()
-        End Sub
-        Private Sub Control_ResumeLayout2(performLayout As Boolean) Implements Control.ResumeLayout
-            MyBase.ResumeLayout(performLayout)
-        End Sub
-        Private Sub Control_Update() Implements Control.Update
-            MyBase.Update()
-        End Sub
-        Private Sub Control_Dispose() Implements Control.Dispose
-            MyBase.Dispose()
-        End Sub
     End Class
 
     Partial Public Class ComboBox
@@ -686,10 +544,6 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>No browser retira as ações do cliente; no ambiente de trabalho não há nenhuma.</summary>
-        Public Sub UnregisterClientAction() Implements Control.UnregisterClientAction
-        End Sub
-
         Private Property Control_Name As String Implements Control.Name
             Get
                 Return MyBase.Name
@@ -730,31 +584,6 @@ Namespace Gizmox.WebGUI.Forms
                 MyBase.TabIndex = value
             End Set
         End Property
-        Private ReadOnly Property Control_Controls As WF.Control.ControlCollection Implements Control.Controls
-            Get
-                Return MyBase.Controls
-            End Get
-        End Property
-        Private ReadOnly Property Control_HasChildren As Boolean Implements Control.HasChildren
-            Get
-                Return MyBase.HasChildren
-            End Get
-        End Property
-        Private Sub Control_SuspendLayout() Implements Control.SuspendLayout
-            MyBase.SuspendLayout()
-        End Sub
-        Private Sub Control_ResumeLayout() Implements Control.ResumeLayout
-            MyBase.ResumeLayout()
-        End Sub
-        Private Sub Control_ResumeLayout2(performLayout As Boolean) Implements Control.ResumeLayout
-            MyBase.ResumeLayout(performLayout)
-        End Sub
-        Private Sub Control_Update() Implements Control.Update
-            MyBase.Update()
-        End Sub
-        Private Sub Control_Dispose() Implements Control.Dispose
-            MyBase.Dispose()
-        End Sub
     End Class
 
     Partial Public Class CheckBox
@@ -791,10 +620,6 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>No browser retira as ações do cliente; no ambiente de trabalho não há nenhuma.</summary>
-        Public Sub UnregisterClientAction() Implements Control.UnregisterClientAction
-        End Sub
-
         Private Property Control_Name As String Implements Control.Name
             Get
                 Return MyBase.Name
@@ -835,31 +660,6 @@ Namespace Gizmox.WebGUI.Forms
                 MyBase.TabIndex = value
             End Set
         End Property
-        Private ReadOnly Property Control_Controls As WF.Control.ControlCollection Implements Control.Controls
-            Get
-                Return MyBase.Controls
-            End Get
-        End Property
-        Private ReadOnly Property Control_HasChildren As Boolean Implements Control.HasChildren
-            Get
-                Return MyBase.HasChildren
-            End Get
-        End Property
-        Private Sub Control_SuspendLayout() Implements Control.SuspendLayout
-            MyBase.SuspendLayout()
-        End Sub
-        Private Sub Control_ResumeLayout() Implements Control.ResumeLayout
-            MyBase.ResumeLayout()
-        End Sub
-        Private Sub Control_ResumeLayout2(performLayout As Boolean) Implements Control.ResumeLayout
-            MyBase.ResumeLayout(performLayout)
-        End Sub
-        Private Sub Control_Update() Implements Control.Update
-            MyBase.Update()
-        End Sub
-        Private Sub Control_Dispose() Implements Control.Dispose
-            MyBase.Dispose()
-        End Sub
     End Class
 
     Partial Public Class CheckedListBox
@@ -896,10 +696,6 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>No browser retira as ações do cliente; no ambiente de trabalho não há nenhuma.</summary>
-        Public Sub UnregisterClientAction() Implements Control.UnregisterClientAction
-        End Sub
-
         Private Property Control_Name As String Implements Control.Name
             Get
                 Return MyBase.Name
@@ -940,31 +736,6 @@ Namespace Gizmox.WebGUI.Forms
                 MyBase.TabIndex = value
             End Set
         End Property
-        Private ReadOnly Property Control_Controls As WF.Control.ControlCollection Implements Control.Controls
-            Get
-                Return MyBase.Controls
-            End Get
-        End Property
-        Private ReadOnly Property Control_HasChildren As Boolean Implements Control.HasChildren
-            Get
-                Return MyBase.HasChildren
-            End Get
-        End Property
-        Private Sub Control_SuspendLayout() Implements Control.SuspendLayout
-            MyBase.SuspendLayout()
-        End Sub
-        Private Sub Control_ResumeLayout() Implements Control.ResumeLayout
-            MyBase.ResumeLayout()
-        End Sub
-        Private Sub Control_ResumeLayout2(performLayout As Boolean) Implements Control.ResumeLayout
-            MyBase.ResumeLayout(performLayout)
-        End Sub
-        Private Sub Control_Update() Implements Control.Update
-            MyBase.Update()
-        End Sub
-        Private Sub Control_Dispose() Implements Control.Dispose
-            MyBase.Dispose()
-        End Sub
     End Class
 
     Partial Public Class RadioButton
@@ -1001,10 +772,6 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>No browser retira as ações do cliente; no ambiente de trabalho não há nenhuma.</summary>
-        Public Sub UnregisterClientAction() Implements Control.UnregisterClientAction
-        End Sub
-
         Private Property Control_Name As String Implements Control.Name
             Get
                 Return MyBase.Name
@@ -1045,31 +812,6 @@ Namespace Gizmox.WebGUI.Forms
                 MyBase.TabIndex = value
             End Set
         End Property
-        Private ReadOnly Property Control_Controls As WF.Control.ControlCollection Implements Control.Controls
-            Get
-                Return MyBase.Controls
-            End Get
-        End Property
-        Private ReadOnly Property Control_HasChildren As Boolean Implements Control.HasChildren
-            Get
-                Return MyBase.HasChildren
-            End Get
-        End Property
-        Private Sub Control_SuspendLayout() Implements Control.SuspendLayout
-            MyBase.SuspendLayout()
-        End Sub
-        Private Sub Control_ResumeLayout() Implements Control.ResumeLayout
-            MyBase.ResumeLayout()
-        End Sub
-        Private Sub Control_ResumeLayout2(performLayout As Boolean) Implements Control.ResumeLayout
-            MyBase.ResumeLayout(performLayout)
-        End Sub
-        Private Sub Control_Update() Implements Control.Update
-            MyBase.Update()
-        End Sub
-        Private Sub Control_Dispose() Implements Control.Dispose
-            MyBase.Dispose()
-        End Sub
     End Class
 
     Partial Public Class GroupBox
@@ -1106,10 +848,6 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>No browser retira as ações do cliente; no ambiente de trabalho não há nenhuma.</summary>
-        Public Sub UnregisterClientAction() Implements Control.UnregisterClientAction
-        End Sub
-
         Private Property Control_Name As String Implements Control.Name
             Get
                 Return MyBase.Name
@@ -1150,31 +888,6 @@ Namespace Gizmox.WebGUI.Forms
                 MyBase.TabIndex = value
             End Set
         End Property
-        Private ReadOnly Property Control_Controls As WF.Control.ControlCollection Implements Control.Controls
-            Get
-                Return MyBase.Controls
-            End Get
-        End Property
-        Private ReadOnly Property Control_HasChildren As Boolean Implements Control.HasChildren
-            Get
-                Return MyBase.HasChildren
-            End Get
-        End Property
-        Private Sub Control_SuspendLayout() Implements Control.SuspendLayout
-            MyBase.SuspendLayout()
-        End Sub
-        Private Sub Control_ResumeLayout() Implements Control.ResumeLayout
-            MyBase.ResumeLayout()
-        End Sub
-        Private Sub Control_ResumeLayout2(performLayout As Boolean) Implements Control.ResumeLayout
-            MyBase.ResumeLayout(performLayout)
-        End Sub
-        Private Sub Control_Update() Implements Control.Update
-            MyBase.Update()
-        End Sub
-        Private Sub Control_Dispose() Implements Control.Dispose
-            MyBase.Dispose()
-        End Sub
     End Class
 
     Partial Public Class Panel
@@ -1211,10 +924,6 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>No browser retira as ações do cliente; no ambiente de trabalho não há nenhuma.</summary>
-        Public Sub UnregisterClientAction() Implements Control.UnregisterClientAction
-        End Sub
-
         Private Property Control_Name As String Implements Control.Name
             Get
                 Return MyBase.Name
@@ -1255,31 +964,6 @@ Namespace Gizmox.WebGUI.Forms
                 MyBase.TabIndex = value
             End Set
         End Property
-        Private ReadOnly Property Control_Controls As WF.Control.ControlCollection Implements Control.Controls
-            Get
-                Return MyBase.Controls
-            End Get
-        End Property
-        Private ReadOnly Property Control_HasChildren As Boolean Implements Control.HasChildren
-            Get
-                Return MyBase.HasChildren
-            End Get
-        End Property
-        Private Sub Control_SuspendLayout() Implements Control.SuspendLayout
-            MyBase.SuspendLayout()
-        End Sub
-        Private Sub Control_ResumeLayout() Implements Control.ResumeLayout
-            MyBase.ResumeLayout()
-        End Sub
-        Private Sub Control_ResumeLayout2(performLayout As Boolean) Implements Control.ResumeLayout
-            MyBase.ResumeLayout(performLayout)
-        End Sub
-        Private Sub Control_Update() Implements Control.Update
-            MyBase.Update()
-        End Sub
-        Private Sub Control_Dispose() Implements Control.Dispose
-            MyBase.Dispose()
-        End Sub
     End Class
 
     Partial Public Class FlowLayoutPanel
@@ -1316,10 +1000,6 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>No browser retira as ações do cliente; no ambiente de trabalho não há nenhuma.</summary>
-        Public Sub UnregisterClientAction() Implements Control.UnregisterClientAction
-        End Sub
-
         Private Property Control_Name As String Implements Control.Name
             Get
                 Return MyBase.Name
@@ -1360,31 +1040,6 @@ Namespace Gizmox.WebGUI.Forms
                 MyBase.TabIndex = value
             End Set
         End Property
-        Private ReadOnly Property Control_Controls As WF.Control.ControlCollection Implements Control.Controls
-            Get
-                Return MyBase.Controls
-            End Get
-        End Property
-        Private ReadOnly Property Control_HasChildren As Boolean Implements Control.HasChildren
-            Get
-                Return MyBase.HasChildren
-            End Get
-        End Property
-        Private Sub Control_SuspendLayout() Implements Control.SuspendLayout
-            MyBase.SuspendLayout()
-        End Sub
-        Private Sub Control_ResumeLayout() Implements Control.ResumeLayout
-            MyBase.ResumeLayout()
-        End Sub
-        Private Sub Control_ResumeLayout2(performLayout As Boolean) Implements Control.ResumeLayout
-            MyBase.ResumeLayout(performLayout)
-        End Sub
-        Private Sub Control_Update() Implements Control.Update
-            MyBase.Update()
-        End Sub
-        Private Sub Control_Dispose() Implements Control.Dispose
-            MyBase.Dispose()
-        End Sub
     End Class
 
     Partial Public Class SplitContainer
@@ -1421,10 +1076,6 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>No browser retira as ações do cliente; no ambiente de trabalho não há nenhuma.</summary>
-        Public Sub UnregisterClientAction() Implements Control.UnregisterClientAction
-        End Sub
-
         Private Property Control_Name As String Implements Control.Name
             Get
                 Return MyBase.Name
@@ -1465,31 +1116,6 @@ Namespace Gizmox.WebGUI.Forms
                 MyBase.TabIndex = value
             End Set
         End Property
-        Private ReadOnly Property Control_Controls As WF.Control.ControlCollection Implements Control.Controls
-            Get
-                Return MyBase.Controls
-            End Get
-        End Property
-        Private ReadOnly Property Control_HasChildren As Boolean Implements Control.HasChildren
-            Get
-                Return MyBase.HasChildren
-            End Get
-        End Property
-        Private Sub Control_SuspendLayout() Implements Control.SuspendLayout
-            MyBase.SuspendLayout()
-        End Sub
-        Private Sub Control_ResumeLayout() Implements Control.ResumeLayout
-            MyBase.ResumeLayout()
-        End Sub
-        Private Sub Control_ResumeLayout2(performLayout As Boolean) Implements Control.ResumeLayout
-            MyBase.ResumeLayout(performLayout)
-        End Sub
-        Private Sub Control_Update() Implements Control.Update
-            MyBase.Update()
-        End Sub
-        Private Sub Control_Dispose() Implements Control.Dispose
-            MyBase.Dispose()
-        End Sub
     End Class
 
     Partial Public Class TabControl
@@ -1526,10 +1152,6 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>No browser retira as ações do cliente; no ambiente de trabalho não há nenhuma.</summary>
-        Public Sub UnregisterClientAction() Implements Control.UnregisterClientAction
-        End Sub
-
         Private Property Control_Name As String Implements Control.Name
             Get
                 Return MyBase.Name
@@ -1570,31 +1192,6 @@ Namespace Gizmox.WebGUI.Forms
                 MyBase.TabIndex = value
             End Set
         End Property
-        Private ReadOnly Property Control_Controls As WF.Control.ControlCollection Implements Control.Controls
-            Get
-                Return MyBase.Controls
-            End Get
-        End Property
-        Private ReadOnly Property Control_HasChildren As Boolean Implements Control.HasChildren
-            Get
-                Return MyBase.HasChildren
-            End Get
-        End Property
-        Private Sub Control_SuspendLayout() Implements Control.SuspendLayout
-            MyBase.SuspendLayout()
-        End Sub
-        Private Sub Control_ResumeLayout() Implements Control.ResumeLayout
-            MyBase.ResumeLayout()
-        End Sub
-        Private Sub Control_ResumeLayout2(performLayout As Boolean) Implements Control.ResumeLayout
-            MyBase.ResumeLayout(performLayout)
-        End Sub
-        Private Sub Control_Update() Implements Control.Update
-            MyBase.Update()
-        End Sub
-        Private Sub Control_Dispose() Implements Control.Dispose
-            MyBase.Dispose()
-        End Sub
     End Class
 
     Partial Public Class TabPage
@@ -1631,10 +1228,6 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>No browser retira as ações do cliente; no ambiente de trabalho não há nenhuma.</summary>
-        Public Sub UnregisterClientAction() Implements Control.UnregisterClientAction
-        End Sub
-
         Private Property Control_Name As String Implements Control.Name
             Get
                 Return MyBase.Name
@@ -1675,31 +1268,6 @@ Namespace Gizmox.WebGUI.Forms
                 MyBase.TabIndex = value
             End Set
         End Property
-        Private ReadOnly Property Control_Controls As WF.Control.ControlCollection Implements Control.Controls
-            Get
-                Return MyBase.Controls
-            End Get
-        End Property
-        Private ReadOnly Property Control_HasChildren As Boolean Implements Control.HasChildren
-            Get
-                Return MyBase.HasChildren
-            End Get
-        End Property
-        Private Sub Control_SuspendLayout() Implements Control.SuspendLayout
-            MyBase.SuspendLayout()
-        End Sub
-        Private Sub Control_ResumeLayout() Implements Control.ResumeLayout
-            MyBase.ResumeLayout()
-        End Sub
-        Private Sub Control_ResumeLayout2(performLayout As Boolean) Implements Control.ResumeLayout
-            MyBase.ResumeLayout(performLayout)
-        End Sub
-        Private Sub Control_Update() Implements Control.Update
-            MyBase.Update()
-        End Sub
-        Private Sub Control_Dispose() Implements Control.Dispose
-            MyBase.Dispose()
-        End Sub
     End Class
 
     Partial Public Class DateTimePicker
@@ -1736,10 +1304,6 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>No browser retira as ações do cliente; no ambiente de trabalho não há nenhuma.</summary>
-        Public Sub UnregisterClientAction() Implements Control.UnregisterClientAction
-        End Sub
-
         Private Property Control_Name As String Implements Control.Name
             Get
                 Return MyBase.Name
@@ -1780,31 +1344,6 @@ Namespace Gizmox.WebGUI.Forms
                 MyBase.TabIndex = value
             End Set
         End Property
-        Private ReadOnly Property Control_Controls As WF.Control.ControlCollection Implements Control.Controls
-            Get
-                Return MyBase.Controls
-            End Get
-        End Property
-        Private ReadOnly Property Control_HasChildren As Boolean Implements Control.HasChildren
-            Get
-                Return MyBase.HasChildren
-            End Get
-        End Property
-        Private Sub Control_SuspendLayout() Implements Control.SuspendLayout
-            MyBase.SuspendLayout()
-        End Sub
-        Private Sub Control_ResumeLayout() Implements Control.ResumeLayout
-            MyBase.ResumeLayout()
-        End Sub
-        Private Sub Control_ResumeLayout2(performLayout As Boolean) Implements Control.ResumeLayout
-            MyBase.ResumeLayout(performLayout)
-        End Sub
-        Private Sub Control_Update() Implements Control.Update
-            MyBase.Update()
-        End Sub
-        Private Sub Control_Dispose() Implements Control.Dispose
-            MyBase.Dispose()
-        End Sub
     End Class
 
     Partial Public Class NumericUpDown
@@ -1841,10 +1380,6 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>No browser retira as ações do cliente; no ambiente de trabalho não há nenhuma.</summary>
-        Public Sub UnregisterClientAction() Implements Control.UnregisterClientAction
-        End Sub
-
         Private Property Control_Name As String Implements Control.Name
             Get
                 Return MyBase.Name
@@ -1885,31 +1420,6 @@ Namespace Gizmox.WebGUI.Forms
                 MyBase.TabIndex = value
             End Set
         End Property
-        Private ReadOnly Property Control_Controls As WF.Control.ControlCollection Implements Control.Controls
-            Get
-                Return MyBase.Controls
-            End Get
-        End Property
-        Private ReadOnly Property Control_HasChildren As Boolean Implements Control.HasChildren
-            Get
-                Return MyBase.HasChildren
-            End Get
-        End Property
-        Private Sub Control_SuspendLayout() Implements Control.SuspendLayout
-            MyBase.SuspendLayout()
-        End Sub
-        Private Sub Control_ResumeLayout() Implements Control.ResumeLayout
-            MyBase.ResumeLayout()
-        End Sub
-        Private Sub Control_ResumeLayout2(performLayout As Boolean) Implements Control.ResumeLayout
-            MyBase.ResumeLayout(performLayout)
-        End Sub
-        Private Sub Control_Update() Implements Control.Update
-            MyBase.Update()
-        End Sub
-        Private Sub Control_Dispose() Implements Control.Dispose
-            MyBase.Dispose()
-        End Sub
     End Class
 
     Partial Public Class DataGridView
@@ -1946,10 +1456,6 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>No browser retira as ações do cliente; no ambiente de trabalho não há nenhuma.</summary>
-        Public Sub UnregisterClientAction() Implements Control.UnregisterClientAction
-        End Sub
-
         Private Property Control_Name As String Implements Control.Name
             Get
                 Return MyBase.Name
@@ -1990,31 +1496,6 @@ Namespace Gizmox.WebGUI.Forms
                 MyBase.TabIndex = value
             End Set
         End Property
-        Private ReadOnly Property Control_Controls As WF.Control.ControlCollection Implements Control.Controls
-            Get
-                Return MyBase.Controls
-            End Get
-        End Property
-        Private ReadOnly Property Control_HasChildren As Boolean Implements Control.HasChildren
-            Get
-                Return MyBase.HasChildren
-            End Get
-        End Property
-        Private Sub Control_SuspendLayout() Implements Control.SuspendLayout
-            MyBase.SuspendLayout()
-        End Sub
-        Private Sub Control_ResumeLayout() Implements Control.ResumeLayout
-            MyBase.ResumeLayout()
-        End Sub
-        Private Sub Control_ResumeLayout2(performLayout As Boolean) Implements Control.ResumeLayout
-            MyBase.ResumeLayout(performLayout)
-        End Sub
-        Private Sub Control_Update() Implements Control.Update
-            MyBase.Update()
-        End Sub
-        Private Sub Control_Dispose() Implements Control.Dispose
-            MyBase.Dispose()
-        End Sub
     End Class
 
     Partial Public Class ListView
@@ -2051,10 +1532,6 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>No browser retira as ações do cliente; no ambiente de trabalho não há nenhuma.</summary>
-        Public Sub UnregisterClientAction() Implements Control.UnregisterClientAction
-        End Sub
-
         Private Property Control_Name As String Implements Control.Name
             Get
                 Return MyBase.Name
@@ -2095,31 +1572,6 @@ Namespace Gizmox.WebGUI.Forms
                 MyBase.TabIndex = value
             End Set
         End Property
-        Private ReadOnly Property Control_Controls As WF.Control.ControlCollection Implements Control.Controls
-            Get
-                Return MyBase.Controls
-            End Get
-        End Property
-        Private ReadOnly Property Control_HasChildren As Boolean Implements Control.HasChildren
-            Get
-                Return MyBase.HasChildren
-            End Get
-        End Property
-        Private Sub Control_SuspendLayout() Implements Control.SuspendLayout
-            MyBase.SuspendLayout()
-        End Sub
-        Private Sub Control_ResumeLayout() Implements Control.ResumeLayout
-            MyBase.ResumeLayout()
-        End Sub
-        Private Sub Control_ResumeLayout2(performLayout As Boolean) Implements Control.ResumeLayout
-            MyBase.ResumeLayout(performLayout)
-        End Sub
-        Private Sub Control_Update() Implements Control.Update
-            MyBase.Update()
-        End Sub
-        Private Sub Control_Dispose() Implements Control.Dispose
-            MyBase.Dispose()
-        End Sub
     End Class
 
 End Namespace
