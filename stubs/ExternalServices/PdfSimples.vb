@@ -2,52 +2,10 @@
 Imports Faturacao.ExternalServices.BdExterna
 Imports System.IO
 Imports PdfSharp.Drawing
-Imports PdfSharp.Fonts
 Imports PdfSharp.Pdf
+Imports Letras = Telerik.Reporting.Processing.ResolvedorLetras
 
 Namespace ExternalServices
-
-    ''' <summary>Tipos de letra DejaVu do sistema para o PDFsharp (em Linux não há tipos de letra do Windows).</summary>
-    Friend Class ResolvedorLetrasDejaVu
-        Implements IFontResolver
-
-        Private Shared ReadOnly Pastas As String() = {"/usr/share/fonts/truetype/dejavu", "C:\Windows\Fonts"}
-
-        Public Function ResolveTypeface(familyName As String, bold As Boolean, italic As Boolean) As FontResolverInfo Implements IFontResolver.ResolveTypeface
-            Dim face = "DejaVuSans"
-            If bold AndAlso italic Then
-                face = "DejaVuSans-BoldOblique"
-            ElseIf bold Then
-                face = "DejaVuSans-Bold"
-            ElseIf italic Then
-                face = "DejaVuSans-Oblique"
-            End If
-            Return New FontResolverInfo(face)
-        End Function
-
-        Public Function GetFont(faceName As String) As Byte() Implements IFontResolver.GetFont
-            For Each pasta In Pastas
-                Dim f = Path.Combine(pasta, faceName & ".ttf")
-                If File.Exists(f) Then Return File.ReadAllBytes(f)
-            Next
-            Dim alternativa = Path.Combine(Pastas(0), "DejaVuSans.ttf")
-            If File.Exists(alternativa) Then Return File.ReadAllBytes(alternativa)
-            Return Nothing
-        End Function
-
-        Private Shared ReadOnly Bloqueio As New Object
-        Friend Shared Sub Garante()
-            SyncLock Bloqueio
-                If GlobalFontSettings.FontResolver Is Nothing Then
-                    Try
-                        GlobalFontSettings.FontResolver = New ResolvedorLetrasDejaVu()
-                    Catch
-                        ' Outro componente já definiu o resolvedor de tipos de letra.
-                    End Try
-                End If
-            End SyncLock
-        End Sub
-    End Class
 
     ''' <summary>Escrita de um PDF simples, linha a linha, com mudança de página automática.</summary>
     Friend Class PdfSimples
@@ -64,7 +22,7 @@ Namespace ExternalServices
         Friend ReadOnly Titulo As XFont
 
         Friend Sub New(titulo As String, Optional a5 As Boolean = False, Optional paisagem As Boolean = False)
-            ResolvedorLetrasDejaVu.Garante()
+            Letras.Garante()
             _a5 = a5
             _paisagem = paisagem
             _doc.Info.Title = titulo
@@ -98,7 +56,7 @@ Namespace ExternalServices
         Friend Sub Texto(txt As String, Optional fonte As XFont = Nothing, Optional x As Double = 0)
             fonte = If(fonte, Normal)
             Dim h = fonte.GetHeight() + 2
-            For Each parte In Quebra(If(txt, ""), fonte, Largura - x)
+            For Each parte In Letras.Quebra(_g, If(txt, ""), fonte, Largura - x)
                 Garante(h)
                 _g.DrawString(parte, fonte, XBrushes.Black, New XRect(Margem + x, _y, Largura - x, h), XStringFormats.TopLeft)
                 _y += h
@@ -124,7 +82,7 @@ Namespace ExternalServices
             Dim x = Margem
             For i = 0 To colunas.Count - 1
                 Dim w = Largura * larguras(i) / total
-                Dim txt = Corta(If(colunas(i), ""), fonte, w - 2)
+                Dim txt = Letras.Corta(_g, If(colunas(i), ""), fonte, w - 2)
                 Dim alinhaDireita = direita IsNot Nothing AndAlso i < direita.Count AndAlso direita(i)
                 _g.DrawString(txt, fonte, XBrushes.Black, New XRect(x, _y, w - 2, h), If(alinhaDireita, XStringFormats.TopRight, XStringFormats.TopLeft))
                 x += w
@@ -146,32 +104,6 @@ Namespace ExternalServices
                 ' Um logotipo ilegível não impede a impressão.
             End Try
         End Sub
-
-        Private Function Corta(txt As String, fonte As XFont, largura As Double) As String
-            If _g.MeasureString(txt, fonte).Width <= largura Then Return txt
-            Do While txt.Length > 1 AndAlso _g.MeasureString(txt & "…", fonte).Width > largura
-                txt = txt.Substring(0, txt.Length - 1)
-            Loop
-            Return txt & "…"
-        End Function
-
-        Private Function Quebra(txt As String, fonte As XFont, largura As Double) As List(Of String)
-            Dim res As New List(Of String)
-            For Each paragrafo In txt.Replace(vbCrLf, vbLf).Split(CChar(vbLf))
-                Dim atual = ""
-                For Each palavra In paragrafo.Split(" "c)
-                    Dim tentativa = If(atual = "", palavra, atual & " " & palavra)
-                    If atual <> "" AndAlso _g.MeasureString(tentativa, fonte).Width > largura Then
-                        res.Add(atual)
-                        atual = palavra
-                    Else
-                        atual = tentativa
-                    End If
-                Next
-                res.Add(atual)
-            Next
-            Return res
-        End Function
 
         Friend Function ToBytes() As Byte()
             If _g IsNot Nothing Then _g.Dispose() : _g = Nothing

@@ -76,7 +76,7 @@ Namespace Telerik.Reporting.Processing
                                      y += 24
                                  End If
                                  For i = 0 To colunas.Count - 1
-                                     g.DrawString(Corta(g, colunas(i), fCab, larguraCol - 4), fCab, XBrushes.Black, New XRect(Margem + i * larguraCol, y, larguraCol - 4, alturaLinha), XStringFormats.TopLeft)
+                                     g.DrawString(ResolvedorLetras.Corta(g, colunas(i), fCab, larguraCol - 4), fCab, XBrushes.Black, New XRect(Margem + i * larguraCol, y, larguraCol - 4, alturaLinha), XStringFormats.TopLeft)
                                  Next
                                  y += alturaLinha
                                  g.DrawLine(XPens.Black, Margem, y, pagina.Width.Point - Margem, y)
@@ -87,7 +87,7 @@ Namespace Telerik.Reporting.Processing
             For Each l In linhas
                 If y + alturaLinha > pagina.Height.Point - Margem Then novaPagina()
                 For i = 0 To Math.Min(l.Length, colunas.Count) - 1
-                    g.DrawString(Corta(g, l(i), fNormal, larguraCol - 4), fNormal, XBrushes.Black, New XRect(Margem + i * larguraCol, y, larguraCol - 4, alturaLinha), XStringFormats.TopLeft)
+                    g.DrawString(ResolvedorLetras.Corta(g, l(i), fNormal, larguraCol - 4), fNormal, XBrushes.Black, New XRect(Margem + i * larguraCol, y, larguraCol - 4, alturaLinha), XStringFormats.TopLeft)
                 Next
                 y += alturaLinha
             Next
@@ -97,16 +97,6 @@ Namespace Telerik.Reporting.Processing
                 doc.Save(ms, False)
                 Return ms.ToArray()
             End Using
-        End Function
-
-        Private Shared Function Corta(g As XGraphics, texto As String, f As XFont, largura As Double) As String
-            If String.IsNullOrEmpty(texto) Then Return ""
-            If g.MeasureString(texto, f).Width <= largura Then Return texto
-            Dim t = texto
-            While t.Length > 1 AndAlso g.MeasureString(t & "…", f).Width > largura
-                t = t.Substring(0, t.Length - 1)
-            End While
-            Return t & "…"
         End Function
 
         ''' <summary>Colunas e linhas (em texto) da fonte de dados.</summary>
@@ -171,11 +161,14 @@ Namespace Telerik.Reporting.Processing
 
     End Class
 
-    ''' <summary>Tipos de letra DejaVu do sistema para o PDFsharp (em Linux não há os do Windows).</summary>
-    Friend Class ResolvedorLetras
+    ''' <summary>
+    ''' Tipos de letra DejaVu do sistema para o PDFsharp (em Linux não há os do Windows) e o corte e a quebra de
+    ''' texto à largura dada: os mesmos para estes relatórios, os do back end e os PDFs do programa de faturação.
+    ''' </summary>
+    Public Class ResolvedorLetras
         Implements IFontResolver
 
-        Private Shared ReadOnly Pastas As String() = {"/usr/share/fonts/truetype/dejavu", "C:\Windows\Fonts"}
+        Private Shared ReadOnly Pastas As String() = {"/usr/share/fonts/truetype/dejavu", "/usr/share/fonts/dejavu", "C:\Windows\Fonts"}
         Private Shared ReadOnly Bloqueio As New Object
 
         Public Function ResolveTypeface(familyName As String, bold As Boolean, italic As Boolean) As FontResolverInfo Implements IFontResolver.ResolveTypeface
@@ -197,11 +190,13 @@ Namespace Telerik.Reporting.Processing
             Next
             Dim alternativa = Path.Combine(Pastas(0), "DejaVuSans.ttf")
             If File.Exists(alternativa) Then Return File.ReadAllBytes(alternativa)
+            Dim arial = Path.Combine("C:\Windows\Fonts", If(faceName.Contains("Bold"), "arialbd.ttf", "arial.ttf"))
+            If File.Exists(arial) Then Return File.ReadAllBytes(arial)
             Return Nothing
         End Function
 
         ''' <summary>Define este resolvedor, se nenhum outro componente o fez antes.</summary>
-        Friend Shared Sub Garante()
+        Public Shared Sub Garante()
             SyncLock Bloqueio
                 If GlobalFontSettings.FontResolver Is Nothing Then
                     Try
@@ -212,6 +207,36 @@ Namespace Telerik.Reporting.Processing
                 End If
             End SyncLock
         End Sub
+
+        ''' <summary>O texto cortado (com "…") para caber na largura.</summary>
+        Public Shared Function Corta(g As XGraphics, texto As String, f As XFont, largura As Double) As String
+            If String.IsNullOrEmpty(texto) Then Return ""
+            If g.MeasureString(texto, f).Width <= largura Then Return texto
+            Dim t = texto
+            While t.Length > 1 AndAlso g.MeasureString(t & "…", f).Width > largura
+                t = t.Substring(0, t.Length - 1)
+            End While
+            Return t & "…"
+        End Function
+
+        ''' <summary>O texto em linhas que cabem na largura (quebra nas mudanças de linha e entre palavras).</summary>
+        Public Shared Function Quebra(g As XGraphics, texto As String, f As XFont, largura As Double) As List(Of String)
+            Dim res As New List(Of String)
+            For Each paragrafo In If(texto, "").Replace(vbCrLf, vbLf).Split(CChar(vbLf))
+                Dim atual = ""
+                For Each palavra In paragrafo.Split(" "c)
+                    Dim tentativa = If(atual = "", palavra, atual & " " & palavra)
+                    If atual <> "" AndAlso g.MeasureString(tentativa, f).Width > largura Then
+                        res.Add(atual)
+                        atual = palavra
+                    Else
+                        atual = tentativa
+                    End If
+                Next
+                res.Add(atual)
+            Next
+            Return res
+        End Function
     End Class
 
 End Namespace

@@ -4,8 +4,8 @@
 Imports System.Data
 Imports System.IO
 Imports PdfSharp.Drawing
-Imports PdfSharp.Fonts
 Imports PdfSharp.Pdf
+Imports Letras = Telerik.Reporting.Processing.ResolvedorLetras
 
 Namespace Global.RelatoriosFaturacao
 
@@ -19,39 +19,6 @@ Namespace Global.RelatoriosFaturacao
             Me.Titulo = titulo
             Me.Largura = largura
             Me.Direita = direita
-        End Sub
-    End Class
-
-    ''' <summary>Fontes DejaVu do sistema para o PDFsharp (usadas quando não há outro resolvedor de fontes).</summary>
-    Friend Class ResolvedorFontesRelatorios
-        Implements IFontResolver
-
-        Private Shared ReadOnly Pastas As String() = {"/usr/share/fonts/truetype/dejavu", "/usr/share/fonts/dejavu", "C:\Windows\Fonts"}
-
-        Public Function ResolveTypeface(familyName As String, bold As Boolean, italic As Boolean) As FontResolverInfo Implements IFontResolver.ResolveTypeface
-            Dim nome = "DejaVuSans" & If(bold AndAlso italic, "-BoldOblique", If(bold, "-Bold", If(italic, "-Oblique", "")))
-            Return New FontResolverInfo(nome)
-        End Function
-
-        Public Function GetFont(faceName As String) As Byte() Implements IFontResolver.GetFont
-            For Each p In Pastas
-                Dim f = Path.Combine(p, faceName & ".ttf")
-                If File.Exists(f) Then Return File.ReadAllBytes(f)
-            Next
-            Dim arial = Path.Combine("C:\Windows\Fonts", If(faceName.Contains("Bold"), "arialbd.ttf", "arial.ttf"))
-            If File.Exists(arial) Then Return File.ReadAllBytes(arial)
-            Return Nothing
-        End Function
-
-        Private Shared _definido As Boolean
-        Friend Shared Sub Garante()
-            If _definido Then Exit Sub
-            _definido = True
-            Try
-                If GlobalFontSettings.FontResolver Is Nothing Then GlobalFontSettings.FontResolver = New ResolvedorFontesRelatorios()
-            Catch
-                ' Já há fontes em uso: fica o resolvedor atual.
-            End Try
         End Sub
     End Class
 
@@ -133,7 +100,7 @@ Namespace Global.RelatoriosFaturacao
         ''' <summary>O relatório em PDF.</summary>
         Public Overridable Function GeraPDF() As Byte()
             Prepara()
-            ResolvedorFontesRelatorios.Garante()
+            Letras.Garante()
             Using pdf As New PdfDocument()
                 pdf.Info.Title = TituloRelatorio
                 ' Texto em WinAnsi e conteúdo sem compressão: o texto do relatório fica legível no próprio PDF.
@@ -166,7 +133,7 @@ Namespace Global.RelatoriosFaturacao
                                      y += 22
                                      If nPagina = 1 Then
                                          For Each c In Cabecalho
-                                             For Each parte In Quebra(g, c, fNormal, largura)
+                                             For Each parte In Letras.Quebra(g, c, fNormal, largura)
                                                  g.DrawString(parte, fNormal, XBrushes.Black, New XRect(margem, y, largura, alturaLinha), XStringFormats.TopLeft)
                                                  y += alturaLinha
                                              Next
@@ -213,7 +180,7 @@ Namespace Global.RelatoriosFaturacao
                     g.DrawLine(XPens.Black, margem, y, margem + largura, y)
                     y += 4
                     For Each r In Rodape
-                        For Each parte In Quebra(g, r, fNegrito, largura)
+                        For Each parte In Letras.Quebra(g, r, fNegrito, largura)
                             If y + alturaLinha > altura - margem - 14 Then novaPagina()
                             g.DrawString(parte, fNegrito, XBrushes.Black, New XRect(margem, y, largura, alturaLinha), XStringFormats.TopLeft)
                             y += alturaLinha
@@ -237,31 +204,7 @@ Namespace Global.RelatoriosFaturacao
 
         Private Shared Function Corta(g As XGraphics, texto As String, f As XFont, largura As Double) As String
             If String.IsNullOrEmpty(texto) Then Return ""
-            texto = texto.Replace(vbCr, " ").Replace(vbLf, " ")
-            If g.MeasureString(texto, f).Width <= largura Then Return texto
-            Dim s = texto
-            While s.Length > 1 AndAlso g.MeasureString(s & "…", f).Width > largura
-                s = s.Substring(0, s.Length - 1)
-            End While
-            Return s & "…"
-        End Function
-
-        Private Shared Function Quebra(g As XGraphics, texto As String, f As XFont, largura As Double) As List(Of String)
-            Dim res As New List(Of String)
-            For Each paragrafo In If(texto, "").Replace(vbCrLf, vbLf).Split(CChar(vbLf))
-                Dim atual = ""
-                For Each palavra In paragrafo.Split(" "c)
-                    Dim tentativa = If(atual = "", palavra, atual & " " & palavra)
-                    If atual <> "" AndAlso g.MeasureString(tentativa, f).Width > largura Then
-                        res.Add(atual)
-                        atual = palavra
-                    Else
-                        atual = tentativa
-                    End If
-                Next
-                res.Add(atual)
-            Next
-            Return res
+            Return Letras.Corta(g, texto.Replace(vbCr, " ").Replace(vbLf, " "), f, largura)
         End Function
 
     End Class

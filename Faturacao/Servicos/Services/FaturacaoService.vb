@@ -264,15 +264,7 @@ Namespace Services
                     If String.IsNullOrEmpty(linha.IDdoc) OrElse Not origem.ContainsKey(linha.IDdoc) Then Continue For
                     If linha.DataPrevNC.Date > DataNotaCredito.Date Then Continue For
                     Dim r = origem(linha.IDdoc)
-                    Dim cli = Novo(Of DadosCliente)()
-                    cli.Nif = Val(r, "nif", "")
-                    cli.Nome = Val(r, "nome_cliente", "")
-                    cli.CodEntidade = Val(r, "cod_entidade", "")
-                    cli.Morada = Val(r, "morada", "")
-                    cli.CodPostal = Val(r, "cod_postal", "")
-                    cli.Localidade = Val(r, "localidade", "")
-                    cli.NIFFaturacao = Val(r, "nif_faturacao", "")
-                    cli.Email = Val(r, "email", "")
+                    Dim cli = ClienteDeLinha(r)
                     cli.IdAluno = agenda.IdAluno
                     Dim doc = NovoDocumento(cli, TipoDocNC, DataNotaCredito, DataNotaCredito, agenda.ID, CInt(agenda.AnoLetivo), Nothing)
                     doc.NifResponsavel = cli.Nif
@@ -465,7 +457,8 @@ Namespace Services
                       "AND (SELECT t.conta_corrente FROM ws_tipos_doc t WHERE t.tipo_doc = d.tipo_doc)", ids)
         End Sub
 
-        Friend Shared Function DocumentoDeLinha(r As DataRow) As Documento
+        ''' <summary>O cliente de uma linha de ws_documentos.</summary>
+        Private Shared Function ClienteDeLinha(r As DataRow) As DadosCliente
             Dim cli = Novo(Of DadosCliente)()
             cli.Nif = Val(r, "nif", "")
             cli.Nome = Val(r, "nome_cliente", "")
@@ -475,6 +468,11 @@ Namespace Services
             cli.Localidade = Val(r, "localidade", "")
             cli.NIFFaturacao = Val(r, "nif_faturacao", "")
             cli.Email = Val(r, "email", "")
+            Return cli
+        End Function
+
+        Friend Shared Function DocumentoDeLinha(r As DataRow) As Documento
+            Dim cli = ClienteDeLinha(r)
             Dim d = Novo(Of Documento)()
             d.Cliente = cli
             d.IDdoc = Val(r, "id_doc", "")
