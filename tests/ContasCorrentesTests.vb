@@ -11,7 +11,7 @@ Imports WF = System.Windows.Forms
 
 Partial Public Class ContasCorrentesTests
 
-    Private Const Cnn As String = "Host=127.0.0.1;Port=5432;Database=faturacao;Username=faturacao;Password=faturacao"
+    Private Shared ReadOnly Cnn As String = System.Configuration.ConfigurationManager.ConnectionStrings("IdentificacaoCnnStr").ConnectionString
     Private ReadOnly _menu As Faturacao.Web.MenuContasCorrentes
     Private ReadOnly _janela As WF.Form
     Private ReadOnly _textos As New List(Of String)
@@ -136,7 +136,7 @@ Partial Public Class ContasCorrentesTests
     End Function
 
     ''' <summary>NIF português válido e novo (dígito de controlo certo), para um cliente só deste teste.</summary>
-    Private Shared Function NovoNif() As String
+    Friend Shared Function NovoNif() As String
         Dim r As New Random(Guid.NewGuid().GetHashCode())
         Dim b = "2" & r.Next(1000000, 9999999).ToString()
         Dim soma = 0
@@ -149,7 +149,7 @@ Partial Public Class ContasCorrentesTests
     End Function
 
     ''' <summary>Emite uma fatura de hoje no programa de faturação para o NIF dado.</summary>
-    Private Shared Function Fatura(nif As String, nome As String, valor As Decimal) As Documento
+    Friend Shared Function Fatura(nif As String, nome As String, valor As Decimal) As Documento
         Dim msg As String = ""
         Dim cli = New WsFaturacaoClientes(Nothing).GuardarCliente(New DadosCliente With {.Nif = nif, .Nome = nome}, msg)
         Dim d As New Documento With {.TipoDocumento = "FA", .Serie = "A", .DataDoc = Date.Today, .Cliente = cli,

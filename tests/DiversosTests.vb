@@ -131,6 +131,37 @@ Public Class DiversosTests
 
 #End Region
 
+#Region "Ajudas dos mapas"
+
+    ''' <summary>
+    ''' Mapas do menu geral (aberto pelo arranque): carrega no ícone de impressão do mapa do tipo dado; cada
+    ''' janela que se abre vai à ação do seu nome (as outras ficam em _textos).
+    ''' </summary>
+    Private Sub AbreMapaMapas(tipo As Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa, acoes As Dictionary(Of String, Action(Of WF.Form)))
+        Dim menu = Host.Programa.AbreEntrada(New String() {"MenuFaturacaoDiversos"})
+        _janela = New WF.Form With {.Width = 1280, .Height = 800}
+        menu.Dock = WF.DockStyle.Fill
+        _janela.Controls.Add(menu)
+        _janela.Show()
+        Avisos(Sub() Seleciona(menu, "TabMapas"))
+        Dim lm As Object = Campo(menu, "ListaMapasCtrl1")
+        Dim g = CType(Campo(lm, "DGMapas"), WF.DataGridView)
+        Dim linha = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) CType(r.Tag, Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.InfoMapas).Tipo = tipo)
+        Dim coluna = CType(Campo(lm, "dgImgImprimir"), WF.DataGridViewColumn).Index
+        Janelas(acoes, Sub() GetType(WF.DataGridView).GetMethod("OnCellContentClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(g, New Object() {New WF.DataGridViewCellEventArgs(coluna, linha.Index)}))
+    End Sub
+
+    ''' <summary>Apaga da pasta de descargas os ficheiros do padrão dado e devolve a pasta.</summary>
+    Private Shared Function LimpaDescargasMapas(padrao As String) As String
+        Dim pasta = MilaLia.Core.Web.Descargas.Pasta()
+        For Each f In Directory.GetFiles(pasta, padrao)
+            File.Delete(f)
+        Next
+        Return pasta
+    End Function
+
+#End Region
+
     <Fact>
     Public Sub D16_GravaETestaAcessoAoServicoExterno()
         Dim original = CStr(Escalar("SELECT dados FROM acessoservico WHERE id = 1"))
@@ -326,6 +357,76 @@ Public Class DiversosTests
             Faturacao.Web.SessionHelper.TipoUtilizadorInovar = False
             If criada IsNot Nothing Then Escalar("DELETE FROM agendas WHERE id = @p0", criada.ID)
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub M1_EstatisticasDeVendas()
+        ContasCorrentesTests.Fatura(ContasCorrentesTests.NovoNif(), "Cliente estatísticas", 30D)
+        Dim pasta = LimpaDescargasMapas("EstatVendas_*")
+        AbreMapaMapas(Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa.Estatisticas, New Dictionary(Of String, Action(Of WF.Form)) From {
+            {"JOpcoesEstatisticas", Sub(j)
+                                        Dim lst = CType(Campo(j, "chkLstTiposDoc"), WF.CheckedListBox)
+                                        Dim marcados = Enumerable.Range(0, lst.Items.Count).Where(Function(i) lst.GetItemChecked(i)).ToList()
+                                        For Each i In marcados : lst.SetItemChecked(i, False) : Next
+                                        Clica(Campo(j, "BtImprimir"))
+                                        Assert.Contains(_textos, Function(t) t.Contains("Indique os tipos de documento a considerar para o mapa"))
+                                        For Each i In marcados : lst.SetItemChecked(i, True) : Next
+                                        Clica(Campo(j, "BtImprimir"))
+                                    End Sub}})
+        Assert.True(Directory.GetFiles(pasta, "EstatVendas_*.pdf").Length = 1, String.Join(" | ", _textos))
+    End Sub
+
+    <Fact>
+    Public Sub M3_DocumentosDeVendaEmitidos()
+        Dim nif = ContasCorrentesTests.NovoNif()
+        ContasCorrentesTests.Fatura(nif, "Cliente emitidos " & nif, 25D)
+        Dim pasta = LimpaDescargasMapas("DocsVendaEmitidos_*")
+        AbreMapaMapas(Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa.DocumentosVendaEmitidos, New Dictionary(Of String, Action(Of WF.Form)) From {
+            {"JOpcoesDocsEmitidos", Sub(j)
+                                        Clica(Campo(j, "btProcurar"))
+                                        Clica(Campo(j, "BtImprimir"))
+                                    End Sub},
+            {"JListaClientes", Sub(j)
+                                   Dim g = CType(Campo(j, "DGClientes"), WF.DataGridView)
+                                   g.CurrentCell = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(x) CType(x.Tag, Faturacao.ExternalServices.Domain.DadosCliente).Nif = nif).Cells(1)
+                                   Clica(Campo(j, "BtAplicar"))
+                               End Sub}})
+        Assert.True(File.Exists(Path.Combine(pasta, "DocsVendaEmitidos_" & Date.Today.Year & "_" & nif & ".pdf")), String.Join(" | ", _textos))
+    End Sub
+
+    <Fact>
+    Public Sub M4_AnaliseDeLiquidacoesDasVendas()
+        ContasCorrentesTests.Fatura(ContasCorrentesTests.NovoNif(), "Cliente análise", 18D)
+        Dim pasta = LimpaDescargasMapas("AnaliseLiquidacoesVendas_*")
+        AbreMapaMapas(Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa.AnaliseLiquidacoesVendas, New Dictionary(Of String, Action(Of WF.Form)) From {
+            {"JOpcoesDocsEmitidosAno", Sub(j) Clica(Campo(j, "BtImprimir"))}})
+        Assert.True(File.Exists(Path.Combine(pasta, "AnaliseLiquidacoesVendas_" & Date.Today.Year & "_.pdf")), String.Join(" | ", _textos))
+    End Sub
+
+    <Fact>
+    Public Sub M8_PlanosDePagamentoPorAluno()
+        Dim pasta = LimpaDescargasMapas("PlanoPagamentos.pdf")
+        AbreMapaMapas(Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa.PlanosPagamentosPorAluno, New Dictionary(Of String, Action(Of WF.Form)) From {
+            {"JOpcoesClienteAno", Sub(j) Clica(Campo(j, "BtImprimir"))}})
+        Assert.True(File.Exists(Path.Combine(pasta, "PlanoPagamentos.pdf")), String.Join(" | ", _textos))
+    End Sub
+
+    <Fact>
+    Public Sub M11_ExportacoesExcelDosAlunos()
+        Dim pasta = LimpaDescargasMapas("*.xlsx")
+        AbreMapaMapas(Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa.ExportAlunosAssociadosAosPlanos, New Dictionary(Of String, Action(Of WF.Form)))
+        AbreMapaMapas(Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa.ExportProdutosPorAluno, New Dictionary(Of String, Action(Of WF.Form)))
+        Assert.True(File.Exists(Path.Combine(pasta, "AlunosAssocPlano.xlsx")), String.Join(" | ", _textos))
+        Assert.True(File.Exists(Path.Combine(pasta, "ProdutosPorAluno.xlsx")), String.Join(" | ", _textos))
+    End Sub
+
+    <Fact>
+    Public Sub M12_MapaDeIva()
+        ContasCorrentesTests.Fatura(ContasCorrentesTests.NovoNif(), "Cliente IVA", 40D)
+        Dim pasta = LimpaDescargasMapas("MapaIVA.pdf")
+        AbreMapaMapas(Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa.MapaDeIVA, New Dictionary(Of String, Action(Of WF.Form)) From {
+            {"JOpcoesData", Sub(j) Clica(Campo(j, "BtImprimir"))}})
+        Assert.True(File.Exists(Path.Combine(pasta, "MapaIVA.pdf")), String.Join(" | ", _textos))
     End Sub
 
 End Class
