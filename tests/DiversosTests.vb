@@ -149,6 +149,7 @@ Public Class DiversosTests
         Dim linha = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) CType(r.Tag, Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.InfoMapas).Tipo = tipo)
         Dim coluna = CType(Campo(lm, "dgImgImprimir"), WF.DataGridViewColumn).Index
         Janelas(acoes, Sub() GetType(WF.DataGridView).GetMethod("OnCellContentClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(g, New Object() {New WF.DataGridViewCellEventArgs(coluna, linha.Index)}))
+        Assert.DoesNotContain(_textos, Function(t) t.StartsWith("ERRO "))
     End Sub
 
     ''' <summary>Apaga da pasta de descargas os ficheiros do padrão dado e devolve a pasta.</summary>
@@ -427,6 +428,83 @@ Public Class DiversosTests
         AbreMapaMapas(Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa.MapaDeIVA, New Dictionary(Of String, Action(Of WF.Form)) From {
             {"JOpcoesData", Sub(j) Clica(Campo(j, "BtImprimir"))}})
         Assert.True(File.Exists(Path.Combine(pasta, "MapaIVA.pdf")), String.Join(" | ", _textos))
+    End Sub
+
+    ''' <summary>Relação de documentos: procura os documentos do NIF dado no mês (BtRefrescar) e devolve a grelha.</summary>
+    Private Shared Function CarregaRelacaoMapas(j As WF.Form, nif As String) As WF.DataGridView
+        CType(Campo(j, "txtCliente"), WF.TextBox).Text = nif
+        Clica(Campo(j, "BtRefrescar"))
+        Return CType(Campo(j, "DGDocumentos"), WF.DataGridView)
+    End Function
+
+    <Fact>
+    Public Sub M9_RelacaoDeDocumentosImprimeEExporta()
+        Dim nif = ContasCorrentesTests.NovoNif()
+        ContasCorrentesTests.Fatura(nif, "Cliente relação " & nif, 22D)
+        Dim pasta = LimpaDescargasMapas("Documento*.*")
+        AbreMapaMapas(Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa.RelacaoDocumentos, New Dictionary(Of String, Action(Of WF.Form)) From {
+            {"JRelacaoDocumentos", Sub(j)
+                                       Dim g = CarregaRelacaoMapas(j, nif)
+                                       Assert.Equal(1, g.Rows.Count)
+                                       Dim col = CType(Campo(j, "dgImgImprimir"), WF.DataGridViewColumn).Index
+                                       GetType(WF.DataGridView).GetMethod("OnCellClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(g, New Object() {New WF.DataGridViewCellEventArgs(col, 0)})
+                                       Clica(Campo(j, "BtExportarDados"))
+                                   End Sub},
+            {"JOcoesImpressao", Sub(j) Clica(Campo(j, "BtImprimir"))}})
+        Assert.True(File.Exists(Path.Combine(pasta, "Documento.pdf")), String.Join(" | ", _textos))
+        Assert.True(File.Exists(Path.Combine(pasta, "Documentos.xls")), String.Join(" | ", _textos))
+    End Sub
+
+    <Fact>
+    Public Sub M10_AnulaDocumentoNaRelacaoDeDocumentos()
+        Dim nif = ContasCorrentesTests.NovoNif()
+        Dim fa = ContasCorrentesTests.Fatura(nif, "Cliente anular " & nif, 19D)
+        AbreMapaMapas(Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa.RelacaoDocumentos, New Dictionary(Of String, Action(Of WF.Form)) From {
+            {"JRelacaoDocumentos", Sub(j)
+                                       Clica(Campo(j, "btnAnularDocumento"))
+                                       Assert.Contains(_textos, Function(t) t.Contains("Indique o Documento que pretende Anular"))
+                                       Dim g = CarregaRelacaoMapas(j, nif)
+                                       g.CurrentCell = g.Rows(0).Cells(2)
+                                       Clica(Campo(j, "btnAnularDocumento"))
+                                   End Sub}})
+        Assert.True(CBool(Escalar("SELECT anulado FROM ws_documentos WHERE id_doc = @p0", fa.IDdoc)), String.Join(" | ", _textos))
+        Assert.Contains(_textos, Function(t) t.Contains("Concluido"))
+    End Sub
+
+    <Fact>
+    Public Sub M13_ListaECorrigeResponsaveisFinanceiros()
+        Dim nif = ContasCorrentesTests.NovoNif()
+        Dim r As New Faturacao.ExternalServices.Domain.Responsavel(0, 1, "Responsável M13", nif, 0, False, "Pai", "", "", "", "", "", "Pai", False, nif, nif)
+        r.Country = "PT" : r.Moeda = "EUR"
+        Dim api As New Faturacao.API.V1.ResponsaveisFinanceiros(Faturacao.Web.ApplicationHelper.GetCnnStrIdent())
+        api.Save(r, "testes")
+        Dim pasta = LimpaDescargasMapas("Responsaveis.xls")
+        ' A correção (duplo clique) só é dada aos utilizadores Inovar, como o anfitrião os marca na sessão.
+        Faturacao.Web.SessionHelper.TipoUtilizadorInovar = True
+        Try
+            AbreMapaMapas(Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa.ResponsaveisFinanceiros, New Dictionary(Of String, Action(Of WF.Form)) From {
+                {"JGenerico", Sub(j)
+                                  Dim ctrl = Procura(Of Faturacao.Web.ResponsaveisCtrl)(j)
+                                  CType(Campo(ctrl, "txtPesquisa"), WF.TextBox).Text = nif
+                                  Clica(Campo(ctrl, "btnPesquisa"))
+                                  Dim g = CType(Campo(ctrl, "DGResponsaveis"), WF.DataGridView)
+                                  Assert.Equal(1, g.Rows.Count)
+                                  Clica(Campo(ctrl, "BtExcel"))
+                                  GetType(WF.DataGridView).GetMethod("OnCellContentDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(g, New Object() {New WF.DataGridViewCellEventArgs(0, 0)})
+                              End Sub},
+                {"JCorrigirDadosResponsaveis", Sub(j)
+                                                   CType(Campo(j, "TxtNome"), WF.TextBox).Text = ""
+                                                   Clica(Campo(j, "BtGravar"))
+                                                   CType(Campo(j, "TxtNome"), WF.TextBox).Text = "Responsável M13 corrigido"
+                                                   Clica(Campo(j, "BtGravar"))
+                                               End Sub}})
+            Assert.Contains(_textos, Function(t) t.Contains("Indique um nome para o Responsável"))
+            Assert.True(File.Exists(Path.Combine(pasta, "Responsaveis.xls")), String.Join(" | ", _textos))
+            Assert.Equal("Responsável M13 corrigido", api.Get(r.Id).NomeResponsavel)
+        Finally
+            Faturacao.Web.SessionHelper.TipoUtilizadorInovar = False
+            Escalar("DELETE FROM responsaveis WHERE nif = @p0", nif)
+        End Try
     End Sub
 
 End Class
