@@ -308,4 +308,48 @@ Partial Public Class ContasCorrentesTests
         Assert.True(recebidas.Any(Function(m) m.Contains(email)), String.Join(" | ", _textos))
     End Sub
 
+    ''' <summary>
+    ''' Abre o menu de contas correntes como o anfitrião o abre a um utilizador Inovar (marcado na sessão antes de
+    ''' PopulateForm, que é o que mostra os separadores Multibanco, MB Way e IBAN digital) e seleciona o separador do nome dado.
+    ''' </summary>
+    Private Function SeparadorInovarPagamentos(Of T As WF.Control)(nome As String) As T
+        Faturacao.Web.SessionHelper.TipoUtilizadorInovar = True
+        Dim f As New Faturacao.Web.FormCC
+        f.PopulateForm(System.Configuration.ConfigurationManager.AppSettings("EmailEscola"), True, Faturacao.Web.SessionHelper.AnoLetivoInteiro, New List(Of Integer))
+        f.Show()
+        Dim menu = Procura(Of Faturacao.Web.MenuContasCorrentes)(f)
+        Avisos(Sub() Separador(Procura(Of WF.TabControl)(menu, "TabControl1"), nome))
+        Return Procura(Of T)(menu)
+    End Function
+
+    <Fact>
+    Public Sub CC14_EmiteRecibosDosPagamentosMultibanco()
+        Assert.True(New WsFaturacaoDocumentosV3(Nothing).ComunicarSeries(New Faturacao.API.V1.AcessoAoServico(Cnn).GetListaSeries(), "escola", "senha").Success)
+        ' A escola tem a entidade de pagamento configurada; a entidade cria a referência da fatura e comunica o pagamento.
+        Dim srvMb As New Faturacao.DBASE.Services.Multibanco.ConfigMultibancoService()
+        Dim cfg As New Faturacao.DBASE.Models.Multibanco.ConfigMultibanco With {.Servicename = "IFTHENPAY", .Ativo = True}
+        cfg.SerializeModel(New Faturacao.ExternalServices.Multibanco.IFTHENPAYConfigNew With {.Entidade = "11249", .Subentidade = "123"})
+        Dim idCfg = srvMb.SaveConfiguracao(cfg, "testes")
+        Try
+            Dim fa = Fatura(NovoNif(), "Cliente Multibanco", 26D)
+            Assert.True(srvMb.GetService().CriaReferencias(New List(Of DocumentosHistorico) From {New DocumentosHistorico With {.Iddoc = fa.IDdoc}}, "testes", Nothing).Success)
+            Dim referencia = CStr(Escalar("SELECT referencia FROM ws_referencias_mb WHERE id_doc = @p0", fa.IDdoc))
+            Call New Faturacao.ExternalServices.Multibanco.IFThenpayAPIservice.ReferenciaMBCandidaturaService().MarcarComoPago(referencia, Now, "testes")
+            Dim mb = SeparadorInovarPagamentos(Of Faturacao.Web.IFTHENPAYoutros)("TabPage1")
+            Campo(Of WF.DateTimePicker)(mb, "DpDataCobIni").Value = Date.Today.AddYears(-1)
+            Campo(Of WF.DateTimePicker)(mb, "dpDataCobFinal").Value = Date.Today
+            Avisos(Sub() Clica(Campo(Of WF.Control)(mb, "BtImportarRelatorio")))
+            Assert.Contains(_textos, Function(t) t.Contains("O ano da data inicial tem que ser igual ao ano da data final"))
+            Campo(Of WF.DateTimePicker)(mb, "DpDataCobIni").Value = Date.Today
+            Avisos(Sub() Clica(Campo(Of WF.Control)(mb, "BtImportarRelatorio")))
+            Dim g = Campo(Of WF.DataGridView)(mb, "DG")
+            Dim linha = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) CType(r.Tag, Faturacao.Services.DadosMB).Referencia = referencia)
+            linha.Cells(Campo(Of WF.DataGridViewColumn)(mb, "dgcChecked").Index).Value = True
+            Janelas(Of Faturacao.Web.JReciboPagamentoMB)(Sub(j) Clica(Campo(Of WF.Control)(j, "BtGravar")), Sub() Clica(Campo(Of WF.Control)(mb, "Button1")))
+            Assert.True(0D = CDec(Escalar("SELECT valor_pendente FROM ws_documentos WHERE id_doc = @p0", fa.IDdoc)), String.Join(" | ", _textos))
+        Finally
+            Escalar("DELETE FROM configmultibanco WHERE id = @p0", idCfg)
+        End Try
+    End Sub
+
 End Class
