@@ -352,4 +352,30 @@ Partial Public Class ContasCorrentesTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub CC15_ListaImprimeEExportaRecibosPagosPorMBWay()
+        Dim nif = NovoNif()
+        Dim fa = Fatura(nif, "Cliente MB Way " & nif, 13D)
+        Dim msg As String = ""
+        Dim rec = New WsFaturacaoDocumentosV2(New Faturacao.API.V1.AcessoAoServico(Cnn).Get(1)).CriaRecibo(New List(Of Documento) From {fa}, "MBWAY", "A", "REC", msg, "", Date.Today, "testes", "", "", "", "")
+        Assert.True(rec IsNot Nothing, msg)
+        File.Delete(Descarga("Documentos.xls"))
+        Dim pdf = Descarga(nif & "-REC" & rec.Serie & rec.Numero & ".pdf")
+        File.Delete(pdf)
+        Dim mbw = SeparadorInovarPagamentos(Of Faturacao.Web.CtrlDocsPagosMBway)("TabPageMBway")
+        Avisos(Sub() Clica(Campo(Of WF.Control)(mbw, "btExportarDados")))
+        Assert.Contains(_textos, Function(t) t.Contains("Não há documentos para imprimir"))
+        Avisos(Sub() Clica(Campo(Of WF.Control)(mbw, "btRefrescar")))
+        Campo(Of WF.TextBox)(mbw, "txtProcurar").Text = nif
+        Dim g = Campo(Of WF.DataGridView)(mbw, "DGDocumentos")
+        Assert.Equal(1, g.Rows.Count)
+        Dim col = Campo(Of WF.DataGridViewColumn)(mbw, "dgImgImprimir").Index
+        g.CurrentCell = g.Rows(0).Cells(col)
+        Janelas(Of Faturacao.Web.JOcoesImpressao)(Sub(j) Clica(Campo(Of WF.Control)(j, "BtImprimir")),
+            Sub() GetType(WF.DataGridView).GetMethod("OnCellClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(g, New Object() {New WF.DataGridViewCellEventArgs(col, 0)}))
+        Avisos(Sub() Clica(Campo(Of WF.Control)(mbw, "btExportarDados")))
+        Assert.True(File.Exists(pdf), String.Join(" | ", _textos))
+        Assert.True(File.Exists(Descarga("Documentos.xls")), String.Join(" | ", _textos))
+    End Sub
+
 End Class
