@@ -378,4 +378,40 @@ Partial Public Class ContasCorrentesTests
         Assert.True(File.Exists(Descarga("Documentos.xls")), String.Join(" | ", _textos))
     End Sub
 
+    <Fact>
+    Public Sub CC16_ConciliaExtratoIbanDigitalEEmiteRecibos()
+        Assert.True(New WsFaturacaoDocumentosV3(Nothing).ComunicarSeries(New Faturacao.API.V1.AcessoAoServico(Cnn).GetListaSeries(), "escola", "senha").Success)
+        Dim nif = NovoNif()
+        Dim fa = Fatura(nif, "Cliente IBAN " & nif, 20D)
+        File.Delete(Descarga("MontanteRestante.xlsx"))
+        Dim ib = SeparadorInovarPagamentos(Of Faturacao.Web.CtrIBANdigital)("TabPageIbanDigital")
+        Campo(Of WF.DateTimePicker)(ib, "DpDataInicio").Value = Date.Today.AddYears(-1)
+        Campo(Of WF.DateTimePicker)(ib, "dpDataFinal").Value = Date.Today
+        Avisos(Sub() Clica(Campo(Of WF.Control)(ib, "BtCarregarPagamentos")))
+        Assert.Contains(_textos, Function(t) t.Contains("O ano da data inicial tem que ser igual ao ano da data final"))
+        Campo(Of WF.DateTimePicker)(ib, "DpDataInicio").Value = Date.Today
+        ' O extrato do banco (.xlsx): a transferência do cliente (com o NIF na descrição) e uma que não corresponde a nenhum documento.
+        Dim hoje = Date.Today.ToString("yyyy-MM-dd")
+        Dim extrato = Xlsx("Extrato.xlsx", {New String() {"Data Lançamento", "Descrição", "Montante"},
+                                            New String() {hoje, "TRF " & nif & " PROPINA", "20"},
+                                            New String() {hoje, "TRF SEM REFERENCIA", "15"}})
+        Dim dlg = Campo(Of Gizmox.WebGUI.Forms.OpenFileDialog)(ib, "OpenFileDialog1")
+        For Each fich In {Path.ChangeExtension(extrato, ".txt"), extrato}
+            If Not File.Exists(fich) Then File.WriteAllText(fich, "x")
+            dlg.FileName = fich
+            Dim env = GetType(Gizmox.WebGUI.Forms.OpenFileDialog.FicheiroEnviado).GetConstructors(BindingFlags.Instance Or BindingFlags.NonPublic)(0).Invoke(New Object() {fich})
+            GetType(Gizmox.WebGUI.Forms.OpenFileDialog).GetField("_File", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(dlg, env)
+            Avisos(Sub() ib.GetType().GetMethod("OpenFileDialog1_FileOk", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ib, New Object() {dlg, New ComponentModel.CancelEventArgs()}))
+        Next
+        Assert.Contains(_textos, Function(t) t.Contains("O formato do ficheiro não é válido. Só é permitido ficheiros excel (.xlsx)"))
+        Dim g = Campo(Of WF.DataGridView)(ib, "DG")
+        Assert.Equal(2, g.Rows.Count)
+        Dim linha = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) CType(r.Tag, Faturacao.Services.DadosMB).IDDocumento = fa.IDdoc)
+        linha.Cells(Campo(Of WF.DataGridViewColumn)(ib, "dgcChecked").Index).Value = True
+        Janelas(Of Faturacao.Web.JReciboPagamentoMB)(Sub(j) Clica(Campo(Of WF.Control)(j, "BtGravar")), Sub() Clica(Campo(Of WF.Control)(ib, "btCriarRecibos")))
+        Assert.True(0D = CDec(Escalar("SELECT valor_pendente FROM ws_documentos WHERE id_doc = @p0", fa.IDdoc)), String.Join(" | ", _textos))
+        Assert.True(File.Exists(Descarga("MontanteRestante.xlsx")), String.Join(" | ", _textos))
+        Assert.Equal(1, g.Rows.Count)
+    End Sub
+
 End Class
