@@ -161,6 +161,29 @@ Public Class DiversosTests
         Return pasta
     End Function
 
+    ''' <summary>
+    ''' Plano de pagamento do ano letivo dado (uma mensalidade da escola de demonstração), aplicado à agenda do aluno 2
+    ''' nesse ano; o ano é só destes testes, para não contar nos limites da versão de teste dos outros.
+    ''' </summary>
+    Private Shared Function PlanoAplicadoMapas(ano As Integer) As Faturacao.DBASE.Models.Planos.PlanoPagamento
+        Dim cnn = Faturacao.Web.ApplicationHelper.GetCnnStrIdent()
+        Dim art = New Faturacao.API.V1.ArtigosServicos(cnn).Get().Find(Function(a) a.Referencia = "MENSALIDADE")
+        Dim pl As New Faturacao.DBASE.Models.Planos.PlanoPagamento(0, "Plano mapas " & ano, ano, New List(Of Faturacao.DBASE.Models.Planos.LinhasPlano))
+        Dim d As New Date(ano, 9, 1)
+        pl.LinhasPlano.Add(New Faturacao.DBASE.Models.Planos.LinhasPlano With {.IdProduto = art.Id, .NomeProduto = art.Descricao, .Referencia = art.Referencia,
+                           .Descricao = "Mensalidade 09/" & ano, .DataFaturacaoEsperada = d, .AplicavelAte = d.AddYears(2), .PrSD = 250, .Valor = 250})
+        Dim api As New Faturacao.API.V1.PlanosDePagamento(cnn)
+        api.Save(pl)
+        Call New Faturacao.DBASE.Services.Agendas.AgendaService().AplicarPlano(pl.Id, 2, ano, Date.Now, "213456788", False, True, cnn, "testes", New Faturacao.API.V1.AcessoAoServico(cnn).Get(1))
+        Return pl
+    End Function
+
+    Private Shared Sub ApagaPlanoMapas(pl As Faturacao.DBASE.Models.Planos.PlanoPagamento)
+        Escalar("DELETE FROM linhasagenda WHERE idagenda IN (SELECT id FROM agendas WHERE anoletivo = @p0)", pl.AnoLetivo)
+        Escalar("DELETE FROM agendas WHERE anoletivo = @p0", pl.AnoLetivo)
+        Call New Faturacao.API.V1.PlanosDePagamento(Faturacao.Web.ApplicationHelper.GetCnnStrIdent()).Delete(pl)
+    End Sub
+
 #End Region
 
     <Fact>
@@ -406,19 +429,40 @@ Public Class DiversosTests
 
     <Fact>
     Public Sub M8_PlanosDePagamentoPorAluno()
-        Dim pasta = LimpaDescargasMapas("PlanoPagamentos.pdf")
-        AbreMapaMapas(Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa.PlanosPagamentosPorAluno, New Dictionary(Of String, Action(Of WF.Form)) From {
-            {"JOpcoesClienteAno", Sub(j) Clica(Campo(j, "BtImprimir"))}})
-        Assert.True(File.Exists(Path.Combine(pasta, "PlanoPagamentos.pdf")), String.Join(" | ", _textos))
+        Dim pl = PlanoAplicadoMapas(2031)
+        Try
+            Dim pasta = LimpaDescargasMapas("PlanoPagamentos.pdf")
+            AbreMapaMapas(Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa.PlanosPagamentosPorAluno, New Dictionary(Of String, Action(Of WF.Form)) From {
+                {"JOpcoesClienteAno", Sub(j)
+                                          CType(Campo(j, "txtAno"), WF.TextBox).Text = "2031"
+                                          Clica(Campo(j, "BtImprimir"))
+                                      End Sub}})
+            Assert.True(File.Exists(Path.Combine(pasta, "PlanoPagamentos.pdf")), String.Join(" | ", _textos))
+        Finally
+            ApagaPlanoMapas(pl)
+        End Try
     End Sub
 
     <Fact>
     Public Sub M11_ExportacoesExcelDosAlunos()
-        Dim pasta = LimpaDescargasMapas("*.xlsx")
-        AbreMapaMapas(Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa.ExportAlunosAssociadosAosPlanos, New Dictionary(Of String, Action(Of WF.Form)))
-        AbreMapaMapas(Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa.ExportProdutosPorAluno, New Dictionary(Of String, Action(Of WF.Form)))
-        Assert.True(File.Exists(Path.Combine(pasta, "AlunosAssocPlano.xlsx")), String.Join(" | ", _textos))
-        Assert.True(File.Exists(Path.Combine(pasta, "ProdutosPorAluno.xlsx")), String.Join(" | ", _textos))
+        Dim pl = PlanoAplicadoMapas(2032)
+        ' O ano letivo é o que o anfitrião põe na sessão ao abrir o menu.
+        Faturacao.Web.SessionHelper.AnoLetivoInteiro = 2032
+        Try
+            Dim pasta = LimpaDescargasMapas("*.xlsx")
+            AbreMapaMapas(Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa.ExportAlunosAssociadosAosPlanos, New Dictionary(Of String, Action(Of WF.Form)))
+            AbreMapaMapas(Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa.ExportProdutosPorAluno, New Dictionary(Of String, Action(Of WF.Form)))
+            For Each nome In {"AlunosAssocPlano.xlsx", "ProdutosPorAluno.xlsx"}
+                Dim ficheiro = Path.Combine(pasta, nome)
+                Assert.True(File.Exists(ficheiro), String.Join(" | ", _textos))
+                Using z = IO.Compression.ZipFile.OpenRead(ficheiro), r As New StreamReader(z.GetEntry("xl/worksheets/sheet1.xml").Open())
+                    Assert.Contains("Bruno Miguel Costa", r.ReadToEnd())
+                End Using
+            Next
+        Finally
+            Faturacao.Web.SessionHelper.AnoLetivoInteiro = CInt(System.Configuration.ConfigurationManager.AppSettings("AnoLetivo"))
+            ApagaPlanoMapas(pl)
+        End Try
     End Sub
 
     <Fact>
