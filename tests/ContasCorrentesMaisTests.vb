@@ -278,7 +278,8 @@ Partial Public Class ContasCorrentesTests
         Dim nif = CStr(Escalar("SELECT nfiscal FROM i_identaluno WHERE pk_identaluno = 1"))
         Dim email = CStr(Escalar("SELECT email FROM i_identaluno WHERE pk_identaluno = 1"))
         If ags.GetAgendasAluno(1).Count = 0 Then ags.SaveAgenda(New Faturacao.DBASE.Models.Agenda.Agenda With {.IdAluno = 1, .AnoLetivo = Date.Today.Year, .NIF = nif}, "testes")
-        Fatura(nif, "Aluno extrato", 14D)
+        ' A fatura vai para o cliente do aluno com o nome do aluno: outro nome faria o menu do aluno perguntar se o muda.
+        Fatura(nif, CStr(Escalar("SELECT nome FROM i_identaluno WHERE pk_identaluno = 1")), 14D)
         Dim recebidas As New List(Of String)
         Dim recetor = RecetorSmtp(recebidas)
         Try
