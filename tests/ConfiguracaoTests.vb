@@ -517,7 +517,9 @@ Public Class ConfiguracaoTests
     Public Sub J17_AplicaPlanoAosAlunos()
         Dim nome = "Plano K " & DateTime.Now.ToString("HHmmssfff")
         Dim ref = "TK" & DateTime.Now.ToString("HHmmssfff")
-        Dim agenda = Escalar("SELECT dados FROM agendas WHERE id = 1")
+        ' A agenda do aluno 1 no ano letivo da sessão (o seu id depende das agendas que outros testes já criaram).
+        Dim ano = Faturacao.Web.SessionHelper.AnoLetivoInteiro
+        Dim agenda = Escalar("SELECT dados FROM agendas WHERE idaluno = 1 AND anoletivo = @p0", ano)
         Try
             Dim lista = CriaPlanoComLinhas(nome, ref)
             Dim grelha = Procura(Of WF.DataGridView)(lista, "DGPlanos")
@@ -534,7 +536,7 @@ Public Class ConfiguracaoTests
                     Sub() Clica(Procura(Of WF.Button)(lista, "btAplicarPlanosAlunos")))
             Assert.Contains(_textos, Function(t) t.Contains("vai ser adicionado à agenda de 1 aluno(s)"))
             Dim idPlano = CInt(Escalar("SELECT id FROM planospagamento WHERE nome = @p0", nome))
-            Assert.True(2L = CLng(Escalar("SELECT count(*) FROM linhasagenda WHERE idagenda = 1 AND idplano = @p0", idPlano)), String.Join(" | ", _textos))
+            Assert.True(2L = CLng(Escalar("SELECT count(*) FROM linhasagenda WHERE idagenda = (SELECT id FROM agendas WHERE idaluno = 1 AND anoletivo = @p1) AND idplano = @p0", idPlano, ano)), String.Join(" | ", _textos))
             ' Um plano usado numa agenda já não pode ser removido.
             Dim linhaPlano = grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.Nome = nome)
             grelha.CurrentCell = linhaPlano.Cells(1)
@@ -542,7 +544,7 @@ Public Class ConfiguracaoTests
             Assert.Contains(_textos, Function(t) t.Contains("Este plano não pode ser removido porque esta associado a agendas?"))
         Finally
             ApagaPlanoComLinhas(nome, ref)
-            If agenda IsNot Nothing Then Escalar("UPDATE agendas SET dados = @p0 WHERE id = 1", agenda)
+            If agenda IsNot Nothing Then Escalar("UPDATE agendas SET dados = @p0 WHERE idaluno = 1 AND anoletivo = @p1", agenda, ano)
         End Try
     End Sub
 
