@@ -15,7 +15,7 @@ Partial Public Class ContasCorrentesTests
 
 
     ''' <summary>Recetor SMTP local (porta SmtpPort da configuração): guarda cada mensagem recebida.</summary>
-    Private Shared Function RecetorSmtp(recebidas As List(Of String)) As Net.Sockets.TcpListener
+    Friend Shared Function RecetorSmtp(recebidas As List(Of String)) As Net.Sockets.TcpListener
         Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, CInt(System.Configuration.ConfigurationManager.AppSettings("SmtpPort")))
         l.Start()
         Dim t As New Threading.Thread(

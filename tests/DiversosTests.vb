@@ -482,21 +482,48 @@ Public Class DiversosTests
     End Function
 
     <Fact>
-    Public Sub M9_RelacaoDeDocumentosImprimeEExporta()
+    Public Sub M9_RelacaoDeDocumentosImprimeEnviaEExporta()
         Dim nif = ContasCorrentesTests.NovoNif()
-        ContasCorrentesTests.Fatura(nif, "Cliente relação " & nif, 22D)
+        Dim nome = "Cliente relação " & nif
+        ContasCorrentesTests.Fatura(nif, nome, 22D)
         Dim pasta = LimpaDescargasMapas("Documento*.*")
-        AbreMapaMapas(Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa.RelacaoDocumentos, New Dictionary(Of String, Action(Of WF.Form)) From {
-            {"JRelacaoDocumentos", Sub(j)
-                                       Dim g = CarregaRelacaoMapas(j, nif)
-                                       Assert.Equal(1, g.Rows.Count)
-                                       Dim col = CType(Campo(j, "dgImgImprimir"), WF.DataGridViewColumn).Index
-                                       GetType(WF.DataGridView).GetMethod("OnCellClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(g, New Object() {New WF.DataGridViewCellEventArgs(col, 0)})
-                                       Clica(Campo(j, "BtExportarDados"))
-                                   End Sub},
-            {"JOcoesImpressao", Sub(j) Clica(Campo(j, "BtImprimir"))}})
+        Dim recebidas As New List(Of String)
+        Dim recetor = ContasCorrentesTests.RecetorSmtp(recebidas)
+        Try
+            AbreMapaMapas(Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa.RelacaoDocumentos, New Dictionary(Of String, Action(Of WF.Form)) From {
+                {"JRelacaoDocumentos", Sub(j)
+                                           Dim g = CarregaRelacaoMapas(j, nif)
+                                           Assert.Equal(1, g.Rows.Count)
+                                           Dim col = CType(Campo(j, "dgImgImprimir"), WF.DataGridViewColumn).Index
+                                           GetType(WF.DataGridView).GetMethod("OnCellClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(g, New Object() {New WF.DataGridViewCellEventArgs(col, 0)})
+                                           Clica(Campo(j, "BtExportarDados"))
+                                           ' O cliente não tem e-mail: enviar o documento marcado (respondendo Sim a enviar aos restantes) é recusado.
+                                           g.Rows(0).Cells(CType(Campo(j, "dgChkSelDoc"), WF.DataGridViewColumn).Index).Value = True
+                                           Clica(Campo(j, "btEnviarEmail"))
+                                           Assert.Contains(_textos, Function(t) t.Contains("Não existem emails válidos para enviar documentos"))
+                                           ' Com o e-mail na ficha do cliente, o documento segue por e-mail.
+                                           Dim msg As String = ""
+                                           Call New Faturacao.ExternalServices.WebServiceFaturacao.Clientes.WsFaturacaoClientes(Nothing).GuardarCliente(New Faturacao.ExternalServices.Domain.DadosCliente With {.Nif = nif, .Nome = nome, .Email = "cliente.m9@example.org"}, msg)
+                                           Clica(Campo(j, "btEnviarEmail"))
+                                           Dim limite = Date.Now.AddSeconds(30)
+                                           Do While recebidas.Count = 0 AndAlso Date.Now < limite
+                                               WF.Application.DoEvents()
+                                               Threading.Thread.Sleep(50)
+                                           Loop
+                                       End Sub},
+                {"JOcoesImpressao", Sub(j) Clica(Campo(j, "BtImprimir"))},
+                {"JConfirmaEnvioEmail", Sub(j)
+                                            CType(Campo(j, "txtDe"), WF.TextBox).Text = "escola@example.org"
+                                            CType(Campo(j, "txtAssunto"), WF.TextBox).Text = "Documentos"
+                                            CType(Campo(j, "txtMensagem"), WF.TextBox).Text = "Segue em anexo."
+                                            Clica(Campo(j, "BtEnviarEmail"))
+                                        End Sub}})
+        Finally
+            recetor.Stop()
+        End Try
         Assert.True(File.Exists(Path.Combine(pasta, "Documento.pdf")), String.Join(" | ", _textos))
         Assert.True(File.Exists(Path.Combine(pasta, "Documentos.xls")), String.Join(" | ", _textos))
+        Assert.True(recebidas.Any(Function(m) m.Contains("cliente.m9@example.org")), String.Join(" | ", _textos))
     End Sub
 
     <Fact>
