@@ -489,6 +489,7 @@ Public Class DiversosTests
         Dim pasta = LimpaDescargasMapas("Documento*.*")
         Dim recebidas As New List(Of String)
         Dim recetor = ContasCorrentesTests.RecetorSmtp(recebidas)
+        Dim registou = False
         Try
             AbreMapaMapas(Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa.RelacaoDocumentos, New Dictionary(Of String, Action(Of WF.Form)) From {
                 {"JRelacaoDocumentos", Sub(j)
@@ -505,13 +506,15 @@ Public Class DiversosTests
                                            Dim msg As String = ""
                                            Call New Faturacao.ExternalServices.WebServiceFaturacao.Clientes.WsFaturacaoClientes(Nothing).GuardarCliente(New Faturacao.ExternalServices.Domain.DadosCliente With {.Nif = nif, .Nome = nome, .Email = "cliente.m9@example.org"}, msg)
                                            Clica(Campo(j, "btEnviarEmail"))
+                                           ' O envio corre em segundo plano e acaba com o registo dos envios (JMostraLogsEmails).
                                            Dim limite = Date.Now.AddSeconds(30)
-                                           Do While recebidas.Count = 0 AndAlso Date.Now < limite
+                                           Do While Not registou AndAlso Date.Now < limite
                                                WF.Application.DoEvents()
                                                Threading.Thread.Sleep(50)
                                            Loop
                                        End Sub},
                 {"JOcoesImpressao", Sub(j) Clica(Campo(j, "BtImprimir"))},
+                {"JMostraLogsEmails", Sub(j) registou = TextoDeGrelhas(j).Contains("cliente.m9@example.org")},
                 {"JConfirmaEnvioEmail", Sub(j)
                                             CType(Campo(j, "txtDe"), WF.TextBox).Text = "escola@example.org"
                                             CType(Campo(j, "txtAssunto"), WF.TextBox).Text = "Documentos"
@@ -524,6 +527,7 @@ Public Class DiversosTests
         Assert.True(File.Exists(Path.Combine(pasta, "Documento.pdf")), String.Join(" | ", _textos))
         Assert.True(File.Exists(Path.Combine(pasta, "Documentos.xls")), String.Join(" | ", _textos))
         Assert.True(recebidas.Any(Function(m) m.Contains("cliente.m9@example.org")), String.Join(" | ", _textos))
+        Assert.True(registou, String.Join(" | ", _textos))
     End Sub
 
     <Fact>
