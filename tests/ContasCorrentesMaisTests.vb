@@ -372,10 +372,25 @@ Partial Public Class ContasCorrentesTests
         Assert.Equal(1, g.Rows.Count)
         Dim col = Campo(Of WF.DataGridViewColumn)(mbw, "dgImgImprimir").Index
         g.CurrentCell = g.Rows(0).Cells(col)
-        Janelas(Of Faturacao.Web.JOcoesImpressao)(Sub(j) Clica(Campo(Of WF.Control)(j, "BtImprimir")),
-            Sub() GetType(WF.DataGridView).GetMethod("OnCellClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(g, New Object() {New WF.DataGridViewCellEventArgs(col, 0)}))
+        ' Imprime o recibo e envia-o também por e-mail (recetor SMTP local).
+        Dim recebidas As New List(Of String)
+        Dim recetor = RecetorSmtp(recebidas)
+        Try
+            Janelas(Of Faturacao.Web.JOcoesImpressao)(
+                Sub(j)
+                    Dim chk = Campo(Of WF.CheckBox)(j, "ChkEnviarEmail")
+                    If Not chk.Checked Then Clica(chk) : chk.Checked = True
+                    Campo(Of WF.Control)(j, "TxtDE").Text = "escola@example.org"
+                    Campo(Of WF.Control)(j, "TxtPara").Text = "pais.mbway@example.org"
+                    Clica(Campo(Of WF.Control)(j, "BtImprimir"))
+                End Sub,
+                Sub() GetType(WF.DataGridView).GetMethod("OnCellClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(g, New Object() {New WF.DataGridViewCellEventArgs(col, 0)}))
+        Finally
+            recetor.Stop()
+        End Try
         Avisos(Sub() Clica(Campo(Of WF.Control)(mbw, "btExportarDados")))
         Assert.True(File.Exists(pdf), String.Join(" | ", _textos))
+        Assert.True(recebidas.Any(Function(m) m.Contains("pais.mbway@example.org")), String.Join(" | ", _textos))
         Assert.True(File.Exists(Descarga("Documentos.xls")), String.Join(" | ", _textos))
     End Sub
 
