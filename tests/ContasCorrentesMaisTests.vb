@@ -15,7 +15,7 @@ Partial Public Class ContasCorrentesTests
 
 
     ''' <summary>Recetor SMTP local (porta SmtpPort da configuração): guarda cada mensagem recebida.</summary>
-    Private Shared Function RecetorSmtp(recebidas As List(Of String)) As Net.Sockets.TcpListener
+    Friend Shared Function RecetorSmtp(recebidas As List(Of String)) As Net.Sockets.TcpListener
         Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, CInt(System.Configuration.ConfigurationManager.AppSettings("SmtpPort")))
         l.Start()
         Dim t As New Threading.Thread(
@@ -278,7 +278,8 @@ Partial Public Class ContasCorrentesTests
         Dim nif = CStr(Escalar("SELECT nfiscal FROM i_identaluno WHERE pk_identaluno = 1"))
         Dim email = CStr(Escalar("SELECT email FROM i_identaluno WHERE pk_identaluno = 1"))
         If ags.GetAgendasAluno(1).Count = 0 Then ags.SaveAgenda(New Faturacao.DBASE.Models.Agenda.Agenda With {.IdAluno = 1, .AnoLetivo = Date.Today.Year, .NIF = nif}, "testes")
-        Fatura(nif, "Aluno extrato", 14D)
+        ' A fatura vai para o cliente do aluno com o nome do aluno: outro nome faria o menu do aluno perguntar se o muda.
+        Fatura(nif, CStr(Escalar("SELECT nome FROM i_identaluno WHERE pk_identaluno = 1")), 14D)
         Dim recebidas As New List(Of String)
         Dim recetor = RecetorSmtp(recebidas)
         Try
@@ -306,6 +307,127 @@ Partial Public Class ContasCorrentesTests
             recetor.Stop()
         End Try
         Assert.True(recebidas.Any(Function(m) m.Contains(email)), String.Join(" | ", _textos))
+    End Sub
+
+    ''' <summary>
+    ''' Abre o menu de contas correntes como o anfitrião o abre a um utilizador Inovar (marcado na sessão antes de
+    ''' PopulateForm, que é o que mostra os separadores Multibanco, MB Way e IBAN digital) e seleciona o separador do nome dado.
+    ''' </summary>
+    Private Function SeparadorInovarPagamentos(Of T As WF.Control)(nome As String) As T
+        Faturacao.Web.SessionHelper.TipoUtilizadorInovar = True
+        Dim f As New Faturacao.Web.FormCC
+        f.PopulateForm(System.Configuration.ConfigurationManager.AppSettings("EmailEscola"), True, Faturacao.Web.SessionHelper.AnoLetivoInteiro, New List(Of Integer))
+        f.Show()
+        Dim menu = Procura(Of Faturacao.Web.MenuContasCorrentes)(f)
+        Avisos(Sub() Separador(Procura(Of WF.TabControl)(menu, "TabControl1"), nome))
+        Return Procura(Of T)(menu)
+    End Function
+
+    <Fact>
+    Public Sub CC14_EmiteRecibosDosPagamentosMultibanco()
+        Assert.True(New WsFaturacaoDocumentosV3(Nothing).ComunicarSeries(New Faturacao.API.V1.AcessoAoServico(Cnn).GetListaSeries(), "escola", "senha").Success)
+        ' A escola tem a entidade de pagamento configurada; a entidade cria a referência da fatura e comunica o pagamento.
+        Dim srvMb As New Faturacao.DBASE.Services.Multibanco.ConfigMultibancoService()
+        Dim cfg As New Faturacao.DBASE.Models.Multibanco.ConfigMultibanco With {.Servicename = "IFTHENPAY", .Ativo = True}
+        cfg.SerializeModel(New Faturacao.ExternalServices.Multibanco.IFTHENPAYConfigNew With {.Entidade = "11249", .Subentidade = "123"})
+        Dim idCfg = srvMb.SaveConfiguracao(cfg, "testes")
+        Try
+            Dim fa = Fatura(NovoNif(), "Cliente Multibanco", 26D)
+            Assert.True(srvMb.GetService().CriaReferencias(New List(Of DocumentosHistorico) From {New DocumentosHistorico With {.Iddoc = fa.IDdoc}}, "testes", Nothing).Success)
+            Dim referencia = CStr(Escalar("SELECT referencia FROM ws_referencias_mb WHERE id_doc = @p0", fa.IDdoc))
+            Call New Faturacao.ExternalServices.Multibanco.IFThenpayAPIservice.ReferenciaMBCandidaturaService().MarcarComoPago(referencia, Now, "testes")
+            Dim mb = SeparadorInovarPagamentos(Of Faturacao.Web.IFTHENPAYoutros)("TabPage1")
+            Campo(Of WF.DateTimePicker)(mb, "DpDataCobIni").Value = Date.Today.AddYears(-1)
+            Campo(Of WF.DateTimePicker)(mb, "dpDataCobFinal").Value = Date.Today
+            Avisos(Sub() Clica(Campo(Of WF.Control)(mb, "BtImportarRelatorio")))
+            Assert.Contains(_textos, Function(t) t.Contains("O ano da data inicial tem que ser igual ao ano da data final"))
+            Campo(Of WF.DateTimePicker)(mb, "DpDataCobIni").Value = Date.Today
+            Avisos(Sub() Clica(Campo(Of WF.Control)(mb, "BtImportarRelatorio")))
+            Dim g = Campo(Of WF.DataGridView)(mb, "DG")
+            Dim linha = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) CType(r.Tag, Faturacao.Services.DadosMB).Referencia = referencia)
+            linha.Cells(Campo(Of WF.DataGridViewColumn)(mb, "dgcChecked").Index).Value = True
+            Janelas(Of Faturacao.Web.JReciboPagamentoMB)(Sub(j) Clica(Campo(Of WF.Control)(j, "BtGravar")), Sub() Clica(Campo(Of WF.Control)(mb, "Button1")))
+            Assert.True(0D = CDec(Escalar("SELECT valor_pendente FROM ws_documentos WHERE id_doc = @p0", fa.IDdoc)), String.Join(" | ", _textos))
+        Finally
+            Escalar("DELETE FROM configmultibanco WHERE id = @p0", idCfg)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CC15_ListaImprimeEExportaRecibosPagosPorMBWay()
+        Dim nif = NovoNif()
+        Dim fa = Fatura(nif, "Cliente MB Way " & nif, 13D)
+        Dim msg As String = ""
+        Dim rec = New WsFaturacaoDocumentosV2(New Faturacao.API.V1.AcessoAoServico(Cnn).Get(1)).CriaRecibo(New List(Of Documento) From {fa}, "MBWAY", "A", "REC", msg, "", Date.Today, "testes", "", "", "", "")
+        Assert.True(rec IsNot Nothing, msg)
+        File.Delete(Descarga("Documentos.xls"))
+        Dim pdf = Descarga(nif & "-REC" & rec.Serie & rec.Numero & ".pdf")
+        File.Delete(pdf)
+        Dim mbw = SeparadorInovarPagamentos(Of Faturacao.Web.CtrlDocsPagosMBway)("TabPageMBway")
+        Avisos(Sub() Clica(Campo(Of WF.Control)(mbw, "btExportarDados")))
+        Assert.Contains(_textos, Function(t) t.Contains("Não há documentos para imprimir"))
+        Avisos(Sub() Clica(Campo(Of WF.Control)(mbw, "btRefrescar")))
+        Campo(Of WF.TextBox)(mbw, "txtProcurar").Text = nif
+        Dim g = Campo(Of WF.DataGridView)(mbw, "DGDocumentos")
+        Assert.Equal(1, g.Rows.Count)
+        Dim col = Campo(Of WF.DataGridViewColumn)(mbw, "dgImgImprimir").Index
+        g.CurrentCell = g.Rows(0).Cells(col)
+        ' Imprime o recibo e envia-o também por e-mail (recetor SMTP local).
+        Dim recebidas As New List(Of String)
+        Dim recetor = RecetorSmtp(recebidas)
+        Try
+            Janelas(Of Faturacao.Web.JOcoesImpressao)(
+                Sub(j)
+                    Dim chk = Campo(Of WF.CheckBox)(j, "ChkEnviarEmail")
+                    If Not chk.Checked Then Clica(chk) : chk.Checked = True
+                    Campo(Of WF.Control)(j, "TxtDE").Text = "escola@example.org"
+                    Campo(Of WF.Control)(j, "TxtPara").Text = "pais.mbway@example.org"
+                    Clica(Campo(Of WF.Control)(j, "BtImprimir"))
+                End Sub,
+                Sub() GetType(WF.DataGridView).GetMethod("OnCellClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(g, New Object() {New WF.DataGridViewCellEventArgs(col, 0)}))
+        Finally
+            recetor.Stop()
+        End Try
+        Avisos(Sub() Clica(Campo(Of WF.Control)(mbw, "btExportarDados")))
+        Assert.True(File.Exists(pdf), String.Join(" | ", _textos))
+        Assert.True(recebidas.Any(Function(m) m.Contains("pais.mbway@example.org")), String.Join(" | ", _textos))
+        Assert.True(File.Exists(Descarga("Documentos.xls")), String.Join(" | ", _textos))
+    End Sub
+
+    <Fact>
+    Public Sub CC16_ConciliaExtratoIbanDigitalEEmiteRecibos()
+        Assert.True(New WsFaturacaoDocumentosV3(Nothing).ComunicarSeries(New Faturacao.API.V1.AcessoAoServico(Cnn).GetListaSeries(), "escola", "senha").Success)
+        Dim nif = NovoNif()
+        Dim fa = Fatura(nif, "Cliente IBAN " & nif, 20D)
+        File.Delete(Descarga("MontanteRestante.xlsx"))
+        Dim ib = SeparadorInovarPagamentos(Of Faturacao.Web.CtrIBANdigital)("TabPageIbanDigital")
+        Campo(Of WF.DateTimePicker)(ib, "DpDataInicio").Value = Date.Today.AddYears(-1)
+        Campo(Of WF.DateTimePicker)(ib, "dpDataFinal").Value = Date.Today
+        Avisos(Sub() Clica(Campo(Of WF.Control)(ib, "BtCarregarPagamentos")))
+        Assert.Contains(_textos, Function(t) t.Contains("O ano da data inicial tem que ser igual ao ano da data final"))
+        Campo(Of WF.DateTimePicker)(ib, "DpDataInicio").Value = Date.Today
+        ' O extrato do banco (.xlsx): a transferência do cliente (com o NIF na descrição) e uma que não corresponde a nenhum documento.
+        Dim hoje = Date.Today.ToString("yyyy-MM-dd")
+        Dim extrato = Xlsx("Extrato.xlsx", {New String() {"Data Lançamento", "Descrição", "Montante"},
+                                            New String() {hoje, "TRF " & nif & " PROPINA", "20"},
+                                            New String() {hoje, "TRF SEM REFERENCIA", "15"}})
+        Dim dlg = Campo(Of Gizmox.WebGUI.Forms.OpenFileDialog)(ib, "OpenFileDialog1")
+        For Each fich In {Path.ChangeExtension(extrato, ".txt"), extrato}
+            If Not File.Exists(fich) Then File.WriteAllText(fich, "x")
+            dlg.FileName = fich
+            Dim env = GetType(Gizmox.WebGUI.Forms.OpenFileDialog.FicheiroEnviado).GetConstructors(BindingFlags.Instance Or BindingFlags.NonPublic)(0).Invoke(New Object() {fich})
+            GetType(Gizmox.WebGUI.Forms.OpenFileDialog).GetField("_File", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(dlg, env)
+            Avisos(Sub() ib.GetType().GetMethod("OpenFileDialog1_FileOk", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ib, New Object() {dlg, New ComponentModel.CancelEventArgs()}))
+        Next
+        Assert.Contains(_textos, Function(t) t.Contains("O formato do ficheiro não é válido. Só é permitido ficheiros excel (.xlsx)"))
+        Dim g = Campo(Of WF.DataGridView)(ib, "DG")
+        Assert.Equal(2, g.Rows.Count)
+        Dim linha = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) CType(r.Tag, Faturacao.Services.DadosMB).IDDocumento = fa.IDdoc)
+        linha.Cells(Campo(Of WF.DataGridViewColumn)(ib, "dgcChecked").Index).Value = True
+        Janelas(Of Faturacao.Web.JReciboPagamentoMB)(Sub(j) Clica(Campo(Of WF.Control)(j, "BtGravar")), Sub() Clica(Campo(Of WF.Control)(ib, "btCriarRecibos")))
+        Assert.True(0D = CDec(Escalar("SELECT valor_pendente FROM ws_documentos WHERE id_doc = @p0", fa.IDdoc)), String.Join(" | ", _textos))
+        Assert.True(File.Exists(Descarga("MontanteRestante.xlsx")), String.Join(" | ", _textos))
+        Assert.Equal(1, g.Rows.Count)
     End Sub
 
 End Class

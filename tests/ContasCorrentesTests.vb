@@ -136,7 +136,7 @@ Partial Public Class ContasCorrentesTests
     End Function
 
     ''' <summary>NIF português válido e novo (dígito de controlo certo), para um cliente só deste teste.</summary>
-    Private Shared Function NovoNif() As String
+    Friend Shared Function NovoNif() As String
         Dim r As New Random(Guid.NewGuid().GetHashCode())
         Dim b = "2" & r.Next(1000000, 9999999).ToString()
         Dim soma = 0
@@ -149,7 +149,7 @@ Partial Public Class ContasCorrentesTests
     End Function
 
     ''' <summary>Emite uma fatura de hoje no programa de faturação para o NIF dado.</summary>
-    Private Shared Function Fatura(nif As String, nome As String, valor As Decimal) As Documento
+    Friend Shared Function Fatura(nif As String, nome As String, valor As Decimal) As Documento
         Dim msg As String = ""
         Dim cli = New WsFaturacaoClientes(Nothing).GuardarCliente(New DadosCliente With {.Nif = nif, .Nome = nome}, msg)
         Dim d As New Documento With {.TipoDocumento = "FA", .Serie = "A", .DataDoc = Date.Today, .Cliente = cli,

@@ -131,6 +131,61 @@ Public Class DiversosTests
 
 #End Region
 
+#Region "Ajudas dos mapas"
+
+    ''' <summary>
+    ''' Mapas do menu geral (aberto pelo arranque): carrega no ícone de impressão do mapa do tipo dado; cada
+    ''' janela que se abre vai à ação do seu nome (as outras ficam em _textos).
+    ''' </summary>
+    Private Sub AbreMapaMapas(tipo As Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa, acoes As Dictionary(Of String, Action(Of WF.Form)))
+        Dim menu = Host.Programa.AbreEntrada(New String() {"MenuFaturacaoDiversos"})
+        _janela = New WF.Form With {.Width = 1280, .Height = 800}
+        menu.Dock = WF.DockStyle.Fill
+        _janela.Controls.Add(menu)
+        _janela.Show()
+        Avisos(Sub() Seleciona(menu, "TabMapas"))
+        Dim lm As Object = Campo(menu, "ListaMapasCtrl1")
+        Dim g = CType(Campo(lm, "DGMapas"), WF.DataGridView)
+        Dim linha = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) CType(r.Tag, Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.InfoMapas).Tipo = tipo)
+        Dim coluna = CType(Campo(lm, "dgImgImprimir"), WF.DataGridViewColumn).Index
+        Janelas(acoes, Sub() GetType(WF.DataGridView).GetMethod("OnCellContentClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(g, New Object() {New WF.DataGridViewCellEventArgs(coluna, linha.Index)}))
+        Assert.DoesNotContain(_textos, Function(t) t.StartsWith("ERRO "))
+    End Sub
+
+    ''' <summary>Apaga da pasta de descargas os ficheiros do padrão dado e devolve a pasta.</summary>
+    Private Shared Function LimpaDescargasMapas(padrao As String) As String
+        Dim pasta = MilaLia.Core.Web.Descargas.Pasta()
+        For Each f In Directory.GetFiles(pasta, padrao)
+            File.Delete(f)
+        Next
+        Return pasta
+    End Function
+
+    ''' <summary>
+    ''' Plano de pagamento do ano letivo dado (uma mensalidade da escola de demonstração), aplicado à agenda do aluno 2
+    ''' nesse ano; o ano é só destes testes, para não contar nos limites da versão de teste dos outros.
+    ''' </summary>
+    Private Shared Function PlanoAplicadoMapas(ano As Integer) As Faturacao.DBASE.Models.Planos.PlanoPagamento
+        Dim cnn = Faturacao.Web.ApplicationHelper.GetCnnStrIdent()
+        Dim art = New Faturacao.API.V1.ArtigosServicos(cnn).Get().Find(Function(a) a.Referencia = "MENSALIDADE")
+        Dim pl As New Faturacao.DBASE.Models.Planos.PlanoPagamento(0, "Plano mapas " & ano, ano, New List(Of Faturacao.DBASE.Models.Planos.LinhasPlano))
+        Dim d As New Date(ano, 9, 1)
+        pl.LinhasPlano.Add(New Faturacao.DBASE.Models.Planos.LinhasPlano With {.IdProduto = art.Id, .NomeProduto = art.Descricao, .Referencia = art.Referencia,
+                           .Descricao = "Mensalidade 09/" & ano, .DataFaturacaoEsperada = d, .AplicavelAte = d.AddYears(2), .PrSD = 250, .Valor = 250})
+        Dim api As New Faturacao.API.V1.PlanosDePagamento(cnn)
+        api.Save(pl)
+        Call New Faturacao.DBASE.Services.Agendas.AgendaService().AplicarPlano(pl.Id, 2, ano, Date.Now, "213456788", False, True, cnn, "testes", New Faturacao.API.V1.AcessoAoServico(cnn).Get(1))
+        Return pl
+    End Function
+
+    Private Shared Sub ApagaPlanoMapas(pl As Faturacao.DBASE.Models.Planos.PlanoPagamento)
+        Escalar("DELETE FROM linhasagenda WHERE idagenda IN (SELECT id FROM agendas WHERE anoletivo = @p0)", pl.AnoLetivo)
+        Escalar("DELETE FROM agendas WHERE anoletivo = @p0", pl.AnoLetivo)
+        Call New Faturacao.API.V1.PlanosDePagamento(Faturacao.Web.ApplicationHelper.GetCnnStrIdent()).Delete(pl)
+    End Sub
+
+#End Region
+
     <Fact>
     Public Sub D16_GravaETestaAcessoAoServicoExterno()
         Dim original = CStr(Escalar("SELECT dados FROM acessoservico WHERE id = 1"))
@@ -325,6 +380,205 @@ Public Class DiversosTests
         Finally
             Faturacao.Web.SessionHelper.TipoUtilizadorInovar = False
             If criada IsNot Nothing Then Escalar("DELETE FROM agendas WHERE id = @p0", criada.ID)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub M1_EstatisticasDeVendas()
+        ContasCorrentesTests.Fatura(ContasCorrentesTests.NovoNif(), "Cliente estatísticas", 30D)
+        Dim pasta = LimpaDescargasMapas("EstatVendas_*")
+        AbreMapaMapas(Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa.Estatisticas, New Dictionary(Of String, Action(Of WF.Form)) From {
+            {"JOpcoesEstatisticas", Sub(j)
+                                        Dim lst = CType(Campo(j, "chkLstTiposDoc"), WF.CheckedListBox)
+                                        Dim marcados = Enumerable.Range(0, lst.Items.Count).Where(Function(i) lst.GetItemChecked(i)).ToList()
+                                        For Each i In marcados : lst.SetItemChecked(i, False) : Next
+                                        Clica(Campo(j, "BtImprimir"))
+                                        Assert.Contains(_textos, Function(t) t.Contains("Indique os tipos de documento a considerar para o mapa"))
+                                        For Each i In marcados : lst.SetItemChecked(i, True) : Next
+                                        Clica(Campo(j, "BtImprimir"))
+                                    End Sub}})
+        Assert.True(Directory.GetFiles(pasta, "EstatVendas_*.pdf").Length = 1, String.Join(" | ", _textos))
+    End Sub
+
+    <Fact>
+    Public Sub M3_DocumentosDeVendaEmitidos()
+        Dim nif = ContasCorrentesTests.NovoNif()
+        ContasCorrentesTests.Fatura(nif, "Cliente emitidos " & nif, 25D)
+        Dim pasta = LimpaDescargasMapas("DocsVendaEmitidos_*")
+        AbreMapaMapas(Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa.DocumentosVendaEmitidos, New Dictionary(Of String, Action(Of WF.Form)) From {
+            {"JOpcoesDocsEmitidos", Sub(j)
+                                        Clica(Campo(j, "btProcurar"))
+                                        Clica(Campo(j, "BtImprimir"))
+                                    End Sub},
+            {"JListaClientes", Sub(j)
+                                   Dim g = CType(Campo(j, "DGClientes"), WF.DataGridView)
+                                   g.CurrentCell = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(x) CType(x.Tag, Faturacao.ExternalServices.Domain.DadosCliente).Nif = nif).Cells(1)
+                                   Clica(Campo(j, "BtAplicar"))
+                               End Sub}})
+        Assert.True(File.Exists(Path.Combine(pasta, "DocsVendaEmitidos_" & Date.Today.Year & "_" & nif & ".pdf")), String.Join(" | ", _textos))
+    End Sub
+
+    <Fact>
+    Public Sub M4_AnaliseDeLiquidacoesDasVendas()
+        ContasCorrentesTests.Fatura(ContasCorrentesTests.NovoNif(), "Cliente análise", 18D)
+        Dim pasta = LimpaDescargasMapas("AnaliseLiquidacoesVendas_*")
+        AbreMapaMapas(Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa.AnaliseLiquidacoesVendas, New Dictionary(Of String, Action(Of WF.Form)) From {
+            {"JOpcoesDocsEmitidosAno", Sub(j) Clica(Campo(j, "BtImprimir"))}})
+        Assert.True(File.Exists(Path.Combine(pasta, "AnaliseLiquidacoesVendas_" & Date.Today.Year & "_.pdf")), String.Join(" | ", _textos))
+    End Sub
+
+    <Fact>
+    Public Sub M8_PlanosDePagamentoPorAluno()
+        Dim pl = PlanoAplicadoMapas(2031)
+        Try
+            Dim pasta = LimpaDescargasMapas("PlanoPagamentos.pdf")
+            AbreMapaMapas(Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa.PlanosPagamentosPorAluno, New Dictionary(Of String, Action(Of WF.Form)) From {
+                {"JOpcoesClienteAno", Sub(j)
+                                          CType(Campo(j, "txtAno"), WF.TextBox).Text = "2031"
+                                          Clica(Campo(j, "BtImprimir"))
+                                      End Sub}})
+            Assert.True(File.Exists(Path.Combine(pasta, "PlanoPagamentos.pdf")), String.Join(" | ", _textos))
+        Finally
+            ApagaPlanoMapas(pl)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub M11_ExportacoesExcelDosAlunos()
+        Dim pl = PlanoAplicadoMapas(2032)
+        ' O ano letivo é o que o anfitrião põe na sessão ao abrir o menu.
+        Faturacao.Web.SessionHelper.AnoLetivoInteiro = 2032
+        Try
+            Dim pasta = LimpaDescargasMapas("*.xlsx")
+            AbreMapaMapas(Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa.ExportAlunosAssociadosAosPlanos, New Dictionary(Of String, Action(Of WF.Form)))
+            AbreMapaMapas(Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa.ExportProdutosPorAluno, New Dictionary(Of String, Action(Of WF.Form)))
+            For Each nome In {"AlunosAssocPlano.xlsx", "ProdutosPorAluno.xlsx"}
+                Dim ficheiro = Path.Combine(pasta, nome)
+                Assert.True(File.Exists(ficheiro), String.Join(" | ", _textos))
+                Using z = IO.Compression.ZipFile.OpenRead(ficheiro), r As New StreamReader(z.GetEntry("xl/worksheets/sheet1.xml").Open())
+                    Assert.Contains("Bruno Miguel Costa", r.ReadToEnd())
+                End Using
+            Next
+        Finally
+            Faturacao.Web.SessionHelper.AnoLetivoInteiro = CInt(System.Configuration.ConfigurationManager.AppSettings("AnoLetivo"))
+            ApagaPlanoMapas(pl)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub M12_MapaDeIva()
+        ContasCorrentesTests.Fatura(ContasCorrentesTests.NovoNif(), "Cliente IVA", 40D)
+        Dim pasta = LimpaDescargasMapas("MapaIVA.pdf")
+        AbreMapaMapas(Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa.MapaDeIVA, New Dictionary(Of String, Action(Of WF.Form)) From {
+            {"JOpcoesData", Sub(j) Clica(Campo(j, "BtImprimir"))}})
+        Assert.True(File.Exists(Path.Combine(pasta, "MapaIVA.pdf")), String.Join(" | ", _textos))
+    End Sub
+
+    ''' <summary>Relação de documentos: procura os documentos do NIF dado no mês (BtRefrescar) e devolve a grelha.</summary>
+    Private Shared Function CarregaRelacaoMapas(j As WF.Form, nif As String) As WF.DataGridView
+        CType(Campo(j, "txtCliente"), WF.TextBox).Text = nif
+        Clica(Campo(j, "BtRefrescar"))
+        Return CType(Campo(j, "DGDocumentos"), WF.DataGridView)
+    End Function
+
+    <Fact>
+    Public Sub M9_RelacaoDeDocumentosImprimeEnviaEExporta()
+        Dim nif = ContasCorrentesTests.NovoNif()
+        Dim nome = "Cliente relação " & nif
+        ContasCorrentesTests.Fatura(nif, nome, 22D)
+        Dim pasta = LimpaDescargasMapas("Documento*.*")
+        Dim recebidas As New List(Of String)
+        Dim recetor = ContasCorrentesTests.RecetorSmtp(recebidas)
+        Dim registou = False
+        Try
+            AbreMapaMapas(Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa.RelacaoDocumentos, New Dictionary(Of String, Action(Of WF.Form)) From {
+                {"JRelacaoDocumentos", Sub(j)
+                                           Dim g = CarregaRelacaoMapas(j, nif)
+                                           Assert.Equal(1, g.Rows.Count)
+                                           Dim col = CType(Campo(j, "dgImgImprimir"), WF.DataGridViewColumn).Index
+                                           GetType(WF.DataGridView).GetMethod("OnCellClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(g, New Object() {New WF.DataGridViewCellEventArgs(col, 0)})
+                                           Clica(Campo(j, "BtExportarDados"))
+                                           ' O cliente não tem e-mail: enviar o documento marcado (respondendo Sim a enviar aos restantes) é recusado.
+                                           g.Rows(0).Cells(CType(Campo(j, "dgChkSelDoc"), WF.DataGridViewColumn).Index).Value = True
+                                           Clica(Campo(j, "btEnviarEmail"))
+                                           Assert.Contains(_textos, Function(t) t.Contains("Não existem emails válidos para enviar documentos"))
+                                           ' Com o e-mail na ficha do cliente, o documento segue por e-mail.
+                                           Dim msg As String = ""
+                                           Call New Faturacao.ExternalServices.WebServiceFaturacao.Clientes.WsFaturacaoClientes(Nothing).GuardarCliente(New Faturacao.ExternalServices.Domain.DadosCliente With {.Nif = nif, .Nome = nome, .Email = "cliente.m9@example.org"}, msg)
+                                           Clica(Campo(j, "btEnviarEmail"))
+                                           ' O envio corre em segundo plano e acaba com o registo dos envios (JMostraLogsEmails).
+                                           Dim limite = Date.Now.AddSeconds(30)
+                                           Do While Not registou AndAlso Date.Now < limite
+                                               WF.Application.DoEvents()
+                                               Threading.Thread.Sleep(50)
+                                           Loop
+                                       End Sub},
+                {"JOcoesImpressao", Sub(j) Clica(Campo(j, "BtImprimir"))},
+                {"JMostraLogsEmails", Sub(j) registou = TextoDeGrelhas(j).Contains("cliente.m9@example.org")},
+                {"JConfirmaEnvioEmail", Sub(j)
+                                            CType(Campo(j, "txtDe"), WF.TextBox).Text = "escola@example.org"
+                                            CType(Campo(j, "txtAssunto"), WF.TextBox).Text = "Documentos"
+                                            CType(Campo(j, "txtMensagem"), WF.TextBox).Text = "Segue em anexo."
+                                            Clica(Campo(j, "BtEnviarEmail"))
+                                        End Sub}})
+        Finally
+            recetor.Stop()
+        End Try
+        Assert.True(File.Exists(Path.Combine(pasta, "Documento.pdf")), String.Join(" | ", _textos))
+        Assert.True(File.Exists(Path.Combine(pasta, "Documentos.xls")), String.Join(" | ", _textos))
+        Assert.True(recebidas.Any(Function(m) m.Contains("cliente.m9@example.org")), String.Join(" | ", _textos))
+        Assert.True(registou, String.Join(" | ", _textos))
+    End Sub
+
+    <Fact>
+    Public Sub M10_AnulaDocumentoNaRelacaoDeDocumentos()
+        Dim nif = ContasCorrentesTests.NovoNif()
+        Dim fa = ContasCorrentesTests.Fatura(nif, "Cliente anular " & nif, 19D)
+        AbreMapaMapas(Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa.RelacaoDocumentos, New Dictionary(Of String, Action(Of WF.Form)) From {
+            {"JRelacaoDocumentos", Sub(j)
+                                       Clica(Campo(j, "btnAnularDocumento"))
+                                       Assert.Contains(_textos, Function(t) t.Contains("Indique o Documento que pretende Anular"))
+                                       Dim g = CarregaRelacaoMapas(j, nif)
+                                       g.CurrentCell = g.Rows(0).Cells(2)
+                                       Clica(Campo(j, "btnAnularDocumento"))
+                                   End Sub}})
+        Assert.True(CBool(Escalar("SELECT anulado FROM ws_documentos WHERE id_doc = @p0", fa.IDdoc)), String.Join(" | ", _textos))
+        Assert.Contains(_textos, Function(t) t.Contains("Concluido"))
+    End Sub
+
+    <Fact>
+    Public Sub M13_ListaECorrigeResponsaveisFinanceiros()
+        Dim nif = ContasCorrentesTests.NovoNif()
+        Dim r As New Faturacao.ExternalServices.Domain.Responsavel(0, 1, "Responsável M13", nif, 0, False, "Pai", "", "", "", "", "", "Pai", False, nif, nif)
+        r.Country = "PT" : r.Moeda = "EUR"
+        Dim api As New Faturacao.API.V1.ResponsaveisFinanceiros(Faturacao.Web.ApplicationHelper.GetCnnStrIdent())
+        api.Save(r, "testes")
+        Dim pasta = LimpaDescargasMapas("Responsaveis.xls")
+        ' A correção (duplo clique) só é dada aos utilizadores Inovar, como o anfitrião os marca na sessão.
+        Faturacao.Web.SessionHelper.TipoUtilizadorInovar = True
+        Try
+            AbreMapaMapas(Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa.ResponsaveisFinanceiros, New Dictionary(Of String, Action(Of WF.Form)) From {
+                {"JGenerico", Sub(j)
+                                  Dim ctrl = Procura(Of Faturacao.Web.ResponsaveisCtrl)(j)
+                                  CType(Campo(ctrl, "txtPesquisa"), WF.TextBox).Text = nif
+                                  Clica(Campo(ctrl, "btnPesquisa"))
+                                  Dim g = CType(Campo(ctrl, "DGResponsaveis"), WF.DataGridView)
+                                  Assert.Equal(1, g.Rows.Count)
+                                  Clica(Campo(ctrl, "BtExcel"))
+                                  GetType(WF.DataGridView).GetMethod("OnCellContentDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(g, New Object() {New WF.DataGridViewCellEventArgs(0, 0)})
+                              End Sub},
+                {"JCorrigirDadosResponsaveis", Sub(j)
+                                                   CType(Campo(j, "TxtNome"), WF.TextBox).Text = ""
+                                                   Clica(Campo(j, "BtGravar"))
+                                                   CType(Campo(j, "TxtNome"), WF.TextBox).Text = "Responsável M13 corrigido"
+                                                   Clica(Campo(j, "BtGravar"))
+                                               End Sub}})
+            Assert.Contains(_textos, Function(t) t.Contains("Indique um nome para o Responsável"))
+            Assert.True(File.Exists(Path.Combine(pasta, "Responsaveis.xls")), String.Join(" | ", _textos))
+            Assert.Equal("Responsável M13 corrigido", api.Get(r.Id).NomeResponsavel)
+        Finally
+            Faturacao.Web.SessionHelper.TipoUtilizadorInovar = False
+            Escalar("DELETE FROM responsaveis WHERE nif = @p0", nif)
         End Try
     End Sub
 
