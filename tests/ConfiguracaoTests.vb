@@ -254,6 +254,36 @@ Public Class ConfiguracaoTests
     End Sub
 
     <Fact>
+    Public Sub J12_EscolheSerieDoPlanoEmJSeries()
+        Dim nome = "Plano K " & DateTime.Now.ToString("HHmmssfff")
+        Escalar("INSERT INTO ws_series (tipo_doc, serie, descricao) VALUES ('FA', 'KS', 'Série KS de faturas') ON CONFLICT DO NOTHING")
+        Try
+            Dim lista = Separador("TabPlanos").Controls(0)
+            Dim acoes As New Dictionary(Of String, Action(Of WF.Form)) From {
+                {"JEditarPlano", Sub(f)
+                                     Procura(Of WF.TextBox)(f, "TxtDescricao").Text = nome
+                                     Procura(Of WF.CheckBox)(f, "chkUsarSeriePorDefeito").Checked = False
+                                     Dim series = Procura(Of WF.DataGridView)(f, "DGSeries")
+                                     Dim fa = series.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.TipoDoc = "FA")
+                                     ClicaCelula(series, fa.Index, CInt(Campo(f, "dgImgEscolherSerie").Index))
+                                     Clica(Procura(Of WF.Button)(f, "BtGravar"))
+                                 End Sub},
+                {"JSeries", Sub(f)
+                                Dim grelha = Procura(Of WF.DataGridView)(f, "DGSeries")
+                                grelha.CurrentCell = grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.Serie = "KS").Cells(0)
+                                Clica(Procura(Of WF.Button)(f, "BtEscolher"))
+                            End Sub}}
+            Janelas(acoes, Sub() Clica(Procura(Of WF.Button)(lista, "btAdicionar")))
+            Assert.True(_textos.Count = 0, String.Join(" | ", _textos))
+            Dim serie = Escalar("SELECT x->>'Serie' FROM planospagamento, json_array_elements(dados::json->'LstTiposSeries') x WHERE nome = @p0 AND x->>'TipoDoc' = 'FA'", nome)
+            Assert.Equal("KS", CStr(serie))
+        Finally
+            ApagaPlano(nome)
+            Escalar("DELETE FROM ws_series WHERE tipo_doc = 'FA' AND serie = 'KS'")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub J14_RemovePlano()
         Dim nome = "Plano K " & DateTime.Now.ToString("HHmmssfff")
         Try
