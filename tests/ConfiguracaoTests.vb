@@ -188,6 +188,43 @@ Public Class ConfiguracaoTests
     End Sub
 
     <Fact>
+    Public Sub J05_ImportaRequisicoesParaAgendas()
+        ' Uma requisição interna da aluna 101 feita no programa de faturação, neste mês.
+        Dim idDoc = "REQK" & DateTime.Now.ToString("HHmmssfff")
+        Dim antes = CInt(Escalar("SELECT coalesce(max(id), 0) FROM linhasagenda"))
+        Escalar("INSERT INTO ws_documentos (id_doc, tipo_doc, serie, numero, data_doc, cod_entidade, nome_cliente, total_documento) " &
+                "SELECT @p0, 'REQ', 'A', coalesce(max(numero), 0) + 1, current_date, '101', 'Ana Sofia Martins', 7 FROM ws_documentos WHERE tipo_doc = 'REQ' AND serie = 'A'", idDoc)
+        Escalar("INSERT INTO ws_linhas_documento (id_doc, num_linha, artigo, descricao, quantidade, preco_unitario, total_liquido, total_linha) VALUES (@p0, 1, 'ALMOCO', 'Almoço', 2, 3.5, 7, 7)", idDoc)
+        Try
+            ' O botão "Obter requisições" só aparece ao utilizador Inovar.
+            Dim janela = CType(Host.Programa.AbreEntrada(New String() {"FormConf", "inovar"}), WF.Form)
+            janela.Show()
+            Dim tabs = Procura(Of WF.TabControl)(janela, "tabPages")
+            tabs.SelectedTab = tabs.TabPages.Cast(Of WF.TabPage)().First(Function(p) p.Name = "TabProdutos")
+            WF.Application.DoEvents()
+            Dim lista = tabs.SelectedTab.Controls(0)
+            Dim botao = Procura(Of WF.Button)(lista, "btObterRequis")
+            Assert.True(botao.Visible)
+            Dim linhas = 0
+            Janelas("JImportarRequisicoes",
+                    Sub(f)
+                        Clica(Procura(Of WF.Button)(f, "BtObter"))
+                        linhas = Procura(Of WF.ListView)(f, "LVLinhas").Items.Count
+                        Clica(Procura(Of WF.Button)(f, "BtGravar"))
+                    End Sub,
+                    Sub() Clica(botao))
+            Assert.Equal(1, linhas)
+            Assert.Contains(_textos, Function(t) t.Contains("Deseja lançar as requisições nas agendas dos alunos?"))
+            Assert.Equal(7D, CDec(Escalar("SELECT sum((dados::json->>'Valor')::numeric) FROM linhasagenda WHERE id > @p0 AND idagenda = 1 AND dados::json->>'Referencia' = 'ALMOCO'", antes)))
+            janela.Close()
+        Finally
+            Escalar("DELETE FROM linhasagenda WHERE id > @p0", antes)
+            Escalar("DELETE FROM ws_linhas_documento WHERE id_doc = @p0", idDoc)
+            Escalar("DELETE FROM ws_documentos WHERE id_doc = @p0", idDoc)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub J03_RemoveProduto()
         Dim ref = "TK" & DateTime.Now.ToString("HHmmssfff")
         Try
