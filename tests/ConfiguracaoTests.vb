@@ -187,6 +187,50 @@ Public Class ConfiguracaoTests
         End Try
     End Sub
 
+    ''' <summary>Abre o menu de configuração como utilizador Inovar (botões só desse perfil) no separador Produtos.</summary>
+    Private Shared Function ProdutosInovarEcras(ByRef janela As WF.Form) As WF.Control
+        janela = CType(Host.Programa.AbreEntrada(New String() {"FormConf", "inovar"}), WF.Form)
+        janela.Show()
+        Dim tabs = Procura(Of WF.TabControl)(janela, "tabPages")
+        tabs.SelectedTab = tabs.TabPages.Cast(Of WF.TabPage)().First(Function(p) p.Name = "TabProdutos")
+        WF.Application.DoEvents()
+        Return tabs.SelectedTab.Controls(0)
+    End Function
+
+    <Fact>
+    Public Sub J08_LogDaConfiguracaoDasAtividadesExtra()
+        Dim nome = "Plano K " & DateTime.Now.ToString("HHmmssfff")
+        Dim ano = Faturacao.Web.SessionHelper.AnoLetivoInteiro
+        Dim antes = CInt(Escalar("SELECT coalesce(max(id), 0) FROM fac_logs"))
+        Try
+            CriaPlano(nome)
+            Dim idPlano = CInt(Escalar("SELECT id FROM planospagamento WHERE nome = @p0", nome))
+            Dim janela As WF.Form = Nothing
+            Dim botao = Procura(Of WF.Button)(ProdutosInovarEcras(janela), "btConfigurarAtividadesExtra")
+            ' Associa a Natação ao plano novo e grava.
+            Janelas("JConfAtividadesExtraPlano",
+                    Sub(f)
+                        Dim grelha = Procura(Of WF.DataGridView)(f, "DGDados")
+                        Dim linha = grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.DescricaoAtividade = "Natação")
+                        linha.Cells(CInt(Campo(f, "dgCmbPlano").Index)).Value = idPlano
+                        Clica(Procura(Of WF.Button)(f, "btGravar"))
+                    End Sub, Sub() Clica(botao))
+            Assert.Equal(idPlano, CInt(Escalar("SELECT fkplano FROM atividadesextraplano WHERE anoletivo = @p0 AND fkatividade = 12", ano)))
+            ' "Ver logs": a alteração aparece na lista.
+            Dim logs As New List(Of String)
+            Dim acoes As New Dictionary(Of String, Action(Of WF.Form)) From {
+                {"JConfAtividadesExtraPlano", Sub(f) Clica(Procura(Of WF.Button)(f, "btVerLogs"))},
+                {"JLogAtividadesExtra", Sub(f) logs.AddRange(Procura(Of WF.ListView)(f, "LVLogs").Items.Cast(Of WF.ListViewItem)().Select(Function(i) String.Join(" ", i.SubItems.Cast(Of WF.ListViewItem.ListViewSubItem)().Select(Function(x) x.Text))))}}
+            Janelas(acoes, Sub() Clica(botao))
+            Assert.Contains(logs, Function(t) t.Contains("Natação") AndAlso t.Contains("Plano " & idPlano))
+            janela.Close()
+        Finally
+            Escalar("UPDATE atividadesextraplano SET fkplano = 0 WHERE anoletivo = @p0 AND fkatividade IN (12, 13)", ano)
+            Escalar("DELETE FROM fac_logs WHERE id > @p0", antes)
+            ApagaPlano(nome)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub J05_ImportaRequisicoesParaAgendas()
         ' Uma requisição interna da aluna 101 feita no programa de faturação, neste mês.
@@ -197,12 +241,8 @@ Public Class ConfiguracaoTests
         Escalar("INSERT INTO ws_linhas_documento (id_doc, num_linha, artigo, descricao, quantidade, preco_unitario, total_liquido, total_linha) VALUES (@p0, 1, 'ALMOCO', 'Almoço', 2, 3.5, 7, 7)", idDoc)
         Try
             ' O botão "Obter requisições" só aparece ao utilizador Inovar.
-            Dim janela = CType(Host.Programa.AbreEntrada(New String() {"FormConf", "inovar"}), WF.Form)
-            janela.Show()
-            Dim tabs = Procura(Of WF.TabControl)(janela, "tabPages")
-            tabs.SelectedTab = tabs.TabPages.Cast(Of WF.TabPage)().First(Function(p) p.Name = "TabProdutos")
-            WF.Application.DoEvents()
-            Dim lista = tabs.SelectedTab.Controls(0)
+            Dim janela As WF.Form = Nothing
+            Dim lista = ProdutosInovarEcras(janela)
             Dim botao = Procura(Of WF.Button)(lista, "btObterRequis")
             Assert.True(botao.Visible)
             Dim linhas = 0

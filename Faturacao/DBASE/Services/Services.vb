@@ -168,6 +168,8 @@ Namespace DBASE.Services
                          "ON CONFLICT (anoletivo, fkatividade) DO UPDATE SET fkplano = EXCLUDED.fkplano, descricao = EXCLUDED.descricao, utilizador = EXCLUDED.utilizador",
                          "ano", anoLetivo, "at", a.FkAtividade, "p", a.FkPlano, "d", If(a.DescricaoAtividade, ""), "u", If(utilizador, ""))
                 End If
+                ' Cada alteração fica no log da aplicação, que o "Ver logs" da configuração (JLogAtividadesExtra) mostra.
+                Call New Global.Faturacao.Logs.LogsService(CnnStr).GravaLogGeneralizado("", "Configurar Atividades", "Atividade extra " & a.DescricaoAtividade, "Plano " & a.FkPlano, If(utilizador, ""))
             Next
         End Sub
 
