@@ -428,4 +428,29 @@ Partial Public Class ContasCorrentesTests
         Assert.True(g.Rows.Count > 0, String.Join(" | ", _textos))
     End Sub
 
+    <Fact>
+    Public Sub ExtratoMostraOsDocumentosDoCliente()
+        Dim nif = NovoNif()
+        Dim doc = Fatura(nif, "Responsável grupo " & nif, 37D)
+        Dim linhas As New List(Of String)
+        AbreMapa(Of Faturacao.Web.JExtratoContaCorrente)(Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa.ExtratoContaCorrente,
+            Sub(j)
+                Campo(Of WF.Control)(j, "txtCliente").Text = nif
+                Clica(Campo(Of WF.Control)(j, "BtAtualizarPesquisa"))
+                ' Carregar no cliente abre o painel com os seus documentos (GrupoLinhaExtratoConta).
+                Dim lv = Campo(Of WF.ListView)(j, "LVDocumentos")
+                Dim item = CType(lv.Items(0), Gizmox.WebGUI.Forms.ListViewPanelItem)
+                item.Selected = True
+                GetType(WF.Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(lv, New Object() {EventArgs.Empty})
+                Dim grupo = CType(item.Panel, Faturacao.Web.GrupoLinhaExtratoConta)
+                Assert.True(grupo.Visible)
+                For Each l As WF.ListViewItem In Campo(Of WF.ListView)(grupo, "LVLinhas").Items
+                    linhas.Add(String.Join(" ", l.SubItems.Cast(Of WF.ListViewItem.ListViewSubItem)().Select(Function(x) x.Text)))
+                Next
+            End Sub)
+        Assert.True(linhas.Count = 1, String.Join(" | ", linhas.Concat(_textos)))
+        Assert.Contains(doc.Numero.ToString(), linhas(0))
+        Assert.Contains(37D.ToString("F"), linhas(0))
+    End Sub
+
 End Class
