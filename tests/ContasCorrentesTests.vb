@@ -453,4 +453,27 @@ Partial Public Class ContasCorrentesTests
         Assert.Contains(37D.ToString("F"), linhas(0))
     End Sub
 
+    <Fact>
+    Public Sub CobrancaComIbanInvalidoListaOsErros()
+        ' Fatura em débito direto de um cliente cujo mandato tem o IBAN errado.
+        Dim nif = NovoNif()
+        Dim cnnIdent = Faturacao.Web.ApplicationHelper.GetCnnStrIdent()
+        Call New Faturacao.API.V2.MandatosCliente(cnnIdent).Save(New Mandatos With {.NIF = nif, .NomeCliente = "Cliente DD " & nif, .IBAN = "PT50000201231234567890199", .BIC = "CGDIPTPL",
+                                    .AutorizacaoAtiva = True, .TipoCobranca = "FRST", .EstadoEnvio = "Aceite", .DataAssinatura = Date.Today.AddMonths(-1)})
+        Dim msg As String = ""
+        Dim cli = New WsFaturacaoClientes(Nothing).GuardarCliente(New DadosCliente With {.Nif = nif, .Nome = "Cliente DD " & nif}, msg)
+        Dim fa = New WsFaturacaoDocumentosV3(Nothing).CriaDocumento(New Documento With {.TipoDocumento = "FA", .Serie = "A", .DataDoc = Date.Today, .Cliente = cli, .ModoPag = "DD", .NifResponsavel = nif,
+            .LinhasDoc = New List(Of LinhasDocumento) From {New LinhasDocumento With {.Descricao = "Propina", .Referencia = "PROP", .Valor = 21D, .Quantidade = 1, .Iva = 0}}}, "", "testes").Dados
+        ' Novas cobranças: marca a fatura e cria a cobrança; a validação das contas mostra os erros (JListarMensagensTexto).
+        Janelas(Of Faturacao.Web.JCriarRemBancariaDocs)(
+            Sub(j)
+                Dim g = Campo(Of WF.DataGridView)(j, "DGListaDocumentos")
+                Dim linha = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(x) CType(x.Tag, Documento).IDdoc = fa.IDdoc)
+                linha.Cells(Campo(Of WF.DataGridViewColumn)(j, "dgChkUsar").Index).Value = True
+                Campo(Of WF.DateTimePicker)(j, "dtDataNovaCobranca").Value = Date.Today.AddDays(14)
+                Sim(Sub() Clica(Campo(Of WF.Control)(j, "BtCriarCobranca")))
+            End Sub, Sub() Clica(Campo(Of WF.Control)(DebitoDirecto(), "btNovasCobrancas")))
+        Assert.Contains(_textos, Function(t) t.Contains("Existem erros na validação dos débitos diretos.") AndAlso t.Contains("O NIF " & nif & " tem o IBAN inválido"))
+    End Sub
+
 End Class
