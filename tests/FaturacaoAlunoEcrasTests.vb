@@ -1,0 +1,53 @@
+' Testes dos diálogos que os ecrãs do separador Faturação (LAgenda) do menu de um aluno abrem: o menu é aberto pela
+' entrada do arranque e os ecrãs são conduzidos como um utilizador; verifica-se o que fica na base de dados PostgreSQL.
+Imports Xunit
+Imports WF = System.Windows.Forms
+
+Partial Public Class FaturacaoAlunoTests
+
+    ' "Documentos" > JGestaoDocumentos: o ícone das observações internas de um documento da agenda abre o
+    ' JObservacoesInternas, e a observação fica gravada no programa de faturação.
+    <Fact>
+    Public Sub C11_GravaObservacaoInternaDeUmDocumento()
+        ' o aluno 3, como no C5: as linhas do aluno 1 ficam por faturar
+        Const Aluno3 As Integer = 3
+        SeriesComunicadas()
+        Dim descr = "Transporte " & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim obs = "Pago ao balcão " & descr
+        Using resp As New Respondedor()
+            resp.Acoes("JDadosFaturar") = Sub(f)
+                                              CType(Ctl(f, "CmbTipoDoc"), WF.ComboBox).SelectedValue = "FR"
+                                              Dim cmb = CType(Ctl(f, "cmbSerie"), WF.ComboBox)
+                                              cmb.Focus()
+                                              cmb.SelectedIndex = 0
+                                              Dim modo = CType(Ctl(f, "cmbModoPag"), WF.ComboBox)
+                                              If modo.Items.Count > 0 Then modo.SelectedIndex = 0
+                                              Clica(Ctl(f, "BtFaturar"))
+                                          End Sub
+            Dim lg = Ctl(AbreSeparador(AbreMenu(idAluno:=Aluno3), 1), "LAgenda1")
+            CriaLinha(resp, lg, descr)
+            Clica(Ctl(lg, "BtSelecionar"))
+            Clica(Ctl(lg, "BtFaturar"))
+            Espera()
+            Dim idDoc = LinhasComDescricao(descr, Aluno3).Single().IDdoc
+            Assert.True(idDoc <> "", String.Join(" / ", resp.Registo))
+            resp.Acoes("JObservacoesInternas") = Sub(f)
+                                                     Ctl(f, "txtObservacao").Text = obs
+                                                     Clica(Ctl(f, "BtGravar"))
+                                                 End Sub
+            resp.Acoes("JGestaoDocumentos") = Sub(f)
+                                                  Dim g = CType(Ctl(f, "DGDocumentos"), WF.DataGridView)
+                                                  Dim linha = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.ExternalIDdoc = idDoc)
+                                                  Dim ci = g.Columns("colObsInt").Index
+                                                  Dispara(g, "OnCellClick", New WF.DataGridViewCellEventArgs(ci, linha.Index))
+                                                  Espera()
+                                              End Sub
+            Clica(Ctl(lg, "BtDocumentos"))
+            Espera()
+            Assert.True(obs = CStr(MilaLia.Core.SQL.Q(Cnn, "SELECT observacao FROM ws_observacoes WHERE id_doc = @id",
+                                                      MilaLia.Core.SQL.Parameter("id", idDoc)).Rows.Cast(Of System.Data.DataRow)().Select(Function(r) r(0)).FirstOrDefault()),
+                        String.Join(" / ", resp.Registo))
+        End Using
+    End Sub
+
+End Class
