@@ -22,6 +22,7 @@ Public Class JEditarLinhaDocumentoComentario
             Exit Sub
         End If
         _linha.Descricao = txtComentario.Text.Trim()
+        _linha.LinhaComentario = True
         Me.Close()
         RaiseEvent GravouDados(_linha)
     End Sub

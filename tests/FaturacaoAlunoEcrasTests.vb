@@ -50,4 +50,46 @@ Partial Public Class FaturacaoAlunoTests
         End Using
     End Sub
 
+    ' "Nota de crédito" > JNotasCredito: "+" > "Comentário" abre o JEditarLinhaDocumentoComentario, e o comentário
+    ' vai na nota de crédito como linha de comentário.
+    <Fact>
+    Public Sub C8_AcrescentaComentarioANotaDeCredito()
+        Dim antes = MudaNifAluno(NifValido)
+        Try
+            SeriesComunicadas()
+            Dim plano = PlanoDeTeste()
+            Dim acesso = New Faturacao.API.V1.AcessoAoServico(Cnn).Get(1)
+            Call New Faturacao.DBASE.Services.Agendas.AgendaService().AplicarPlano(plano.Id, IdAluno, Faturacao.Web.SessionHelper.AnoLetivoInteiro, Date.Now, NifValido, False, True, Cnn, "testes", acesso)
+            Dim comentario = "Desconto de irmãos " & Guid.NewGuid().ToString("N").Substring(0, 6)
+            Using resp As New Respondedor()
+                resp.Acoes("JEscolherLinhas") = Sub(f)
+                                                    For Each r As WF.DataGridViewRow In CType(Ctl(f, "DGLinhas"), WF.DataGridView).Rows
+                                                        r.Cells("dgChkProcessar").Value = True
+                                                    Next
+                                                    Clica(Ctl(f, "BtCopiar"))
+                                                End Sub
+                resp.Acoes("JEditarLinhaDocumentoComentario") = Sub(f)
+                                                                    Ctl(f, "txtComentario").Text = comentario
+                                                                    Clica(Ctl(f, "BtGravar"))
+                                                                End Sub
+                resp.Acoes("JNotasCredito") = Sub(f)
+                                                  CType(Ctl(f, "CmbClientes"), WF.ComboBox).SelectedValue = NifValido
+                                                  Clica(Ctl(f, "BtCopiaLinhas"))
+                                                  Clica(Ctl(f, "btAdicionar"))
+                                                  CType(f.GetType().GetField("ToolStripMenuItemComent", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f), WF.ToolStripMenuItem).PerformClick()
+                                                  Espera()
+                                                  Clica(Ctl(f, "BtCriarDoc"))
+                                              End Sub
+                Dim lg = Ctl(AbreSeparador(AbreMenu(), 1), "LAgenda1")
+                Clica(Ctl(lg, "BtNotaCredito"))
+                Espera()
+                Assert.True(1 = CInt(MilaLia.Core.SQL.Q(Cnn, "SELECT count(*) FROM ws_linhas_documento l JOIN ws_documentos d ON d.id_doc = l.id_doc " &
+                                                          "WHERE d.tipo_doc = 'NC' AND l.descricao = @c AND l.linha_comentario",
+                                                          MilaLia.Core.SQL.Parameter("c", comentario)).Rows(0)(0)), String.Join(" / ", resp.Registo))
+            End Using
+        Finally
+            MudaNifAluno(antes)
+        End Try
+    End Sub
+
 End Class
