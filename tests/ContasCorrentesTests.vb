@@ -11,7 +11,12 @@ Imports WF = System.Windows.Forms
 
 Partial Public Class ContasCorrentesTests
 
-    Private Const Cnn As String = "Host=127.0.0.1;Port=5432;Database=faturacao;Username=faturacao;Password=faturacao"
+    ''' <summary>A base de dados do programa (a de App.config), onde os ecrãs gravam.</summary>
+    Private Shared ReadOnly Property Cnn As String
+        Get
+            Return Faturacao.Web.ApplicationHelper.GetCnnStrIdent()
+        End Get
+    End Property
     Private ReadOnly _menu As Faturacao.Web.MenuContasCorrentes
     Private ReadOnly _janela As WF.Form
     Private ReadOnly _textos As New List(Of String)
