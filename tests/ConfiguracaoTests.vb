@@ -187,6 +187,50 @@ Public Class ConfiguracaoTests
         End Try
     End Sub
 
+    ''' <summary>Abre o menu de configuração como utilizador Inovar (botões só desse perfil) no separador Produtos.</summary>
+    Private Shared Function ProdutosInovarEcras(ByRef janela As WF.Form) As WF.Control
+        janela = CType(Host.Programa.AbreEntrada(New String() {"FormConf", "inovar"}), WF.Form)
+        janela.Show()
+        Dim tabs = Procura(Of WF.TabControl)(janela, "tabPages")
+        tabs.SelectedTab = tabs.TabPages.Cast(Of WF.TabPage)().First(Function(p) p.Name = "TabProdutos")
+        WF.Application.DoEvents()
+        Return tabs.SelectedTab.Controls(0)
+    End Function
+
+    <Fact>
+    Public Sub J08_LogDaConfiguracaoDasAtividadesExtra()
+        Dim nome = "Plano K " & DateTime.Now.ToString("HHmmssfff")
+        Dim ano = Faturacao.Web.SessionHelper.AnoLetivoInteiro
+        Dim antes = CInt(Escalar("SELECT coalesce(max(id), 0) FROM fac_logs"))
+        Try
+            CriaPlano(nome)
+            Dim idPlano = CInt(Escalar("SELECT id FROM planospagamento WHERE nome = @p0", nome))
+            Dim janela As WF.Form = Nothing
+            Dim botao = Procura(Of WF.Button)(ProdutosInovarEcras(janela), "btConfigurarAtividadesExtra")
+            ' Associa a Natação ao plano novo e grava.
+            Janelas("JConfAtividadesExtraPlano",
+                    Sub(f)
+                        Dim grelha = Procura(Of WF.DataGridView)(f, "DGDados")
+                        Dim linha = grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.DescricaoAtividade = "Natação")
+                        linha.Cells(CInt(Campo(f, "dgCmbPlano").Index)).Value = idPlano
+                        Clica(Procura(Of WF.Button)(f, "btGravar"))
+                    End Sub, Sub() Clica(botao))
+            Assert.Equal(idPlano, CInt(Escalar("SELECT fkplano FROM atividadesextraplano WHERE anoletivo = @p0 AND fkatividade = 12", ano)))
+            ' "Ver logs": a alteração aparece na lista.
+            Dim logs As New List(Of String)
+            Dim acoes As New Dictionary(Of String, Action(Of WF.Form)) From {
+                {"JConfAtividadesExtraPlano", Sub(f) Clica(Procura(Of WF.Button)(f, "btVerLogs"))},
+                {"JLogAtividadesExtra", Sub(f) logs.AddRange(Procura(Of WF.ListView)(f, "LVLogs").Items.Cast(Of WF.ListViewItem)().Select(Function(i) String.Join(" ", i.SubItems.Cast(Of WF.ListViewItem.ListViewSubItem)().Select(Function(x) x.Text))))}}
+            Janelas(acoes, Sub() Clica(botao))
+            Assert.Contains(logs, Function(t) t.Contains("Natação") AndAlso t.Contains("Plano " & idPlano))
+            janela.Close()
+        Finally
+            Escalar("UPDATE atividadesextraplano SET fkplano = 0 WHERE anoletivo = @p0 AND fkatividade IN (12, 13)", ano)
+            Escalar("DELETE FROM fac_logs WHERE id > @p0", antes)
+            ApagaPlano(nome)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub J03_RemoveProduto()
         Dim ref = "TK" & DateTime.Now.ToString("HHmmssfff")
@@ -250,6 +294,36 @@ Public Class ConfiguracaoTests
             Assert.Contains(_textos, Function(t) t.Contains("Já existe um plano com este nome no ano letivo selecionado"))
         Finally
             ApagaPlano(nome)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J12_EscolheSerieDoPlanoEmJSeries()
+        Dim nome = "Plano K " & DateTime.Now.ToString("HHmmssfff")
+        Escalar("INSERT INTO ws_series (tipo_doc, serie, descricao) VALUES ('FA', 'KS', 'Série KS de faturas') ON CONFLICT DO NOTHING")
+        Try
+            Dim lista = Separador("TabPlanos").Controls(0)
+            Dim acoes As New Dictionary(Of String, Action(Of WF.Form)) From {
+                {"JEditarPlano", Sub(f)
+                                     Procura(Of WF.TextBox)(f, "TxtDescricao").Text = nome
+                                     Procura(Of WF.CheckBox)(f, "chkUsarSeriePorDefeito").Checked = False
+                                     Dim series = Procura(Of WF.DataGridView)(f, "DGSeries")
+                                     Dim fa = series.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.TipoDoc = "FA")
+                                     ClicaCelula(series, fa.Index, CInt(Campo(f, "dgImgEscolherSerie").Index))
+                                     Clica(Procura(Of WF.Button)(f, "BtGravar"))
+                                 End Sub},
+                {"JSeries", Sub(f)
+                                Dim grelha = Procura(Of WF.DataGridView)(f, "DGSeries")
+                                grelha.CurrentCell = grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.Serie = "KS").Cells(0)
+                                Clica(Procura(Of WF.Button)(f, "BtEscolher"))
+                            End Sub}}
+            Janelas(acoes, Sub() Clica(Procura(Of WF.Button)(lista, "btAdicionar")))
+            Assert.True(_textos.Count = 0, String.Join(" | ", _textos))
+            Dim serie = Escalar("SELECT x->>'Serie' FROM planospagamento, json_array_elements(dados::json->'LstTiposSeries') x WHERE nome = @p0 AND x->>'TipoDoc' = 'FA'", nome)
+            Assert.Equal("KS", CStr(serie))
+        Finally
+            ApagaPlano(nome)
+            Escalar("DELETE FROM ws_series WHERE tipo_doc = 'FA' AND serie = 'KS'")
         End Try
     End Sub
 

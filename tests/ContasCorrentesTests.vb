@@ -428,4 +428,52 @@ Partial Public Class ContasCorrentesTests
         Assert.True(g.Rows.Count > 0, String.Join(" | ", _textos))
     End Sub
 
+    <Fact>
+    Public Sub ExtratoMostraOsDocumentosDoCliente()
+        Dim nif = NovoNif()
+        Dim doc = Fatura(nif, "Responsável grupo " & nif, 37D)
+        Dim linhas As New List(Of String)
+        AbreMapa(Of Faturacao.Web.JExtratoContaCorrente)(Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa.ExtratoContaCorrente,
+            Sub(j)
+                Campo(Of WF.Control)(j, "txtCliente").Text = nif
+                Clica(Campo(Of WF.Control)(j, "BtAtualizarPesquisa"))
+                ' Carregar no cliente abre o painel com os seus documentos (GrupoLinhaExtratoConta).
+                Dim lv = Campo(Of WF.ListView)(j, "LVDocumentos")
+                Dim item = CType(lv.Items(0), Gizmox.WebGUI.Forms.ListViewPanelItem)
+                item.Selected = True
+                GetType(WF.Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(lv, New Object() {EventArgs.Empty})
+                Dim grupo = CType(item.Panel, Faturacao.Web.GrupoLinhaExtratoConta)
+                Assert.True(grupo.Visible)
+                For Each l As WF.ListViewItem In Campo(Of WF.ListView)(grupo, "LVLinhas").Items
+                    linhas.Add(String.Join(" ", l.SubItems.Cast(Of WF.ListViewItem.ListViewSubItem)().Select(Function(x) x.Text)))
+                Next
+            End Sub)
+        Assert.True(linhas.Count = 1, String.Join(" | ", linhas.Concat(_textos)))
+        Assert.Contains(doc.Numero.ToString(), linhas(0))
+        Assert.Contains(37D.ToString("F"), linhas(0))
+    End Sub
+
+    <Fact>
+    Public Sub CobrancaComIbanInvalidoListaOsErros()
+        ' Fatura em débito direto de um cliente cujo mandato tem o IBAN errado.
+        Dim nif = NovoNif()
+        Dim cnnIdent = Faturacao.Web.ApplicationHelper.GetCnnStrIdent()
+        Call New Faturacao.API.V2.MandatosCliente(cnnIdent).Save(New Mandatos With {.NIF = nif, .NomeCliente = "Cliente DD " & nif, .IBAN = "PT50000201231234567890199", .BIC = "CGDIPTPL",
+                                    .AutorizacaoAtiva = True, .TipoCobranca = "FRST", .EstadoEnvio = "Aceite", .DataAssinatura = Date.Today.AddMonths(-1)})
+        Dim msg As String = ""
+        Dim cli = New WsFaturacaoClientes(Nothing).GuardarCliente(New DadosCliente With {.Nif = nif, .Nome = "Cliente DD " & nif}, msg)
+        Dim fa = New WsFaturacaoDocumentosV3(Nothing).CriaDocumento(New Documento With {.TipoDocumento = "FA", .Serie = "A", .DataDoc = Date.Today, .Cliente = cli, .ModoPag = "DD", .NifResponsavel = nif,
+            .LinhasDoc = New List(Of LinhasDocumento) From {New LinhasDocumento With {.Descricao = "Propina", .Referencia = "PROP", .Valor = 21D, .Quantidade = 1, .Iva = 0}}}, "", "testes").Dados
+        ' Novas cobranças: marca a fatura e cria a cobrança; a validação das contas mostra os erros (JListarMensagensTexto).
+        Janelas(Of Faturacao.Web.JCriarRemBancariaDocs)(
+            Sub(j)
+                Dim g = Campo(Of WF.DataGridView)(j, "DGListaDocumentos")
+                Dim linha = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(x) CType(x.Tag, Documento).IDdoc = fa.IDdoc)
+                linha.Cells(Campo(Of WF.DataGridViewColumn)(j, "dgChkUsar").Index).Value = True
+                Campo(Of WF.DateTimePicker)(j, "dtDataNovaCobranca").Value = Date.Today.AddDays(14)
+                Sim(Sub() Clica(Campo(Of WF.Control)(j, "BtCriarCobranca")))
+            End Sub, Sub() Clica(Campo(Of WF.Control)(DebitoDirecto(), "btNovasCobrancas")))
+        Assert.Contains(_textos, Function(t) t.Contains("Existem erros na validação dos débitos diretos.") AndAlso t.Contains("O NIF " & nif & " tem o IBAN inválido"))
+    End Sub
+
 End Class
