@@ -22,27 +22,6 @@ Public MustInherit Class TestesDoMenuConfiguracao
 
 #Region "Ajudas"
 
-    ''' <summary>Primeiro controlo do tipo T (e com o nome dado, se dado) dentro de raiz.</summary>
-    Protected Shared Function Procura(Of T As WF.Control)(raiz As WF.Control, Optional nome As String = Nothing) As T
-        For Each c As WF.Control In raiz.Controls
-            If TypeOf c Is T AndAlso (nome Is Nothing OrElse c.Name = nome) Then Return CType(c, T)
-            Dim r = Procura(Of T)(c, nome)
-            If r IsNot Nothing Then Return r
-        Next
-        Return Nothing
-    End Function
-
-    Protected Shared Function Campo(obj As Object, nome As String) As Object
-        Dim f = obj.GetType().GetField(nome, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.IgnoreCase)
-        If f IsNot Nothing Then Return f.GetValue(obj)
-        Return obj.GetType().GetProperty(nome, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.IgnoreCase).GetValue(obj)
-    End Function
-
-    ''' <summary>Carrega num botão como o utilizador (dispara o Click).</summary>
-    Protected Shared Sub Clica(botao As Object)
-        GetType(WF.Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(botao, New Object() {EventArgs.Empty})
-    End Sub
-
     ''' <summary>Carrega na célula (linha, coluna) de uma grelha.</summary>
     Protected Shared Sub ClicaCelula(grelha As WF.DataGridView, linha As Integer, coluna As Integer)
         GetType(WF.DataGridView).GetMethod("OnCellContentClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grelha, New Object() {New WF.DataGridViewCellEventArgs(coluna, linha)})
@@ -54,14 +33,6 @@ Public MustInherit Class TestesDoMenuConfiguracao
         tabs.SelectedTab = pagina
         WF.Application.DoEvents()
         Return pagina
-    End Function
-
-    Protected Shared Function TextoDe(c As WF.Control) As String
-        Dim s = c.Text
-        For Each f As WF.Control In c.Controls
-            s &= " " & TextoDe(f)
-        Next
-        Return s
     End Function
 
     ''' <summary>
@@ -114,18 +85,6 @@ Public MustInherit Class TestesDoMenuConfiguracao
     Protected Sub Avisos(corre As Action)
         Janelas("", Nothing, corre)
     End Sub
-
-    Protected Shared Function Escalar(sql As String, ParamArray valores As Object()) As Object
-        Using c As New Npgsql.NpgsqlConnection(Faturacao.Web.ApplicationHelper.GetCnnStrIdent())
-            c.Open()
-            Using cmd As New Npgsql.NpgsqlCommand(sql, c)
-                For i = 0 To valores.Length - 1
-                    cmd.Parameters.AddWithValue("p" & i, valores(i))
-                Next
-                Return cmd.ExecuteScalar()
-            End Using
-        End Using
-    End Function
 
 #End Region
 

@@ -13,7 +13,6 @@ Partial Public Class ContasCorrentesTests
 
     #Region "Ajudas"
 
-
     ''' <summary>Recetor SMTP local (porta SmtpPort da configuração): guarda cada mensagem recebida.</summary>
     Friend Shared Function RecetorSmtp(recebidas As List(Of String)) As Net.Sockets.TcpListener
         Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, CInt(System.Configuration.ConfigurationManager.AppSettings("SmtpPort")))

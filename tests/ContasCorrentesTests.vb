@@ -26,43 +26,14 @@ Partial Public Class ContasCorrentesTests
 
 #Region "Ajudas"
 
-    ''' <summary>Primeiro controlo do tipo T (e com o nome dado, se dado) dentro de raiz.</summary>
-    Private Shared Function Procura(Of T As WF.Control)(raiz As WF.Control, Optional nome As String = Nothing) As T
-        For Each c As WF.Control In raiz.Controls
-            If TypeOf c Is T AndAlso (nome Is Nothing OrElse c.Name = nome) Then Return CType(c, T)
-            Dim r = Procura(Of T)(c, nome)
-            If r IsNot Nothing Then Return r
-        Next
-        Return Nothing
-    End Function
-
-    Private Shared Function Campo(Of T)(obj As Object, nome As String) As T
-        Dim f = obj.GetType().GetField(nome, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.IgnoreCase)
-        If f IsNot Nothing Then Return CType(f.GetValue(obj), T)
-        Return CType(obj.GetType().GetProperty(nome, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.IgnoreCase).GetValue(obj), T)
-    End Function
-
     Private Shared Sub CarregaCelula(grelha As WF.DataGridView, coluna As Integer, linha As Integer)
         GetType(WF.DataGridView).GetMethod("OnCellContentClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grelha, New Object() {New WF.DataGridViewCellEventArgs(coluna, linha)})
-    End Sub
-
-    ''' <summary>Carrega num botão como o utilizador (dispara o Click).</summary>
-    Private Shared Sub Clica(botao As WF.Control)
-        GetType(WF.Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(botao, New Object() {EventArgs.Empty})
     End Sub
 
     Private Sub Separador(tabs As WF.TabControl, nome As String)
         tabs.SelectedTab = tabs.TabPages.Cast(Of WF.TabPage)().First(Function(p) p.Name = nome)
         WF.Application.DoEvents()
     End Sub
-
-    Private Shared Function TextoDe(c As WF.Control) As String
-        Dim s = c.Text
-        For Each f As WF.Control In c.Controls
-            s &= " " & TextoDe(f)
-        Next
-        Return s
-    End Function
 
     ''' <summary>Nível da chamada de Janelas mais interior: só ela trata as janelas que se abrem.</summary>
     Private _nivel As Integer

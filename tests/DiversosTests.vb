@@ -17,33 +17,6 @@ Public Class DiversosTests
 
 #Region "Ajudas"
 
-    Private Shared Function Procura(Of T As WF.Control)(raiz As WF.Control, Optional nome As String = Nothing) As T
-        For Each c As WF.Control In raiz.Controls
-            If TypeOf c Is T AndAlso (nome Is Nothing OrElse c.Name = nome) Then Return CType(c, T)
-            Dim r = Procura(Of T)(c, nome)
-            If r IsNot Nothing Then Return r
-        Next
-        Return Nothing
-    End Function
-
-    Private Shared Function Campo(obj As Object, nome As String) As Object
-        Dim f = obj.GetType().GetField(nome, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.IgnoreCase)
-        If f IsNot Nothing Then Return f.GetValue(obj)
-        Return obj.GetType().GetProperty(nome, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.IgnoreCase).GetValue(obj)
-    End Function
-
-    Private Shared Sub Clica(botao As Object)
-        GetType(WF.Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(botao, New Object() {EventArgs.Empty})
-    End Sub
-
-    Private Shared Function TextoDe(c As WF.Control) As String
-        Dim s = c.Text
-        For Each f As WF.Control In c.Controls
-            s &= " " & TextoDe(f)
-        Next
-        Return s
-    End Function
-
     ''' <summary>
     ''' Enquanto corre, cada janela modal que se abre é passada à ação do seu nome (se houver) e
     ''' fechada; o texto das outras (avisos, perguntas: respondidas com Sim) fica em _textos.
@@ -88,18 +61,6 @@ Public Class DiversosTests
     Private Sub Avisos(corre As Action)
         Janelas(New Dictionary(Of String, Action(Of WF.Form)), corre)
     End Sub
-
-    Private Shared Function Escalar(sql As String, ParamArray valores As Object()) As Object
-        Using c As New Npgsql.NpgsqlConnection(Faturacao.Web.ApplicationHelper.GetCnnStrIdent())
-            c.Open()
-            Using cmd As New Npgsql.NpgsqlCommand(sql, c)
-                For i = 0 To valores.Length - 1
-                    cmd.Parameters.AddWithValue("p" & i, valores(i))
-                Next
-                Return cmd.ExecuteScalar()
-            End Using
-        End Using
-    End Function
 
     ''' <summary>
     ''' Abre o menu geral como o arranque, mas preenchido para um utilizador Inovar (os separadores

@@ -237,7 +237,7 @@ Partial Public Class FaturacaoAlunoTests
     <Fact>
     Public Sub C6_ImprimeEEnviaOsDocumentosEmitidos()
         Dim recebidas As New List(Of String)
-        Dim recetor = CType(GetType(VendasTests).GetMethod("RecetorSmtp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, {recebidas}), Net.Sockets.TcpListener)
+        Dim recetor = ContasCorrentesTests.RecetorSmtp(recebidas)
         Dim pasta = MilaLia.Core.Web.Descargas.Pasta()
         For Each nome In {"Documento.pdf", "Documentos.pdf"}
             IO.File.Delete(IO.Path.Combine(pasta, nome))
@@ -324,7 +324,7 @@ Partial Public Class FaturacaoAlunoTests
     <Fact>
     Public Sub C10_ListaEImprimeNotasDeCreditoERecibos()
         Dim recebidas As New List(Of String)
-        Dim recetor = CType(GetType(VendasTests).GetMethod("RecetorSmtp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, {recebidas}), Net.Sockets.TcpListener)
+        Dim recetor = ContasCorrentesTests.RecetorSmtp(recebidas)
         Dim pasta = MilaLia.Core.Web.Descargas.Pasta()
         Dim descr = "Ginástica " & Guid.NewGuid().ToString("N").Substring(0, 6)
         Dim nc As Faturacao.DBASE.Models.Documentos.DocumentoDeVenda = Nothing

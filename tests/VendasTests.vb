@@ -30,44 +30,15 @@ Public Class VendasTests
 
 #Region "Ajudas"
 
-    ''' <summary>Primeiro controlo do tipo T (e com o nome dado, se dado) dentro de raiz.</summary>
-    Private Shared Function Procura(Of T As WF.Control)(raiz As WF.Control, Optional nome As String = Nothing) As T
-        For Each c As WF.Control In raiz.Controls
-            If TypeOf c Is T AndAlso (nome Is Nothing OrElse c.Name = nome) Then Return CType(c, T)
-            Dim r = Procura(Of T)(c, nome)
-            If r IsNot Nothing Then Return r
-        Next
-        Return Nothing
-    End Function
-
-    Private Shared Function Campo(Of T)(obj As Object, nome As String) As T
-        Dim f = obj.GetType().GetField(nome, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.IgnoreCase)
-        If f IsNot Nothing Then Return CType(f.GetValue(obj), T)
-        Return CType(obj.GetType().GetProperty(nome, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.IgnoreCase).GetValue(obj), T)
-    End Function
-
     ''' <summary>Carrega numa célula da grelha como o utilizador.</summary>
     Private Shared Sub CarregaCelula(grelha As WF.DataGridView, coluna As Integer, linha As Integer)
         GetType(WF.DataGridView).GetMethod("OnCellContentClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grelha, New Object() {New WF.DataGridViewCellEventArgs(coluna, linha)})
-    End Sub
-
-    ''' <summary>Carrega num botão como o utilizador (dispara o Click).</summary>
-    Private Shared Sub Clica(botao As WF.Control)
-        GetType(WF.Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(botao, New Object() {EventArgs.Empty})
     End Sub
 
     Private Sub Separador(tabs As WF.TabControl, nome As String)
         tabs.SelectedTab = tabs.TabPages.Cast(Of WF.TabPage)().First(Function(p) p.Name = nome)
         WF.Application.DoEvents()
     End Sub
-
-    Private Shared Function TextoDe(c As WF.Control) As String
-        Dim s = c.Text
-        For Each f As WF.Control In c.Controls
-            s &= " " & TextoDe(f)
-        Next
-        Return s
-    End Function
 
     ''' <summary>
     ''' Enquanto corre, cada janela modal que se abre é passada a acao (se for do tipo T) e fechada;
@@ -124,50 +95,6 @@ Public Class VendasTests
                 Return cmd.ExecuteScalar()
             End Using
         End Using
-    End Function
-
-    ''' <summary>Recetor SMTP local (porta SmtpPort da configuração): guarda cada mensagem recebida.</summary>
-    Private Shared Function RecetorSmtp(recebidas As List(Of String)) As Net.Sockets.TcpListener
-        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, CInt(System.Configuration.ConfigurationManager.AppSettings("SmtpPort")))
-        l.Start()
-        Dim t As New Threading.Thread(
-            Sub()
-                Try
-                    Do
-                        Using c = l.AcceptTcpClient(), s = c.GetStream(), r As New StreamReader(s), w As New StreamWriter(s) With {.AutoFlush = True, .NewLine = vbCrLf}
-                            w.WriteLine("220 localhost")
-                            Dim dados = False
-                            Dim msg As New Text.StringBuilder
-                            Do
-                                Dim linha = r.ReadLine()
-                                If linha Is Nothing Then Exit Do
-                                If dados Then
-                                    If linha = "." Then
-                                        dados = False
-                                        SyncLock recebidas : recebidas.Add(msg.ToString()) : End SyncLock
-                                        msg.Clear()
-                                        w.WriteLine("250 OK")
-                                    Else
-                                        msg.AppendLine(linha)
-                                    End If
-                                ElseIf linha.ToUpper().StartsWith("DATA") Then
-                                    dados = True
-                                    w.WriteLine("354 Fim com .")
-                                ElseIf linha.ToUpper().StartsWith("QUIT") Then
-                                    w.WriteLine("221 Adeus")
-                                    Exit Do
-                                Else
-                                    w.WriteLine("250 OK")
-                                End If
-                            Loop
-                        End Using
-                    Loop
-                Catch
-                    ' Recetor parado.
-                End Try
-            End Sub) With {.IsBackground = True}
-        t.Start()
-        Return l
     End Function
 
     Private Shared Function Descarga(nome As String) As String
@@ -309,7 +236,7 @@ Public Class VendasTests
     Public Sub PendentesEnviadosPorEmailAosClientesEscolhidos()
         Fatura("232115478", "Carla Martins", 21D, 0, "carla.martins@example.org")
         Dim recebidas As New List(Of String)
-        Dim recetor = RecetorSmtp(recebidas)
+        Dim recetor = ContasCorrentesTests.RecetorSmtp(recebidas)
         Ao(Of Faturacao.Web.JOpcoesEnvioEmail)(Sub(o) Clica(Procura(Of WF.Button)(o, "BtOk")))
         Try
             Mapa(Of Faturacao.Web.JMapaPendentes)("Documentos pendentes",
@@ -460,7 +387,7 @@ Public Class VendasTests
         Dim pdf = Novo("Documento.pdf")
         Dim recibo = Novo("245831720-RECA" & rec.Numero & ".pdf")
         Dim recebidas As New List(Of String)
-        Dim recetor = RecetorSmtp(recebidas)
+        Dim recetor = ContasCorrentesTests.RecetorSmtp(recebidas)
         ' A fatura (primeira) também segue por e-mail; o recibo só é impresso.
         Dim vez = 0
         Ao(Of Faturacao.Web.JOcoesImpressao)(
@@ -685,7 +612,7 @@ Public Class VendasTests
     <Fact>
     Public Sub ResultadosEnviamPorEmailEPedemDocumentosParaReferencias()
         Dim recebidas As New List(Of String)
-        Dim recetor = RecetorSmtp(recebidas)
+        Dim recetor = ContasCorrentesTests.RecetorSmtp(recebidas)
         Dim logs As New List(Of String)
         Ao(Of Faturacao.Web.JMostraLogsEmails)(Sub(m) logs.Add(TextoDe(m)))
         Try
@@ -743,7 +670,7 @@ Public Class VendasTests
         g.Rows(0).Cells("dgChkSelRegisto").Value = True
 
         Dim recebidas As New List(Of String)
-        Dim recetor = RecetorSmtp(recebidas)
+        Dim recetor = ContasCorrentesTests.RecetorSmtp(recebidas)
         Try
             Ao(Of Faturacao.Web.MyYesOrNoMessageBox)(Sub(m) Clica(Procura(Of WF.Button)(m, "btnSim")))
             Janelas(Of Faturacao.Web.JOpcoesEnvioEmail)(
@@ -884,7 +811,7 @@ Public Class VendasTests
         If agenda Is Nothing Then agenda = ag.SaveAgenda(New Faturacao.DBASE.Models.Agenda.Agenda With {.IdAluno = 1, .AnoLetivo = ano, .NIF = "245831720"}, "testes")
         Fatura("245831720", "Ana Sofia Martins", 14D)
         Dim recebidas As New List(Of String)
-        Dim recetor = RecetorSmtp(recebidas)
+        Dim recetor = ContasCorrentesTests.RecetorSmtp(recebidas)
         Dim registo = False
         Ao(Of Faturacao.Web.MyYesOrNoMessageBox)(Sub(m) Clica(Procura(Of WF.Button)(m, "btnSim")))
         Ao(Of Faturacao.Web.JMapasImprimir)(Sub(m) Clica(Procura(Of WF.Button)(m, "BtEnviarEmail")))
@@ -963,7 +890,7 @@ Public Class VendasTests
     Public Sub RelacaoDeDocumentosEnviaPorEmail()
         Dim doc = Fatura("213456788", "Bruno Miguel Costa", 44D, 0, "bruno.costa@example.org")
         Dim recebidas As New List(Of String)
-        Dim recetor = RecetorSmtp(recebidas)
+        Dim recetor = ContasCorrentesTests.RecetorSmtp(recebidas)
         Dim logs As New List(Of String)
         Ao(Of Faturacao.Web.JMostraLogsEmails)(Sub(m) logs.Add(TextoDe(m)))
         Ao(Of Faturacao.Web.JConfirmaEnvioEmail)(

@@ -1,0 +1,54 @@
+' Ajudas comuns dos testes que conduzem os ecrãs: procurar controlos pelo nome, ler campos, carregar em botões e ler a base de dados.
+Imports System.Reflection
+Imports WF = System.Windows.Forms
+
+Friend Module Conducao
+
+    ''' <summary>Primeiro controlo do tipo T (e com o nome dado, se dado) dentro de raiz.</summary>
+    Friend Function Procura(Of T As WF.Control)(raiz As WF.Control, Optional nome As String = Nothing) As T
+        For Each c As WF.Control In raiz.Controls
+            If TypeOf c Is T AndAlso (nome Is Nothing OrElse c.Name = nome) Then Return CType(c, T)
+            Dim r = Procura(Of T)(c, nome)
+            If r IsNot Nothing Then Return r
+        Next
+        Return Nothing
+    End Function
+
+    Friend Function Campo(obj As Object, nome As String) As Object
+        Dim f = obj.GetType().GetField(nome, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.IgnoreCase)
+        If f IsNot Nothing Then Return f.GetValue(obj)
+        Return obj.GetType().GetProperty(nome, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.IgnoreCase).GetValue(obj)
+    End Function
+
+    Friend Function Campo(Of T)(obj As Object, nome As String) As T
+        Dim f = obj.GetType().GetField(nome, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.IgnoreCase)
+        If f IsNot Nothing Then Return CType(f.GetValue(obj), T)
+        Return CType(obj.GetType().GetProperty(nome, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.IgnoreCase).GetValue(obj), T)
+    End Function
+
+    ''' <summary>Carrega num botão como o utilizador (dispara o Click).</summary>
+    Friend Sub Clica(botao As Object)
+        GetType(WF.Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(botao, New Object() {EventArgs.Empty})
+    End Sub
+
+    Friend Function TextoDe(c As WF.Control) As String
+        Dim s = c.Text
+        For Each f As WF.Control In c.Controls
+            s &= " " & TextoDe(f)
+        Next
+        Return s
+    End Function
+
+    Friend Function Escalar(sql As String, ParamArray valores As Object()) As Object
+        Using c As New Npgsql.NpgsqlConnection(Faturacao.Web.ApplicationHelper.GetCnnStrIdent())
+            c.Open()
+            Using cmd As New Npgsql.NpgsqlCommand(sql, c)
+                For i = 0 To valores.Length - 1
+                    cmd.Parameters.AddWithValue("p" & i, valores(i))
+                Next
+                Return cmd.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
+End Module
