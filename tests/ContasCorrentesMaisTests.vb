@@ -329,7 +329,8 @@ Partial Public Class ContasCorrentesTests
         Dim srvMb As New Faturacao.DBASE.Services.Multibanco.ConfigMultibancoService()
         Dim cfg As New Faturacao.DBASE.Models.Multibanco.ConfigMultibanco With {.Servicename = "IFTHENPAY", .Ativo = True}
         cfg.SerializeModel(New Faturacao.ExternalServices.Multibanco.IFTHENPAYConfigNew With {.Entidade = "11249", .Subentidade = "123"})
-        Dim idCfg = srvMb.SaveConfiguracao(cfg, "testes")
+        Dim original = CStr(Escalar("SELECT coalesce(json_agg(json_build_array(id, ativo, dados)), '[]')::text FROM configmultibanco"))
+        srvMb.SaveConfiguracao(cfg, "testes")
         Try
             Dim fa = Fatura(NovoNif(), "Cliente Multibanco", 26D)
             Assert.True(srvMb.GetService().CriaReferencias(New List(Of DocumentosHistorico) From {New DocumentosHistorico With {.Iddoc = fa.IDdoc}}, "testes", Nothing).Success)
@@ -348,7 +349,9 @@ Partial Public Class ContasCorrentesTests
             Janelas(Of Faturacao.Web.JReciboPagamentoMB)(Sub(j) Clica(Campo(Of WF.Control)(j, "BtGravar")), Sub() Clica(Campo(Of WF.Control)(mb, "Button1")))
             Assert.True(0D = CDec(Escalar("SELECT valor_pendente FROM ws_documentos WHERE id_doc = @p0", fa.IDdoc)), String.Join(" | ", _textos))
         Finally
-            Escalar("DELETE FROM configmultibanco WHERE id = @p0", idCfg)
+            ' as configurações dos serviços de pagamento da escola ficam como estavam
+            Escalar("DELETE FROM configmultibanco WHERE id NOT IN (SELECT (x.value->>0)::int FROM json_array_elements(@p0::json) x)", original)
+            Escalar("UPDATE configmultibanco c SET ativo = (x.value->>1)::boolean, dados = x.value->>2 FROM json_array_elements(@p0::json) x WHERE c.id = (x.value->>0)::int", original)
         End Try
     End Sub
 
