@@ -8,6 +8,7 @@ Imports WF = System.Windows.Forms
 
 ' Abre o menu de configuração pelo arranque (com a entrada dada) e conduz os seus ecrãs; base das classes de testes deste menu.
 Public MustInherit Class TestesDoMenuConfiguracao
+    Implements IDisposable
 
     Protected ReadOnly _janela As WF.Form
     Protected ReadOnly _menu As WF.Control
@@ -18,6 +19,10 @@ Public MustInherit Class TestesDoMenuConfiguracao
         _janela = CType(Host.Programa.AbreEntrada(entrada), WF.Form)
         _janela.Show()
         _menu = Procura(Of WF.Control)(_janela, "MenuConfiguracao1")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        _janela.Close()
     End Sub
 
 #Region "Ajudas"

@@ -10,6 +10,7 @@ Imports Xunit
 Imports WF = System.Windows.Forms
 
 Partial Public Class ContasCorrentesTests
+    Implements IDisposable
 
     Private Shared ReadOnly Cnn As String = System.Configuration.ConfigurationManager.ConnectionStrings("IdentificacaoCnnStr").ConnectionString
     Private ReadOnly _menu As Faturacao.Web.MenuContasCorrentes
@@ -22,6 +23,10 @@ Partial Public Class ContasCorrentesTests
         _janela = TryCast(ecra, WF.Form)
         _janela.Show()
         _menu = Procura(Of Faturacao.Web.MenuContasCorrentes)(_janela)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        _janela.Close()
     End Sub
 
 #Region "Ajudas"

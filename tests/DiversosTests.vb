@@ -7,12 +7,17 @@ Imports Xunit
 Imports WF = System.Windows.Forms
 
 Public Class DiversosTests
+    Implements IDisposable
 
     Private ReadOnly _textos As New List(Of String)
     Private _janela As WF.Form
 
     Public Sub New()
         Host.Programa.CriaContexto()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If _janela IsNot Nothing Then _janela.Close()
     End Sub
 
 #Region "Ajudas"
