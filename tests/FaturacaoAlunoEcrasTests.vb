@@ -92,4 +92,20 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
+    ' C10: a fatura-recibo emitida pela agenda ("F", tipo FR) fica liquidada no ato e aparece na lista de recibos ("R" > JLiquidacoes).
+    <Fact>
+    Public Sub C10_ListaAFaturaReciboNosRecibosDaAgenda()
+        Dim descr = "Visita de estudo " & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim ids As New List(Of String)
+        Using resp As New Respondedor()
+            resp.Acoes("JLiquidacoes") = Sub(f) ids.AddRange(CType(Ctl(f, "DGLiquidacoes"), WF.DataGridView).Rows.Cast(Of WF.DataGridViewRow)().Select(Function(r) CStr(r.Tag.Id)))
+            Dim lg = Ctl(AbreSeparador(AbreMenu(idAluno:=3), 1), "LAgenda1")
+            CriaLinha(resp, lg, descr)
+            FaturaLinhasLAgenda(resp, lg, "FR")
+            Clica(Ctl(lg, "BtRecibos"))
+            Espera()
+            Assert.Contains(LinhasComDescricao(descr, 3).Single().IDdoc, ids)
+        End Using
+    End Sub
+
 End Class

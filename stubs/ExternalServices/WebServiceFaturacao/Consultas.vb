@@ -282,6 +282,13 @@ Namespace ExternalServices.WebServiceFaturacao
                 Preenche(liq, "TotalDocumento", rec.TotalDocumento)
                 Preenche(liq, "CodEntidade", rec.Cliente.CodEntidade)
                 Preenche(liq, "Nif", rec.Cliente.Nif)
+                Preenche(liq, "IdRecibo", rec.IDdoc)
+                Preenche(liq, "Valor", rec.TotalDocumento)
+                Preenche(liq, "NIF", rec.Cliente.Nif)
+                Preenche(liq, "Entidade", rec.Cliente.CodEntidade)
+                Preenche(liq, "NomeCli", rec.Cliente.Nome)
+                Preenche(liq, "ModoPag", rec.ModoPag)
+                Preenche(liq, "Obs", rec.Obs)
                 Dim drO As Object = dr
                 drO.Recibo = liq
                 dr.LinhaRecibo = LinhasLiquidacao(New List(Of String) From {idRec})

@@ -225,6 +225,10 @@ Namespace ExternalServices.WebServiceFaturacao
                     Liquida(id, grupo.Key, grupo.Sum(Function(x) x.Total))
                 Next
             End If
+            ' Fatura-recibo (paga no ato): fica liquidada por si própria, e o recibo que a liquida é o próprio documento
+            If EPagoNoAto(tipo) AndAlso tipo.ToUpper() <> "PF" AndAlso total > 0 Then
+                BdX("INSERT INTO ws_liquidacoes (id_recibo, id_doc, valor_recebido, valor_pendente) VALUES (@r, @r, @v, @v)", Par("r", id), Par("v", total))
+            End If
 
             Return Le(id)
         End Function
@@ -314,7 +318,7 @@ Namespace ExternalServices.WebServiceFaturacao
             Dim doc = Le(idDoc)
             If doc Is Nothing Then msg = "O documento não existe." : Return False
             If CBool(doc.Anulado) Then msg = "O documento " & Descricao(doc) & " já está anulado." : Return False
-            Dim liq = BdQ("SELECT l.id_recibo FROM ws_liquidacoes l JOIN ws_documentos r ON r.id_doc = l.id_recibo WHERE l.id_doc = @id AND NOT l.anulada AND NOT r.anulado",
+            Dim liq = BdQ("SELECT l.id_recibo FROM ws_liquidacoes l JOIN ws_documentos r ON r.id_doc = l.id_recibo WHERE l.id_doc = @id AND l.id_recibo <> l.id_doc AND NOT l.anulada AND NOT r.anulado",
                         Par("id", idDoc))
             If liq.Rows.Count > 0 Then
                 msg = "O documento " & Descricao(doc) & " tem liquidações. Anule primeiro os recibos ou notas de crédito que o liquidam."
