@@ -1032,4 +1032,57 @@ Public Class VendasTests
         Assert.True(CLng(Valor("SELECT count(*) FROM ws_documentos d JOIN ws_linhas_documento l ON l.id_doc = d.id_doc WHERE d.nif = @p AND l.descricao = 'Caderno' AND d.data_doc = current_date", "123456789")) > 0)
     End Sub
 
+    ' J2: nos resultados de uma emissão, "Gerar referências" abre as notas de pagamento emitidas (JDocumentosReferMultibanco)
+    ' e cria a referência Multibanco das escolhidas, pela entidade de pagamento configurada.
+    <Fact>
+    Public Sub ResultadosGeramReferenciasMultibancoDasNotasDePagamento()
+        Dim srvMb As New Faturacao.DBASE.Services.Multibanco.ConfigMultibancoService()
+        Dim cfg As New Faturacao.DBASE.Models.Multibanco.ConfigMultibanco With {.Servicename = "IFTHENPAY", .Ativo = True}
+        cfg.SerializeModel(New Faturacao.ExternalServices.Multibanco.IFTHENPAYConfigNew With {.Entidade = "11249", .Subentidade = "123"})
+        Dim idCfg = srvMb.SaveConfiguracao(cfg, "testes")
+        Dim msg As String = ""
+        Call New WsFaturacaoClientes(Nothing).GuardarCliente(New DadosCliente With {.Nif = "123456789", .Nome = "Mãe da Carla"}, msg)
+        Dim ids As New List(Of String)
+        Try
+            Separador(Procura(Of WF.TabControl)(_menu, "TabControl1"), "TabVendas")
+            Dim venda = Procura(Of Faturacao.Web.EmitirDocumentosVenda)(_menu)
+            Ao(Of Faturacao.Web.JListaClientes)(Sub(l)
+                                                    Dim g = Procura(Of WF.DataGridView)(l, "DGClientes")
+                                                    g.CurrentCell = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) Campo(Of String)(r.Tag, "Nif") = "123456789").Cells.Cast(Of WF.DataGridViewCell)().First(Function(c) c.Visible)
+                                                    Clica(Procura(Of WF.Button)(l, "BtAplicar"))
+                                                End Sub)
+            Ao(Of Faturacao.Web.JDadosLinhaDocumento)(Sub(d)
+                                                          d.Activate()
+                                                          Procura(Of WF.ComboBox)(d, "cmbProdutos").Focus()
+                                                          Procura(Of WF.ComboBox)(d, "cmbProdutos").SelectedValue = New Faturacao.API.V1.ArtigosServicos(Faturacao.Web.ApplicationHelper.GetCnnStrIdent()).GetDcArtigos().Values.First(Function(a) a.Referencia = "MENSALIDADE").Id
+                                                          Procura(Of WF.TextBox)(d, "TxtValor").Text = "250"
+                                                          Procura(Of WF.ComboBox)(d, "CmbIVA").SelectedValue = 0
+                                                          Clica(Procura(Of WF.Button)(d, "BtGravar"))
+                                                      End Sub)
+            Ao(Of Faturacao.Web.MyYesOrNoMessageBox)(Sub(m) Clica(Procura(Of WF.Button)(m, "btnSim")))
+            Ao(Of Faturacao.Web.JResultadosFaturacao)(Sub(r)
+                                                          For Each l As WF.DataGridViewRow In Procura(Of WF.DataGridView)(r, "DGResultados").Rows : l.Cells("dgChkSelDoc").Value = True : Next
+                                                          Clica(Procura(Of WF.Button)(r, "btGerarRefe"))
+                                                      End Sub)
+            Ao(Of Faturacao.Web.JDocumentosReferMultibanco)(Sub(j)
+                                                                For Each l As WF.DataGridViewRow In Procura(Of WF.DataGridView)(j, "DGDocumentos").Rows
+                                                                    ids.Add(CType(l.Tag, DocumentosHistorico).Iddoc) : l.Cells("dgChkSel").Value = True
+                                                                Next
+                                                                Clica(Procura(Of WF.Button)(j, "btCriar"))
+                                                            End Sub)
+            Avisos(Sub()
+                       Clica(Procura(Of WF.Button)(venda, "btProcurarCliente"))
+                       Clica(Procura(Of WF.Button)(venda, "btAdicionarLinha"))
+                       Procura(Of WF.ComboBox)(venda, "CmbTipoDoc").SelectedValue = "NP"
+                       Dim series = Procura(Of WF.ComboBox)(venda, "cmbSerie")
+                       series.SelectedIndex = series.FindString("A")
+                       Clica(Procura(Of WF.Button)(venda, "BtEmitir"))
+                   End Sub)
+        Finally
+            Escalar("DELETE FROM configmultibanco WHERE id = @p0", idCfg)
+        End Try
+        Assert.True(ids.Count = 1, String.Join(" | ", _textos))
+        Assert.Equal(1L, CLng(Valor("SELECT count(*) FROM ws_referencias_mb m JOIN ws_documentos d ON d.id_doc = m.id_doc WHERE d.tipo_doc = 'NP' AND m.id_doc = @p AND NOT m.cancelada", ids(0))))
+    End Sub
+
 End Class

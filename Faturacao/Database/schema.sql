@@ -261,6 +261,7 @@ INSERT INTO ws_series (tipo_doc, serie, descricao) VALUES
  ('RE', 'A', 'Série A de recibos'),
  ('RA', 'A', 'Série A de recibos de adiantamento'),
  ('NL', 'A', 'Série A de notas de lançamento'),
+ ('NP', 'A', 'Série A de notas de pagamento'),
  ('ES', 'A', 'Série A de estornos'),
  ('REQ', 'A', 'Série A de requisições internas')
 ON CONFLICT (tipo_doc, serie) DO NOTHING;
