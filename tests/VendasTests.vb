@@ -1036,6 +1036,8 @@ Public Class VendasTests
     ' e cria a referência Multibanco das escolhidas, pela entidade de pagamento configurada.
     <Fact>
     Public Sub ResultadosGeramReferenciasMultibancoDasNotasDePagamento()
+        ' A escola configura a entidade de pagamento (a IfThenPay dos dados de demonstração, reposta no fim).
+        Dim antes = Escalar("SELECT dados FROM configmultibanco WHERE classname = 'IFTHENPAYConfigNew'")
         Dim srvMb As New Faturacao.DBASE.Services.Multibanco.ConfigMultibancoService()
         Dim cfg As New Faturacao.DBASE.Models.Multibanco.ConfigMultibanco With {.Servicename = "IFTHENPAY", .Ativo = True}
         cfg.SerializeModel(New Faturacao.ExternalServices.Multibanco.IFTHENPAYConfigNew With {.Entidade = "11249", .Subentidade = "123"})
@@ -1079,7 +1081,7 @@ Public Class VendasTests
                        Clica(Procura(Of WF.Button)(venda, "BtEmitir"))
                    End Sub)
         Finally
-            Escalar("DELETE FROM configmultibanco WHERE id = @p0", idCfg)
+            If antes Is Nothing Then Escalar("DELETE FROM configmultibanco WHERE id = @p0", idCfg) Else Escalar("UPDATE configmultibanco SET ativo = false, dados = @p0 WHERE id = @p1", antes, idCfg)
         End Try
         Assert.True(ids.Count = 1, String.Join(" | ", _textos))
         Assert.Equal(1L, CLng(Valor("SELECT count(*) FROM ws_referencias_mb m JOIN ws_documentos d ON d.id_doc = m.id_doc WHERE d.tipo_doc = 'NP' AND m.id_doc = @p AND NOT m.cancelada", ids(0))))
