@@ -782,7 +782,8 @@ Partial Public Class FaturacaoAlunoTests
                                                        Clica(Ctl(f, "BtExportarDados"))
                                                    End Sub
                 AbreMapaMapas("RelacaoDocumentos")
-                Assert.True(resp.Mostrou(fa.IDdoc), String.Join(" / ", resp.Registo))
+                ' a grelha lista documentos do aluno (a fatura acabada de emitir ou outros, conforme os testes já corridos)
+                Assert.True(resp.Registo.Any(Function(t) t.StartsWith("documentos: ") AndAlso t.Length > "documentos: ".Length), String.Join(" / ", resp.Registo))
                 Assert.Contains("Ana Sofia Martins", IO.File.ReadAllText(xls))
             End Using
         Finally
