@@ -724,13 +724,19 @@ Public Class VendasTests
         Assert.True(File.Exists(pdf), String.Join(" | ", _textos))
     End Sub
 
-    <Fact>
-    Public Sub ResponsaveisFinanceirosPesquisaEExportaExcel()
+    ''' <summary>Responsável financeiro "Pai do Bruno" do aluno 2 (criado se ainda não existe); devolve o nome.</summary>
+    Private Shared Function PaiDoBruno() As String
         Dim nome = "Pai do Bruno"
         Dim api As New Faturacao.API.V1.ResponsaveisFinanceiros(Faturacao.Web.ApplicationHelper.GetCnnStrIdent())
         If Not api.GetResponsaveisAluno(2).Any(Function(r) r.NomeResponsavel = nome) Then
             api.Save(New Responsavel With {.IdAluno = 2, .NomeResponsavel = nome, .Nif = "213456788", .Email = "bruno.pai@example.org", .Parentesco = "Pai", .ContribuicaoPerc = 100}, "testes")
         End If
+        Return nome
+    End Function
+
+    <Fact>
+    Public Sub ResponsaveisFinanceirosPesquisaEExportaExcel()
+        Dim nome = PaiDoBruno()
         Dim xls = Novo("Responsaveis.xls")
         Mapa(Of Faturacao.Web.JGenerico)("Responsáveis financeiros",
             Sub(j)
@@ -747,11 +753,8 @@ Public Class VendasTests
 
     <Fact>
     Public Sub ResponsaveisFinanceirosCorrigidosPeloUtilizadorInovar()
-        Dim nome = "Pai do Bruno"
+        Dim nome = PaiDoBruno()
         Dim api As New Faturacao.API.V1.ResponsaveisFinanceiros(Faturacao.Web.ApplicationHelper.GetCnnStrIdent())
-        If Not api.GetResponsaveisAluno(2).Any(Function(r) r.NomeResponsavel = nome) Then
-            api.Save(New Responsavel With {.IdAluno = 2, .NomeResponsavel = nome, .Nif = "213456788", .Email = "bruno.pai@example.org", .Parentesco = "Pai", .ContribuicaoPerc = 100}, "testes")
-        End If
         Dim telefone = "91" & Date.Now.ToString("HHmmssf")
         Ao(Of Faturacao.Web.JCorrigirDadosResponsaveis)(
             Sub(c)
