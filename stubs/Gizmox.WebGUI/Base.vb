@@ -1,30 +1,30 @@
-' Substituto do Visual WebGUI (Gizmox) sobre System.Windows.Forms.
-' Tipos de base: no WebGUI Component e Control são as classes de base de todos os controlos; aqui cada
-' controlo herda o do WinForms com o mesmo nome, por isso Component, Control e DataGridViewBand são
-' interfaces que todos os controlos do WebGUI implementam (conversões, matrizes e restrições genéricas).
+' Stand-in for Visual WebGUI (Gizmox) on System.Windows.Forms.
+' Base types: in WebGUI, Component and Control are the base classes of all controls. Here each control
+' inherits the WinForms control of the same name, so Component, Control and DataGridViewBand are
+' interfaces that every WebGUI control implements (for conversions, arrays and generic constraints).
 Imports System.Drawing
 Imports WF = System.Windows.Forms
 
 Namespace Gizmox.WebGUI.Forms
 
-    ''' <summary>O que um componente do WebGUI tem (e o WinForms não).</summary>
+    ''' <summary>What a WebGUI component has and WinForms lacks.</summary>
     Public Interface Component
         Property AllowDrag As Boolean
         Property CustomTemplate As String
     End Interface
 
-    ''' <summary>Um controlo do WebGUI: os membros do controlo do WinForms que o código usa e a borda do WebGUI.</summary>
+    ''' <summary>A WebGUI control: the WinForms control members the code uses, plus the WebGUI border.</summary>
     Partial Public Interface Control
         Inherits Component
-        ' Os membros estão em Comum.vb.
+        ' The members are in Comum.vb.
     End Interface
 
-    ''' <summary>Linha ou coluna de uma grelha.</summary>
+    ''' <summary>Row or column of a grid.</summary>
     Public Interface DataGridViewBand
         Property DefaultHeaderCellType As Type
     End Interface
 
-    ''' <summary>Cor da borda de um controlo (só do WebGUI).</summary>
+    ''' <summary>Border color of a control (WebGUI only).</summary>
     Public Class BorderColor
         Public Sub New(cor As Color)
             Me.Color = cor
@@ -37,7 +37,7 @@ Namespace Gizmox.WebGUI.Forms
         End Operator
     End Class
 
-    ''' <summary>Largura da borda de um controlo (só do WebGUI).</summary>
+    ''' <summary>Border width of a control (WebGUI only).</summary>
     Public Class BorderWidth
         Public Sub New(largura As Integer)
             Me.Width = largura
@@ -50,7 +50,7 @@ Namespace Gizmox.WebGUI.Forms
         End Operator
     End Class
 
-    ''' <summary>Margens interiores/exteriores; passa-se às propriedades Padding e Margin do WinForms.</summary>
+    ''' <summary>Padding and margins, passed to the WinForms Padding and Margin properties.</summary>
     Public Structure Padding
         Private ReadOnly _p As WF.Padding
 
@@ -71,7 +71,7 @@ Namespace Gizmox.WebGUI.Forms
         End Operator
     End Structure
 
-    ''' <summary>Cursores do WebGUI: os do WinForms.</summary>
+    ''' <summary>WebGUI cursors are the WinForms ones.</summary>
     Public NotInheritable Class Cursors
         Private Sub New()
         End Sub
@@ -101,7 +101,7 @@ Namespace Gizmox.WebGUI.Forms
         End Property
     End Class
 
-    ''' <summary>Desenho da borda do WebGUI (cor e largura) nos controlos que se pintam a si próprios.</summary>
+    ''' <summary>Draws the WebGUI border (color and width) on controls that paint themselves.</summary>
     Friend Module Bordas
         Friend Sub Desenha(g As Graphics, area As Rectangle, cor As BorderColor, largura As BorderWidth, estilo As WF.BorderStyle)
             If cor Is Nothing OrElse estilo = WF.BorderStyle.None Then Exit Sub

@@ -1,6 +1,6 @@
-' Substituto do Visual WebGUI (Gizmox) sobre System.Windows.Forms.
-' Membros do WebGUI comuns a todos os controlos e a interface Control (cada membro da interface passa ao do WinForms:
-' os que só leem ou chamam, uma vez no módulo MembrosControl; os que também se escrevem, em cada classe).
+' Stand-in for Visual WebGUI (Gizmox) on System.Windows.Forms.
+' WebGUI members common to all controls, and the Control interface. Each interface member passes to the
+' WinForms one: read-only members and calls once in the MembrosControl module, writable ones in each class.
 Imports System.Drawing
 Imports WF = System.Windows.Forms
 
@@ -16,8 +16,8 @@ Namespace Gizmox.WebGUI.Forms
     End Interface
 
     ''' <summary>
-    ''' Os membros da interface Control que só leem ou chamam o controlo do WinForms: iguais em todos os controlos,
-    ''' por isso estão aqui uma só vez (as propriedades que também se escrevem ficam em cada classe, abaixo).
+    ''' The Control interface members that only read or call the WinForms control. They are the same for all
+    ''' controls, so they are here once. Writable properties are in each class below.
     ''' </summary>
     Public Module MembrosControl
         <System.Runtime.CompilerServices.Extension>
@@ -48,7 +48,7 @@ Namespace Gizmox.WebGUI.Forms
         Public Sub Dispose(c As Control)
             DirectCast(c, WF.Control).Dispose()
         End Sub
-        ''' <summary>No browser retira as ações do cliente; no ambiente de trabalho não há nenhuma.</summary>
+        ''' <summary>Removes the client actions in the browser. The desktop has none.</summary>
         <System.Runtime.CompilerServices.Extension>
         Public Sub UnregisterClientAction(c As Control)
         End Sub
@@ -57,16 +57,16 @@ Namespace Gizmox.WebGUI.Forms
     Partial Public Class Form
         Implements Control
 
-        ''' <summary>Arrastar no browser (sem efeito no ambiente de trabalho).</summary>
+        ''' <summary>Dragging in the browser (no effect on the desktop).</summary>
         Public Property AllowDrag As Boolean Implements Component.AllowDrag
-        ''' <summary>Nomes dos estilos do programa a aplicar ao controlo.</summary>
+        ''' <summary>Names of the program's styles to apply to the control.</summary>
         Public Property CustomTemplate As String Implements Component.CustomTemplate
         Public Property CustomStyle As String
 
         Private _borderColor As BorderColor
         Private _borderWidth As BorderWidth
 
-        ''' <summary>Cor da borda (desenhada pelos controlos que se pintam a si próprios).</summary>
+        ''' <summary>Border color (drawn by controls that paint themselves).</summary>
         Public Property BorderColor As BorderColor Implements Control.BorderColor
             Get
                 Return _borderColor
@@ -77,7 +77,7 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>Largura da borda.</summary>
+        ''' <summary>Border width.</summary>
         Public Property BorderWidth As BorderWidth
             Get
                 Return _borderWidth
@@ -133,16 +133,16 @@ Namespace Gizmox.WebGUI.Forms
     Partial Public Class UserControl
         Implements Control
 
-        ''' <summary>Arrastar no browser (sem efeito no ambiente de trabalho).</summary>
+        ''' <summary>Dragging in the browser (no effect on the desktop).</summary>
         Public Property AllowDrag As Boolean Implements Component.AllowDrag
-        ''' <summary>Nomes dos estilos do programa a aplicar ao controlo.</summary>
+        ''' <summary>Names of the program's styles to apply to the control.</summary>
         Public Property CustomTemplate As String Implements Component.CustomTemplate
         Public Property CustomStyle As String
 
         Private _borderColor As BorderColor
         Private _borderWidth As BorderWidth
 
-        ''' <summary>Cor da borda (desenhada pelos controlos que se pintam a si próprios).</summary>
+        ''' <summary>Border color (drawn by controls that paint themselves).</summary>
         Public Property BorderColor As BorderColor Implements Control.BorderColor
             Get
                 Return _borderColor
@@ -153,7 +153,7 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>Largura da borda.</summary>
+        ''' <summary>Border width.</summary>
         Public Property BorderWidth As BorderWidth
             Get
                 Return _borderWidth
@@ -209,16 +209,16 @@ Namespace Gizmox.WebGUI.Forms
     Partial Public Class Button
         Implements Control
 
-        ''' <summary>Arrastar no browser (sem efeito no ambiente de trabalho).</summary>
+        ''' <summary>Dragging in the browser (no effect on the desktop).</summary>
         Public Property AllowDrag As Boolean Implements Component.AllowDrag
-        ''' <summary>Nomes dos estilos do programa a aplicar ao controlo.</summary>
+        ''' <summary>Names of the program's styles to apply to the control.</summary>
         Public Property CustomTemplate As String Implements Component.CustomTemplate
         Public Property CustomStyle As String
 
         Private _borderColor As BorderColor
         Private _borderWidth As BorderWidth
 
-        ''' <summary>Cor da borda (desenhada pelos controlos que se pintam a si próprios).</summary>
+        ''' <summary>Border color (drawn by controls that paint themselves).</summary>
         Public Property BorderColor As BorderColor Implements Control.BorderColor
             Get
                 Return _borderColor
@@ -229,7 +229,7 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>Largura da borda.</summary>
+        ''' <summary>Border width.</summary>
         Public Property BorderWidth As BorderWidth
             Get
                 Return _borderWidth
@@ -285,16 +285,16 @@ Namespace Gizmox.WebGUI.Forms
     Partial Public Class Label
         Implements Control
 
-        ''' <summary>Arrastar no browser (sem efeito no ambiente de trabalho).</summary>
+        ''' <summary>Dragging in the browser (no effect on the desktop).</summary>
         Public Property AllowDrag As Boolean Implements Component.AllowDrag
-        ''' <summary>Nomes dos estilos do programa a aplicar ao controlo.</summary>
+        ''' <summary>Names of the program's styles to apply to the control.</summary>
         Public Property CustomTemplate As String Implements Component.CustomTemplate
         Public Property CustomStyle As String
 
         Private _borderColor As BorderColor
         Private _borderWidth As BorderWidth
 
-        ''' <summary>Cor da borda (desenhada pelos controlos que se pintam a si próprios).</summary>
+        ''' <summary>Border color (drawn by controls that paint themselves).</summary>
         Public Property BorderColor As BorderColor Implements Control.BorderColor
             Get
                 Return _borderColor
@@ -305,7 +305,7 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>Largura da borda.</summary>
+        ''' <summary>Border width.</summary>
         Public Property BorderWidth As BorderWidth
             Get
                 Return _borderWidth
@@ -361,16 +361,16 @@ Namespace Gizmox.WebGUI.Forms
     Partial Public Class TextBox
         Implements Control
 
-        ''' <summary>Arrastar no browser (sem efeito no ambiente de trabalho).</summary>
+        ''' <summary>Dragging in the browser (no effect on the desktop).</summary>
         Public Property AllowDrag As Boolean Implements Component.AllowDrag
-        ''' <summary>Nomes dos estilos do programa a aplicar ao controlo.</summary>
+        ''' <summary>Names of the program's styles to apply to the control.</summary>
         Public Property CustomTemplate As String Implements Component.CustomTemplate
         Public Property CustomStyle As String
 
         Private _borderColor As BorderColor
         Private _borderWidth As BorderWidth
 
-        ''' <summary>Cor da borda (desenhada pelos controlos que se pintam a si próprios).</summary>
+        ''' <summary>Border color (drawn by controls that paint themselves).</summary>
         Public Property BorderColor As BorderColor Implements Control.BorderColor
             Get
                 Return _borderColor
@@ -381,7 +381,7 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>Largura da borda.</summary>
+        ''' <summary>Border width.</summary>
         Public Property BorderWidth As BorderWidth
             Get
                 Return _borderWidth
@@ -437,16 +437,16 @@ Namespace Gizmox.WebGUI.Forms
     Partial Public Class MaskedTextBox
         Implements Control
 
-        ''' <summary>Arrastar no browser (sem efeito no ambiente de trabalho).</summary>
+        ''' <summary>Dragging in the browser (no effect on the desktop).</summary>
         Public Property AllowDrag As Boolean Implements Component.AllowDrag
-        ''' <summary>Nomes dos estilos do programa a aplicar ao controlo.</summary>
+        ''' <summary>Names of the program's styles to apply to the control.</summary>
         Public Property CustomTemplate As String Implements Component.CustomTemplate
         Public Property CustomStyle As String
 
         Private _borderColor As BorderColor
         Private _borderWidth As BorderWidth
 
-        ''' <summary>Cor da borda (desenhada pelos controlos que se pintam a si próprios).</summary>
+        ''' <summary>Border color (drawn by controls that paint themselves).</summary>
         Public Property BorderColor As BorderColor Implements Control.BorderColor
             Get
                 Return _borderColor
@@ -457,7 +457,7 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>Largura da borda.</summary>
+        ''' <summary>Border width.</summary>
         Public Property BorderWidth As BorderWidth
             Get
                 Return _borderWidth
@@ -513,16 +513,16 @@ Namespace Gizmox.WebGUI.Forms
     Partial Public Class ComboBox
         Implements Control
 
-        ''' <summary>Arrastar no browser (sem efeito no ambiente de trabalho).</summary>
+        ''' <summary>Dragging in the browser (no effect on the desktop).</summary>
         Public Property AllowDrag As Boolean Implements Component.AllowDrag
-        ''' <summary>Nomes dos estilos do programa a aplicar ao controlo.</summary>
+        ''' <summary>Names of the program's styles to apply to the control.</summary>
         Public Property CustomTemplate As String Implements Component.CustomTemplate
         Public Property CustomStyle As String
 
         Private _borderColor As BorderColor
         Private _borderWidth As BorderWidth
 
-        ''' <summary>Cor da borda (desenhada pelos controlos que se pintam a si próprios).</summary>
+        ''' <summary>Border color (drawn by controls that paint themselves).</summary>
         Public Property BorderColor As BorderColor Implements Control.BorderColor
             Get
                 Return _borderColor
@@ -533,7 +533,7 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>Largura da borda.</summary>
+        ''' <summary>Border width.</summary>
         Public Property BorderWidth As BorderWidth
             Get
                 Return _borderWidth
@@ -589,16 +589,16 @@ Namespace Gizmox.WebGUI.Forms
     Partial Public Class CheckBox
         Implements Control
 
-        ''' <summary>Arrastar no browser (sem efeito no ambiente de trabalho).</summary>
+        ''' <summary>Dragging in the browser (no effect on the desktop).</summary>
         Public Property AllowDrag As Boolean Implements Component.AllowDrag
-        ''' <summary>Nomes dos estilos do programa a aplicar ao controlo.</summary>
+        ''' <summary>Names of the program's styles to apply to the control.</summary>
         Public Property CustomTemplate As String Implements Component.CustomTemplate
         Public Property CustomStyle As String
 
         Private _borderColor As BorderColor
         Private _borderWidth As BorderWidth
 
-        ''' <summary>Cor da borda (desenhada pelos controlos que se pintam a si próprios).</summary>
+        ''' <summary>Border color (drawn by controls that paint themselves).</summary>
         Public Property BorderColor As BorderColor Implements Control.BorderColor
             Get
                 Return _borderColor
@@ -609,7 +609,7 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>Largura da borda.</summary>
+        ''' <summary>Border width.</summary>
         Public Property BorderWidth As BorderWidth
             Get
                 Return _borderWidth
@@ -665,16 +665,16 @@ Namespace Gizmox.WebGUI.Forms
     Partial Public Class CheckedListBox
         Implements Control
 
-        ''' <summary>Arrastar no browser (sem efeito no ambiente de trabalho).</summary>
+        ''' <summary>Dragging in the browser (no effect on the desktop).</summary>
         Public Property AllowDrag As Boolean Implements Component.AllowDrag
-        ''' <summary>Nomes dos estilos do programa a aplicar ao controlo.</summary>
+        ''' <summary>Names of the program's styles to apply to the control.</summary>
         Public Property CustomTemplate As String Implements Component.CustomTemplate
         Public Property CustomStyle As String
 
         Private _borderColor As BorderColor
         Private _borderWidth As BorderWidth
 
-        ''' <summary>Cor da borda (desenhada pelos controlos que se pintam a si próprios).</summary>
+        ''' <summary>Border color (drawn by controls that paint themselves).</summary>
         Public Property BorderColor As BorderColor Implements Control.BorderColor
             Get
                 Return _borderColor
@@ -685,7 +685,7 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>Largura da borda.</summary>
+        ''' <summary>Border width.</summary>
         Public Property BorderWidth As BorderWidth
             Get
                 Return _borderWidth
@@ -741,16 +741,16 @@ Namespace Gizmox.WebGUI.Forms
     Partial Public Class RadioButton
         Implements Control
 
-        ''' <summary>Arrastar no browser (sem efeito no ambiente de trabalho).</summary>
+        ''' <summary>Dragging in the browser (no effect on the desktop).</summary>
         Public Property AllowDrag As Boolean Implements Component.AllowDrag
-        ''' <summary>Nomes dos estilos do programa a aplicar ao controlo.</summary>
+        ''' <summary>Names of the program's styles to apply to the control.</summary>
         Public Property CustomTemplate As String Implements Component.CustomTemplate
         Public Property CustomStyle As String
 
         Private _borderColor As BorderColor
         Private _borderWidth As BorderWidth
 
-        ''' <summary>Cor da borda (desenhada pelos controlos que se pintam a si próprios).</summary>
+        ''' <summary>Border color (drawn by controls that paint themselves).</summary>
         Public Property BorderColor As BorderColor Implements Control.BorderColor
             Get
                 Return _borderColor
@@ -761,7 +761,7 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>Largura da borda.</summary>
+        ''' <summary>Border width.</summary>
         Public Property BorderWidth As BorderWidth
             Get
                 Return _borderWidth
@@ -817,16 +817,16 @@ Namespace Gizmox.WebGUI.Forms
     Partial Public Class GroupBox
         Implements Control
 
-        ''' <summary>Arrastar no browser (sem efeito no ambiente de trabalho).</summary>
+        ''' <summary>Dragging in the browser (no effect on the desktop).</summary>
         Public Property AllowDrag As Boolean Implements Component.AllowDrag
-        ''' <summary>Nomes dos estilos do programa a aplicar ao controlo.</summary>
+        ''' <summary>Names of the program's styles to apply to the control.</summary>
         Public Property CustomTemplate As String Implements Component.CustomTemplate
         Public Property CustomStyle As String
 
         Private _borderColor As BorderColor
         Private _borderWidth As BorderWidth
 
-        ''' <summary>Cor da borda (desenhada pelos controlos que se pintam a si próprios).</summary>
+        ''' <summary>Border color (drawn by controls that paint themselves).</summary>
         Public Property BorderColor As BorderColor Implements Control.BorderColor
             Get
                 Return _borderColor
@@ -837,7 +837,7 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>Largura da borda.</summary>
+        ''' <summary>Border width.</summary>
         Public Property BorderWidth As BorderWidth
             Get
                 Return _borderWidth
@@ -893,16 +893,16 @@ Namespace Gizmox.WebGUI.Forms
     Partial Public Class Panel
         Implements Control
 
-        ''' <summary>Arrastar no browser (sem efeito no ambiente de trabalho).</summary>
+        ''' <summary>Dragging in the browser (no effect on the desktop).</summary>
         Public Property AllowDrag As Boolean Implements Component.AllowDrag
-        ''' <summary>Nomes dos estilos do programa a aplicar ao controlo.</summary>
+        ''' <summary>Names of the program's styles to apply to the control.</summary>
         Public Property CustomTemplate As String Implements Component.CustomTemplate
         Public Property CustomStyle As String
 
         Private _borderColor As BorderColor
         Private _borderWidth As BorderWidth
 
-        ''' <summary>Cor da borda (desenhada pelos controlos que se pintam a si próprios).</summary>
+        ''' <summary>Border color (drawn by controls that paint themselves).</summary>
         Public Property BorderColor As BorderColor Implements Control.BorderColor
             Get
                 Return _borderColor
@@ -913,7 +913,7 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>Largura da borda.</summary>
+        ''' <summary>Border width.</summary>
         Public Property BorderWidth As BorderWidth
             Get
                 Return _borderWidth
@@ -969,16 +969,16 @@ Namespace Gizmox.WebGUI.Forms
     Partial Public Class FlowLayoutPanel
         Implements Control
 
-        ''' <summary>Arrastar no browser (sem efeito no ambiente de trabalho).</summary>
+        ''' <summary>Dragging in the browser (no effect on the desktop).</summary>
         Public Property AllowDrag As Boolean Implements Component.AllowDrag
-        ''' <summary>Nomes dos estilos do programa a aplicar ao controlo.</summary>
+        ''' <summary>Names of the program's styles to apply to the control.</summary>
         Public Property CustomTemplate As String Implements Component.CustomTemplate
         Public Property CustomStyle As String
 
         Private _borderColor As BorderColor
         Private _borderWidth As BorderWidth
 
-        ''' <summary>Cor da borda (desenhada pelos controlos que se pintam a si próprios).</summary>
+        ''' <summary>Border color (drawn by controls that paint themselves).</summary>
         Public Property BorderColor As BorderColor Implements Control.BorderColor
             Get
                 Return _borderColor
@@ -989,7 +989,7 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>Largura da borda.</summary>
+        ''' <summary>Border width.</summary>
         Public Property BorderWidth As BorderWidth
             Get
                 Return _borderWidth
@@ -1045,16 +1045,16 @@ Namespace Gizmox.WebGUI.Forms
     Partial Public Class SplitContainer
         Implements Control
 
-        ''' <summary>Arrastar no browser (sem efeito no ambiente de trabalho).</summary>
+        ''' <summary>Dragging in the browser (no effect on the desktop).</summary>
         Public Property AllowDrag As Boolean Implements Component.AllowDrag
-        ''' <summary>Nomes dos estilos do programa a aplicar ao controlo.</summary>
+        ''' <summary>Names of the program's styles to apply to the control.</summary>
         Public Property CustomTemplate As String Implements Component.CustomTemplate
         Public Property CustomStyle As String
 
         Private _borderColor As BorderColor
         Private _borderWidth As BorderWidth
 
-        ''' <summary>Cor da borda (desenhada pelos controlos que se pintam a si próprios).</summary>
+        ''' <summary>Border color (drawn by controls that paint themselves).</summary>
         Public Property BorderColor As BorderColor Implements Control.BorderColor
             Get
                 Return _borderColor
@@ -1065,7 +1065,7 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>Largura da borda.</summary>
+        ''' <summary>Border width.</summary>
         Public Property BorderWidth As BorderWidth
             Get
                 Return _borderWidth
@@ -1121,16 +1121,16 @@ Namespace Gizmox.WebGUI.Forms
     Partial Public Class TabControl
         Implements Control
 
-        ''' <summary>Arrastar no browser (sem efeito no ambiente de trabalho).</summary>
+        ''' <summary>Dragging in the browser (no effect on the desktop).</summary>
         Public Property AllowDrag As Boolean Implements Component.AllowDrag
-        ''' <summary>Nomes dos estilos do programa a aplicar ao controlo.</summary>
+        ''' <summary>Names of the program's styles to apply to the control.</summary>
         Public Property CustomTemplate As String Implements Component.CustomTemplate
         Public Property CustomStyle As String
 
         Private _borderColor As BorderColor
         Private _borderWidth As BorderWidth
 
-        ''' <summary>Cor da borda (desenhada pelos controlos que se pintam a si próprios).</summary>
+        ''' <summary>Border color (drawn by controls that paint themselves).</summary>
         Public Property BorderColor As BorderColor Implements Control.BorderColor
             Get
                 Return _borderColor
@@ -1141,7 +1141,7 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>Largura da borda.</summary>
+        ''' <summary>Border width.</summary>
         Public Property BorderWidth As BorderWidth
             Get
                 Return _borderWidth
@@ -1197,16 +1197,16 @@ Namespace Gizmox.WebGUI.Forms
     Partial Public Class TabPage
         Implements Control
 
-        ''' <summary>Arrastar no browser (sem efeito no ambiente de trabalho).</summary>
+        ''' <summary>Dragging in the browser (no effect on the desktop).</summary>
         Public Property AllowDrag As Boolean Implements Component.AllowDrag
-        ''' <summary>Nomes dos estilos do programa a aplicar ao controlo.</summary>
+        ''' <summary>Names of the program's styles to apply to the control.</summary>
         Public Property CustomTemplate As String Implements Component.CustomTemplate
         Public Property CustomStyle As String
 
         Private _borderColor As BorderColor
         Private _borderWidth As BorderWidth
 
-        ''' <summary>Cor da borda (desenhada pelos controlos que se pintam a si próprios).</summary>
+        ''' <summary>Border color (drawn by controls that paint themselves).</summary>
         Public Property BorderColor As BorderColor Implements Control.BorderColor
             Get
                 Return _borderColor
@@ -1217,7 +1217,7 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>Largura da borda.</summary>
+        ''' <summary>Border width.</summary>
         Public Property BorderWidth As BorderWidth
             Get
                 Return _borderWidth
@@ -1273,16 +1273,16 @@ Namespace Gizmox.WebGUI.Forms
     Partial Public Class DateTimePicker
         Implements Control
 
-        ''' <summary>Arrastar no browser (sem efeito no ambiente de trabalho).</summary>
+        ''' <summary>Dragging in the browser (no effect on the desktop).</summary>
         Public Property AllowDrag As Boolean Implements Component.AllowDrag
-        ''' <summary>Nomes dos estilos do programa a aplicar ao controlo.</summary>
+        ''' <summary>Names of the program's styles to apply to the control.</summary>
         Public Property CustomTemplate As String Implements Component.CustomTemplate
         Public Property CustomStyle As String
 
         Private _borderColor As BorderColor
         Private _borderWidth As BorderWidth
 
-        ''' <summary>Cor da borda (desenhada pelos controlos que se pintam a si próprios).</summary>
+        ''' <summary>Border color (drawn by controls that paint themselves).</summary>
         Public Property BorderColor As BorderColor Implements Control.BorderColor
             Get
                 Return _borderColor
@@ -1293,7 +1293,7 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>Largura da borda.</summary>
+        ''' <summary>Border width.</summary>
         Public Property BorderWidth As BorderWidth
             Get
                 Return _borderWidth
@@ -1349,16 +1349,16 @@ Namespace Gizmox.WebGUI.Forms
     Partial Public Class NumericUpDown
         Implements Control
 
-        ''' <summary>Arrastar no browser (sem efeito no ambiente de trabalho).</summary>
+        ''' <summary>Dragging in the browser (no effect on the desktop).</summary>
         Public Property AllowDrag As Boolean Implements Component.AllowDrag
-        ''' <summary>Nomes dos estilos do programa a aplicar ao controlo.</summary>
+        ''' <summary>Names of the program's styles to apply to the control.</summary>
         Public Property CustomTemplate As String Implements Component.CustomTemplate
         Public Property CustomStyle As String
 
         Private _borderColor As BorderColor
         Private _borderWidth As BorderWidth
 
-        ''' <summary>Cor da borda (desenhada pelos controlos que se pintam a si próprios).</summary>
+        ''' <summary>Border color (drawn by controls that paint themselves).</summary>
         Public Property BorderColor As BorderColor Implements Control.BorderColor
             Get
                 Return _borderColor
@@ -1369,7 +1369,7 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>Largura da borda.</summary>
+        ''' <summary>Border width.</summary>
         Public Property BorderWidth As BorderWidth
             Get
                 Return _borderWidth
@@ -1425,16 +1425,16 @@ Namespace Gizmox.WebGUI.Forms
     Partial Public Class DataGridView
         Implements Control
 
-        ''' <summary>Arrastar no browser (sem efeito no ambiente de trabalho).</summary>
+        ''' <summary>Dragging in the browser (no effect on the desktop).</summary>
         Public Property AllowDrag As Boolean Implements Component.AllowDrag
-        ''' <summary>Nomes dos estilos do programa a aplicar ao controlo.</summary>
+        ''' <summary>Names of the program's styles to apply to the control.</summary>
         Public Property CustomTemplate As String Implements Component.CustomTemplate
         Public Property CustomStyle As String
 
         Private _borderColor As BorderColor
         Private _borderWidth As BorderWidth
 
-        ''' <summary>Cor da borda (desenhada pelos controlos que se pintam a si próprios).</summary>
+        ''' <summary>Border color (drawn by controls that paint themselves).</summary>
         Public Property BorderColor As BorderColor Implements Control.BorderColor
             Get
                 Return _borderColor
@@ -1445,7 +1445,7 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>Largura da borda.</summary>
+        ''' <summary>Border width.</summary>
         Public Property BorderWidth As BorderWidth
             Get
                 Return _borderWidth
@@ -1501,16 +1501,16 @@ Namespace Gizmox.WebGUI.Forms
     Partial Public Class ListView
         Implements Control
 
-        ''' <summary>Arrastar no browser (sem efeito no ambiente de trabalho).</summary>
+        ''' <summary>Dragging in the browser (no effect on the desktop).</summary>
         Public Property AllowDrag As Boolean Implements Component.AllowDrag
-        ''' <summary>Nomes dos estilos do programa a aplicar ao controlo.</summary>
+        ''' <summary>Names of the program's styles to apply to the control.</summary>
         Public Property CustomTemplate As String Implements Component.CustomTemplate
         Public Property CustomStyle As String
 
         Private _borderColor As BorderColor
         Private _borderWidth As BorderWidth
 
-        ''' <summary>Cor da borda (desenhada pelos controlos que se pintam a si próprios).</summary>
+        ''' <summary>Border color (drawn by controls that paint themselves).</summary>
         Public Property BorderColor As BorderColor Implements Control.BorderColor
             Get
                 Return _borderColor
@@ -1521,7 +1521,7 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>Largura da borda.</summary>
+        ''' <summary>Border width.</summary>
         Public Property BorderWidth As BorderWidth
             Get
                 Return _borderWidth

@@ -1,6 +1,6 @@
-' Substituto do Visual WebGUI (Gizmox) sobre System.Windows.Forms.
-' Os controlos do WebGUI: cada um herda o do WinForms com o mesmo nome e acrescenta só o que o WebGUI
-' tem a mais e o programa usa (os membros comuns estão em Comum.vb).
+' Stand-in for Visual WebGUI (Gizmox) on System.Windows.Forms.
+' The WebGUI controls. Each inherits the WinForms control of the same name and adds only what WebGUI
+' has beyond it and the program uses. The common members are in Comum.vb.
 Imports System.ComponentModel
 Imports System.Drawing
 Imports System.Text.RegularExpressions
@@ -11,13 +11,13 @@ Namespace Gizmox.WebGUI.Forms
 
 #Region "Janelas"
 
-    ''' <summary>Janela. Uma janela mostrada com ShowDialog é modal; a função de retorno corre depois de fechar.</summary>
+    ''' <summary>Form. A form shown with ShowDialog is modal, and the callback runs after it closes.</summary>
     Partial Public Class Form
         Inherits WF.Form
 
         Private _borderStyle As BorderStyle = BorderStyle.None
 
-        ''' <summary>Borda desenhada à volta da área da janela (só do WebGUI).</summary>
+        ''' <summary>Border drawn around the form's area (WebGUI only).</summary>
         Public Property BorderStyle As BorderStyle
             Get
                 Return _borderStyle
@@ -47,8 +47,8 @@ Namespace Gizmox.WebGUI.Forms
         Private _libertarNoFim As Boolean
 
         ''' <summary>
-        ''' Mostra a janela modal. No WebGUI uma janela pode fechar-se e libertar-se (Close + Dispose) dentro do seu
-        ''' próprio clique; no WinForms isso deixaria o ciclo modal à espera, por isso a libertação fica para o fim do ciclo.
+        ''' Shows the form as modal. In WebGUI a form may close and dispose itself (Close + Dispose) inside its own
+        ''' click. In WinForms that would leave the modal loop waiting, so disposal waits until the loop ends.
         ''' </summary>
         Public Overloads Function ShowDialog() As WF.DialogResult
             _emDialogo = True
@@ -69,7 +69,7 @@ Namespace Gizmox.WebGUI.Forms
             MyBase.Dispose(disposing)
         End Sub
 
-        ''' <summary>Mostra a janela modal e, ao fechar, chama a função de retorno (com a janela como sender).</summary>
+        ''' <summary>Shows the form as modal and, when it closes, calls the callback with the form as sender.</summary>
         Public Overloads Function ShowDialog(aoFechar As EventHandler) As WF.DialogResult
             Dim r = ShowDialog()
             If aoFechar IsNot Nothing Then aoFechar(Me, EventArgs.Empty)
@@ -99,7 +99,7 @@ Namespace Gizmox.WebGUI.Forms
     Public Delegate Sub FormClosingEventHandler(sender As Object, e As FormClosingEventArgs)
     Public Delegate Sub FormClosedEventHandler(sender As Object, e As FormClosedEventArgs)
 
-    ''' <summary>Controlo composto.</summary>
+    ''' <summary>Composite control.</summary>
     Partial Public Class UserControl
         Inherits WF.UserControl
 
@@ -116,7 +116,7 @@ Namespace Gizmox.WebGUI.Forms
     Partial Public Class Panel
         Inherits WF.Panel
 
-        ''' <summary>Imagem de fundo dada por referência a recurso.</summary>
+        ''' <summary>Background image given as a resource reference.</summary>
         Public Shadows Property BackgroundImage As ResourceHandle
             Get
                 Return _fundo
@@ -150,14 +150,14 @@ Namespace Gizmox.WebGUI.Forms
         Inherits WF.TabControl
         Implements ISupportInitialize
 
-        ''' <summary>Os desenhadores do WebGUI iniciam o separador como componente inicializável; aqui não há nada a fazer.</summary>
+        ''' <summary>The WebGUI designers initialize the tab control as an initializable component. Nothing to do here.</summary>
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
         End Sub
 
         Public Sub EndInit() Implements ISupportInitialize.EndInit
         End Sub
 
-        ''' <summary>O separador escolhido.</summary>
+        ''' <summary>The selected tab.</summary>
         Public Property SelectedItem As WF.TabPage
             Get
                 Return SelectedTab
@@ -169,8 +169,8 @@ Namespace Gizmox.WebGUI.Forms
     End Class
 
     ''' <summary>
-    ''' Separador. No WebGUI um separador escondido (Visible = False, Hide) deixa de aparecer na barra
-    ''' de separadores; aqui é retirado do TabControl e volta a ser posto no seu lugar ao mostrar.
+    ''' Tab page. In WebGUI a hidden tab (Visible = False, Hide) disappears from the tab bar. Here it is
+    ''' removed from the TabControl and put back in its place when shown.
     ''' </summary>
     Partial Public Class TabPage
         Inherits WF.TabPage
@@ -221,7 +221,7 @@ Namespace Gizmox.WebGUI.Forms
         Private _fundo As ResourceHandle
         Private _borderStyle As BorderStyle = BorderStyle.Fixed3D
 
-        ''' <summary>Imagem do botão dada por referência a recurso.</summary>
+        ''' <summary>Button image given as a resource reference.</summary>
         Public Shadows Property Image As ResourceHandle
             Get
                 Return _imagem
@@ -232,7 +232,7 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>Imagem de fundo dada por referência a recurso.</summary>
+        ''' <summary>Background image given as a resource reference.</summary>
         Public Shadows Property BackgroundImage As ResourceHandle
             Get
                 Return _fundo
@@ -252,7 +252,7 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>Borda do botão (só do WebGUI): sem borda, o botão plano não tem contorno.</summary>
+        ''' <summary>Button border (WebGUI only). Without a border, a flat button has no outline.</summary>
         Public Property BorderStyle As BorderStyle
             Get
                 Return _borderStyle
@@ -281,7 +281,7 @@ Namespace Gizmox.WebGUI.Forms
         Inherits WF.RadioButton
     End Class
 
-    ''' <summary>Validação de uma caixa de texto por expressão regular (Validator do WebGUI).</summary>
+    ''' <summary>Regular expression check of a text box (the WebGUI Validator).</summary>
     Public Class TextBoxValidation
         Public Sub New(nome As String, expressao As String, mensagem As String)
             Me.Name = nome
@@ -293,13 +293,13 @@ Namespace Gizmox.WebGUI.Forms
         Public ReadOnly Property Expression As String
         Public ReadOnly Property Message As String
 
-        ''' <summary>Se o texto é válido.</summary>
+        ''' <summary>Whether the text is valid.</summary>
         Public Function IsValid(texto As String) As Boolean
             Return String.IsNullOrEmpty(Expression) OrElse Regex.IsMatch(If(texto, ""), Expression)
         End Function
     End Class
 
-    ''' <summary>Caixa de texto. EnterKeyDown dispara com a tecla Enter; o Validator assinala o texto inválido.</summary>
+    ''' <summary>Text box. EnterKeyDown fires on the Enter key, and the Validator marks invalid text.</summary>
     Partial Public Class TextBox
         Inherits WF.TextBox
 
@@ -308,7 +308,7 @@ Namespace Gizmox.WebGUI.Forms
 
         Public Event EnterKeyDown As KeyEventHandler
 
-        ''' <summary>Validação do texto: ao sair da caixa, um texto inválido fica assinalado com a mensagem.</summary>
+        ''' <summary>Text check: on leaving the box, invalid text is marked with the message.</summary>
         Public Property Validator As TextBoxValidation
             Get
                 Return _validator
@@ -356,7 +356,7 @@ Namespace Gizmox.WebGUI.Forms
     Partial Public Class MaskedTextBox
         Inherits WF.MaskedTextBox
 
-        ''' <summary>O texto escrito; como no WebGUI, uma caixa onde nada foi escrito tem o texto vazio (sem os literais da máscara).</summary>
+        ''' <summary>The typed text. As in WebGUI, a box where nothing was typed has empty text (without the mask literals).</summary>
         Public Overrides Property Text As String
             Get
                 If MaskedTextProvider IsNot Nothing AndAlso MaskedTextProvider.AssignedEditPositionCount = 0 Then Return ""
@@ -371,12 +371,12 @@ Namespace Gizmox.WebGUI.Forms
     Partial Public Class ComboBox
         Inherits WF.ComboBox
 
-        ''' <summary>Borda da caixa (só do WebGUI; sem efeito no desenho do WinForms).</summary>
+        ''' <summary>Box border (WebGUI only; no effect on WinForms drawing).</summary>
         Public Property BorderStyle As BorderStyle = BorderStyle.Fixed3D
 
         ''' <summary>
-        ''' Valor do item escolhido. Como no .NET (DataView.Find converte a chave para o tipo da coluna),
-        ''' o valor 2018 escolhe o item cujo valor é "2018"; o WinForms do Mono só compara com Equals.
+        ''' Value of the selected item. As in .NET (DataView.Find converts the key to the column type), the
+        ''' value 2018 selects the item whose value is "2018". Mono's WinForms only compares with Equals.
         ''' </summary>
         Public Shadows Property SelectedValue As Object
             Get
@@ -400,7 +400,7 @@ Namespace Gizmox.WebGUI.Forms
 
         Private _selecao As SelectionMode = SelectionMode.One
 
-        ''' <summary>Modo de seleção; a lista de verificação do WinForms só escolhe um item de cada vez (as marcas são independentes).</summary>
+        ''' <summary>Selection mode. The WinForms checked list box selects one item at a time (the checks are separate).</summary>
         Public Shadows Property SelectionMode As SelectionMode
             Get
                 Return _selecao
@@ -421,11 +421,11 @@ Namespace Gizmox.WebGUI.Forms
         End Sub
     End Class
 
-    ''' <summary>Escolha de data; CalendarFirstDayOfWeek é o primeiro dia da semana do calendário.</summary>
+    ''' <summary>Date picker. CalendarFirstDayOfWeek is the calendar's first day of the week.</summary>
     Partial Public Class DateTimePicker
         Inherits WF.DateTimePicker
 
-        ''' <summary>Como no browser, a data começa no dia de hoje (sem horas).</summary>
+        ''' <summary>As in the browser, the date starts at today (no time).</summary>
         Public Sub New()
             MyBase.New()
             Value = Date.Today
@@ -435,7 +435,7 @@ Namespace Gizmox.WebGUI.Forms
         Public Property CalendarFirstDayOfWeek As Day = Day.Default
     End Class
 
-    ''' <summary>Caixa numérica; CurrentValue é o valor (limitado ao mínimo e máximo).</summary>
+    ''' <summary>Numeric box. CurrentValue is the value, kept between the minimum and maximum.</summary>
     Partial Public Class NumericUpDown
         Inherits WF.NumericUpDown
 
@@ -448,7 +448,7 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>Se o valor mudou desde o último envio ao servidor (no ambiente de trabalho só guarda o valor dado).</summary>
+        ''' <summary>Whether the value changed since it was last sent to the server (on the desktop it only keeps the given value).</summary>
         Public Property CurrentValueChanged As Boolean
     End Class
 
@@ -456,7 +456,7 @@ Namespace Gizmox.WebGUI.Forms
         Inherits WF.ToolTip
     End Class
 
-    ''' <summary>Temporizador: dispara Tick no fio da interface.</summary>
+    ''' <summary>Timer. Tick fires on the UI thread.</summary>
     Public Class Timer
         Inherits WF.Timer
 
@@ -472,7 +472,7 @@ Namespace Gizmox.WebGUI.Forms
         Inherits WF.ContextMenuStrip
     End Class
 
-    ''' <summary>Item de menu; no WebGUI é a base de ToolStripMenuItem, por isso aqui já é um item de menu do WinForms.</summary>
+    ''' <summary>Menu item. In WebGUI it is the base of ToolStripMenuItem, so here it is already a WinForms menu item.</summary>
     Public Class ToolStripItem
         Inherits WF.ToolStripMenuItem
     End Class

@@ -1,14 +1,13 @@
-' Substituto do Visual WebGUI (Gizmox) sobre System.Windows.Forms.
-' Caixas de mensagem e de escolha de ficheiro do WebGUI, feitas à maneira do ambiente de trabalho:
-' a caixa é modal e a função de retorno corre depois de fechar; o envio de um ficheiro (upload) é
-' a escolha de um ficheiro local.
+' Stand-in for Visual WebGUI (Gizmox) on System.Windows.Forms.
+' WebGUI message boxes and file dialogs, done the desktop way: the box is modal and the callback
+' runs after it closes. A file upload is the choice of a local file.
 Imports System.ComponentModel
 Imports System.IO
 Imports WF = System.Windows.Forms
 
 Namespace Gizmox.WebGUI.Forms
 
-    ''' <summary>Caixa de mensagem.</summary>
+    ''' <summary>Message box.</summary>
     Public NotInheritable Class MessageBox
         Private Sub New()
         End Sub
@@ -34,7 +33,7 @@ Namespace Gizmox.WebGUI.Forms
         End Function
 
         ''' <summary>
-        ''' Mostra a caixa (modal) e, ao fechar, chama a função de retorno com uma janela cujo DialogResult é a resposta.
+        ''' Shows the box (modal) and, when it closes, calls the callback with a form whose DialogResult is the answer.
         ''' </summary>
         Public Shared Function Show(texto As String, titulo As String, botoes As MessageBoxButtons, icone As MessageBoxIcon, aoFechar As EventHandler) As DialogResult
             Dim r = WF.MessageBox.Show(texto, titulo, CType(CInt(botoes), WF.MessageBoxButtons), CType(CInt(icone), WF.MessageBoxIcon))
@@ -50,8 +49,8 @@ Namespace Gizmox.WebGUI.Forms
     End Class
 
     ''' <summary>
-    ''' Escolha de um ficheiro a enviar. ShowDialog abre a escolha de ficheiro local; se o utilizador
-    ''' escolher um, FileName é o seu caminho, File o ficheiro, e dispara FileOk.
+    ''' Choice of a file to upload. ShowDialog opens a local file dialog. If the user picks a file, FileName
+    ''' is its path, File is the file, and FileOk fires.
     ''' </summary>
     Public Class OpenFileDialog
         Inherits System.ComponentModel.Component
@@ -65,14 +64,14 @@ Namespace Gizmox.WebGUI.Forms
             contentor.Add(Me)
         End Sub
 
-        ''' <summary>Caminho do ficheiro escolhido.</summary>
+        ''' <summary>Path of the chosen file.</summary>
         Public Property FileName As String = ""
-        ''' <summary>Filtro de tipos de ficheiro (formato do WinForms).</summary>
+        ''' <summary>File type filter (WinForms format).</summary>
         Public Property Filter As String = ""
         Public Property Title As String = ""
-        ''' <summary>Tema visual do browser (sem efeito no ambiente de trabalho).</summary>
+        ''' <summary>Browser visual theme (no effect on the desktop).</summary>
         Public Property Theme As String
-        ''' <summary>O ficheiro escolhido.</summary>
+        ''' <summary>The chosen file.</summary>
         Public ReadOnly Property File As FicheiroEnviado
 
         Public Sub ShowDialog()
@@ -88,23 +87,23 @@ Namespace Gizmox.WebGUI.Forms
             RaiseEvent FileOk(Me, e)
         End Sub
 
-        ''' <summary>Um ficheiro enviado pelo utilizador: o nome original e o conteúdo.</summary>
+        ''' <summary>A file uploaded by the user: its original name and its content.</summary>
         Public Class FicheiroEnviado
             Friend Sub New(caminho As String)
                 Me.FileName = caminho
             End Sub
 
-            ''' <summary>Caminho local do ficheiro.</summary>
+            ''' <summary>Local path of the file.</summary>
             Public ReadOnly Property FileName As String
 
-            ''' <summary>Nome do ficheiro tal como o utilizador o tinha.</summary>
+            ''' <summary>File name as the user had it.</summary>
             Public ReadOnly Property OriginalFileName As String
                 Get
                     Return Path.GetFileName(FileName)
                 End Get
             End Property
 
-            ''' <summary>O conteúdo do ficheiro (para ler).</summary>
+            ''' <summary>The file's content, for reading.</summary>
             Public ReadOnly Property InputStream As Stream
                 Get
                     Return System.IO.File.OpenRead(FileName)
@@ -117,7 +116,7 @@ End Namespace
 
 Namespace Gizmox.WebGUI.Forms.Client
 
-    ''' <summary>Armazenamento no browser; no ambiente de trabalho só guarda a sua descrição e versão.</summary>
+    ''' <summary>Browser storage. On the desktop it only keeps its description and version.</summary>
     Public Class ClientStorage
         Inherits System.ComponentModel.Component
 

@@ -1,7 +1,7 @@
-' Substituto do Visual WebGUI (Gizmox) sobre System.Windows.Forms.
-' Enumerados do WebGUI: os membros comuns têm os valores numéricos dos de System.Windows.Forms
-' (com Option Strict Off passam-se às propriedades do WinForms pelo número); os membros que só o
-' WebGUI tem valem o do membro do WinForms que faz o mesmo no ambiente de trabalho.
+' Stand-in for Visual WebGUI (Gizmox) on System.Windows.Forms.
+' WebGUI enums. Common members have the numeric values of System.Windows.Forms (with Option Strict Off
+' they pass to WinForms properties by number). Members only WebGUI has take the value of the WinForms
+' member that does the same on the desktop.
 
 Namespace Gizmox.WebGUI.Forms
 
@@ -21,7 +21,7 @@ Namespace Gizmox.WebGUI.Forms
         EnableAllowFocusChange = 2
     End Enum
 
-    ''' <summary>Estilo da borda; Single e Solid do WebGUI desenham como FixedSingle.</summary>
+    ''' <summary>Border style. WebGUI's Single and Solid draw as FixedSingle.</summary>
     Public Enum BorderStyle
         None = 0
         FixedSingle = 1
@@ -80,7 +80,7 @@ Namespace Gizmox.WebGUI.Forms
         DisplayedCells = 11
     End Enum
 
-    ''' <summary>Borda das células; Horizontal, Vertical e Inset do WebGUI valem SingleHorizontal, SingleVertical e Sunken.</summary>
+    ''' <summary>Cell border. WebGUI's Horizontal, Vertical and Inset map to SingleHorizontal, SingleVertical and Sunken.</summary>
     Public Enum DataGridViewCellBorderStyle
         Custom = 0
         [Single] = 1
@@ -175,7 +175,7 @@ Namespace Gizmox.WebGUI.Forms
         Fill = 5
     End Enum
 
-    ''' <summary>Alinhamento do conteúdo de uma coluna de ListView (só do WebGUI); Near vale Left.</summary>
+    ''' <summary>Content alignment of a ListView column (WebGUI only). Near maps to Left.</summary>
     Public Enum ExtendedHorizontalAlignment
         Left = 0
         Right = 1
@@ -183,7 +183,7 @@ Namespace Gizmox.WebGUI.Forms
         Near = 0
     End Enum
 
-    ''' <summary>Estilo plano; Default do WebGUI vale Standard.</summary>
+    ''' <summary>Flat style. WebGUI's Default maps to Standard.</summary>
     Public Enum FlatStyle
         Flat = 0
         Popup = 1
@@ -199,7 +199,7 @@ Namespace Gizmox.WebGUI.Forms
         BottomUp = 3
     End Enum
 
-    ''' <summary>Borda da janela; Resizable do WebGUI vale Sizable.</summary>
+    ''' <summary>Form border. WebGUI's Resizable maps to Sizable.</summary>
     Public Enum FormBorderStyle
         None = 0
         FixedSingle = 1
@@ -225,7 +225,7 @@ Namespace Gizmox.WebGUI.Forms
         Maximized = 2
     End Enum
 
-    ''' <summary>Alinhamento horizontal; Middle do WebGUI vale Center.</summary>
+    ''' <summary>Horizontal alignment. WebGUI's Middle maps to Center.</summary>
     Public Enum HorizontalAlignment
         Left = 0
         Right = 1
@@ -241,7 +241,7 @@ Namespace Gizmox.WebGUI.Forms
         Zoom = 4
     End Enum
 
-    ''' <summary>Tipo de uma coluna de ListView (só do WebGUI).</summary>
+    ''' <summary>Type of a ListView column (WebGUI only).</summary>
     Public Enum ListViewColumnType
         Text = 0
         CheckBox = 1

@@ -1,13 +1,13 @@
-' Substituto do Visual WebGUI (Gizmox) sobre System.Windows.Forms.
-' A grelha do WebGUI, as suas colunas, linhas e estilos, e os eventos com os argumentos do WebGUI
-' (disparados a partir dos On... do WinForms, para que as cláusulas Handles corram num clique real).
+' Stand-in for Visual WebGUI (Gizmox) on System.Windows.Forms.
+' The WebGUI grid, its columns, rows and styles, and the events with WebGUI arguments (raised from the
+' WinForms On... methods, so that Handles clauses run on a real click).
 Imports System.Drawing
 Imports Gizmox.WebGUI.Common.Resources
 Imports WF = System.Windows.Forms
 
 Namespace Gizmox.WebGUI.Forms
 
-    ''' <summary>Grelha. As linhas novas são do tipo DataGridViewRow do WebGUI (modelo de linha).</summary>
+    ''' <summary>Grid. New rows are of the WebGUI DataGridViewRow type (the row template).</summary>
     Partial Public Class DataGridView
         Inherits WF.DataGridView
 
@@ -16,16 +16,16 @@ Namespace Gizmox.WebGUI.Forms
             RowTemplate = New DataGridViewRow()
         End Sub
 
-        ''' <summary>Linhas por página no browser; no ambiente de trabalho a grelha mostra todas com barra de deslocamento.</summary>
+        ''' <summary>Rows per page in the browser. On the desktop the grid shows all rows with a scroll bar.</summary>
         Public Property ItemsPerPage As Integer
-        ''' <summary>Paginação do browser (sem efeito no ambiente de trabalho).</summary>
+        ''' <summary>Browser paging (no effect on the desktop).</summary>
         Public Property UseInternalPaging As Boolean
 
         Protected Overrides Function CreateRowsInstance() As WF.DataGridViewRowCollection
             Return New DataGridViewRowCollection(Me)
         End Function
 
-        ''' <summary>As linhas da grelha (linhas do WebGUI).</summary>
+        ''' <summary>The grid rows (WebGUI rows).</summary>
         Public Shadows ReadOnly Property Rows As DataGridViewRowCollection
             Get
                 Return DirectCast(MyBase.Rows, DataGridViewRowCollection)
@@ -38,7 +38,7 @@ Namespace Gizmox.WebGUI.Forms
             End Get
         End Property
 
-        ''' <summary>Modo de seleção; a seleção por coluna do WebGUI seleciona a linha inteira (a grelha não ordena por coluna nesse modo no WinForms).</summary>
+        ''' <summary>Selection mode. WebGUI's column selection selects the whole row (in that mode the WinForms grid does not sort by column).</summary>
         Public Shadows Property SelectionMode As DataGridViewSelectionMode
             Get
                 Return CType(CInt(MyBase.SelectionMode), DataGridViewSelectionMode)
@@ -95,7 +95,7 @@ Namespace Gizmox.WebGUI.Forms
             RaiseEvent CellValidated(Me, Args(e))
         End Sub
 
-        ''' <summary>Valores postos pelo código numa linha inteira (Rows.Add, SetValues): como no WebGUI, sem CellValueChanged.</summary>
+        ''' <summary>Values the code sets on a whole row (Rows.Add, SetValues). As in WebGUI, no CellValueChanged.</summary>
         Friend ValoresDaLinha As Boolean
 
         Protected Overrides Sub OnCellValueChanged(e As WF.DataGridViewCellEventArgs)
@@ -132,7 +132,7 @@ Namespace Gizmox.WebGUI.Forms
         End Sub
     End Class
 
-    ''' <summary>Coluna de uma grelha; as colunas do WebGUI derivam todas desta.</summary>
+    ''' <summary>Grid column. All WebGUI columns derive from it.</summary>
     Public Class DataGridViewColumn
         Inherits WF.DataGridViewColumn
         Implements DataGridViewBand
@@ -155,7 +155,7 @@ Namespace Gizmox.WebGUI.Forms
         End Property
     End Class
 
-    ''' <summary>Coluna de texto (células de caixa de texto, ordenável).</summary>
+    ''' <summary>Text column (text box cells, sortable).</summary>
     Public Class DataGridViewTextBoxColumn
         Inherits DataGridViewColumn
 
@@ -174,7 +174,7 @@ Namespace Gizmox.WebGUI.Forms
         End Property
     End Class
 
-    ''' <summary>Coluna de caixas de verificação.</summary>
+    ''' <summary>Check box column.</summary>
     Public Class DataGridViewCheckBoxColumn
         Inherits DataGridViewColumn
 
@@ -183,7 +183,7 @@ Namespace Gizmox.WebGUI.Forms
         End Sub
     End Class
 
-    ''' <summary>Coluna de imagens: as células sem valor mostram a Image da coluna.</summary>
+    ''' <summary>Image column. Cells without a value show the column's Image.</summary>
     Public Class DataGridViewImageColumn
         Inherits DataGridViewColumn
 
@@ -194,7 +194,7 @@ Namespace Gizmox.WebGUI.Forms
             DefaultCellStyle.NullValue = Nothing
         End Sub
 
-        ''' <summary>Célula de imagem que também mostra um valor dado por referência a recurso.</summary>
+        ''' <summary>Image cell that also shows a value given as a resource reference.</summary>
         Private Class CelulaImagem
             Inherits WF.DataGridViewImageCell
 
@@ -220,7 +220,7 @@ Namespace Gizmox.WebGUI.Forms
         Public Property Description As String
     End Class
 
-    ''' <summary>Coluna de listas de escolha.</summary>
+    ''' <summary>Combo box column.</summary>
     Public Class DataGridViewComboBoxColumn
         Inherits DataGridViewColumn
 
@@ -243,7 +243,7 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        ''' <summary>Aplica a alteração ao modelo e às células que já existem.</summary>
+        ''' <summary>Applies the change to the template and to existing cells.</summary>
         Private Sub Aplica(alteracao As Action(Of WF.DataGridViewComboBoxCell))
             alteracao(Modelo)
             If DataGridView Is Nothing OrElse Index < 0 Then Exit Sub
@@ -303,7 +303,7 @@ Namespace Gizmox.WebGUI.Forms
         Inherits WF.DataGridViewColumnHeaderCell
     End Class
 
-    ''' <summary>Linha de uma grelha (modelo das linhas das grelhas do WebGUI).</summary>
+    ''' <summary>Grid row (the row template of WebGUI grids).</summary>
     Public Class DataGridViewRow
         Inherits WF.DataGridViewRow
         Implements DataGridViewBand
@@ -311,7 +311,7 @@ Namespace Gizmox.WebGUI.Forms
         Public Overrides Function Clone() As Object
             Dim r = DirectCast(MyBase.Clone(), WF.DataGridViewRow)
             If TypeOf r Is DataGridViewRow Then Return r
-            ' O clone do WinForms não manteve o tipo: copia para uma linha do WebGUI.
+            ' The WinForms clone did not keep the type, so copy into a WebGUI row.
             Dim n As New DataGridViewRow() With {.Height = r.Height, .MinimumHeight = r.MinimumHeight, .Resizable = r.Resizable, .ReadOnly = r.ReadOnly, .DefaultCellStyle = r.DefaultCellStyle, .Tag = r.Tag}
             For Each c As WF.DataGridViewCell In r.Cells
                 n.Cells.Add(DirectCast(c.Clone(), WF.DataGridViewCell))
@@ -339,7 +339,7 @@ Namespace Gizmox.WebGUI.Forms
         End Property
     End Class
 
-    ''' <summary>As linhas de uma grelha do WebGUI: cada linha é uma DataGridViewRow do WebGUI.</summary>
+    ''' <summary>The rows of a WebGUI grid. Each row is a WebGUI DataGridViewRow.</summary>
     Public Class DataGridViewRowCollection
         Inherits WF.DataGridViewRowCollection
 
@@ -350,7 +350,7 @@ Namespace Gizmox.WebGUI.Forms
             _grelha = grelha
         End Sub
 
-        ''' <summary>Linha nova com os valores por ordem das colunas; como no WebGUI, os valores a mais do que as colunas são ignorados.</summary>
+        ''' <summary>New row with the values in column order. As in WebGUI, values beyond the columns are ignored.</summary>
         Public Overloads Function Add(ParamArray valores() As Object) As Integer
             If valores IsNot Nothing AndAlso _grelha IsNot Nothing AndAlso valores.Length > _grelha.Columns.Count Then
                 ReDim Preserve valores(_grelha.Columns.Count - 1)

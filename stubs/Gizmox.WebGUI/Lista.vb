@@ -1,7 +1,7 @@
-' Substituto do Visual WebGUI (Gizmox) sobre System.Windows.Forms.
-' A lista do WebGUI: além do texto, um item pode ter um painel (ListViewPanelItem, o controlo de detalhe
-' que abre por baixo do item) e subitens com controlos (ListViewSubControlItem). No ambiente de trabalho
-' esses controlos são filhos da lista, postos sobre a célula do subitem ou por baixo do item.
+' Stand-in for Visual WebGUI (Gizmox) on System.Windows.Forms.
+' The WebGUI list view. Besides text, an item may have a panel (ListViewPanelItem, the detail control that
+' opens below the item) and subitems with controls (ListViewSubControlItem). On the desktop these
+' controls are children of the list, placed over the subitem's cell or below the item.
 Imports System.Drawing
 Imports Gizmox.WebGUI.Common.Resources
 Imports WF = System.Windows.Forms
@@ -20,14 +20,14 @@ Namespace Gizmox.WebGUI.Forms
             _itens = New ListViewItemCollection(Me)
         End Sub
 
-        ''' <summary>Os itens da lista.</summary>
+        ''' <summary>The list items.</summary>
         Public Shadows ReadOnly Property Items As ListViewItemCollection
             Get
                 Return _itens
             End Get
         End Property
 
-        ''' <summary>O primeiro item escolhido (ou Nothing).</summary>
+        ''' <summary>The first selected item, or Nothing.</summary>
         Public Property SelectedItem As ListViewItem
             Get
                 If SelectedItems.Count = 0 Then Return Nothing
@@ -70,7 +70,7 @@ Namespace Gizmox.WebGUI.Forms
             PosicionaControlos()
         End Sub
 
-        ''' <summary>Põe cada controlo de subitem sobre a sua célula e cada painel visível por baixo do seu item.</summary>
+        ''' <summary>Places each subitem control over its cell and each visible panel below its item.</summary>
         Friend Sub PosicionaControlos()
             If _posicionando OrElse Not IsHandleCreated Then Exit Sub
             _posicionando = True
@@ -87,7 +87,7 @@ Namespace Gizmox.WebGUI.Forms
                     Next
                     Dim pi = TryCast(item, ListViewPanelItem)
                     If pi IsNot Nothing AndAlso pi.Panel IsNot Nothing AndAlso pi.Panel.Visible AndAlso Parent IsNot Nothing Then
-                        ' O painel fica no contentor da lista, por cima dela, logo abaixo do item.
+                        ' The panel goes in the list's container, on top of the list, just below the item.
                         Dim b = item.Bounds
                         If pi.Panel.Parent IsNot Parent Then Parent.Controls.Add(pi.Panel)
                         pi.Panel.Bounds = New Rectangle(Left + b.Left, Top + b.Bottom, Math.Max(ClientSize.Width - b.Left, 10), pi.Panel.Height)
@@ -116,7 +116,7 @@ Namespace Gizmox.WebGUI.Forms
             PosicionaControlos()
         End Sub
 
-        ''' <summary>Os itens de uma lista do WebGUI.</summary>
+        ''' <summary>The items of a WebGUI list.</summary>
         Public Class ListViewItemCollection
             Implements IEnumerable
 
@@ -154,7 +154,7 @@ Namespace Gizmox.WebGUI.Forms
                 Return Add(New ListViewItem(texto))
             End Function
 
-            ''' <summary>Acrescenta um item com painel: o controlo é o detalhe que abre por baixo do item.</summary>
+            ''' <summary>Adds an item with a panel. The control is the detail that opens below the item.</summary>
             Public Function Add(painel As WF.Control, texto As String) As ListViewPanelItem
                 Dim item As New ListViewPanelItem(painel, texto)
                 Add(item)
@@ -188,7 +188,7 @@ Namespace Gizmox.WebGUI.Forms
         End Class
     End Class
 
-    ''' <summary>Item de uma lista; os subitens podem ter controlos.</summary>
+    ''' <summary>List item. Its subitems may hold controls.</summary>
     Public Class ListViewItem
         Inherits WF.ListViewItem
 
@@ -204,13 +204,13 @@ Namespace Gizmox.WebGUI.Forms
 
         Public Sub New(textos As String())
             MyBase.New(textos)
-            ' No WebGUI um item criado sem textos não tem subitens: o primeiro subitem acrescentado é o da 1ª coluna.
+            ' In WebGUI an item created without text has no subitems, so the first subitem added is the first column's.
             _semSubItens = textos Is Nothing OrElse textos.Length = 0
         End Sub
 
         Private _semSubItens As Boolean
 
-        ''' <summary>Os subitens do item.</summary>
+        ''' <summary>The item's subitems.</summary>
         Public Shadows ReadOnly Property SubItems As ListViewSubItemCollection
             Get
                 If _subItens Is Nothing Then _subItens = New ListViewSubItemCollection(Me)
@@ -218,14 +218,14 @@ Namespace Gizmox.WebGUI.Forms
             End Get
         End Property
 
-        ''' <summary>A lista do WebGUI a que o item pertence.</summary>
+        ''' <summary>The WebGUI list the item belongs to.</summary>
         Friend ReadOnly Property Lista As ListView
             Get
                 Return TryCast(ListView, ListView)
             End Get
         End Property
 
-        ''' <summary>Redesenha o item na lista (e repõe os seus controlos).</summary>
+        ''' <summary>Redraws the item in the list and places its controls again.</summary>
         Public Sub Update()
             Dim l = Lista
             If l Is Nothing Then Exit Sub
@@ -233,7 +233,7 @@ Namespace Gizmox.WebGUI.Forms
             l.PosicionaControlos()
         End Sub
 
-        ''' <summary>Põe os controlos do item na lista.</summary>
+        ''' <summary>Puts the item's controls on the list.</summary>
         Friend Overridable Sub Acolhe()
             Dim l = Lista
             If l Is Nothing Then Exit Sub
@@ -243,7 +243,7 @@ Namespace Gizmox.WebGUI.Forms
             Next
         End Sub
 
-        ''' <summary>Tira os controlos do item da lista.</summary>
+        ''' <summary>Removes the item's controls from the list.</summary>
         Friend Overridable Sub Liberta()
             Dim l = Lista
             If l Is Nothing Then Exit Sub
@@ -253,7 +253,7 @@ Namespace Gizmox.WebGUI.Forms
             Next
         End Sub
 
-        ''' <summary>Subitem que mostra um controlo na sua célula.</summary>
+        ''' <summary>Subitem that shows a control in its cell.</summary>
         Public Class ListViewSubControlItem
             Inherits WF.ListViewItem.ListViewSubItem
 
@@ -265,7 +265,7 @@ Namespace Gizmox.WebGUI.Forms
             Public ReadOnly Property Control As WF.Control
         End Class
 
-        ''' <summary>Os subitens de um item do WebGUI.</summary>
+        ''' <summary>The subitems of a WebGUI item.</summary>
         Public Class ListViewSubItemCollection
             Implements IEnumerable
 
@@ -283,7 +283,7 @@ Namespace Gizmox.WebGUI.Forms
 
             Default Public ReadOnly Property Item(indice As Integer) As WF.ListViewItem.ListViewSubItem
                 Get
-                    ' Como no WebGUI, uma coluna sem subitem nesse item dá Nothing (sem exceção).
+                    ' As in WebGUI, a column with no subitem in this item gives Nothing (no exception).
                     If indice >= Base.Count Then Return Nothing
                     Return Base(indice)
                 End Get
@@ -303,14 +303,14 @@ Namespace Gizmox.WebGUI.Forms
                 Return Base.Add(texto)
             End Function
 
-            ''' <summary>O item foi criado sem subitens e este é o primeiro: ocupa a 1ª coluna.</summary>
+            ''' <summary>The item was created without subitems and this is the first one, so it takes the first column.</summary>
             Private Function OcupaPrimeiro() As Boolean
                 If Not _item._semSubItens Then Return False
                 _item._semSubItens = False
                 Return Base.Count = 1
             End Function
 
-            ''' <summary>Acrescenta um subitem com um controlo (caixa de verificação, botão, etiqueta...).</summary>
+            ''' <summary>Adds a subitem with a control (check box, button, label...).</summary>
             Public Function Add(controlo As WF.Control) As ListViewSubControlItem
                 Dim s As New ListViewSubControlItem(controlo)
                 If OcupaPrimeiro() Then Base(0) = s Else Base.Add(s)
@@ -333,7 +333,7 @@ Namespace Gizmox.WebGUI.Forms
         End Class
     End Class
 
-    ''' <summary>Item com painel: o controlo de detalhe, mostrado por baixo do item quando visível.</summary>
+    ''' <summary>Item with a panel: the detail control, shown below the item when visible.</summary>
     Public Class ListViewPanelItem
         Inherits ListViewItem
 
@@ -355,7 +355,7 @@ Namespace Gizmox.WebGUI.Forms
         End Sub
     End Class
 
-    ''' <summary>Coluna de uma lista; Type, ContentAlign e Image são do WebGUI.</summary>
+    ''' <summary>List column. Type, ContentAlign and Image come from WebGUI.</summary>
     Public Class ColumnHeader
         Inherits WF.ColumnHeader
 
@@ -365,7 +365,7 @@ Namespace Gizmox.WebGUI.Forms
         Public Property ContentAlign As ExtendedHorizontalAlignment
         Public Property Image As ResourceHandle
 
-        ''' <summary>Uma coluna escondida fica com largura zero.</summary>
+        ''' <summary>A hidden column has zero width.</summary>
         Public Property Visible As Boolean
             Get
                 Return _larguraVisivel < 0

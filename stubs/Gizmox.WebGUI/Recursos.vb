@@ -1,26 +1,26 @@
-' Substituto do Visual WebGUI (Gizmox) sobre System.Windows.Forms.
-' Referências a imagens (Gizmox.WebGUI.Common.Resources): no ambiente de trabalho carregam a imagem que
-' nomeiam (recurso incorporado ou ficheiro da pasta Resources do programa); se não existir, imagem em branco.
+' Stand-in for Visual WebGUI (Gizmox) on System.Windows.Forms.
+' Image references (Gizmox.WebGUI.Common.Resources). On the desktop they load the image they name (an
+' embedded resource or a file in the program's Resources folder), or a blank image if there is none.
 Imports System.Drawing
 Imports System.IO
 Imports System.Reflection
 
 Namespace Gizmox.WebGUI.Common.Resources
 
-    ''' <summary>Referência a uma imagem.</summary>
+    ''' <summary>Reference to an image.</summary>
     Public MustInherit Class ResourceHandle
 
         Private _imagem As Image
         Private _carregada As Boolean
 
-        ''' <summary>Nome do recurso ou do ficheiro.</summary>
+        ''' <summary>Resource or file name.</summary>
         Public ReadOnly Property File As String
 
         Protected Sub New(nome As String)
             File = If(nome, "")
         End Sub
 
-        ''' <summary>A imagem (carregada uma vez).</summary>
+        ''' <summary>The image, loaded once.</summary>
         Public ReadOnly Property Image As Image
             Get
                 If Not _carregada Then
@@ -42,12 +42,12 @@ Namespace Gizmox.WebGUI.Common.Resources
             End Get
         End Property
 
-        ''' <summary>O conteúdo da imagem, ou Nothing se não existir.</summary>
+        ''' <summary>The image content, or Nothing if there is none.</summary>
         Protected Overridable Function AbreConteudo() As Stream
             Return AbreFicheiro(File)
         End Function
 
-        ''' <summary>Ficheiro com o nome dado, procurado tal como está e na pasta Resources (e Resources/Icons) do programa.</summary>
+        ''' <summary>File with the given name, looked up as given and in the program's Resources folder (and Resources/Icons).</summary>
         Protected Shared Function AbreFicheiro(nome As String) As Stream
             If String.IsNullOrWhiteSpace(nome) Then Return Nothing
             Dim base = AppDomain.CurrentDomain.BaseDirectory
@@ -67,7 +67,7 @@ Namespace Gizmox.WebGUI.Common.Resources
 
     End Class
 
-    ''' <summary>Imagem incorporada numa assembly (a do tipo dado), pelo nome do recurso.</summary>
+    ''' <summary>Image embedded in an assembly (that of the given type), by resource name.</summary>
     Public Class AssemblyResourceHandle
         Inherits ResourceHandle
 
@@ -89,7 +89,7 @@ Namespace Gizmox.WebGUI.Common.Resources
         End Function
     End Class
 
-    ''' <summary>Imagem da pasta Resources/Images do programa.</summary>
+    ''' <summary>Image from the program's Resources/Images folder.</summary>
     Public Class ImageResourceHandle
         Inherits ResourceHandle
 
@@ -98,7 +98,7 @@ Namespace Gizmox.WebGUI.Common.Resources
         End Sub
     End Class
 
-    ''' <summary>Ícone da pasta Resources/Icons do programa.</summary>
+    ''' <summary>Icon from the program's Resources/Icons folder.</summary>
     Public Class IconResourceHandle
         Inherits ResourceHandle
 
