@@ -1,7 +1,7 @@
-' Substitui MilaLia.Core.Data da framework MilaLia: credenciais e validadores de caixas de texto (Gizmox TextBoxValidation).
+' Replaces MilaLia.Core.Data of the MilaLia framework: credentials and text box validators (Gizmox TextBoxValidation).
 Namespace MilaLia.Core.Data
 
-    ''' <summary>Utilizador e palavra-passe de um serviço.</summary>
+    ''' <summary>User name and password of a service.</summary>
     Public Class Credenciais
         Public Property Utilizador As String = ""
         Public Property Password As String = ""
@@ -14,12 +14,12 @@ Namespace MilaLia.Core.Data
 
     Partial Public Class Utils
 
-        ''' <summary>Aceita números decimais positivos (vírgula ou ponto decimal).</summary>
+        ''' <summary>Accepts positive decimal numbers (comma or point as decimal separator).</summary>
         Public Shared Function PositiveDecimal() As Gizmox.WebGUI.Forms.TextBoxValidation
             Return New Gizmox.WebGUI.Forms.TextBoxValidation("PositiveDecimal", "^\d+([.,]\d+)?$", "Introduza um valor numérico positivo.")
         End Function
 
-        ''' <summary>Aceita números decimais positivos ou negativos.</summary>
+        ''' <summary>Accepts positive or negative decimal numbers.</summary>
         Public Shared Function PositiveNegativeDecimal() As Gizmox.WebGUI.Forms.TextBoxValidation
             Return New Gizmox.WebGUI.Forms.TextBoxValidation("PositiveNegativeDecimal", "^-?\d+([.,]\d+)?$", "Introduza um valor numérico.")
         End Function
@@ -30,18 +30,18 @@ End Namespace
 
 Namespace MilaLia.Core
 
-    ''' <summary>Utilitários numéricos da framework.</summary>
+    ''' <summary>Numeric helpers of the framework.</summary>
     Public NotInheritable Class Utils
 
         Private Sub New()
         End Sub
 
-        ''' <summary>Arredonda às casas decimais dadas (meio afasta-se do zero).</summary>
+        ''' <summary>Rounds to the given decimal places (midpoint away from zero).</summary>
         Public Shared Function Arredonda(valor As Double, casas As Integer) As Double
             Return Math.Round(valor, casas, MidpointRounding.AwayFromZero)
         End Function
 
-        ''' <summary>Arredonda às casas decimais dadas (meio afasta-se do zero).</summary>
+        ''' <summary>Rounds to the given decimal places (midpoint away from zero).</summary>
         Public Shared Function Arredonda(valor As Decimal, casas As Integer) As Decimal
             Return Math.Round(valor, casas, MidpointRounding.AwayFromZero)
         End Function
@@ -52,7 +52,7 @@ End Namespace
 
 Namespace Evnelia
 
-    ''' <summary>Confirmação de faturação dos documentos preparados (lista de documentos e se gera cobrança por débito direto).</summary>
+    ''' <summary>Invoicing confirmation of the prepared documents (the document list and whether a direct-debit collection is created).</summary>
     Public Delegate Sub ConfirmarFaturarDocsEventHandler(documentos As Object, gerarCobrancaDD As Boolean)
 
 End Namespace

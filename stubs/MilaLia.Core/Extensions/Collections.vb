@@ -1,12 +1,12 @@
-' Substitui MilaLia.Core.Extensions.Collections da framework MilaLia: leitura segura de dicionários e extensões de listas.
+' Replaces MilaLia.Core.Extensions.Collections of the MilaLia framework: safe dictionary reads and list extensions.
 Imports System.Runtime.CompilerServices
 
 Namespace MilaLia.Core.Extensions.Collections
 
-    ''' <summary>Leitura de dicionários sem exceção quando a chave não existe.</summary>
+    ''' <summary>Dictionary reads that do not throw when the key is missing.</summary>
     Public Module Dictionaries
 
-        ''' <summary>O valor da chave, ou o valor por omissão se a chave não existe (ou é Nothing).</summary>
+        ''' <summary>The key's value, or the default value if the key is missing (or Nothing).</summary>
         <Extension>
         Public Function [Try](Of K, V)(dc As IDictionary(Of K, V), chave As K, Optional porOmissao As V = Nothing) As V
             If dc Is Nothing OrElse chave Is Nothing Then Return porOmissao
@@ -19,14 +19,14 @@ Namespace MilaLia.Core.Extensions.Collections
 
     Public Module Extensoes
 
-        ''' <summary>Verdadeiro se o valor é igual a algum dos dados.</summary>
+        ''' <summary>True if the value equals any of the given ones.</summary>
         <Extension>
         Public Function IsIn(Of T)(valor As T, ParamArray lista() As T) As Boolean
             If lista Is Nothing Then Return False
             Return lista.Contains(valor)
         End Function
 
-        ''' <summary>Os valores distintos da chave dada, pela ordem em que aparecem.</summary>
+        ''' <summary>The distinct values of the given key, in order of appearance.</summary>
         <Extension>
         Public Function Distinct(Of T, K)(origem As IEnumerable(Of T), chave As Func(Of T, K)) As IEnumerable(Of K)
             If origem Is Nothing Then Return Enumerable.Empty(Of K)()

@@ -1,4 +1,4 @@
-' Substitui MilaLia.Core.Extensions.Data da framework MilaLia: leitura de DataRow, valores distintos e exportação Excel de DataTable.
+' Replaces MilaLia.Core.Extensions.Data of the MilaLia framework: DataRow reads, distinct values and Excel export of a DataTable.
 Imports System.Data
 Imports System.Globalization
 Imports System.IO
@@ -8,12 +8,12 @@ Imports System.Text
 
 Namespace MilaLia.Core.Extensions.Data
 
-    ''' <summary>Leitura de colunas de uma linha sem exceção.</summary>
+    ''' <summary>Reads a row's columns without throwing.</summary>
     Public Module DataRows
 
         ''' <summary>
-        ''' O valor da coluna convertido para o tipo do valor por omissão; se a coluna não existe, é NULL ou não
-        ''' se converte, o valor por omissão.
+        ''' The column value converted to the type of the default value. If the column is missing, NULL or
+        ''' does not convert, the default value.
         ''' </summary>
         <Extension>
         Public Function [Try](Of T)(linha As DataRow, coluna As String, Optional porOmissao As T = Nothing) As T
@@ -40,12 +40,12 @@ Namespace MilaLia.Core.Extensions.Data
 
     End Module
 
-    ''' <summary>Exportação de tabelas.</summary>
+    ''' <summary>Table export.</summary>
     Public Module DataTables
 
         ''' <summary>
-        ''' Escreve a tabela no fluxo como livro Excel (XML Spreadsheet 2003, abre como .xls): uma linha de
-        ''' cabeçalho com os nomes das colunas e uma linha por registo.
+        ''' Writes the table to the stream as an Excel workbook (XML Spreadsheet 2003, opens as .xls): a header
+        ''' row with the column names and one row per record.
         ''' </summary>
         <Extension>
         Public Sub ToExcelStream(tabela As DataTable, fluxo As Stream)
@@ -86,7 +86,7 @@ Namespace MilaLia.Core.Extensions.Data
             fluxo.Flush()
         End Sub
 
-        ''' <summary>Os valores inteiros distintos da coluna (sem NULL), pela ordem em que aparecem.</summary>
+        ''' <summary>The distinct integer values of the column (no NULL), in order of appearance.</summary>
         <Extension>
         Public Function Distinct(tabela As DataTable, coluna As String) As List(Of Integer)
             Dim lst As New List(Of Integer)

@@ -1,4 +1,4 @@
-' Substitui MilaLia.Core.Extensions da framework MilaLia: extensões de texto, datas e coleções.
+' Replaces MilaLia.Core.Extensions of the MilaLia framework: text, date and collection extensions.
 Imports System.ComponentModel
 Imports System.Runtime.CompilerServices
 
@@ -6,52 +6,52 @@ Namespace MilaLia.Core.Extensions
 
     Public Module Extensoes
 
-        ''' <summary>Verdadeiro se o texto é Nothing ou vazio.</summary>
+        ''' <summary>True if the text is Nothing or empty.</summary>
         <Extension>
         Public Function NullOrEmpty(texto As String) As Boolean
             Return String.IsNullOrEmpty(texto)
         End Function
 
-        ''' <summary>Verdadeiro se o texto contém algum dos valores dados.</summary>
+        ''' <summary>True if the text contains any of the given values.</summary>
         <Extension>
         Public Function ContainsAny(texto As String, ParamArray valores() As String) As Boolean
             If texto Is Nothing OrElse valores Is Nothing Then Return False
             Return valores.Any(Function(v) v IsNot Nothing AndAlso texto.Contains(v))
         End Function
 
-        ''' <summary>Texto pronto a ir entre plicas num SQL (as plicas são duplicadas).</summary>
+        ''' <summary>Text ready to go between quotes in SQL (quotes are doubled).</summary>
         <Extension>
         Public Function EscapeToSql(texto As String) As String
             If texto Is Nothing Then Return ""
             Return texto.Replace("'", "''")
         End Function
 
-        ''' <summary>Valores separados por vírgulas.</summary>
+        ''' <summary>Comma-separated values.</summary>
         <Extension>
         Public Function ToCsv(valores As IEnumerable(Of String)) As String
             If valores Is Nothing Then Return ""
             Return String.Join(",", valores.Where(Function(v) Not String.IsNullOrEmpty(v)))
         End Function
 
-        ''' <summary>Data como dd/MM/yyyy (dia e mês com dois dígitos).</summary>
+        ''' <summary>Date as dd/MM/yyyy (two-digit day and month).</summary>
         <Extension>
         Public Function To_ddmmyyyy_ZeroPadded(data As Date) As String
             Return data.ToString("dd\/MM\/yyyy")
         End Function
 
-        ''' <summary>Data e hora como dd/MM/yyyy HH:mm:ss.</summary>
+        ''' <summary>Date and time as dd/MM/yyyy HH:mm:ss.</summary>
         <Extension>
         Public Function To_ddmmyyyyhhmmss(data As Date) As String
             Return data.ToString("dd\/MM\/yyyy HH:mm:ss")
         End Function
 
-        ''' <summary>String.Format com o texto como formato (a receção é Object para ceder à do ServiceStack.Text quando ambas estão importadas).</summary>
+        ''' <summary>String.Format with the text as format. The receiver is Object so that ServiceStack.Text's one wins when both are imported.</summary>
         <Extension>
         Public Function FormatWith(formato As Object, ParamArray args() As Object) As String
             Return String.Format(If(formato, "").ToString(), args)
         End Function
 
-        ''' <summary>O texto do atributo Description do valor do enumerado; sem atributo, o nome do valor.</summary>
+        ''' <summary>The text of the enum value's Description attribute, or the value's name if it has none.</summary>
         <Extension>
         Public Function GetDescription(valor As [Enum]) As String
             If valor Is Nothing Then Return ""
@@ -63,7 +63,7 @@ Namespace MilaLia.Core.Extensions
             Return valor.ToString()
         End Function
 
-        ''' <summary>Dicionário em que, para chaves repetidas, fica o último valor.</summary>
+        ''' <summary>Dictionary where a repeated key keeps the last value.</summary>
         <Extension>
         Public Function ToDictionaryKeepLast(Of T, K, V)(origem As IEnumerable(Of T), chave As Func(Of T, K), valor As Func(Of T, V)) As Dictionary(Of K, V)
             Dim dc As New Dictionary(Of K, V)

@@ -1,7 +1,7 @@
-' Substitui MilaLia.Reporting.ContaCorrenteEstruturada da framework MilaLia: a conta corrente de um cliente (cabeçalho e linhas).
+' Replaces MilaLia.Reporting.ContaCorrenteEstruturada of the MilaLia framework: a client's current account (header and lines).
 Namespace MilaLia.Reporting
 
-    ''' <summary>Conta corrente de um cliente: totais no cabeçalho e um documento por linha de detalhe.</summary>
+    ''' <summary>A client's current account: totals in the header and one document per detail line.</summary>
     Public Class ContaCorrenteEstruturada
 
         Public Property DataDoc As Date
@@ -10,7 +10,7 @@ Namespace MilaLia.Reporting
         Public Property LinhaCabecalho As New Cabecalho()
         Public Property LinhasDetalhe As New List(Of Detalhe)
 
-        ''' <summary>Dados do cliente e totais.</summary>
+        ''' <summary>Client data and totals.</summary>
         Public Class Cabecalho
             Public Property CodEntidade As String = ""
             Public Property NifCliente As String = ""
@@ -20,7 +20,7 @@ Namespace MilaLia.Reporting
             Public Property Saldo As Decimal
         End Class
 
-        ''' <summary>Um documento da conta corrente.</summary>
+        ''' <summary>A current account document.</summary>
         Public Class Detalhe
             Public Property IdDoc As String = ""
             Public Property TipoDoc As String = ""
@@ -34,11 +34,11 @@ Namespace MilaLia.Reporting
             Public Property Pendente As Decimal
             Public Property Obs As String = ""
             Public Property Incobravel As Boolean
-            ''' <summary>Linhas (produtos e responsáveis) do documento pendente.</summary>
+            ''' <summary>Lines (products and guardians) of the pending document.</summary>
             Public Property ListaPen As New List(Of LinhaPendente)
         End Class
 
-        ''' <summary>Uma linha de um documento pendente.</summary>
+        ''' <summary>A line of a pending document.</summary>
         Public Class LinhaPendente
             Public Property Referencia As String = ""
             Public Property Descricao As String = ""

@@ -1,7 +1,7 @@
-' Substitui MilaLia.Core.Shared da framework MilaLia: tipos de conteúdo a descarregar, bases de dados e o relato de progresso.
+' Replaces MilaLia.Core.Shared of the MilaLia framework: download content types, databases and progress reporting.
 Namespace MilaLia.Core.[Shared]
 
-    ''' <summary>Tipo do conteúdo de um ficheiro enviado para descarga (SendFile).</summary>
+    ''' <summary>Content type of a file sent for download (SendFile).</summary>
     Public Enum DownloadContentType
         [Default] = 0
         Automatic = 1
@@ -17,13 +17,13 @@ Namespace MilaLia.Core.[Shared]
         Edocument = 30
     End Enum
 
-    ''' <summary>Bases de dados conhecidas (SQL.GetConnectionString procura "&lt;nome&gt;CnnStr").</summary>
+    ''' <summary>Known databases (SQL.GetConnectionString looks for "&lt;name&gt;CnnStr").</summary>
     Public Enum BdItem
         Faturacao = 1
     End Enum
 
     ''' <summary>
-    ''' Passa o progresso de um serviço para quem o mostra (por exemplo a barra de progresso).
+    ''' Passes a service's progress on to whoever shows it (for example the progress bar).
     ''' </summary>
     Public Class ProgressReporter
         Public Property OnReportProgress As Action(Of Integer, String, String)

@@ -1,4 +1,4 @@
-' Substitui o envio de ficheiros ao browser da framework MilaLia: o ficheiro é gravado na pasta de descargas da configuração.
+' Replaces the MilaLia framework's sending of files to the browser: the file is saved in the configured downloads folder.
 Imports System.Configuration
 Imports System.IO
 Imports MilaLia.Core.Shared
@@ -6,15 +6,15 @@ Imports MilaLia.Core.Shared
 Namespace MilaLia.Core.Web
 
     ''' <summary>
-    ''' Pasta de descargas (appSettings "PastaDownloads"; relativa à pasta do programa) onde ficam os ficheiros
-    ''' que a versão web enviaria ao browser.
+    ''' Downloads folder (appSettings "PastaDownloads", relative to the program's folder) that holds the files
+    ''' the web version would send to the browser.
     ''' </summary>
     Public NotInheritable Class Descargas
 
         Private Sub New()
         End Sub
 
-        ''' <summary>Caminho da pasta de descargas (criada se não existir).</summary>
+        ''' <summary>Path of the downloads folder (created if missing).</summary>
         Public Shared Function Pasta() As String
             Dim p = ConfigurationManager.AppSettings("PastaDownloads")
             If String.IsNullOrWhiteSpace(p) Then p = "downloads"
@@ -23,9 +23,9 @@ Namespace MilaLia.Core.Web
             Return p
         End Function
 
-        ''' <summary>Grava o conteúdo com o nome dado (sem caminho) e devolve o caminho completo.</summary>
+        ''' <summary>Saves the content under the given name (no path) and returns the full path.</summary>
         Public Shared Function Grava(conteudo As Byte(), nomeFicheiro As String, Optional tipo As DownloadContentType = DownloadContentType.Default) As String
-            ' Um caminho completo fica só com o nome; num nome, as barras (por exemplo de datas) passam a "_", como no browser.
+            ' A full path keeps only the name. In a name, slashes (from dates, say) become "_", as in the browser.
             Dim nome = If(String.IsNullOrWhiteSpace(nomeFicheiro), "ficheiro", If(Path.IsPathRooted(nomeFicheiro), Path.GetFileName(nomeFicheiro), nomeFicheiro.Replace("/"c, "_"c).Replace("\"c, "_"c)))
             For Each c In Path.GetInvalidFileNameChars()
                 nome = nome.Replace(c, "_"c)

@@ -1,15 +1,15 @@
-' Substitui peças de MilaLia.Core.Web da framework MilaLia: ligação da escola, tipos das emissões registadas e a conta corrente em linhas.
+' Replaces parts of MilaLia.Core.Web of the MilaLia framework: the school connection, the types of logged issues and the current account as lines.
 Imports System.Configuration
 
 Namespace MilaLia.Core.Web
 
-    ''' <summary>Ligações da framework.</summary>
+    ''' <summary>Framework connections.</summary>
     Public NotInheritable Class ApplicationHelper
 
         Private Sub New()
         End Sub
 
-        ''' <summary>Ligação à base de dados da escola (IdentificacaoCnnStr).</summary>
+        ''' <summary>Connection to the school database (IdentificacaoCnnStr).</summary>
         Public Shared Function GetCnnStrIdent() As String
             Dim cs = ConfigurationManager.ConnectionStrings("IdentificacaoCnnStr")
             If cs Is Nothing Then Return ""
@@ -18,19 +18,19 @@ Namespace MilaLia.Core.Web
 
     End Class
 
-    ''' <summary>Tipo de registo da emissão de uma fatura-recibo (o nome do tipo identifica os registos).</summary>
+    ''' <summary>Log type for issuing an invoice-receipt (the type name identifies the log entries).</summary>
     Public Class EmissaoFaturaRecibo
     End Class
 
-    ''' <summary>Tipo de registo da emissão de um recibo.</summary>
+    ''' <summary>Log type for issuing a receipt.</summary>
     Public Class EmissaoRecibo
     End Class
 
-    ''' <summary>Tipo de registo da emissão de um pendente.</summary>
+    ''' <summary>Log type for issuing a pending document.</summary>
     Public Class EmissaoPendente
     End Class
 
-    ''' <summary>Uma linha da conta corrente de um cliente (documento com os dados do cliente).</summary>
+    ''' <summary>A line of a client's current account (a document with the client's data).</summary>
     Public Class LinhaContaCorrenteV2
         Public Property NifCliente As String = ""
         Public Property NomeCliente As String = ""
@@ -45,13 +45,13 @@ Namespace MilaLia.Core.Web
         Public Property Pendente As Decimal
     End Class
 
-    ''' <summary>Conversões da conta corrente estruturada.</summary>
+    ''' <summary>Conversions of the structured current account.</summary>
     Public NotInheritable Class ContaCorrenteEstruturadaV2
 
         Private Sub New()
         End Sub
 
-        ''' <summary>Uma linha por documento de cada cliente, com o NIF e o nome do cliente.</summary>
+        ''' <summary>One line per document of each client, with the client's NIF and name.</summary>
         Public Shared Function ToListaContaCorrente(lista As IEnumerable(Of Global.MilaLia.Reporting.ContaCorrenteEstruturada)) As List(Of LinhaContaCorrenteV2)
             Dim res As New List(Of LinhaContaCorrenteV2)
             If lista Is Nothing Then Return res

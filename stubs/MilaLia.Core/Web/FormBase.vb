@@ -1,11 +1,11 @@
-' Substitui MilaLia.Core.Web.FormBase e UserControlBase da framework MilaLia: bases das janelas e controlos (envio de ficheiros, tarefas, estilos).
+' Replaces MilaLia.Core.Web.FormBase and UserControlBase of the MilaLia framework: base of forms and controls (file sending, tasks, styles).
 Imports MilaLia.Core.Shared
 
 Namespace MilaLia.Core.Web
 
     ''' <summary>
-    ''' Base das janelas do programa: aplica os estilos (CustomTemplate) ao carregar, envia ficheiros para a
-    ''' pasta de descargas e corre tarefas com o seu fim.
+    ''' Base of the program's forms: applies the styles (CustomTemplate) on load, sends files to the downloads
+    ''' folder and runs tasks with their completion.
     ''' </summary>
     Public Class FormBase
         Inherits Gizmox.WebGUI.Forms.Form
@@ -17,17 +17,17 @@ Namespace MilaLia.Core.Web
             Global.MilaLia.Core.Web.Style.Styler.ApplyAll(Me)
         End Sub
 
-        ''' <summary>Envia o ficheiro ao utilizador (grava-o na pasta de descargas da configuração).</summary>
+        ''' <summary>Sends the file to the user (saves it in the configured downloads folder).</summary>
         Public Sub SendFile(conteudo As Byte(), nomeFicheiro As String, Optional tipo As DownloadContentType = DownloadContentType.Default)
             Descargas.Grava(conteudo, nomeFicheiro, tipo)
         End Sub
 
-        ''' <summary>Corre o trabalho e, no fim, a conclusão.</summary>
+        ''' <summary>Runs the work and then the completion.</summary>
         Public Sub StartAsyncTask(trabalho As Action, conclusao As Action, Optional tempoLimiteSegundos As Integer = 0, Optional mensagem As String = "", Optional dados As Object = Nothing)
             _tarefa.Corre(Me, trabalho, conclusao)
         End Sub
 
-        ''' <summary>Marca a tarefa em curso como terminada.</summary>
+        ''' <summary>Marks the running task as finished.</summary>
         Public Sub SetAsyncTaskAsFinished()
             _tarefa.Terminada = True
         End Sub
@@ -35,8 +35,8 @@ Namespace MilaLia.Core.Web
     End Class
 
     ''' <summary>
-    ''' Base dos controlos do programa: aplica os estilos (CustomTemplate) ao carregar, envia ficheiros para a
-    ''' pasta de descargas e corre tarefas com o seu fim.
+    ''' Base of the program's controls: applies the styles (CustomTemplate) on load, sends files to the downloads
+    ''' folder and runs tasks with their completion.
     ''' </summary>
     Public Class UserControlBase
         Inherits Gizmox.WebGUI.Forms.UserControl
@@ -48,17 +48,17 @@ Namespace MilaLia.Core.Web
             Global.MilaLia.Core.Web.Style.Styler.ApplyAll(Me)
         End Sub
 
-        ''' <summary>Envia o ficheiro ao utilizador (grava-o na pasta de descargas da configuração).</summary>
+        ''' <summary>Sends the file to the user (saves it in the configured downloads folder).</summary>
         Public Sub SendFile(conteudo As Byte(), nomeFicheiro As String, Optional tipo As DownloadContentType = DownloadContentType.Default)
             Descargas.Grava(conteudo, nomeFicheiro, tipo)
         End Sub
 
-        ''' <summary>Corre o trabalho e, no fim, a conclusão.</summary>
+        ''' <summary>Runs the work and then the completion.</summary>
         Public Sub StartAsyncTask(trabalho As Action, conclusao As Action, Optional tempoLimiteSegundos As Integer = 0, Optional mensagem As String = "", Optional dados As Object = Nothing)
             _tarefa.Corre(Me, trabalho, conclusao)
         End Sub
 
-        ''' <summary>Marca a tarefa em curso como terminada.</summary>
+        ''' <summary>Marks the running task as finished.</summary>
         Public Sub SetAsyncTaskAsFinished()
             _tarefa.Terminada = True
         End Sub
@@ -66,8 +66,8 @@ Namespace MilaLia.Core.Web
     End Class
 
     ''' <summary>
-    ''' Tarefa de uma janela: o trabalho corre no fio da interface (com o cursor de espera) e a conclusão
-    ''' corre a seguir, como quando a tarefa do browser acaba.
+    ''' A form's task: the work runs on the UI thread (with the wait cursor) and the completion runs next,
+    ''' as when the browser's task ends.
     ''' </summary>
     Friend Class TarefaAssincrona
         Public Property Terminada As Boolean

@@ -1,26 +1,26 @@
-' Substitui MilaLia.Core.Web.Style da framework MilaLia: aplica aos controlos os estilos nomeados no seu CustomTemplate.
+' Replaces MilaLia.Core.Web.Style of the MilaLia framework: applies to controls the styles named in their CustomTemplate.
 Imports System.Reflection
 Imports System.Runtime.CompilerServices
 Imports WinForms = System.Windows.Forms
 
 Namespace MilaLia.Core.Web.Style
 
-    ''' <summary>Um estilizador de controlos.</summary>
+    ''' <summary>A control styler.</summary>
     Public Interface IStyle
         Sub Apply(c As Gizmox.WebGUI.Forms.Control)
         Sub ForceApply(c As Gizmox.WebGUI.Forms.Control)
     End Interface
 
     ''' <summary>
-    ''' Base dos estilizadores de um tipo de controlo: ApplyDefaultStyles e, a seguir, por cada nome do
-    ''' CustomTemplate do controlo (separados por espaços), o método do estilizador com esse nome que recebe T.
-    ''' Apply aplica uma vez por controlo; ForceApply aplica sempre.
+    ''' Base of the stylers of one control type: ApplyDefaultStyles, then, for each name in the control's
+    ''' CustomTemplate (space separated), the styler's method of that name taking T.
+    ''' Apply applies once per control; ForceApply always applies.
     ''' </summary>
     Public MustInherit Class BaseStyle(Of T)
 
         Private Shared ReadOnly _aplicados As New ConditionalWeakTable(Of Object, Object)
 
-        ''' <summary>Estilo de base do tipo de controlo, aplicado antes dos estilos nomeados.</summary>
+        ''' <summary>Base style of the control type, applied before the named styles.</summary>
         Protected Overridable Sub ApplyDefaultStyles(ByVal c As T)
         End Sub
 
@@ -32,7 +32,7 @@ Namespace MilaLia.Core.Web.Style
             Aplica(c, True)
         End Sub
 
-        ''' <summary>Aplica o estilo a qualquer controlo do tipo T.</summary>
+        ''' <summary>Applies the style to any control of type T.</summary>
         Friend Sub Aplica(c As Object, forcar As Boolean)
             If c Is Nothing OrElse Not TypeOf c Is T Then Exit Sub
             If Not forcar Then
@@ -71,8 +71,8 @@ Namespace MilaLia.Core.Web.Style
     End Class
 
     ''' <summary>
-    ''' Aplica os estilizadores do programa (as classes derivadas de BaseStyle(Of T) nos assemblies carregados)
-    ''' aos controlos, conforme o tipo de cada controlo.
+    ''' Applies the program's stylers (the classes derived from BaseStyle(Of T) in the loaded assemblies)
+    ''' to controls, by each control's type.
     ''' </summary>
     Public NotInheritable Class Styler
 
@@ -82,12 +82,12 @@ Namespace MilaLia.Core.Web.Style
         Private Shared ReadOnly _lock As New Object
         Private Shared _estilizadores As List(Of KeyValuePair(Of Type, Object))
 
-        ''' <summary>Aplica de novo o estilo ao controlo (por exemplo depois de mudar o CustomTemplate).</summary>
+        ''' <summary>Applies the style to the control again (for example after changing CustomTemplate).</summary>
         Public Shared Sub ForceApply(c As WinForms.Control)
             AplicaA(c, True)
         End Sub
 
-        ''' <summary>Aplica os estilos ao controlo e a todos os que ele contém.</summary>
+        ''' <summary>Applies the styles to the control and to all it contains.</summary>
         Friend Shared Sub ApplyAll(c As WinForms.Control)
             If c Is Nothing Then Exit Sub
             AplicaA(c, False)
@@ -105,14 +105,14 @@ Namespace MilaLia.Core.Web.Style
             Next
         End Sub
 
-        ''' <summary>Os nomes de estilo do CustomTemplate do controlo.</summary>
+        ''' <summary>The style names in the control's CustomTemplate.</summary>
         Friend Shared Function NomesDoTemplate(c As Object) As String()
             Dim valor = LeTemplate(c)
             If String.IsNullOrWhiteSpace(valor) Then Return New String() {}
             Return valor.Split(New Char() {" "c, ","c, ";"c}, StringSplitOptions.RemoveEmptyEntries)
         End Function
 
-        ''' <summary>O CustomTemplate do controlo ("" se não tiver).</summary>
+        ''' <summary>The control's CustomTemplate ("" if it has none).</summary>
         Friend Shared Function LeTemplate(c As Object) As String
             If c Is Nothing Then Return ""
             Dim comp = TryCast(c, Gizmox.WebGUI.Forms.Component)
@@ -122,7 +122,7 @@ Namespace MilaLia.Core.Web.Style
             Return If(TryCast(p.GetValue(c, Nothing), String), "")
         End Function
 
-        ''' <summary>Muda o CustomTemplate do controlo.</summary>
+        ''' <summary>Changes the control's CustomTemplate.</summary>
         Friend Shared Sub EscreveTemplate(c As Object, valor As String)
             If c Is Nothing Then Exit Sub
             Dim comp = TryCast(c, Gizmox.WebGUI.Forms.Component)
@@ -140,7 +140,7 @@ Namespace MilaLia.Core.Web.Style
                 Dim lst As New List(Of KeyValuePair(Of Type, Object))
                 For Each asm In AppDomain.CurrentDomain.GetAssemblies()
                     If asm.IsDynamic Then Continue For
-                    ' Só os assemblies que usam esta framework podem ter estilizadores.
+                    ' Only assemblies that use this framework can have stylers.
                     If Not asm.GetReferencedAssemblies().Any(Function(r) r.Name = "MilaLia.Core") Then Continue For
                     Dim tipos As Type()
                     Try

@@ -1,11 +1,11 @@
-' Substitui MilaLia.Core.Web.WarningOnDirty (e MilaLia.Core.Data.Utils.WarningOnDirty) da framework MilaLia: assinala no botão de gravar que há alterações por gravar.
+' Replaces MilaLia.Core.Web.WarningOnDirty (and MilaLia.Core.Data.Utils.WarningOnDirty) of the MilaLia framework: marks the save button when there are unsaved changes.
 Imports WinForms = System.Windows.Forms
 
 Namespace MilaLia.Core.Web
 
     ''' <summary>
-    ''' Segue as alterações dos controlos indicados; quando há uma alteração (e os avisos estão ligados), o
-    ''' controlo de aviso (normalmente o botão Gravar) passa a ter também o estilo "AlertGravar".
+    ''' Tracks changes in the given controls. On a change (with warnings on), the warning control (usually
+    ''' the Gravar button) also gets the "AlertGravar" style.
     ''' </summary>
     Public Class WarningOnDirty
 
@@ -16,28 +16,28 @@ Namespace MilaLia.Core.Web
         Private _avisosLigados As Boolean = True
         Private ReadOnly _seguidos As New HashSet(Of WinForms.Control)
 
-        ''' <summary>Em edição de um registo existente.</summary>
+        ''' <summary>Editing an existing record.</summary>
         Public Property IsInEditMode As Boolean
 
-        ''' <summary>O controlo que mostra o aviso; guarda o seu CustomTemplate original.</summary>
+        ''' <summary>The control that shows the warning. Its original CustomTemplate is kept.</summary>
         Public Sub SetWarningControl(controlo As Object)
             _controloAviso = TryCast(controlo, WinForms.Control)
             _templateOriginal = LeTemplate(_controloAviso)
         End Sub
 
-        ''' <summary>Liga ou desliga os avisos (enquanto o ecrã é preenchido ficam desligados).</summary>
+        ''' <summary>Turns warnings on or off (they are off while the screen fills).</summary>
         Public Sub SetWarningsToEnableTo(ligados As Boolean)
             _avisosLigados = ligados
         End Sub
 
-        ''' <summary>Repõe o aspeto original do controlo de aviso (depois de gravar).</summary>
+        ''' <summary>Restores the warning control's original look (after saving).</summary>
         Public Sub SetOriginalWarningControlTemplate()
             If _controloAviso Is Nothing Then Exit Sub
             EscreveTemplate(_controloAviso, _templateOriginal)
             Style.Styler.ForceApply(_controloAviso)
         End Sub
 
-        ''' <summary>Segue as alterações dos controlos dados e de todos os que eles contêm.</summary>
+        ''' <summary>Tracks changes in the given controls and in all they contain.</summary>
         Public Sub SetControlsToHandlerWhenDirty(ParamArray controlos() As Object)
             If controlos Is Nothing Then Exit Sub
             For Each c In controlos
@@ -96,10 +96,10 @@ End Namespace
 
 Namespace MilaLia.Core.Data
 
-    ''' <summary>Utilitários de dados da framework: validadores de caixas de texto e o aviso de alterações.</summary>
+    ''' <summary>Data helpers of the framework: text box validators and the unsaved-changes warning.</summary>
     Partial Public Class Utils
 
-        ''' <summary>O mesmo aviso de alterações de MilaLia.Core.Web.</summary>
+        ''' <summary>The same unsaved-changes warning as in MilaLia.Core.Web.</summary>
         Public Class WarningOnDirty
             Inherits Global.MilaLia.Core.Web.WarningOnDirty
         End Class
