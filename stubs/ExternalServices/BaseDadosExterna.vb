@@ -1,11 +1,11 @@
-' Substitui o programa de faturação externo (certificado): acesso à base de dados onde este substituto guarda os seus dados.
+' Replaces the external (certified) invoicing program: access to the database where this replacement keeps its data.
 Imports System.Configuration
 Imports System.Globalization
 
 Namespace ExternalServices.BdExterna
 
     ''' <summary>
-    ''' Acesso às tabelas ws_* do programa de faturação externo, através do SQL da framework (MilaLia.Core.SQL).
+    ''' Access to the external invoicing program's ws_* tables, through the framework's SQL (MilaLia.Core.SQL).
     ''' </summary>
     Friend Module BaseDadosExterna
 
@@ -33,7 +33,7 @@ Namespace ExternalServices.BdExterna
             Return parametros.Select(Function(x) CType(x, Npgsql.NpgsqlParameter)).ToArray()
         End Function
 
-        ' Leitura dos valores de uma linha
+        ' Reading a row's values
         Friend Function LeS(r As DataRow, col As String) As String
             If r.IsNull(col) Then Return ""
             Return r(col).ToString()
@@ -67,7 +67,7 @@ Namespace ExternalServices.BdExterna
             Return v.ToString("0.00", CultureInfo.InvariantCulture)
         End Function
 
-        ''' <summary>Valor de uma configuração do programa externo (tabela ws_config).</summary>
+        ''' <summary>Value of a setting of the external program (ws_config table).</summary>
         Friend Function Config(chave As String, Optional omissao As String = "") As String
             Dim dt = BdQ("SELECT valor FROM ws_config WHERE chave = @chave", Par("chave", chave))
             If dt.Rows.Count = 0 Then Return omissao
@@ -79,14 +79,14 @@ Namespace ExternalServices.BdExterna
               Par("chave", chave), Par("valor", If(valor, "")))
         End Sub
 
-        ''' <summary>Valor de uma definição da aplicação (App.config), para os endereços dos serviços externos.</summary>
+        ''' <summary>Value of an application setting (App.config), for the addresses of the external services.</summary>
         Friend Function Definicao(chave As String, Optional omissao As String = "") As String
             Dim v = ConfigurationManager.AppSettings(chave)
             If String.IsNullOrEmpty(v) Then Return omissao
             Return v
         End Function
 
-        ''' <summary>Lê um membro de um objeto sem conhecer o seu tipo (dados de acesso vindos de várias partes).</summary>
+        ''' <summary>Reads a member of an object of unknown type (access data comes from several places).</summary>
         Friend Function Membro(obj As Object, nome As String) As Object
             If obj Is Nothing Then Return Nothing
             Try

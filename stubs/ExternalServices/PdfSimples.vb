@@ -1,4 +1,4 @@
-' Substitui o programa de faturação externo (certificado): geração de PDFs simples (documentos, recibos e mapas) com PDFsharp.
+' Replaces the external (certified) invoicing program: plain PDFs (documents, receipts and maps) made with PDFsharp.
 Imports Faturacao.ExternalServices.BdExterna
 Imports System.IO
 Imports PdfSharp.Drawing
@@ -7,7 +7,7 @@ Imports Letras = Telerik.Reporting.Processing.ResolvedorLetras
 
 Namespace ExternalServices
 
-    ''' <summary>Escrita de um PDF simples, linha a linha, com mudança de página automática.</summary>
+    ''' <summary>Writes a plain PDF line by line, with automatic page breaks.</summary>
     Friend Class PdfSimples
 
         Private ReadOnly _doc As New PdfDocument()
@@ -73,7 +73,7 @@ Namespace ExternalServices
             _y += 4
         End Sub
 
-        ''' <summary>Uma linha de tabela: colunas com as larguras relativas indicadas; os números alinham à direita.</summary>
+        ''' <summary>A table line: columns with the given relative widths. Numbers align right.</summary>
         Friend Sub LinhaTabela(colunas As IList(Of String), larguras As IList(Of Double), Optional fonte As XFont = Nothing, Optional direita As IList(Of Boolean) = Nothing)
             fonte = If(fonte, Normal)
             Dim h = fonte.GetHeight() + 3
@@ -101,7 +101,7 @@ Namespace ExternalServices
                     _y += h + 4
                 End Using
             Catch
-                ' Um logotipo ilegível não impede a impressão.
+                ' An unreadable logo does not stop printing.
             End Try
         End Sub
 

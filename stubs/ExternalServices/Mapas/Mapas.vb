@@ -1,4 +1,4 @@
-' Substitui o programa de faturação externo (certificado): mapas e relatórios (PDF simples e Excel) calculados a partir das tabelas de documentos.
+' Replaces the external (certified) invoicing program: maps and reports (plain PDF and Excel) computed from the document tables.
 Imports Faturacao.ExternalServices.BdExterna
 Imports System.Globalization
 Imports System.Reflection
@@ -11,8 +11,8 @@ Namespace ExternalServices.WebServiceFaturacao.Mapas
 #Region "Desenho genérico dos mapas"
 
     ''' <summary>
-    ''' Desenho dos mapas: cabeçalho (escola, título, data de impressão) e os dados como tabela.
-    ''' Cada elemento com LstDados dá um bloco com os seus campos e a tabela das suas linhas; sem LstDados, cada elemento é uma linha.
+    ''' Drawing of the maps: header (school, title, print date) and the data as a table.
+    ''' Each element with LstDados gives a block with its fields and a table of its lines; without LstDados, each element is a line.
     ''' </summary>
     Friend Module DesenhoMapas
 
@@ -23,7 +23,7 @@ Namespace ExternalServices.WebServiceFaturacao.Mapas
                                   Not Cabecalho.Contains(p.Name) AndAlso p.PropertyType IsNot GetType(Byte())).ToList()
         End Function
 
-        ''' <summary>Nome de uma propriedade como título de coluna ("NomeCliente" passa a "Nome cliente").</summary>
+        ''' <summary>Property name as a column title ("NomeCliente" becomes "Nome cliente").</summary>
         Private Function Rotulo(nome As String) As String
             Dim r = Text.RegularExpressions.Regex.Replace(nome, "(?<=[a-zà-ú])(?=[A-Z])", " ")
             If r.Length > 1 Then r = r.Substring(0, 1) & r.Substring(1).ToLower()
@@ -100,7 +100,7 @@ Namespace ExternalServices.WebServiceFaturacao.Mapas
             Next
         End Sub
 
-        ''' <summary>Folha de cálculo (tabela HTML que o Excel abre como .xls).</summary>
+        ''' <summary>Spreadsheet (an HTML table that Excel opens as .xls).</summary>
         Friend Function Excel(itens As IEnumerable, Optional comCabecalho As Boolean = True) As Byte()
             Dim lst = itens.Cast(Of Object).Where(Function(x) x IsNot Nothing).ToList()
             Dim sb As New StringBuilder()
@@ -143,7 +143,7 @@ Namespace ExternalServices.WebServiceFaturacao.Mapas
 
     End Module
 
-    ''' <summary>Mapas que se podem imprimir.</summary>
+    ''' <summary>Maps that can be printed.</summary>
     Public Interface IMapas
         Function GetNomeEmpresaFaturacao() As String
     End Interface
@@ -359,7 +359,7 @@ Namespace ExternalServices.WebServiceFaturacao.Mapas
         End Class
     End Class
 
-    ''' <summary>Linha da estatística de receitas por nível de ensino.</summary>
+    ''' <summary>Line of the revenue statistics by school level.</summary>
     Public Class EstatReceitasTipoEnsino
         Public Sub New(referencia As String, descricao As String, infantis As Decimal, ciclo1 As Decimal, ciclo2 As Decimal, ciclo3 As Decimal,
                        secundario As Decimal, outros As Decimal, totalGeral As Decimal, numAlunos As Decimal, recorrente As Boolean, valorPendente As Decimal)
@@ -391,7 +391,7 @@ Namespace ExternalServices.WebServiceFaturacao.Mapas
             TotalGeral = Infantis + Ciclo1 + Ciclo2 + Ciclo3 + Secundario + Outros
         End Sub
 
-        ''' <summary>Soma as colunas das linhas indicadas na linha de totais.</summary>
+        ''' <summary>Sums the columns of the given lines into the totals line.</summary>
         Public Shared Sub SomaColunasEstatisticasReceitas(total As EstatReceitasTipoEnsino, linhas As List(Of EstatReceitasTipoEnsino))
             For Each l In If(linhas, New List(Of EstatReceitasTipoEnsino))
                 total.Infantis += l.Infantis
@@ -465,7 +465,7 @@ Namespace ExternalServices.WebServiceFaturacao.Mapas
         End Class
     End Class
 
-    ''' <summary>Documentos pendentes de um aluno e dos seus irmãos.</summary>
+    ''' <summary>Pending documents of a student and of the student's siblings.</summary>
     Public Class PendestesPorFamilia
         Public Property NumProcAluno As String
         Public Property NomeAluno As String
@@ -504,7 +504,7 @@ Namespace ExternalServices.WebServiceFaturacao.Mapas
 
 #Region "Serviço de mapas"
 
-    ''' <summary>Linha da estatística de receitas (valor recebido por produto e contribuinte).</summary>
+    ''' <summary>Line of the revenue statistics (amount received per product and taxpayer).</summary>
     Public Class LinhaEstatisticaReceitas
         Public Property Referencia As String
         Public Property Descricao As String
@@ -513,7 +513,7 @@ Namespace ExternalServices.WebServiceFaturacao.Mapas
         Public Property ValorPendente As Decimal
     End Class
 
-    ''' <summary>Serviço de mapas do programa de faturação externo.</summary>
+    ''' <summary>Maps service of the external invoicing program.</summary>
     Public Class WsFaturacaoMapasV2
         Implements IMapas
 
@@ -542,7 +542,7 @@ Namespace ExternalServices.WebServiceFaturacao.Mapas
                 New InfoMapas("ANALISE_LIQ", "Análise de liquidações das vendas", TipoMapa.AnaliseLiquidacoesVendas),
                 New InfoMapas("MAPA_IVA", "Mapa de IVA", TipoMapa.MapaDeIVA),
                 New InfoMapas("RELACAO_DOCS", "Relação de documentos emitidos", TipoMapa.RelacaoDocumentos)}
-            ' A consulta de vendas tem também os mapas de conta corrente e de alunos.
+            ' The sales query also has the current account and student maps.
             Return lst.Concat(GetListaMapasCCDisponiveis()).Concat(MapasDosAlunos()).ToList()
         End Function
 
@@ -555,7 +555,7 @@ Namespace ExternalServices.WebServiceFaturacao.Mapas
                 New InfoMapas("DECL_RENDIMENTOS", "Declaração anual de rendimentos", TipoMapa.DeclaracaoRendimentosAnual)}
         End Function
 
-        ''' <summary>O separador Consultas do menu de um aluno tem todos os mapas: os de vendas, os de conta corrente e os de alunos.</summary>
+        ''' <summary>The Consultas tab of a student's menu has all maps: sales, current account and student maps.</summary>
         Public Function GetListaMapasAlunosDisponiveis() As List(Of InfoMapas)
             Return GetListaMapasVendasDisponiveis()
         End Function
@@ -572,7 +572,7 @@ Namespace ExternalServices.WebServiceFaturacao.Mapas
             Return GetListaMapasVendasDisponiveis()
         End Function
 
-        ''' <summary>Bases e IVA dos documentos de venda não anulados do período, por tipo de documento e taxa.</summary>
+        ''' <summary>Bases and VAT of the period's non-annulled sales documents, by document type and rate.</summary>
         Public Function GetListaMapaIva(dataInicio As Date, dataFim As Date) As List(Of MapaIva)
             Dim dt = BdQ("SELECT d.tipo_doc, t.descricao AS desc_tipo, d.natureza, l.cod_iva, l.taxa_iva, sum(l.total_liquido - l.valor_desconto) AS base, sum(l.valor_desconto) AS descontos, " &
                        "sum(l.valor_iva) AS iva, sum(CASE WHEN d.total_documento = 0 THEN 0 ELSE l.valor_iva * (d.total_documento - d.valor_pendente) / d.total_documento END) AS iva_caixa, " &
@@ -602,7 +602,7 @@ Namespace ExternalServices.WebServiceFaturacao.Mapas
             Return lst
         End Function
 
-        ''' <summary>Valores recebidos no mês, por produto e contribuinte, com o pendente que resta do documento.</summary>
+        ''' <summary>Amounts received in the month, by product and taxpayer, with what remains pending on the document.</summary>
         Public Function GetEstatisticaReceitas(ano As Integer, mes As Integer, ByRef msg As String) As List(Of LinhaEstatisticaReceitas)
             msg = ""
             Dim lst As New List(Of LinhaEstatisticaReceitas)
@@ -675,7 +675,7 @@ Namespace ExternalServices.WebServiceFaturacao.Mapas
             Public Property DataLiq As String
         End Class
 
-        ''' <summary>Para cada documento de venda do ano: valor liquidado, por liquidar e data da última liquidação.</summary>
+        ''' <summary>For each sales document of the year: amount settled, amount unsettled and date of the last settlement.</summary>
         Public Function ImprimirAnaliseLiquidacoesVendas(ano As Integer, nif As String) As Byte()
             Dim sql = "SELECT d.*, (SELECT max(r.data_doc) FROM ws_liquidacoes l JOIN ws_documentos r ON r.id_doc = l.id_recibo WHERE l.id_doc = d.id_doc AND NOT l.anulada AND NOT r.anulado) AS data_liq " &
                       "FROM ws_documentos d WHERE NOT d.anulado AND d.natureza = 'D' AND extract(year FROM d.data_doc) = @ano"
@@ -702,7 +702,7 @@ Namespace ExternalServices.WebServiceFaturacao.Mapas
             Public Property Iva As Decimal
         End Class
 
-        ''' <summary>Vendas do período agrupadas pelo critério do mapa (família, entidade, série ou artigo).</summary>
+        ''' <summary>Sales of the period grouped by the map's criterion (family, entity, series or item).</summary>
         Public Function ImprimirEstatisticas(dataInicio As Date, dataFim As Date, mapa As String, incluirAnulados As Boolean, tiposDoc As List(Of String)) As Byte()
             Dim grupo As String
             Select Case If(mapa, "").ToUpper()
@@ -737,7 +737,7 @@ End Namespace
 
 Namespace ExternalServices.WebServiceFaturacao
 
-    ''' <summary>Aviso de faturação (valores a faturar) enviado aos responsáveis.</summary>
+    ''' <summary>Invoicing notice (amounts to invoice) sent to the guardians.</summary>
     Public Class AvisosDeFaturacao
         Private ReadOnly _dados As Dados
         Public Sub New(dados As Dados, mensagem As String)

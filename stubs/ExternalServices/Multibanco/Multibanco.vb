@@ -1,11 +1,11 @@
-' Substitui as entidades de pagamento (IfThenPay, Eupago, IZIpay, MB Way): referências Multibanco calculadas localmente e pagamentos registados na base de dados.
+' Replaces the payment entities (IfThenPay, Eupago, IZIpay, MB Way): Multibanco references computed locally and payments recorded in the database.
 Imports Faturacao.ExternalServices.BdExterna
 Imports Faturacao.ExternalServices.Domain
 Imports Faturacao.ExternalServices.WebServiceFaturacao
 
 Namespace ExternalServices.Multibanco
 
-    ''' <summary>Configuração da IfThenPay (entidade e subentidade, para referências Multibanco e MB Way).</summary>
+    ''' <summary>IfThenPay settings (entity and subentity, for Multibanco and MB Way references).</summary>
     Public Class IFTHENPAYConfigNew
         Public Property APIKey As String = ""
         Public Property Entidade As String = ""
@@ -14,7 +14,7 @@ Namespace ExternalServices.Multibanco
         Public Property Subentidade2 As String = ""
     End Class
 
-    ''' <summary>Configuração da IZIpay.</summary>
+    ''' <summary>IZIpay settings.</summary>
     Public Class IZIpayConfig
         Public Property ClientId As String = ""
         Public Property ClientSecret As String = ""
@@ -23,9 +23,9 @@ Namespace ExternalServices.Multibanco
     End Class
 
     ''' <summary>
-    ''' Referências Multibanco dos documentos: criação, cancelamento e pagamentos recebidos.
-    ''' A entidade de pagamento é substituída: a referência é calculada a partir da entidade, subentidade, documento e valor
-    ''' (dígitos de controlo módulo 97) e os pagamentos são os registados para as referências criadas.
+    ''' Multibanco references of documents: creation, cancellation and payments received.
+    ''' The payment entity is replaced: the reference is computed from the entity, subentity, document and amount
+    ''' (modulo 97 check digits), and the payments are those recorded for the references created.
     ''' </summary>
     Public Class IReferenciasMultibanco
 
@@ -41,7 +41,7 @@ Namespace ExternalServices.Multibanco
             _gateway = If(TypeOf config Is IZIpayConfig, "IZIPAY", "IFTHENPAY")
         End Sub
 
-        ''' <summary>Configuração usada (o tipo indica a entidade de pagamento).</summary>
+        ''' <summary>Settings in use (the type tells the payment entity).</summary>
         Public Function GetObjectConfigStruct() As Object
             Return If(_config, New IFTHENPAYConfigNew())
         End Function
@@ -52,7 +52,7 @@ Namespace ExternalServices.Multibanco
             End Get
         End Property
 
-        ''' <summary>Referência Multibanco (9 dígitos): subentidade, identificador do documento (4 dígitos) e dígitos de controlo.</summary>
+        ''' <summary>Multibanco reference (9 digits): subentity, document identifier (4 digits) and check digits.</summary>
         Friend Shared Function CalculaReferencia(entidade As String, subEntidade As String, idPedido As Integer, valor As Decimal) As String
             Dim pesos = {3, 30, 9, 90, 27, 76, 81, 34, 49, 5, 50, 15, 53, 45, 62, 38, 89, 17, 73, 51}
             Dim ordem = (idPedido Mod 10000).ToString("0000")
@@ -65,7 +65,7 @@ Namespace ExternalServices.Multibanco
             Return CInt(subEntidade).ToString("000") & ordem & controlo.ToString("00")
         End Function
 
-        ''' <summary>Cria as referências dos documentos; devolve a lista de erros.</summary>
+        ''' <summary>Creates the documents' references and returns the list of errors.</summary>
         Public Function CriaReferencias(docs As List(Of DocumentosHistorico), utilizador As String, progresso As Object) As APIResponse(Of List(Of String))
             Dim erros As New List(Of String)
             If Not ConfiguracaoValida Then
@@ -103,13 +103,13 @@ Namespace ExternalServices.Multibanco
             Return WebServiceFaturacao.Documentos.Respostas.Resposta(erros, erros.Count = 0, String.Join(vbNewLine, erros))
         End Function
 
-        ''' <summary>Cancela as referências por pagar de um documento.</summary>
+        ''' <summary>Cancels a document's unpaid references.</summary>
         Public Sub CancelaReferenciaIdDoc(idDoc As String)
             BdX("UPDATE ws_referencias_mb SET cancelada = true WHERE id_doc = @d AND NOT paga", Par("d", If(idDoc, "")))
             BdX("UPDATE ws_documentos SET referencia_mb = '' WHERE id_doc = @d", Par("d", If(idDoc, "")))
         End Sub
 
-        ''' <summary>Pagamentos recebidos no período pelas referências criadas (documentos ainda pendentes).</summary>
+        ''' <summary>Payments received in the period for the references created (documents still pending).</summary>
         Public Function GetListaPagamentosParaRecibo(dataInicio As Date, dataFim As Date, acesso As Object) As List(Of Global.Faturacao.Services.DadosMB)
             Dim lst As New List(Of Global.Faturacao.Services.DadosMB)
             Dim dt = BdQ("SELECT m.*, d.tipo_doc, d.serie, d.numero, d.nif, d.nome_cliente, d.cod_entidade, d.valor_pendente FROM ws_referencias_mb m " &
@@ -125,7 +125,7 @@ Namespace ExternalServices.Multibanco
 
     End Class
 
-    ''' <summary>Arranque da receção automática dos pagamentos Multibanco (notificações da entidade de pagamento).</summary>
+    ''' <summary>Starts the automatic reception of Multibanco payments (the payment entity's notifications).</summary>
     Public Module MultibancoAutoStart
 
         Public Event PagamentosRecebidos(pagamentos As List(Of IFThenpayAPIservice.Pagamento))
@@ -138,7 +138,7 @@ Namespace ExternalServices.Multibanco
             End Get
         End Property
 
-        ''' <summary>Passa a verificar, de minuto a minuto, os pagamentos recebidos ainda não tratados.</summary>
+        ''' <summary>Checks every minute for received payments not yet handled.</summary>
         Public Sub Init()
             If _temporizador IsNot Nothing Then Exit Sub
             _temporizador = New Threading.Timer(Sub(x) Verifica(), Nothing, 0, 60000)
@@ -152,7 +152,7 @@ Namespace ExternalServices.Multibanco
                     .Referencia = LeS(r, "referencia"), .DtHrPagamento = LeDt(r, "data_pagamento"), .Valor = LeD(r, "valor_pago")}).ToList()
                 RaiseEvent PagamentosRecebidos(lst)
             Catch
-                ' Uma falha na verificação é tentada de novo no minuto seguinte.
+                ' A failed check is tried again the next minute.
             End Try
         End Sub
 
@@ -162,22 +162,22 @@ End Namespace
 
 Namespace ExternalServices.Multibanco.IFThenpayAPIservice
 
-    ''' <summary>Pagamento recebido numa referência.</summary>
+    ''' <summary>Payment received on a reference.</summary>
     Public Class Pagamento
         Public Property Referencia As String
         Public Property DtHrPagamento As Date
         Public Property Valor As Decimal
     End Class
 
-    ''' <summary>Resposta do serviço de alunos (pré-inscrições).</summary>
+    ''' <summary>Answer of the students service (pre-enrolments).</summary>
     Public Class APIAlunosResponse(Of T)
         Public Property Message As String
         Public Property Value As T
     End Class
 
-    ''' <summary>Referências Multibanco das candidaturas (pré-inscrições).</summary>
+    ''' <summary>Multibanco references of applications (pre-enrolments).</summary>
     Public Class ReferenciaMBCandidaturaService
-        ''' <summary>Marca a referência como paga (é o que a entidade de pagamento comunica).</summary>
+        ''' <summary>Marks the reference as paid (what the payment entity reports).</summary>
         Public Sub MarcarComoPago(referencia As String, dataHora As Date, utilizador As String)
             BdX("UPDATE ws_referencias_mb SET paga = true, data_pagamento = @d, valor_pago = CASE WHEN valor_pago = 0 THEN valor ELSE valor_pago END, utilizador = @u WHERE referencia = @r AND NOT cancelada",
               Par("d", If(dataHora = Date.MinValue, Now, dataHora)), Par("u", If(utilizador, "")), Par("r", If(referencia, "")))
@@ -189,7 +189,7 @@ End Namespace
 Namespace ExternalServices.IZIPay
 
     ''' <summary>
-    ''' Serviço da IZIpay. A IZIpay é substituída: a referência é calculada localmente com a entidade e subentidade configuradas.
+    ''' IZIpay service. IZIpay is replaced: the reference is computed locally from the configured entity and subentity.
     ''' </summary>
     Public Class IZIPayAPIService
 

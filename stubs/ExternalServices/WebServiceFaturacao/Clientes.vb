@@ -1,10 +1,10 @@
-' Substitui o programa de faturação externo (certificado): serviço de clientes (gravação, consulta, pendentes) e extrato bancário.
+' Replaces the external (certified) invoicing program: clients service (saving, lookup, pending documents) and bank statement.
 Imports Faturacao.ExternalServices.BdExterna
 Imports Faturacao.ExternalServices.Domain
 
 Namespace ExternalServices.WebServiceFaturacao
 
-    ''' <summary>Gravação e leitura dos clientes do programa externo (tabela ws_clientes).</summary>
+    ''' <summary>Saves and reads the external program's clients (ws_clientes table).</summary>
     Friend NotInheritable Class ServicoClientes
 
         Private Sub New()
@@ -63,14 +63,14 @@ End Namespace
 
 Namespace ExternalServices.WebServiceFaturacao.Clientes
 
-    ''' <summary>Resposta simples (sucesso e mensagem).</summary>
+    ''' <summary>Plain answer (success and message).</summary>
     Public Class RespostaSimples
         Public Property Success As Boolean
         Public Property Message As String = ""
     End Class
 
     ''' <summary>
-    ''' Serviço de clientes do programa de faturação externo.
+    ''' Clients service of the external invoicing program.
     ''' </summary>
     Public Class WsFaturacaoClientes
 
@@ -98,7 +98,7 @@ Namespace ExternalServices.WebServiceFaturacao.Clientes
             End Try
         End Function
 
-        ''' <summary>Cliente pelo NIF (ou, não havendo, pelo código).</summary>
+        ''' <summary>Client by NIF (or, failing that, by code).</summary>
         Public Function GetClienteNif(nif As String, ByRef msg As String) As DadosCliente
             msg = ""
             Try
@@ -121,7 +121,7 @@ Namespace ExternalServices.WebServiceFaturacao.Clientes
             End Try
         End Function
 
-        ''' <summary>Clientes cujos NIF ou códigos estão na lista.</summary>
+        ''' <summary>Clients whose NIF or code is in the list.</summary>
         Public Function GetClientesListaIds(ids As List(Of String), ByRef msg As String) As List(Of DadosCliente)
             msg = ""
             Try
@@ -160,12 +160,12 @@ Namespace ExternalServices.WebServiceFaturacao.Clientes
             msg = String.Join(vbNewLine, erros)
         End Sub
 
-        ''' <summary>Remove o cliente (pelo NIF ou código); um cliente com documentos fica apenas marcado como removido.</summary>
+        ''' <summary>Removes the client (by NIF or code). A client with documents is only marked as removed.</summary>
         Public Function RemoveCliente(nifOuCodigo As String, ByRef msg As String) As Boolean
             msg = ""
             Try
                 Dim lst = ServicoClientes.Le(" AND (nif = @n OR cod_entidade = @n)", Par("n", If(nifOuCodigo, "")))
-                ' um responsável que nunca foi registado como cliente não tem nada a remover
+                ' a guardian never registered as a client has nothing to remove
                 If lst.Count = 0 Then Return True
                 For Each c In lst
                     Dim temDocs = BdQ("SELECT 1 FROM ws_documentos WHERE cod_entidade = @c LIMIT 1", Par("c", c.CodEntidade)).Rows.Count > 0
@@ -182,7 +182,7 @@ Namespace ExternalServices.WebServiceFaturacao.Clientes
             End Try
         End Function
 
-        ''' <summary>Muda o código de um cliente, nos seus documentos também.</summary>
+        ''' <summary>Changes a client's code, in the client's documents too.</summary>
         Public Function AlteraCodigoCliente(codigoAtual As String, codigoNovo As String) As RespostaSimples
             Dim r As New RespostaSimples
             Try
@@ -199,7 +199,7 @@ Namespace ExternalServices.WebServiceFaturacao.Clientes
             Return r
         End Function
 
-        ''' <summary>Todos os documentos pendentes no período.</summary>
+        ''' <summary>All pending documents in the period.</summary>
         Public Function GetPendentes(ByRef msg As String, dataInicio As Date, dataFim As Date) As List(Of DocumentosPendentes)
             msg = ""
             Try
@@ -210,7 +210,7 @@ Namespace ExternalServices.WebServiceFaturacao.Clientes
             End Try
         End Function
 
-        ''' <summary>Documentos pendentes de um cliente (pelo NIF ou código, e pelo código quando indicado).</summary>
+        ''' <summary>Pending documents of a client (by NIF or code, and by code when given).</summary>
         Public Function GetPendentesCliente(nif As String, codEntidade As String, ByRef msg As String) As List(Of DocumentosPendentes)
             msg = ""
             Try
@@ -226,13 +226,13 @@ Namespace ExternalServices.WebServiceFaturacao.Clientes
     End Class
 
     ''' <summary>
-    ''' Pagamentos recebidos por transferência (extrato bancário) e os documentos pendentes a que correspondem.
+    ''' Payments received by transfer (bank statement) and the pending documents they match.
     ''' </summary>
     Public Class ExtratoBancarioService
 
         ''' <summary>
-        ''' Um pagamento por cada crédito do extrato (colunas de data, valor e descrição) no período. O documento é o pendente cujo
-        ''' documento ou NIF aparece na descrição do movimento (o de valor igual primeiro); o montante restante é o que sobra depois de o liquidar.
+        ''' One payment per statement credit (date, amount and description columns) in the period. The document is the pending one whose
+        ''' document number or NIF appears in the description (same amount first). The remaining amount is what is left after settling it.
         ''' </summary>
         Public Function GetListaPagamentosParaRecibo(dataInicio As Date, dataFim As Date, acesso As Object, extrato As DataTable) As List(Of Global.Faturacao.Services.DadosMB)
             Dim res As New List(Of Global.Faturacao.Services.DadosMB)
@@ -268,7 +268,7 @@ Namespace ExternalServices.WebServiceFaturacao.Clientes
                     ConsultasDocumentos.Preenche(mb, "Referencia", desc)
                     ConsultasDocumentos.Preenche(mb, "Valor", 0D)
                 End If
-                ' Movimento do extrato
+                ' Statement entry
                 Dim pExtrato = mb.GetType().GetProperty("Extrato")
                 If pExtrato IsNot Nothing Then
                     Dim ext = pExtrato.GetValue(mb, Nothing)
@@ -301,7 +301,7 @@ Namespace ExternalServices.WebServiceFaturacao.Clientes
             Return Nothing
         End Function
 
-        ''' <summary>Preenche um pagamento com o documento a liquidar.</summary>
+        ''' <summary>Fills a payment with the document to settle.</summary>
         Friend Shared Sub PreencheDadosMB(mb As Object, doc As Documento, valor As Decimal, data As Date, referencia As String)
             If doc IsNot Nothing Then
                 ConsultasDocumentos.Preenche(mb, "DocumentoPrimavera", doc)

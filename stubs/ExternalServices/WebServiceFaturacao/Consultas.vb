@@ -1,10 +1,10 @@
-' Substitui o programa de faturação externo (certificado): consultas sobre os documentos (histórico, pendentes, conta corrente, extrato, liquidações).
+' Replaces the external (certified) invoicing program: document queries (history, pending, current account, statement, settlements).
 Imports Faturacao.ExternalServices.BdExterna
 Imports Faturacao.ExternalServices.Domain
 
 Namespace ExternalServices.WebServiceFaturacao
 
-    ''' <summary>Empresa (escola) que emite os documentos, como a guarda o programa externo.</summary>
+    ''' <summary>Company (school) issuing the documents, as the external program keeps it.</summary>
     Public Class DadosEmpresa
         Public Property Nome As String
         Public Property Contribuinte As String
@@ -38,7 +38,7 @@ Namespace ExternalServices.WebServiceFaturacao
         End Function
     End Class
 
-    ''' <summary>Valores recebidos por entidade num período (declaração de rendimentos).</summary>
+    ''' <summary>Amounts received per entity in a period (income statement).</summary>
     Public Class DeclaracaoRendimentos
         Public Property Empresa As DadosEmpresa
         Public Property Dados As New List(Of Entidade)
@@ -56,7 +56,7 @@ Namespace ExternalServices.WebServiceFaturacao
         End Class
     End Class
 
-    ''' <summary>Leitura dos critérios de um DadosFiltro.</summary>
+    ''' <summary>Reads the criteria of a DadosFiltro.</summary>
     Friend Class FiltroLido
         Public Entidades As List(Of String)
         Public Ids As List(Of String)
@@ -108,13 +108,13 @@ Namespace ExternalServices.WebServiceFaturacao
         End Function
     End Class
 
-    ''' <summary>Consultas do programa de faturação externo.</summary>
+    ''' <summary>Queries of the external invoicing program.</summary>
     Friend NotInheritable Class ConsultasDocumentos
 
         Private Sub New()
         End Sub
 
-        ''' <summary>Condição SQL e parâmetros de um filtro de documentos.</summary>
+        ''' <summary>SQL condition and parameters of a document filter.</summary>
         Private Shared Function Condicao(f As FiltroLido, parametros As List(Of Object)) As String
             Dim sb As New Text.StringBuilder(" WHERE true")
             If f.SoNaoAnulados Then sb.Append(" AND NOT d.anulado")
@@ -163,7 +163,7 @@ Namespace ExternalServices.WebServiceFaturacao
             Return lst
         End Function
 
-        ''' <summary>Documentos pendentes (com valor por liquidar) das entidades e período indicados.</summary>
+        ''' <summary>Pending documents (with an unsettled amount) of the given entities and period.</summary>
         Friend Shared Function Pendentes(codEntidade As String, nif As String, dataInicio As Date?, dataFim As Date?) As List(Of DocumentosPendentes)
             Dim sql = "SELECT d.* FROM ws_documentos d WHERE NOT d.anulado AND d.natureza = 'D' AND d.valor_pendente > 0"
             Dim ps As New List(Of Object)
@@ -197,7 +197,7 @@ Namespace ExternalServices.WebServiceFaturacao
             Return lst
         End Function
 
-        ''' <summary>Extrato de conta corrente: documentos de débito e crédito de uma entidade no período.</summary>
+        ''' <summary>Current account statement: debit and credit documents of an entity in the period.</summary>
         Friend Shared Function Extrato(codEntidade As String, dataInicio As Date, dataFim As Date, soPendentes As Boolean, incluiAnulados As Boolean) As List(Of ExtratoDocumentosContaCorrente)
             Dim sql = "SELECT d.*, " & SqlDataLiq & "FROM ws_documentos d WHERE d.data_doc BETWEEN @di AND @df"
             Dim ps As New List(Of Object) From {Par("di", dataInicio.Date), Par("df", dataFim.Date)}
@@ -230,7 +230,7 @@ Namespace ExternalServices.WebServiceFaturacao
             Return lst
         End Function
 
-        ''' <summary>Linhas de liquidação (recibo → documento liquidado), de todos os recibos ou só dos indicados.</summary>
+        ''' <summary>Settlement lines (receipt → settled document), of all receipts or only the given ones.</summary>
         Friend Shared Function LinhasLiquidacao(idsRecibo As List(Of String)) As List(Of LinhasLiquidacao)
             Dim sql = "SELECT l.*, r.tipo_doc AS r_tipo, r.serie AS r_serie, r.numero AS r_numero, r.data_doc AS r_data, r.total_documento AS r_total, r.cod_entidade, " &
                       "o.tipo_doc AS o_tipo, o.serie AS o_serie, o.numero AS o_numero FROM ws_liquidacoes l " &
@@ -257,7 +257,7 @@ Namespace ExternalServices.WebServiceFaturacao
             Return lst
         End Function
 
-        ''' <summary>Recibos (com as suas linhas) que liquidaram um documento ou os documentos indicados.</summary>
+        ''' <summary>Receipts (with their lines) that settled a document or the given documents.</summary>
         Friend Shared Function RecibosDoDocumento(idDoc As String, ids As List(Of String)) As List(Of Global.Faturacao.DBASE.Models.Documentos.DocumentoRecibo)
             Dim todos As New List(Of String)
             If Not String.IsNullOrEmpty(idDoc) Then todos.Add(idDoc)
@@ -297,7 +297,7 @@ Namespace ExternalServices.WebServiceFaturacao
             Return lst
         End Function
 
-        ''' <summary>Atribui um valor a uma propriedade, se o tipo a tiver.</summary>
+        ''' <summary>Sets a property's value, if the type has it.</summary>
         Friend Shared Sub Preenche(obj As Object, nome As String, valor As Object)
             Dim p = obj.GetType().GetProperty(nome)
             If p Is Nothing OrElse Not p.CanWrite Then Exit Sub
@@ -310,7 +310,7 @@ Namespace ExternalServices.WebServiceFaturacao
             End Try
         End Sub
 
-        ''' <summary>Conta corrente por cliente: cabeçalho com débito, crédito e saldo, e as linhas de detalhe.</summary>
+        ''' <summary>Current account per client: header with debit, credit and balance, and the detail lines.</summary>
         Friend Shared Function ContaCorrente(filtro As Object) As List(Of MilaLia.Reporting.ContaCorrenteEstruturada)
             Dim f = FiltroLido.De(filtro)
             Dim ps As New List(Of Object)
@@ -363,7 +363,7 @@ Namespace ExternalServices.WebServiceFaturacao
             Return lst
         End Function
 
-        ''' <summary>Valores recebidos (liquidados por recibo) por entidade no período.</summary>
+        ''' <summary>Amounts received (settled by receipt) per entity in the period.</summary>
         Friend Shared Function DeclaracaoRendimentos(filtro As Object) As DeclaracaoRendimentos
             Dim f = FiltroLido.De(filtro)
             Dim sql = "SELECT o.nif, o.nome_cliente, ld.descricao, ld.total_linha, o.total_documento, l.valor_recebido " &
@@ -379,7 +379,7 @@ Namespace ExternalServices.WebServiceFaturacao
             For Each g In dt.Rows.Cast(Of DataRow).GroupBy(Function(r) LeS(r, "nif"))
                 Dim e As New DeclaracaoRendimentos.Entidade With {.NIF = g.Key, .Nome = LeS(g.First(), "nome_cliente")}
                 For Each lg In g.GroupBy(Function(r) LeS(r, "descricao"))
-                    ' Cada linha recebe a parte do valor recebido proporcional ao seu peso no documento
+                    ' Each line gets the share of the amount received in proportion to its weight in the document
                     Dim v = lg.Sum(Function(r) If(LeD(r, "total_documento") = 0, 0D, Arred(LeD(r, "valor_recebido") * LeD(r, "total_linha") / LeD(r, "total_documento"))))
                     e.Linhas.Add(New DeclaracaoRendimentos.Linha With {.Descricao = lg.Key, .Valor = v})
                 Next

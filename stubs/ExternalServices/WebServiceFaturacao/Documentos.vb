@@ -1,4 +1,4 @@
-' Substitui o programa de faturação externo (certificado): serviço de documentos (emissão, anulação, recibos, histórico, impressão, SAF-T).
+' Replaces the external (certified) invoicing program: documents service (issue, annulment, receipts, history, printing, SAF-T).
 Imports Faturacao.ExternalServices.BdExterna
 Imports System.Net
 Imports Faturacao.ExternalServices.Domain
@@ -8,18 +8,18 @@ Namespace ExternalServices.WebServiceFaturacao.Documentos
 
 #Region "Tipos do serviço de documentos"
 
-    ''' <summary>Documento anulado ou terminado (sem pendente).</summary>
+    ''' <summary>Document annulled or finished (nothing pending).</summary>
     Public Class EstadoDocumento
         Public Property IdCabecDoc As String
     End Class
 
-    ''' <summary>Código de atividade económica.</summary>
+    ''' <summary>Economic activity code.</summary>
     Public Class InfoCAE
         Public Property Codigo As String
         Public Property Nome As String
     End Class
 
-    ''' <summary>Documentos pendentes de um responsável financeiro, por aluno.</summary>
+    ''' <summary>Pending documents of a paying guardian, per student.</summary>
     Public Class ResponsavelDocumentoPendente
         Public Property Resp As New DadosResponsavel
         Public Property ListaAlunosDoc As New List(Of AlunoDocumento)
@@ -37,13 +37,13 @@ Namespace ExternalServices.WebServiceFaturacao.Documentos
         End Class
     End Class
 
-    ''' <summary>Observação de um documento.</summary>
+    ''' <summary>Note on a document.</summary>
     Public Class ObservacaoDocumento
         Public Property IdDoc As String
         Public Property Observacao As String
     End Class
 
-    ''' <summary>Observações dos documentos do programa externo.</summary>
+    ''' <summary>Notes on the external program's documents.</summary>
     Public Class DocumentosObservacoesService
         Public Sub New(cnn As String)
         End Sub
@@ -63,9 +63,9 @@ Namespace ExternalServices.WebServiceFaturacao.Documentos
         End Sub
     End Class
 
-    ''' <summary>Utilitários sobre objetos.</summary>
+    ''' <summary>Object helpers.</summary>
     Public Module Objects
-        ''' <summary>Cópia integral de um objeto (por serialização).</summary>
+        ''' <summary>Deep copy of an object (by serialization).</summary>
         Public Function DeepClone(Of T)(obj As T) As T
             If obj Is Nothing Then Return obj
             Dim json = ServiceStack.Text.JsonSerializer.SerializeToString(obj, obj.GetType())
@@ -73,7 +73,7 @@ Namespace ExternalServices.WebServiceFaturacao.Documentos
         End Function
     End Module
 
-    ''' <summary>Respostas do serviço.</summary>
+    ''' <summary>Service answers.</summary>
     Friend Module Respostas
         Friend Function Resposta(Of T)(dados As T, sucesso As Boolean, msg As String, Optional estado As HttpStatusCode = HttpStatusCode.OK) As APIResponse(Of T)
             Dim r As New APIResponse(Of T)()
@@ -88,7 +88,7 @@ Namespace ExternalServices.WebServiceFaturacao.Documentos
 #End Region
 
     ''' <summary>
-    ''' Base do serviço de documentos: impressão dos documentos.
+    ''' Base of the documents service: document printing.
     ''' </summary>
     Public Class DocumentosBaseV2
 
@@ -98,7 +98,7 @@ Namespace ExternalServices.WebServiceFaturacao.Documentos
             Me.Acesso = acesso
         End Sub
 
-        ''' <summary>PDF do documento.</summary>
+        ''' <summary>PDF of the document.</summary>
         Public Overloads Function ImprimirDocumentos(doc As Documento, papelA5 As Boolean, comLogotipo As Boolean, textoIBAN As String, cnn As String,
                                                      idVia As Integer, taxaCambio As Double, ByRef msgErro As String) As Byte()
             msgErro = ""
@@ -117,7 +117,7 @@ Namespace ExternalServices.WebServiceFaturacao.Documentos
             End Try
         End Function
 
-        ''' <summary>PDF do documento indicado pelo seu identificador.</summary>
+        ''' <summary>PDF of the document given by its identifier.</summary>
         Public Overloads Function ImprimirDocumentos(idDoc As String, tipoDoc As String, detalhado As Boolean, automatico As Boolean, textoIBAN As String,
                                                      cnn As String, idVia As Object, taxaCambio As Object, ByRef msgErro As String, Optional extra As String = "") As Byte()
             msgErro = ""
@@ -130,7 +130,7 @@ Namespace ExternalServices.WebServiceFaturacao.Documentos
             End Try
         End Function
 
-        ''' <summary>PDF de um recibo.</summary>
+        ''' <summary>PDF of a receipt.</summary>
         Public Function ImprimirRecibo(recibo As Recibos, papelA5 As Boolean, comLogotipo As Boolean, idVia As Integer) As Byte()
             If recibo Is Nothing Then Return Nothing
             Dim id As String = If(recibo.Id, "")
@@ -142,7 +142,7 @@ Namespace ExternalServices.WebServiceFaturacao.Documentos
             Return ImpressaoDocumentos.Documento(id, papelA5, comLogotipo, "", idVia)
         End Function
 
-        ''' <summary>Ficheiro SAF-T (PT) dos documentos (ou recibos) do período.</summary>
+        ''' <summary>SAF-T (PT) file of the period's documents (or receipts).</summary>
         Public Function CriarSAFT(dataInicio As Date, dataFim As Date, tipo As Integer, ByRef msg As String, ByRef nomeFicheiro As String,
                                   Optional saftRecibos As Boolean = False) As Byte()
             msg = ""
@@ -157,7 +157,7 @@ Namespace ExternalServices.WebServiceFaturacao.Documentos
     End Class
 
     ''' <summary>
-    ''' Serviço de documentos do programa de faturação externo.
+    ''' Documents service of the external invoicing program.
     ''' </summary>
     Public Class WsFaturacaoDocumentosV2
         Inherits DocumentosBaseV2
@@ -169,7 +169,7 @@ Namespace ExternalServices.WebServiceFaturacao.Documentos
 #Region "Emissão"
 
         Public Function CriaDocumento(doc As Documento, cnn As String, utilizador As String) As APIResponse(Of Documento)
-            ' Enquanto emite, o programa marca a escola como "a processar documentos de venda".
+            ' While issuing, the program marks the school as "processing sales documents".
             Dim nifEscola = MotorFaturacao.Texto(Membro(Acesso, "Nif"))
             Try
                 BdX("INSERT INTO ws_processamento (nif_escola, inicio, utilizador) VALUES (@n, now(), @u) ON CONFLICT (nif_escola) DO UPDATE SET inicio = now(), utilizador = EXCLUDED.utilizador",
@@ -188,7 +188,7 @@ Namespace ExternalServices.WebServiceFaturacao.Documentos
             End Try
         End Function
 
-        ''' <summary>Cria um documento pendente (por exemplo uma nota de débito ou um saldo inicial), com o CAE ou observação indicados.</summary>
+        ''' <summary>Creates a pending document (for example a debit note or an opening balance), with the given CAE or note.</summary>
         Public Function CriaPendente(doc As Documento, caeOuObs As String) As Documento
             Dim msg As String = ""
             If doc IsNot Nothing AndAlso Not String.IsNullOrEmpty(caeOuObs) AndAlso String.IsNullOrEmpty(doc.CAE) AndAlso IsNumeric(caeOuObs) Then
@@ -196,7 +196,7 @@ Namespace ExternalServices.WebServiceFaturacao.Documentos
             ElseIf doc IsNot Nothing AndAlso Not String.IsNullOrEmpty(caeOuObs) AndAlso String.IsNullOrEmpty(doc.Obs) Then
                 doc.Obs = caeOuObs
             End If
-            ' Sem série indicada, o pendente fica na primeira série ativa do tipo válida na data do documento.
+            ' With no series given, the document goes in the type's first active series valid on the document date.
             If doc IsNot Nothing AndAlso String.IsNullOrEmpty(doc.Serie) Then
                 Dim series = BdQ("SELECT serie FROM ws_series WHERE tipo_doc = @t AND NOT inativa AND @d BETWEEN data_inicial AND data_final ORDER BY serie LIMIT 1",
                                  Par("t", If(doc.TipoDocumento, "")), Par("d", doc.DataDoc.Date))
@@ -207,7 +207,7 @@ Namespace ExternalServices.WebServiceFaturacao.Documentos
             Return novo
         End Function
 
-        ''' <summary>Documento de tesouraria (adiantamento recebido): fica a crédito do cliente.</summary>
+        ''' <summary>Treasury document (advance received), credited to the client.</summary>
         Public Function CriaDocumentoTesouraria(doc As Documento, ByRef msg As String) As Documento
             msg = ""
             Try
@@ -229,7 +229,7 @@ Namespace ExternalServices.WebServiceFaturacao.Documentos
             End Try
         End Function
 
-        ''' <summary>Estorno de um recibo: cria o documento de estorno (tipo, série e data indicados) e repõe os pendentes liquidados.</summary>
+        ''' <summary>Reversal of a receipt: creates the reversal document (given type, series and date) and restores the settled pending amounts.</summary>
         Public Function EstornarRecibo(recibo As Object) As APIResponse(Of Documento)
             Try
                 Dim idRecibo = MotorFaturacao.Texto(Membro(recibo, "IDdoc"))
@@ -256,7 +256,7 @@ Namespace ExternalServices.WebServiceFaturacao.Documentos
                 Dim msg As String = ""
                 Dim criado = MotorFaturacao.Emite(novo, "", msg)
                 If criado Is Nothing Then Return Resposta(Of Documento)(Nothing, False, msg)
-                ' O estorno não fica pendente: repõe o pendente dos documentos que o recibo liquidava
+                ' The reversal is not pending: it restores the pending amount of the documents the receipt settled
                 BdX("UPDATE ws_documentos SET valor_pendente = 0 WHERE id_doc = @id", Par("id", criado.IDdoc))
                 Dim liq = BdQ("SELECT id_linha, id_doc, valor_recebido FROM ws_liquidacoes WHERE id_recibo = @id AND NOT anulada", Par("id", idRecibo))
                 For Each r As DataRow In liq.Rows
@@ -287,7 +287,7 @@ Namespace ExternalServices.WebServiceFaturacao.Documentos
             Return AnulaDoc(idDoc, msg)
         End Function
 
-        ''' <summary>Só o último recibo da série pode ser anulado; os outros são estornados.</summary>
+        ''' <summary>Only the last receipt of the series can be annulled. The others are reversed.</summary>
         Public Function AnularRecibo(recibo As Object, ByRef msg As String) As Boolean
             Dim id = MotorFaturacao.Texto(Membro(recibo, "IDdoc"))
             If BdQ("SELECT 1 FROM ws_documentos d JOIN ws_documentos o ON o.tipo_doc = d.tipo_doc AND o.serie = d.serie AND o.numero > d.numero WHERE d.id_doc = @id", Par("id", id)).Rows.Count > 0 Then
@@ -297,7 +297,7 @@ Namespace ExternalServices.WebServiceFaturacao.Documentos
             Return AnulaDoc(id, msg)
         End Function
 
-        ''' <summary>Verdadeiro se o documento já foi incluído num ficheiro SAF-T exportado.</summary>
+        ''' <summary>True if the document was already included in an exported SAF-T file.</summary>
         Public Function DocumentoExportadoSAFT(idDoc As String) As APIResponse(Of Boolean)
             Try
                 Dim dt = BdQ("SELECT exportado_saft FROM ws_documentos WHERE id_doc = @id", Par("id", If(idDoc, "")))
@@ -312,12 +312,12 @@ Namespace ExternalServices.WebServiceFaturacao.Documentos
 
 #Region "Consultas"
 
-        ''' <summary>Documentos anulados ou sem pendente (todos, ou os indicados).</summary>
+        ''' <summary>Documents annulled or with nothing pending (all, or the given ones).</summary>
         Public Overloads Function GetDocsAnuladosOuTerminados(ByRef msg As String) As List(Of EstadoDocumento)
             Return EstadosDocs(Nothing, msg)
         End Function
 
-        ''' <summary>Dos documentos indicados, os anulados ou sem pendente.</summary>
+        ''' <summary>Of the given documents, those annulled or with nothing pending.</summary>
         Public Overloads Function GetDocsAnuladosOuTerminados(ids As IEnumerable(Of String), ByRef msg As String) As List(Of EstadoDocumento)
             Return EstadosDocs(If(ids, New List(Of String)), msg)
         End Function
@@ -342,7 +342,7 @@ Namespace ExternalServices.WebServiceFaturacao.Documentos
             Return lst
         End Function
 
-        ''' <summary>Histórico de documentos segundo o filtro (entidades, datas, tipos, identificadores).</summary>
+        ''' <summary>Document history by filter (entities, dates, types, identifiers).</summary>
         Public Function GetDocumentosHistorico(ByRef msg As String, filtro As DadosFiltro) As List(Of DocumentosHistorico)
             msg = ""
             Try
@@ -353,7 +353,7 @@ Namespace ExternalServices.WebServiceFaturacao.Documentos
             End Try
         End Function
 
-        ''' <summary>Conta corrente estruturada dos clientes do filtro.</summary>
+        ''' <summary>Structured current account of the filter's clients.</summary>
         Public Function GetContaCorrente(ByRef msg As String, filtro As DadosFiltro) As List(Of MilaLia.Reporting.ContaCorrenteEstruturada)
             msg = ""
             Try
@@ -364,7 +364,7 @@ Namespace ExternalServices.WebServiceFaturacao.Documentos
             End Try
         End Function
 
-        ''' <summary>Extrato dos documentos de conta corrente de uma entidade (vazia: todas) no período.</summary>
+        ''' <summary>Statement of the current account documents of an entity (empty: all) in the period.</summary>
         Public Function GetExtratoDocumentosContaCorrente(codEntidade As String, dataInicio As Date, dataFim As Date, ByRef msg As String,
                                                           soPendentes As Boolean, incluiAnulados As Boolean) As List(Of ExtratoDocumentosContaCorrente)
             msg = ""
@@ -376,7 +376,7 @@ Namespace ExternalServices.WebServiceFaturacao.Documentos
             End Try
         End Function
 
-        ''' <summary>Todas as linhas de liquidação (recibos e os documentos que liquidam).</summary>
+        ''' <summary>All settlement lines (receipts and the documents they settle).</summary>
         Public Function GetLinhasLiquidacoes(ByRef msg As String) As List(Of LinhasLiquidacao)
             msg = ""
             Try
@@ -387,7 +387,7 @@ Namespace ExternalServices.WebServiceFaturacao.Documentos
             End Try
         End Function
 
-        ''' <summary>Pendente atual dos documentos indicados.</summary>
+        ''' <summary>Current pending amount of the given documents.</summary>
         Public Function ValorPendente(ids As List(Of String), comProprioERP As Boolean, ByRef msg As String) As List(Of Global.Faturacao.DBASE.Enumerados.ValorPendente)
             msg = ""
             Dim lst As New List(Of Global.Faturacao.DBASE.Enumerados.ValorPendente)
@@ -408,8 +408,8 @@ Namespace ExternalServices.WebServiceFaturacao.Documentos
         End Function
 
         ''' <summary>
-        ''' Linhas das requisições internas (tipo REQ) não anuladas do período: uma por artigo, com o cliente (o aluno pelo
-        ''' seu código, que é o nº de processo) e o documento.
+        ''' Lines of the period's non-annulled internal requisitions (type REQ): one per item, with the client (the student by
+        ''' code, which is the process number) and the document.
         ''' </summary>
         Public Function GetRequisicoes(ByRef msg As String, dataInicio As Date, dataFim As Date) As List(Of Familias.DocRequisicoes)
             msg = ""
@@ -432,7 +432,7 @@ Namespace ExternalServices.WebServiceFaturacao.Documentos
             Return lst
         End Function
 
-        ''' <summary>Data do último documento de cada tipo e série indicados.</summary>
+        ''' <summary>Date of the last document of each given type and series.</summary>
         Public Function DaUltimaDataDocumento(ByRef msg As String, series As IEnumerable, tipoDoc As String) As List(Of DataUltimoDocumento)
             msg = ""
             Dim lst As New List(Of DataUltimoDocumento)
@@ -453,7 +453,7 @@ Namespace ExternalServices.WebServiceFaturacao.Documentos
             Return lst
         End Function
 
-        ''' <summary>Tipo de documento de auto-liquidação associado ao tipo indicado (a fatura-recibo).</summary>
+        ''' <summary>Self-settling document type tied to the given type (the invoice-receipt).</summary>
         Public Function DataTipoDocumentoAUL(tipoDoc As String) As APIResponse(Of String)
             Try
                 Dim dt = BdQ("SELECT tipo_doc FROM ws_tipos_doc WHERE tipo_doc = 'FR'")
@@ -530,7 +530,7 @@ Namespace ExternalServices.WebServiceFaturacao.Documentos
     End Class
 
     ''' <summary>
-    ''' Serviço de documentos, versão 3: séries e comunicação à AT, tipos de conta corrente, países, linhas creditadas.
+    ''' Documents service, version 3: series and their communication to the AT, current account types, countries, credited lines.
     ''' </summary>
     Public Class WsFaturacaoDocumentosV3
         Inherits WsFaturacaoDocumentosV2
@@ -539,9 +539,9 @@ Namespace ExternalServices.WebServiceFaturacao.Documentos
             MyBase.New(acesso)
         End Sub
 
-        ''' <summary>Indica se o programa está a emitir documentos de venda para a escola (marca de processamento).</summary>
+        ''' <summary>Whether the program is issuing sales documents for the school (the processing mark).</summary>
         Public Function VerificarSeEstaAProcessarDocumentosVenda(nifEscola As String) As Boolean
-            ' Uma marca esquecida há mais de uma hora não bloqueia.
+            ' A mark left behind for more than an hour does not block.
             Dim dt = BdQ("SELECT 1 FROM ws_processamento WHERE nif_escola = @n AND inicio > now() - interval '1 hour'", Par("n", If(nifEscola, "")))
             Return dt.Rows.Count > 0
         End Function
@@ -566,7 +566,7 @@ Namespace ExternalServices.WebServiceFaturacao.Documentos
             End Try
         End Function
 
-        ''' <summary>Linhas dos documentos indicados que já foram creditadas por notas de crédito.</summary>
+        ''' <summary>Lines of the given documents already credited by credit notes.</summary>
         Public Function GetLinhasForamTranformadas(ids As List(Of String)) As APIResponse(Of List(Of LinhaPendentes))
             Try
                 Dim lst As New List(Of LinhaPendentes)
@@ -596,12 +596,12 @@ Namespace ExternalServices.WebServiceFaturacao.Documentos
             End Try
         End Function
 
-        ''' <summary>Recibos que liquidaram o documento indicado (ou os documentos da lista).</summary>
+        ''' <summary>Receipts that settled the given document (or the documents in the list).</summary>
         Public Function GetLiquidacoesDocumento(idDoc As String, ids As List(Of String)) As List(Of Global.Faturacao.DBASE.Models.Documentos.DocumentoRecibo)
             Return ConsultasDocumentos.RecibosDoDocumento(idDoc, ids)
         End Function
 
-        ''' <summary>Valores recebidos por entidade no período (declaração anual de rendimentos).</summary>
+        ''' <summary>Amounts received per entity in the period (annual income statement).</summary>
         Public Function GetDeclaracaoRendimentosAnual(filtro As DadosFiltro) As APIResponse(Of DeclaracaoRendimentos)
             Try
                 Return Resposta(ConsultasDocumentos.DeclaracaoRendimentos(filtro), True, "")
@@ -621,7 +621,7 @@ Namespace ExternalServices.WebServiceFaturacao.Documentos
             End Try
         End Function
 
-        ''' <summary>Tipo de documento de conta corrente (Dados vazio quando não existe).</summary>
+        ''' <summary>Current account document type (Dados empty when there is none).</summary>
         Public Function GetTipoDocContaCorrente(tipoDoc As String) As APIResponse(Of TipoDocNatureza)
             Try
                 Dim dt = BdQ("SELECT * FROM ws_tipos_doc WHERE tipo_doc = @t", Par("t", If(tipoDoc, "")))
@@ -667,7 +667,7 @@ Namespace ExternalServices.WebServiceFaturacao.Documentos
             End Try
         End Function
 
-        ''' <summary>Comunica as séries à AT (serviço da AT substituído: responde com um código de validação a partir do que lhe foi enviado).</summary>
+        ''' <summary>Communicates the series to the AT (the AT service is replaced: it answers with a validation code derived from what was sent).</summary>
         Public Function ComunicarSeries(series As IEnumerable, utilizador As String, senha As String) As APIResponse(Of List(Of SeriesDocs))
             Try
                 Dim lst = ComunicacaoSeriesAT.Comunica(series, utilizador, senha)

@@ -1,4 +1,4 @@
-' Substitui o programa de faturação externo (certificado): impressão dos documentos, ficheiro SAF-T (PT) e comunicação das séries à AT.
+' Replaces the external (certified) invoicing program: document printing, the SAF-T (PT) file and communication of series to the AT.
 Imports Faturacao.ExternalServices.BdExterna
 Imports System.Globalization
 Imports System.IO
@@ -8,7 +8,7 @@ Imports Faturacao.ExternalServices.Domain
 
 Namespace ExternalServices.WebServiceFaturacao
 
-    ''' <summary>PDF de um documento do programa externo.</summary>
+    ''' <summary>PDF of a document of the external program.</summary>
     Friend NotInheritable Class ImpressaoDocumentos
 
         Private Sub New()
@@ -58,7 +58,7 @@ Namespace ExternalServices.WebServiceFaturacao
             Next
             pdf.Linha()
 
-            ' Resumo do IVA por taxa
+            ' VAT summary per rate
             For Each t As DataRow In BdQ("SELECT taxa_iva, sum(total_liquido - valor_desconto) AS base, sum(valor_iva) AS iva FROM ws_linhas_documento " &
                                        "WHERE id_doc = @id AND NOT linha_comentario GROUP BY taxa_iva ORDER BY taxa_iva", Par("id", idDoc)).Rows
                 pdf.Texto("IVA " & LeD(t, "taxa_iva").ToString("0.##") & "%: incidência " & NumTexto(LeD(t, "base")) & ", imposto " & NumTexto(LeD(t, "iva")))
@@ -70,7 +70,7 @@ Namespace ExternalServices.WebServiceFaturacao
             pdf.Texto("Total: " & NumTexto(LeD(r, "total_documento")) & " " & Config("Moeda", "EUR"), pdf.Negrito)
             If LeD(r, "valor_pendente") > 0 AndAlso LeD(r, "valor_pendente") <> LeD(r, "total_documento") Then pdf.Texto("Valor pendente: " & NumTexto(LeD(r, "valor_pendente")))
 
-            ' Documentos liquidados (recibos) ou de origem (notas de crédito)
+            ' Settled documents (receipts) or source documents (credit notes)
             Dim liq = BdQ("SELECT o.tipo_doc, o.serie, o.numero, l.valor_recebido FROM ws_liquidacoes l JOIN ws_documentos o ON o.id_doc = l.id_doc WHERE l.id_recibo = @id ORDER BY l.id_linha", Par("id", idDoc))
             If liq.Rows.Count > 0 Then
                 pdf.Espaco()
@@ -90,7 +90,7 @@ Namespace ExternalServices.WebServiceFaturacao
 
     End Class
 
-    ''' <summary>Ficheiro SAF-T (PT) dos documentos de um período.</summary>
+    ''' <summary>SAF-T (PT) file of a period's documents.</summary>
     Friend NotInheritable Class FicheiroSAFT
 
         Private Sub New()
@@ -99,8 +99,8 @@ Namespace ExternalServices.WebServiceFaturacao
         Private Const Ns As String = "urn:OECD:StandardAuditFile-Tax:PT_1.04_01"
 
         ''' <summary>
-        ''' XML SAF-T com o cabeçalho da empresa, os clientes, os produtos, as faturas (SalesInvoices) e, se pedido, os recibos (Payments).
-        ''' Os documentos incluídos ficam marcados como exportados.
+        ''' SAF-T XML with the company header, the clients, the products, the invoices (SalesInvoices) and, if asked, the receipts (Payments).
+        ''' The documents included are marked as exported.
         ''' </summary>
         Friend Shared Function Cria(dataInicio As Date, dataFim As Date, tipo As Integer, recibos As Boolean, ByRef nomeFicheiro As String) As Byte()
             Dim empresa = DadosEmpresa.Atual()
@@ -301,7 +301,7 @@ Namespace ExternalServices.WebServiceFaturacao
             Return ms.ToArray()
         End Function
 
-        ''' <summary>Código único do documento: código de validação da série (comunicada à AT) e número; "0" se a série não foi comunicada.</summary>
+        ''' <summary>Unique document code: the validation code of the series (communicated to the AT) and the number; "0" if the series was not communicated.</summary>
         Private Shared Function Atcud(tipo As String, serie As String, numero As Integer) As String
             Dim dt = BdQ("SELECT codigo_at FROM ws_series WHERE tipo_doc = @t AND serie = @s", Par("t", tipo), Par("s", serie))
             Dim codigo = If(dt.Rows.Count > 0, LeS(dt.Rows(0), "codigo_at"), "")
@@ -325,8 +325,8 @@ Namespace ExternalServices.WebServiceFaturacao
     End Class
 
     ''' <summary>
-    ''' Comunicação das séries à AT. O serviço da AT é substituído: a resposta é calculada a partir da série enviada
-    ''' (código de validação derivado do tipo, série e NIF), e o endereço configurado em App.config não é chamado.
+    ''' Communication of series to the AT. The AT service is replaced: the answer is computed from the series sent
+    ''' (validation code derived from type, series and NIF), and the address set in App.config is not called.
     ''' </summary>
     Friend NotInheritable Class ComunicacaoSeriesAT
 

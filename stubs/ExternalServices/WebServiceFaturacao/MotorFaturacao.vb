@@ -1,12 +1,12 @@
-' Substitui o programa de faturação externo (certificado): o motor que emite, numera, anula e liquida os documentos.
+' Replaces the external (certified) invoicing program: the engine that issues, numbers, annuls and settles documents.
 Imports Faturacao.ExternalServices.BdExterna
 Imports Faturacao.ExternalServices.Domain
 
 Namespace ExternalServices.WebServiceFaturacao
 
     ''' <summary>
-    ''' Regras do programa de faturação externo sobre as tabelas ws_*: numeração por tipo e série,
-    ''' totais e IVA a partir das linhas, pendentes, liquidações por recibo e por nota de crédito, anulações.
+    ''' Rules of the external invoicing program over the ws_* tables: numbering per type and series, totals and
+    ''' VAT from the lines, pending amounts, settlement by receipt and by credit note, annulment.
     ''' </summary>
     Friend NotInheritable Class MotorFaturacao
 
@@ -15,7 +15,7 @@ Namespace ExternalServices.WebServiceFaturacao
 
 #Region "Tipos de documento"
 
-        ''' <summary>Natureza do tipo de documento em conta corrente: "D" débito (faturas, notas de débito) ou "C" crédito (recibos, notas de crédito).</summary>
+        ''' <summary>Side of the document type in the current account: "D" debit (invoices, debit notes) or "C" credit (receipts, credit notes).</summary>
         Friend Shared Function Natureza(tipoDoc As String) As String
             Dim dt = BdQ("SELECT natureza FROM ws_tipos_doc WHERE tipo_doc = @t", Par("t", If(tipoDoc, "")))
             If dt.Rows.Count = 0 Then Return NaturezaPorCodigo(tipoDoc)
@@ -28,7 +28,7 @@ Namespace ExternalServices.WebServiceFaturacao
             Return "D"
         End Function
 
-        ''' <summary>Verdadeiro para os tipos que liquidam outros documentos (recibos).</summary>
+        ''' <summary>True for types that settle other documents (receipts).</summary>
         Friend Shared Function ELiquidacao(tipoDoc As String) As Boolean
             Dim dt = BdQ("SELECT liquidacao FROM ws_tipos_doc WHERE tipo_doc = @t", Par("t", If(tipoDoc, "")))
             If dt.Rows.Count = 0 Then
@@ -38,13 +38,13 @@ Namespace ExternalServices.WebServiceFaturacao
             Return LeB(dt.Rows(0), "liquidacao")
         End Function
 
-        ''' <summary>Tipos que ficam pagos no ato (fatura-recibo, venda a dinheiro): não ficam pendentes.</summary>
+        ''' <summary>Types paid on the spot (invoice-receipt, cash sale), which are never pending.</summary>
         Friend Shared Function EPagoNoAto(tipoDoc As String) As Boolean
             Dim t = If(tipoDoc, "").ToUpper()
             Return t = "FR" OrElse t = "VD" OrElse t = "PF"
         End Function
 
-        ''' <summary>Falso para os tipos que não entram na conta corrente (pró-formas, requisições internas, faturas-recibo).</summary>
+        ''' <summary>False for types that stay out of the current account (pro formas, internal requisitions, invoice-receipts).</summary>
         Friend Shared Function EmContaCorrente(tipoDoc As String) As Boolean
             Dim dt = BdQ("SELECT conta_corrente FROM ws_tipos_doc WHERE tipo_doc = @t", Par("t", If(tipoDoc, "")))
             If dt.Rows.Count = 0 Then Return True
@@ -67,7 +67,7 @@ Namespace ExternalServices.WebServiceFaturacao
 #Region "Numeração"
 
         ''' <summary>
-        ''' Próximo número do tipo e série: o último emitido mais um. Recusa uma data anterior à do último documento da série.
+        ''' Next number of the type and series: the last issued plus one. Refuses a date before that of the series' last document.
         ''' </summary>
         Friend Shared Function ProximoNumero(tipoDoc As String, serie As String, dataDoc As Date, ByRef msg As String) As Integer
             Dim atual = BdQ("SELECT ultimo_numero, data_ultimo, inativa FROM ws_series WHERE tipo_doc = @t AND serie = @s", Par("t", tipoDoc), Par("s", serie))
@@ -92,7 +92,7 @@ Namespace ExternalServices.WebServiceFaturacao
 
 #Region "Clientes"
 
-        ''' <summary>Garante que o cliente do documento existe no programa externo e devolve o seu código.</summary>
+        ''' <summary>Makes sure the document's client exists in the external program and returns its code.</summary>
         Friend Shared Function GaranteCliente(cli As DadosCliente) As String
             If cli Is Nothing Then Return ""
             Dim cod As String = If(cli.CodEntidade, "").ToString().Trim()
@@ -115,7 +115,7 @@ Namespace ExternalServices.WebServiceFaturacao
 
 #Region "Emissão"
 
-        ''' <summary>Valores de uma linha calculados a partir da quantidade, preço, desconto e taxa de IVA.</summary>
+        ''' <summary>Values of a line computed from quantity, price, discount and VAT rate.</summary>
         Friend Class LinhaCalculada
             Public Artigo As String = ""
             Public Descricao As String = ""
@@ -162,8 +162,8 @@ Namespace ExternalServices.WebServiceFaturacao
         End Function
 
         ''' <summary>
-        ''' Emite um documento a partir das suas linhas: número seguinte do tipo e série, totais e IVA, pendente.
-        ''' Uma nota de crédito abate ao pendente dos documentos de origem indicados nas linhas (IDDoc).
+        ''' Issues a document from its lines: next number of the type and series, totals and VAT, pending amount.
+        ''' A credit note reduces the pending amount of the source documents named in the lines (IDDoc).
         ''' </summary>
         Friend Shared Function Emite(doc As Documento, utilizador As String, ByRef msg As String, Optional cae As String = Nothing) As Documento
             msg = ""
@@ -219,13 +219,13 @@ Namespace ExternalServices.WebServiceFaturacao
                 n += 1
             Next
 
-            ' Nota de crédito ou recibo: abate ao pendente dos documentos de origem indicados nas linhas
+            ' Credit note or receipt: reduces the pending amount of the source documents named in the lines
             If nat = "C" Then
                 For Each grupo In linhas.Where(Function(x) x.IdDocOrigem <> "" AndAlso Not x.Comentario).GroupBy(Function(x) x.IdDocOrigem)
                     Liquida(id, grupo.Key, grupo.Sum(Function(x) x.Total))
                 Next
             End If
-            ' Fatura-recibo (paga no ato): fica liquidada por si própria, e o recibo que a liquida é o próprio documento
+            ' Invoice-receipt (paid on the spot): it settles itself, and the receipt that settles it is the document itself
             If EPagoNoAto(tipo) AndAlso tipo.ToUpper() <> "PF" AndAlso total > 0 Then
                 BdX("INSERT INTO ws_liquidacoes (id_recibo, id_doc, valor_recebido, valor_pendente) VALUES (@r, @r, @v, @v)", Par("r", id), Par("v", total))
             End If
@@ -233,7 +233,7 @@ Namespace ExternalServices.WebServiceFaturacao
             Return Le(id)
         End Function
 
-        ''' <summary>Abate um valor ao pendente de um documento e regista a liquidação.</summary>
+        ''' <summary>Takes an amount off a document's pending amount and records the settlement.</summary>
         Friend Shared Function Liquida(idLiquidacao As String, idDoc As String, valor As Decimal) As Decimal
             Dim dt = BdQ("SELECT valor_pendente FROM ws_documentos WHERE id_doc = @id AND NOT anulado", Par("id", idDoc))
             If dt.Rows.Count = 0 Then Return 0
@@ -247,7 +247,7 @@ Namespace ExternalServices.WebServiceFaturacao
         End Function
 
         ''' <summary>
-        ''' Cria um recibo que liquida os documentos indicados (o valor a pagar de cada um vem no seu TotalDocumento).
+        ''' Creates a receipt that settles the given documents (the amount to pay on each comes in its TotalDocumento).
         ''' </summary>
         Friend Shared Function CriaRecibo(docs As List(Of Documento), modoPag As String, serie As String, tipoDoc As String, ByRef msg As String,
                                           contaBanc As String, dataDoc As Date, utilizador As String, obs As String, numCheque As String,
@@ -257,7 +257,7 @@ Namespace ExternalServices.WebServiceFaturacao
             If String.IsNullOrEmpty(tipoDoc) Then msg = "O tipo de documento do recibo não está definido." : Return Nothing
             If String.IsNullOrEmpty(serie) Then msg = "A série do recibo não está definida." : Return Nothing
 
-            ' Confirma os documentos e os seus pendentes
+            ' Checks the documents and their pending amounts
             Dim aLiquidar As New List(Of KeyValuePair(Of String, Decimal))
             Dim primeiro As Documento = Nothing
             For Each d In docs
@@ -312,7 +312,7 @@ Namespace ExternalServices.WebServiceFaturacao
             Return Le(id)
         End Function
 
-        ''' <summary>Anula um documento. Um documento com liquidações ativas não pode ser anulado sem anular primeiro o recibo.</summary>
+        ''' <summary>Annuls a document. A document with active settlements cannot be annulled before its receipt is annulled.</summary>
         Friend Shared Function Anula(idDoc As String, ByRef msg As String) As Boolean
             msg = ""
             Dim doc = Le(idDoc)
@@ -324,7 +324,7 @@ Namespace ExternalServices.WebServiceFaturacao
                 msg = "O documento " & Descricao(doc) & " tem liquidações. Anule primeiro os recibos ou notas de crédito que o liquidam."
                 Return False
             End If
-            ' Repõe os pendentes dos documentos que este documento liquidava (recibo ou nota de crédito)
+            ' Restores the pending amounts of the documents this one settled (receipt or credit note)
             Dim liquidados = BdQ("SELECT id_linha, id_doc, valor_recebido FROM ws_liquidacoes WHERE id_recibo = @id AND NOT anulada", Par("id", idDoc))
             For Each r As DataRow In liquidados.Rows
                 BdX("UPDATE ws_documentos SET valor_pendente = valor_pendente + @v, data_atualizacao = now() WHERE id_doc = @d",
@@ -436,7 +436,7 @@ Namespace ExternalServices.WebServiceFaturacao
             Return CInt(v)
         End Function
 
-        ''' <summary>Assinatura simples do documento (encadeada pelo tipo, série, número, data e total), como guarda o programa certificado.</summary>
+        ''' <summary>Plain document signature (chained by type, series, number, date and total), as the certified program keeps it.</summary>
         Friend Shared Function Assinatura(tipo As String, serie As String, numero As Integer, data As Date, total As Decimal) As String
             Using sha = System.Security.Cryptography.SHA1.Create()
                 Dim txt = data.ToString("yyyy-MM-dd") & ";" & tipo & " " & serie & "/" & numero & ";" & NumTexto(total)

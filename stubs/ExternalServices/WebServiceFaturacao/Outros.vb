@@ -1,5 +1,5 @@
-' Substitui o programa de faturação externo (certificado) e os serviços à sua volta: artigos, famílias, campos de utilizador,
-' multas, consola SQL e app pool, Primavera, SAGE e SIGE (estes últimos como substitutos simples).
+' Replaces the external (certified) invoicing program and the services around it: items, families, user fields,
+' fines, SQL console and app pool, Primavera, SAGE and SIGE (the last ones as plain stand-ins).
 Imports Faturacao.ExternalServices.BdExterna
 Imports System.Net
 Imports Faturacao.ExternalServices.Domain
@@ -8,7 +8,7 @@ Imports Faturacao.ExternalServices.WebServiceFaturacao.Documentos
 
 Namespace ExternalServices
 
-    ''' <summary>Documento pendente sujeito a multa por atraso.</summary>
+    ''' <summary>Pending document liable to a late fine.</summary>
     Public Class DocumentoComMulta
         Public Property IdDoc As String
         Public Property Doc As String
@@ -37,8 +37,8 @@ Namespace ExternalServices
     End Class
 
     ''' <summary>
-    ''' Documentos vencidos e por pagar, com a multa do escalão de atraso, e emissão das notas de débito das multas.
-    ''' Os escalões vêm da tabela de multas da faturação (DiaDe, DiaAte, Taxa ou Montante).
+    ''' Overdue unpaid documents, with the fine of their lateness bracket, and issue of the fines' debit notes.
+    ''' The brackets come from the invoicing fines table (DiaDe, DiaAte, Taxa or Montante).
     ''' </summary>
     Public Class DocumentosPendentesParaMultaService
 
@@ -75,7 +75,7 @@ Namespace ExternalServices
                     lst.Add(e)
                 Next
             Catch
-                ' Sem tabela de multas configurada não há escalões.
+                ' Without a configured fines table there are no brackets.
             End Try
             Return lst
         End Function
@@ -110,8 +110,8 @@ Namespace ExternalServices
         End Function
 
         ''' <summary>
-        ''' Emite uma nota de débito de multa por cada documento selecionado; devolve o resultado de cada um
-        ''' (lista de ExternalServices.Domain.ResultadosFaturacao).
+        ''' Issues one fine debit note per selected document and returns each one's result
+        ''' (a list of ExternalServices.Domain.ResultadosFaturacao).
         ''' </summary>
         Public Function CriarMultas(serie As String, docs As List(Of DocumentoComMulta), utilizador As String, tipoDoc As String) As Object
             Dim tipoRes = GetType(DocumentoComMulta).Assembly.GetType("Faturacao.ExternalServices.Domain.ResultadosFaturacao")
@@ -161,7 +161,7 @@ End Namespace
 
 Namespace ExternalServices.WebServiceFaturacao
 
-    ''' <summary>Artigos do programa externo (tabela ws_artigos).</summary>
+    ''' <summary>Items of the external program (ws_artigos table).</summary>
     Friend NotInheritable Class ServicoArtigos
         Private Sub New()
         End Sub
@@ -195,7 +195,7 @@ Namespace ExternalServices.WebServiceFaturacao
         End Function
     End Class
 
-    ''' <summary>Serviço de artigos usado pelo editor antigo de produtos.</summary>
+    ''' <summary>Items service used by the old product editor.</summary>
     Public Class WsFaturacaoProdutos
         Inherits Produtos.WsFaturacaoProdutos
 
@@ -208,7 +208,7 @@ Namespace ExternalServices.WebServiceFaturacao
         End Function
     End Class
 
-    ''' <summary>Serviços gerais do programa externo: campos de utilizador e escolha do serviço de mapas.</summary>
+    ''' <summary>General services of the external program: user fields and the choice of maps service.</summary>
     Public Class WsGerais
 
         Private ReadOnly _acesso As Object
@@ -217,7 +217,7 @@ Namespace ExternalServices.WebServiceFaturacao
             _acesso = acesso
         End Sub
 
-        ''' <summary>Serviço de mapas configurado: SIGE quando a definição ServicoMapas o indica, senão o do programa de faturação.</summary>
+        ''' <summary>The configured maps service: SIGE when the ServicoMapas setting says so, else the invoicing program's.</summary>
         Public Shared Function GetService(Of T)(acesso As Object) As T
             Dim servico As Object
             If String.Equals(Definicao("ServicoMapas"), "SIGE", StringComparison.OrdinalIgnoreCase) Then
@@ -228,7 +228,7 @@ Namespace ExternalServices.WebServiceFaturacao
             Return CType(servico, T)
         End Function
 
-        ''' <summary>Cria os campos de utilizador indicados (nome, tabela, tipo de dados, descrição).</summary>
+        ''' <summary>Creates the given user fields (name, table, data type, description).</summary>
         Public Function CriaCampoUtilizador(campos As List(Of CamposUtilizador)) As APIResponse(Of List(Of CamposUtilizador))
             Try
                 For Each c In If(campos, New List(Of CamposUtilizador))
@@ -250,7 +250,7 @@ End Namespace
 
 Namespace ExternalServices.WebServiceFaturacao.Produtos
 
-    ''' <summary>Serviço de artigos do programa de faturação externo.</summary>
+    ''' <summary>Items service of the external invoicing program.</summary>
     Public Class WsFaturacaoProdutos
 
         Protected ReadOnly Acesso As Object
@@ -316,7 +316,7 @@ Namespace ExternalServices.WebServiceFaturacao.Produtos
             End Try
         End Function
 
-        ''' <summary>Verdadeiro se o artigo consta de documentos emitidos (não pode mudar de IVA).</summary>
+        ''' <summary>True if the item is on issued documents (its VAT cannot change).</summary>
         Public Function ExistemDocumentosCertificadosArtigo(referencia As String) As APIResponse(Of Boolean)
             Try
                 Return Resposta(BdQ("SELECT 1 FROM ws_linhas_documento WHERE artigo = @a LIMIT 1", Par("a", If(referencia, ""))).Rows.Count > 0, True, "")
@@ -325,7 +325,7 @@ Namespace ExternalServices.WebServiceFaturacao.Produtos
             End Try
         End Function
 
-        ''' <summary>Perfis financeiros dos artigos (famílias do programa externo).</summary>
+        ''' <summary>Financial profiles of the items (the external program's families).</summary>
         Public Function GetPerfilParaProdutos(filtro As Object) As List(Of Global.Faturacao.ExternalServices.Domain.NamedItem)
             Dim lst As New List(Of Global.Faturacao.ExternalServices.Domain.NamedItem)
             For Each r As DataRow In BdQ("SELECT familia, descricao FROM ws_familias ORDER BY descricao").Rows
@@ -343,7 +343,7 @@ End Namespace
 
 Namespace ExternalServices.WebServiceFaturacao.Familias
 
-    ''' <summary>Requisição (documento de outro módulo) a faturar.</summary>
+    ''' <summary>Requisition (a document of another module) to invoice.</summary>
     Public Class DocRequisicoes
         Public Property Artigo As String
         Public Property NomeArtigo As String
@@ -359,7 +359,7 @@ Namespace ExternalServices.WebServiceFaturacao.Familias
         End Property
     End Class
 
-    ''' <summary>Refeições marcadas e consumidas de um aluno (serviço de refeições SIGE).</summary>
+    ''' <summary>A student's booked and eaten meals (SIGE meals service).</summary>
     Public Class RefeicoesConsumidas
         Public Property processo As String
         Public Property Marcadas As Integer
@@ -368,14 +368,14 @@ Namespace ExternalServices.WebServiceFaturacao.Familias
         Public Property IdAgrupamentoRefeicao As String = ""
         Public Property TipoRefeicao As String = ""
 
-        ''' <summary>Id do SIGE do agrupamento de refeições (tipo de refeição ou escalão), o mesmo que a configuração por nível guarda.</summary>
+        ''' <summary>SIGE id of the meal group (meal type or bracket), the same one the per-level settings keep.</summary>
         Public Function GetIdAgrupamento(agrupamento As Object) As String
             If IdAgrupamentoRefeicao <> "" Then Return IdAgrupamentoRefeicao
             Return TipoRefeicao
         End Function
     End Class
 
-    ''' <summary>Famílias de artigos do programa externo.</summary>
+    ''' <summary>Item families of the external program.</summary>
     Public Class WsFamiliasService
         Public Sub New(acesso As Object)
         End Sub
@@ -396,17 +396,17 @@ End Namespace
 
 Namespace ExternalServices.WebServiceFaturacao.Primavera
 
-    ''' <summary>Célula de uma linha do resultado da consola SQL.</summary>
+    ''' <summary>Cell of a SQL console result row.</summary>
     Public Class Celula
         Public Property Coluna As String
     End Class
 
-    ''' <summary>Linha do resultado da consola SQL (a primeira linha tem os nomes das colunas).</summary>
+    ''' <summary>SQL console result row (the first row has the column names).</summary>
     Public Class ColunasLinhas
         Public Property Colunas As New List(Of Celula)
     End Class
 
-    ''' <summary>Serviços gerais do ERP: consola de consultas e reciclagem da app pool da Web API.</summary>
+    ''' <summary>General ERP services: query console and recycling of the Web API app pool.</summary>
     Public Class GeraisService
         Private ReadOnly _acesso As Object
 
@@ -414,7 +414,7 @@ Namespace ExternalServices.WebServiceFaturacao.Primavera
             _acesso = acesso
         End Sub
 
-        ''' <summary>Executa uma consulta (só SELECT) na base de dados do programa externo.</summary>
+        ''' <summary>Runs a query (SELECT only) on the external program's database.</summary>
         Public Function GetConsultaBD(consulta As String) As APIResponse(Of List(Of ColunasLinhas))
             Try
                 Dim q = If(consulta, "").Trim()
@@ -442,7 +442,7 @@ Namespace ExternalServices.WebServiceFaturacao.Primavera
             End Try
         End Function
 
-        ''' <summary>Nome da app pool da Web API indicada (o último segmento do endereço).</summary>
+        ''' <summary>Name of the given Web API's app pool (the last segment of the address).</summary>
         Public Function GetAppPoolNameWebAPI(url As String) As String
             Dim u As Uri = Nothing
             If Not Uri.TryCreate(If(url, ""), UriKind.Absolute, u) Then Return ""
@@ -450,14 +450,14 @@ Namespace ExternalServices.WebServiceFaturacao.Primavera
             Return If(segs.Count > 0, segs.Last(), u.Host)
         End Function
 
-        ''' <summary>Regista o pedido de reciclagem da app pool (substituto: não há IIS nesta máquina).</summary>
+        ''' <summary>Records the app pool recycling request (stand-in: there is no IIS on this machine).</summary>
         Public Function RecicleAppPoolWebAPI(Optional appPool As String = "", Optional url As String = "") As Boolean
             GravaConfig("UltimaReciclagemAppPool", If(appPool, "") & "|" & If(url, "") & "|" & Now.ToString("s"))
             Return True
         End Function
     End Class
 
-    ''' <summary>Movimentos de tesouraria no ERP.</summary>
+    ''' <summary>Treasury entries in the ERP.</summary>
     Public Class DocumentosServiceV3
         Private ReadOnly _acesso As Object
 
@@ -465,7 +465,7 @@ Namespace ExternalServices.WebServiceFaturacao.Primavera
             _acesso = acesso
         End Sub
 
-        ''' <summary>Cria o movimento de tesouraria (um recibo do valor que liquida o documento de origem).</summary>
+        ''' <summary>Creates the treasury entry (a receipt for the amount, settling the source document).</summary>
         Public Function CriaMovimentoTesouraria(mov As TaskBarEx.DocTesouraria) As APIResponse(Of TaskBarEx.DocTesouraria)
             Try
                 Dim orig = MotorFaturacao.Le(MotorFaturacao.Texto(mov.IdDocOrig))
@@ -500,7 +500,7 @@ End Namespace
 
 Namespace ExternalServices.WebServiceFaturacao.SAGE
 
-    ''' <summary>Fornecedores dos artigos no ERP SAGE (substituto: os fornecedores guardados na configuração do programa externo).</summary>
+    ''' <summary>Item suppliers in the SAGE ERP (stand-in: the suppliers kept in the external program's settings).</summary>
     Public Class ProdutosService
         Public Sub New(acesso As Object)
         End Sub
@@ -520,7 +520,7 @@ Namespace ExternalServices.WebServiceFaturacao.SAGE
         End Property
     End Class
 
-    ''' <summary>Sessão (token) com o ERP SAGE.</summary>
+    ''' <summary>Session (token) with the SAGE ERP.</summary>
     Public Module SAGEHelper
         Public Property DadosToken As Object
     End Module
@@ -529,7 +529,7 @@ End Namespace
 
 Namespace ExternalServices.WebServiceFaturacao.SIGE
 
-    ''' <summary>Mapas do serviço de refeições SIGE (substituto: o mapa de IVA calculado a partir dos documentos).</summary>
+    ''' <summary>Maps of the SIGE meals service (stand-in: the VAT map computed from the documents).</summary>
     Public Class MapasService
         Implements Mapas.IMapas
 
