@@ -1,7 +1,7 @@
-' Arranque: substitui o anfitrião web e o programa de gestão escolar que abre os ecrãs do módulo.
-' Dá ao processo um HttpContext com sessão, põe na sessão os valores que o anfitrião põe
-' (NIF da escola, utilizador e o seu tipo), lê os alunos da escola pelo próprio
-' Services.AlunosService e abre o ponto de entrada indicado na linha de comandos com PopulateForm.
+' The start: replaces the web host and the school-management program that opens the module's screens.
+' It gives the process an HttpContext with a session, puts in the session the values the host puts
+' (school NIF, user and user type), reads the school's students through the project's own
+' Services.AlunosService and opens the entry point named on the command line with PopulateForm.
 Imports System.Configuration
 Imports System.IO
 Imports System.Web
@@ -17,10 +17,10 @@ Namespace Host
             Return ConfigurationManager.AppSettings(chave)
         End Function
 
-        ''' <summary>Cria o pedido web e a sessão que o anfitrião daria ao módulo.</summary>
+        ''' <summary>Creates the web request and session that the host would give the module.</summary>
         Public Sub CriaContexto()
-            ' Sob o Mono, o System.Web troca a configuração da aplicação pela de um site web ao criar
-            ' o pedido; repõe-se a do programa (App.config), que é onde estão as definições.
+            ' Under Mono, System.Web swaps the application's configuration for a web site's when the request is
+            ' created, so the program's own (App.config, where the settings are) is put back.
             Dim campo = GetType(ConfigurationManager).GetField("configSystem", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
             Dim configuracao = If(campo Is Nothing, Nothing, campo.GetValue(Nothing))
             Dim ctx As New HttpContext(New HttpRequest("", "http://localhost/", ""), New HttpResponse(New StringWriter()))
@@ -36,7 +36,7 @@ Namespace Host
             SessionHelper.TipoUtilizadorServicos = False
         End Sub
 
-        ''' <summary>Cria o ecrã pedido e preenche-o como o programa da escola o faz.</summary>
+        ''' <summary>Creates the requested screen and fills it as the school program does.</summary>
         Public Function AbreEntrada(args As String()) As System.Windows.Forms.Control
             Dim ano = SessionHelper.AnoLetivoInteiro
             Dim anos As New List(Of Integer) From {ano - 1, ano}
@@ -44,7 +44,7 @@ Namespace Host
             Dim emailEscola = Definicao("EmailEscola")
             Dim cnnUtilizadores = ConfigurationManager.ConnectionStrings("UtilizadoresCnnStr").ConnectionString
             Dim alunos = New Services.AlunosService().GetDcAlunos(nifEscola)
-            ' O programa da escola entrega os alunos com o ano escolar e a turma da matrícula.
+            ' The school program hands over the students with the school year and class of their enrolment.
             For Each r As System.Data.DataRow In MilaLia.Core.SQL.Q(ApplicationHelper.GetCnnStrIdent(), "SELECT PK_IdentAluno, AnoEscolar, AnoEscolarDescricao, Turma FROM I_IdentAluno").Rows
                 Dim id = CInt(r("PK_IdentAluno"))
                 If Not alunos.ContainsKey(id) Then Continue For
@@ -52,7 +52,7 @@ Namespace Host
                 alunos(id).Turma = If(TypeOf r("Turma") Is DBNull, "", CStr(r("Turma")))
                 alunos(id).AnoEscolarDescricao = If(TypeOf r("AnoEscolarDescricao") Is DBNull, "", CStr(r("AnoEscolarDescricao")))
             Next
-            ' Os ecrãs são criados pelo nome e preenchidos por chamada tardia, como o anfitrião os abre.
+            ' Screens are created by name and filled by late binding, as the host opens them.
             Dim tipo = GetType(SessionHelper).Assembly.GetType("Faturacao.Web." & args(0))
             If tipo Is Nothing Then Throw New ArgumentException("Ponto de entrada desconhecido: " & args(0))
             Dim ecra As Object = Activator.CreateInstance(tipo)
@@ -62,7 +62,7 @@ Namespace Host
                 Case "FormCC"
                     ecra.PopulateForm(emailEscola, False, ano, anos)
                 Case "FormConf"
-                    ' "FormConf inovar" abre-o como utilizador Inovar (separadores e botões só desse perfil); o tipo fica na sessão, como o anfitrião o põe.
+                    ' "FormConf inovar" opens it as an Inovar user (tabs and buttons of that profile only). The type goes in the session, as the host sets it.
                     SessionHelper.TipoUtilizadorInovar = args.Length > 1 AndAlso args(1) = "inovar"
                     ecra.PopulateForm(SessionHelper.TipoUtilizadorInovar, emailEscola, anos, ano, alunos, 1.0)
                 Case "MenuFaturacao"
@@ -70,7 +70,7 @@ Namespace Host
                     Dim filiacao = New Faturacao.API.V1.ResponsaveisFinanceiros(ApplicationHelper.GetCnnStrIdent()).GetResponsaveisAluno(aluno.IdAluno)
                     ecra.PopulateForm(ano, aluno, anos, filiacao, emailEscola, nifEscola, cnnUtilizadores, SessionHelper.PKUtilizador, New DadosEmailAlunos, 1.0)
                 Case "MenuFaturacaoDiversos"
-                    ' O anfitrião entrega os alunos no campo público DcAlunos antes de PopulateForm.
+                    ' The host hands over the students in the public DcAlunos field before PopulateForm.
                     ecra.DcAlunos = alunos
                     ecra.PopulateForm(ano, anos, nifEscola, emailEscola, False, cnnUtilizadores, SessionHelper.PKUtilizador, True, New DadosEmailAlunos, 1.0, New List(Of Faturacao.DTOs.AtividadesExtraAluno))
                 Case "MenuUtilizadores"

@@ -1,12 +1,12 @@
 #!/usr/bin/env bash
-# Arranca o PostgreSQL local e cria o utilizador e a base de dados "faturacao" com o esquema e a escola de demonstração.
+# Starts the local PostgreSQL and creates the "faturacao" user and database with the schema and the demo school.
 set -euo pipefail
 cd "$(dirname "$0")"
 pg_ctlcluster 15 main start 2>/dev/null || true
 for i in $(seq 1 30); do pg_isready -q && break; sleep 1; done
 su postgres -c "psql -qtAc \"SELECT 1 FROM pg_roles WHERE rolname='faturacao'\"" | grep -q 1 || \
   su postgres -c "psql -qc \"CREATE ROLE faturacao LOGIN SUPERUSER PASSWORD 'faturacao'\""
-# --novo: recria a base de dados do zero (testes e CI partem sempre dos mesmos dados)
+# --novo: recreates the database from scratch (tests and CI always start from the same data)
 if [ "${1:-}" = "--novo" ]; then
   su postgres -c "psql -qc 'DROP DATABASE IF EXISTS faturacao WITH (FORCE)'"
 fi

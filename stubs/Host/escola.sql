@@ -1,5 +1,5 @@
--- Tabelas da escola que o programa de gestão escolar (anfitrião) mantém e que o módulo lê,
--- com alguns registos de demonstração. Substituto da base de dados da escola.
+-- The school's tables that the school-management program (the host) keeps and the module reads,
+-- with a few demo rows. Stand-in for the school's database.
 CREATE TABLE IF NOT EXISTS T_CODIGOS_POSTAIS (
     ID integer PRIMARY KEY,
     Codigo varchar(4),
@@ -62,27 +62,27 @@ INSERT INTO u_parentesco VALUES (1, 'Irmão'), (2, 'Irmã'), (3, 'Pai'), (4, 'M�
 INSERT INTO I_FamiliaAluno SELECT * FROM (VALUES (1, 3, 2, NULL::timestamp), (3, 1, 1, NULL::timestamp)) v
 WHERE NOT EXISTS (SELECT 1 FROM I_FamiliaAluno);
 
--- Registo de acesso da escola (id 1), como os menus o criam ao abrir (CheckMail): o menu de configuração já o encontra
+-- The school's access record (id 1), as the menus create it on opening (CheckMail), so the configuration menu finds it
 INSERT INTO acessoservico (id, dados) VALUES (1, '{"Id":1,"Nif":"","Secret":"","SecretAlt":"","WsUrl":"","UrlFaturar":"","UrlImprimir":"","Username":"","Password":"","UsaProdutosExternos":false,"UsaFaturacaoPublica":false,"EndPoint_Alunos":"","TipoDocs":[{"CodTipoDoc":"FA","Descr":"Fatura","Tipo":"FA","TipoDocumento":"1","Modulo":"Vendas","TipoIdent":"Facturas","Natureza":"D","Ativo":true,"SeriePorDefeito":"","TipoDocRec":false,"EscondeDadosEmpresaMapa":false,"MostraDebitoMapa":false,"MsgParaMapas":""},{"CodTipoDoc":"FS","Descr":"Fatura Simplificada","Tipo":"FS","TipoDocumento":"0","Modulo":"Vendas","TipoIdent":"FaturaSimplificada","Natureza":"D","Ativo":true,"SeriePorDefeito":"","TipoDocRec":false,"EscondeDadosEmpresaMapa":false,"MostraDebitoMapa":false,"MsgParaMapas":""},{"CodTipoDoc":"FR","Descr":"Fatura-Recibo","Tipo":"FR","TipoDocumento":"2","Modulo":"Vendas","TipoIdent":"DocumentoVenda","Natureza":"D","Ativo":true,"SeriePorDefeito":"","TipoDocRec":false,"EscondeDadosEmpresaMapa":false,"MostraDebitoMapa":false,"MsgParaMapas":""},{"CodTipoDoc":"ND","Descr":"Nota de Débito","Tipo":"ND","TipoDocumento":"0","Modulo":"Vendas","TipoIdent":"Debito","Natureza":"D","Ativo":true,"SeriePorDefeito":"","TipoDocRec":false,"EscondeDadosEmpresaMapa":false,"MostraDebitoMapa":false,"MsgParaMapas":""},{"CodTipoDoc":"NC","Descr":"Nota de Crédito","Tipo":"NC","TipoDocumento":"0","Modulo":"Vendas","TipoIdent":"NotaCredito","Natureza":"C","Ativo":true,"SeriePorDefeito":"","TipoDocRec":false,"EscondeDadosEmpresaMapa":false,"MostraDebitoMapa":false,"MsgParaMapas":""},{"CodTipoDoc":"FAD","Descr":"Fatura de Adiantamento","Tipo":"FAD","TipoDocumento":"0","Modulo":"Vendas","TipoIdent":"Adiantamentos","Natureza":"D","Ativo":true,"SeriePorDefeito":"","TipoDocRec":false,"EscondeDadosEmpresaMapa":false,"MostraDebitoMapa":false,"MsgParaMapas":""},{"CodTipoDoc":"PF","Descr":"Pró-Forma","Tipo":"PF","TipoDocumento":"PF","Modulo":"Escola","TipoIdent":"PRO","Natureza":"D","Ativo":true,"SeriePorDefeito":"","TipoDocRec":false,"EscondeDadosEmpresaMapa":false,"MostraDebitoMapa":false,"MsgParaMapas":""},{"CodTipoDoc":"REC","Descr":"Recibo","Tipo":"REC","TipoDocumento":"REC","Modulo":"Recibo","TipoIdent":"REC","Natureza":"C","Ativo":true,"SeriePorDefeito":"","TipoDocRec":false,"EscondeDadosEmpresaMapa":false,"MostraDebitoMapa":false,"MsgParaMapas":""},{"CodTipoDoc":"RA","Descr":"Recibo de Adiantamento","Tipo":"RA","TipoDocumento":"RA","Modulo":"Recibo","TipoIdent":"RecAd","Natureza":"C","Ativo":true,"SeriePorDefeito":"","TipoDocRec":false,"EscondeDadosEmpresaMapa":false,"MostraDebitoMapa":false,"MsgParaMapas":""},{"CodTipoDoc":"NL","Descr":"Nota de Lançamento","Tipo":"NL","TipoDocumento":"0","Modulo":"Vendas","TipoIdent":"Documentos_de_terceiros","Natureza":"D","Ativo":true,"SeriePorDefeito":"","TipoDocRec":false,"EscondeDadosEmpresaMapa":false,"MostraDebitoMapa":false,"MsgParaMapas":""}],"TipoDocsCC":[{"Documento":"NL","Descricao":"Nota de Lançamento","TipoDocumento":"NL","Natureza":"D","Clientes":true,"OutrosDevedores":false},{"Documento":"ND","Descricao":"Nota de Débito","TipoDocumento":"ND","Natureza":"D","Clientes":true,"OutrosDevedores":false},{"Documento":"NC","Descricao":"Nota de Crédito","TipoDocumento":"NC","Natureza":"C","Clientes":true,"OutrosDevedores":false}],"TipoConfEmail":[],"TipoDocPorDefeito":"","OcultarTipoFAC_RGC":false,"UsaDocsAdiantamentos":false,"EmailEscola":"secretaria@escola-demo.example.org","EmailCopia":"","EmailLogin":"","EmailPass":"","EmailPorta":"","EmailSMTP":"","EmailSSL":false,"EnviaEmailRespDoc":false,"AssuntoAvisosFat":"","MsgAvisosFat":"","OutrasNotasAvisosFat":"","AssuntoContaCorrente":"","MsgEmailCC":"","AssuntoDocsPend":"","MsgEmaiDocsPend":"","AssuntoDocsRecib":"","MsgEmaiDocsRecib":"","AssuntoDocsVenda":"","MsgEmaiDocsVenda":"","MostraNumProcDocs":false,"MostrarAnoTurmaDocs":false,"NaoIncluirObsRespNoDoc":false,"ExigirContaBancariaNoDoc":false,"UsarProcessoCodCliente":false,"GeraCobrancaDD":false,"IBANdedicado":"","UtilizaIBANdedicado":false,"UsaReferenciasPreInsc":false,"TipoDocPreInsc":"","SeriePreInsc":"","ModoPagPreInsc":"","IdProdPreInsc":0,"MBWayAtivo":false,"MBwayKey":"","IZIativo":false,"IZIappId":"","IZIappSecret":"","IZIentidade":"","IZIsubEntidade":"","ATserieUser":"","ATseriePass":"","SIGE3Url":"","SincRefeiMarcadasSIGE":false,"AgrupamentoRefeicoesSIGE":"TipoRefeicao","DescAplicAnosLetivos":""}') ON CONFLICT DO NOTHING;
 
--- Nota de pagamento (documento a pagar por referência Multibanco), no fim dos tipos de documento da escola
+-- Payment note (a document paid by Multibanco reference), after the school's document types
 UPDATE acessoservico SET dados = replace(dados, '],"TipoDocsCC"', ',{"CodTipoDoc":"NP","Descr":"Nota de Pagamento","Tipo":"NP","TipoDocumento":"0","Modulo":"Vendas","TipoIdent":"NotaPagamento","Natureza":"D","Ativo":true,"SeriePorDefeito":"","TipoDocRec":false,"EscondeDadosEmpresaMapa":false,"MostraDebitoMapa":false,"MsgParaMapas":""}],"TipoDocsCC"')
 WHERE id = 1 AND dados NOT LIKE '%"CodTipoDoc":"NP"%';
 
--- Artigos da escola de demonstração (mensalidade e refeição, isentos de IVA)
+-- Items of the demo school (monthly fee and meal, VAT exempt)
 INSERT INTO artigos (referencia, dados) SELECT v.r, v.d FROM (VALUES
  ('MENSALIDADE', '{"Referencia":"MENSALIDADE","Descricao":"Mensalidade","Preco":250,"Iva":0,"CodIva":"ISE","IvaTexto":"0","TaxaIva":0,"Unidade":"UN","IvaIncluido":true,"MotivoIsencao":"M07","TipoDesc":1}'),
  ('ALMOCO', '{"Referencia":"ALMOCO","Descricao":"Almoço","Preco":3.5,"Iva":0,"CodIva":"ISE","IvaTexto":"0","TaxaIva":0,"Unidade":"UN","IvaIncluido":true,"MotivoIsencao":"M07","TipoDesc":1}')) v(r, d)
 WHERE NOT EXISTS (SELECT 1 FROM artigos WHERE referencia = v.r);
 
--- Agendas do ano letivo da demonstração (2026), uma por aluno
+-- Agendas of the demo school year (2026), one per student
 INSERT INTO agendas (id, idaluno, anoletivo, nif, dados) SELECT v.id, v.id, 2026, v.nif,
  '{"ID":' || v.id || ',"AnoLetivo":2026,"IdAluno":' || v.id || ',"NIF":"' || v.nif || '","NumProcesso":"","IdDesconto":0,"Periodicidade":0}'
 FROM (VALUES (1, '245831720'), (2, '213456788'), (3, '232115478')) v(id, nif)
 WHERE NOT EXISTS (SELECT 1 FROM agendas a WHERE a.idaluno = v.id AND a.anoletivo = 2026);
 SELECT setval(pg_get_serial_sequence('agendas', 'id'), (SELECT MAX(id) FROM agendas));
 
--- Serviços de pagamento por referência que a escola tem contratados (ainda inativos, por configurar)
+-- Reference payment services the school has contracted (still inactive, not configured)
 INSERT INTO configmultibanco (classname, ativo, dados) SELECT v.c, false, v.d FROM (VALUES
  ('IFTHENPAYConfigNew', '{"Servicename":"IfThenPay","Classname":"IFTHENPAYConfigNew","JsonModel":"","Ativo":false}'),
  ('EupagoConfig', '{"Servicename":"Eupago","Classname":"EupagoConfig","JsonModel":"","Ativo":false}')) v(c, d)

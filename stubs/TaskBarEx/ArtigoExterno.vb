@@ -1,7 +1,7 @@
-' Substitui TaskBarEx.ArtigoExterno: um artigo tal como existe no programa de faturação externo.
+' Replaces TaskBarEx.ArtigoExterno: an item as it exists in the external invoicing program.
 Namespace TaskBarEx
 
-    ''' <summary>Artigo do programa de faturação externo (para sincronizar com os produtos da faturação).</summary>
+    ''' <summary>Item of the external invoicing program (to sync with the invoicing products).</summary>
     Public Class ArtigoExterno
         Public Property Referencia As String = ""
         Public Property Descricao As String = ""

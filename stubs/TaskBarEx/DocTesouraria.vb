@@ -1,7 +1,7 @@
-' Substitui TaskBarEx.DocTesouraria: um movimento de tesouraria e o documento que o originou.
+' Replaces TaskBarEx.DocTesouraria: a treasury entry and the document it came from.
 Namespace TaskBarEx
 
-    ''' <summary>Movimento de tesouraria (documento criado) e os dados do documento de origem.</summary>
+    ''' <summary>Treasury entry (the document created) and the data of the source document.</summary>
     Public Class DocTesouraria
         Public Property IdDoc As String = ""
         Public Property TipoDoc As String = ""

@@ -1,13 +1,13 @@
-' Substitui TaskBarEx.FrmProgressBar: janela modal com uma barra de progresso que corre o trabalho dado e, no fim, a conclusão.
+' Replaces TaskBarEx.FrmProgressBar: a modal form with a progress bar that runs the given work and then the completion.
 Imports System.Drawing
 Imports System.Windows.Forms
 
 Namespace TaskBarEx
 
     ''' <summary>
-    ''' Janela modal de progresso. Run(trabalho, conclusão) seguido de ShowDialog, ou Terminou(conclusão) e
-    ''' RunTask(trabalho), que mostra a janela logo. O trabalho corre no fio da interface enquanto a janela está
-    ''' aberta (ReportProgress redesenha a barra); quando acaba, a janela fecha e corre a conclusão.
+    ''' Modal progress form. Run(work, completion) followed by ShowDialog, or Terminou(completion) and
+    ''' RunTask(work), which shows the form at once. The work runs on the UI thread while the form is open
+    ''' (ReportProgress redraws the bar). When it ends, the form closes and the completion runs.
     ''' </summary>
     Public Class FrmProgressBar
         Inherits Form
@@ -20,13 +20,13 @@ Namespace TaskBarEx
         Private _aCorrer As Boolean
         Private _erro As Exception
 
-        ''' <summary>Janela com o nome da tarefa (chave) e o título dado.</summary>
+        ''' <summary>Form with the task name (key) and the given title.</summary>
         Public Sub New(chave As String, titulo As String)
             Constroi()
             SetTitle(titulo)
         End Sub
 
-        ''' <summary>Janela com o nome da tarefa (chave) e o título por omissão.</summary>
+        ''' <summary>Form with the task name (key) and the default title.</summary>
         Public Sub New(chave As String, mostrarLogo As Boolean)
             Constroi()
             SetTitle("A processar")
@@ -48,7 +48,7 @@ Namespace TaskBarEx
             Me.Controls.AddRange(New Control() {_lblTitulo, _barra, _lblMensagem})
         End Sub
 
-        ''' <summary>A barra de progresso (para ler o máximo).</summary>
+        ''' <summary>The progress bar (to read its maximum).</summary>
         Public Function GetProgressBar() As ProgressBar
             Return _barra
         End Function
@@ -68,7 +68,7 @@ Namespace TaskBarEx
             Atualiza()
         End Sub
 
-        ''' <summary>Põe a barra no valor dado (limitado ao mínimo e máximo) e mostra o título e a mensagem, se dados.</summary>
+        ''' <summary>Sets the bar to the given value (kept between minimum and maximum) and shows the title and message, if given.</summary>
         Public Sub ReportProgress(valor As Integer, Optional titulo As String = "", Optional mensagem As String = "")
             _barra.Value = Math.Max(_barra.Minimum, Math.Min(_barra.Maximum, valor))
             If Not String.IsNullOrEmpty(titulo) Then _lblTitulo.Text = titulo
@@ -76,24 +76,24 @@ Namespace TaskBarEx
             Atualiza()
         End Sub
 
-        ''' <summary>A conclusão, que corre quando o trabalho acaba.</summary>
+        ''' <summary>The completion, which runs when the work ends.</summary>
         Public Sub Terminou(conclusao As Action)
             _conclusao = conclusao
         End Sub
 
-        ''' <summary>Prepara o trabalho e a conclusão; ShowDialog corre-os.</summary>
+        ''' <summary>Prepares the work and the completion. ShowDialog runs them.</summary>
         Public Sub Run(trabalho As Action, Optional conclusao As Action = Nothing)
             _trabalho = trabalho
             If conclusao IsNot Nothing Then _conclusao = conclusao
         End Sub
 
-        ''' <summary>Corre o trabalho com a janela aberta e depois a conclusão dada em Terminou.</summary>
+        ''' <summary>Runs the work with the form open, then the completion given in Terminou.</summary>
         Public Sub RunTask(trabalho As Action)
             _trabalho = trabalho
             ShowDialog()
         End Sub
 
-        ''' <summary>Mostra a janela, corre o trabalho e, fechada a janela, a conclusão.</summary>
+        ''' <summary>Shows the form, runs the work and, once the form is closed, the completion.</summary>
         Public Shadows Function ShowDialog() As DialogResult
             Dim res As DialogResult = DialogResult.OK
             If _trabalho Is Nothing Then
@@ -103,7 +103,7 @@ Namespace TaskBarEx
             _erro = Nothing
             res = MyBase.ShowDialog()
             CorreConclusao()
-            ' Um erro do trabalho chega a quem o pediu depois da conclusão.
+            ' An error in the work reaches the caller after the completion.
             If _erro IsNot Nothing Then
                 Dim e = _erro
                 _erro = Nothing
@@ -115,7 +115,7 @@ Namespace TaskBarEx
         Protected Overrides Sub OnShown(e As EventArgs)
             MyBase.OnShown(e)
             If _trabalho Is Nothing OrElse _aCorrer Then Exit Sub
-            ' O pedido web (sessão) acompanha o trabalho, que corre depois pela fila de mensagens.
+            ' The web request (session) goes along with the work, which runs later through the message queue.
             _contexto = System.Web.HttpContext.Current
             Me.BeginInvoke(New MethodInvoker(AddressOf CorreTrabalho))
         End Sub

@@ -1,18 +1,18 @@
-' Substitui o Telerik Reporting (Telerik.Reporting): o relatório com título e fonte de dados, e as suas fontes.
+' Replaces Telerik Reporting (Telerik.Reporting): the report with its title and data source, and its sources.
 Namespace Telerik.Reporting
 
-    ''' <summary>Relatório: um título e os dados a mostrar (DataTable, lista de objetos ou um objeto).</summary>
+    ''' <summary>Report: a title and the data to show (a DataTable, a list of objects or one object).</summary>
     Public Class Report
         Public Property Title As String = ""
         Public Property DataSource As Object
     End Class
 
-    ''' <summary>Origem de um relatório a desenhar.</summary>
+    ''' <summary>Source of a report to render.</summary>
     Public MustInherit Class ReportSource
         Friend MustOverride Function ObtemRelatorio() As Report
     End Class
 
-    ''' <summary>Origem que é uma instância de relatório já preenchida.</summary>
+    ''' <summary>Source that is an already filled report instance.</summary>
     Public Class InstanceReportSource
         Inherits ReportSource
 

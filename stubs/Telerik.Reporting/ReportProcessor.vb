@@ -1,4 +1,4 @@
-' Substitui o Telerik Reporting (Telerik.Reporting.Processing): desenha o título e os dados do relatório num PDF simples com PDFsharp.
+' Replaces Telerik Reporting (Telerik.Reporting.Processing): renders the report's title and data as a plain PDF with PDFsharp.
 Imports System.Collections
 Imports System.Data
 Imports System.Globalization
@@ -10,7 +10,7 @@ Imports PdfSharp.Pdf
 
 Namespace Telerik.Reporting.Processing
 
-    ''' <summary>Resultado do desenho de um relatório.</summary>
+    ''' <summary>Result of rendering a report.</summary>
     Public Class RenderingResult
         Public Property DocumentBytes As Byte()
         Public Property HasErrors As Boolean
@@ -18,8 +18,8 @@ Namespace Telerik.Reporting.Processing
     End Class
 
     ''' <summary>
-    ''' Desenha relatórios. Só há o formato PDF: o título no topo e os dados numa tabela (uma coluna por
-    ''' coluna da DataTable ou por propriedade dos objetos), com mudança de página.
+    ''' Renders reports. PDF is the only format: the title at the top and the data in a table (one column per
+    ''' DataTable column or object property), with page breaks.
     ''' </summary>
     Public Class ReportProcessor
 
@@ -99,7 +99,7 @@ Namespace Telerik.Reporting.Processing
             End Using
         End Function
 
-        ''' <summary>Colunas e linhas (em texto) da fonte de dados.</summary>
+        ''' <summary>Columns and rows (as text) of the data source.</summary>
         Private Shared Sub LeDados(fonte As Object, ByRef colunas As List(Of String), ByRef linhas As List(Of String()))
             colunas = New List(Of String)
             linhas = New List(Of String())
@@ -162,8 +162,8 @@ Namespace Telerik.Reporting.Processing
     End Class
 
     ''' <summary>
-    ''' Tipos de letra DejaVu do sistema para o PDFsharp (em Linux não há os do Windows) e o corte e a quebra de
-    ''' texto à largura dada: os mesmos para estes relatórios, os do back end e os PDFs do programa de faturação.
+    ''' The system's DejaVu fonts for PDFsharp (Linux lacks the Windows ones), and cutting and wrapping text to a
+    ''' given width: the same for these reports, the back end's and the invoicing program's PDFs.
     ''' </summary>
     Public Class ResolvedorLetras
         Implements IFontResolver
@@ -195,20 +195,20 @@ Namespace Telerik.Reporting.Processing
             Return Nothing
         End Function
 
-        ''' <summary>Define este resolvedor, se nenhum outro componente o fez antes.</summary>
+        ''' <summary>Sets this resolver, unless another component already did.</summary>
         Public Shared Sub Garante()
             SyncLock Bloqueio
                 If GlobalFontSettings.FontResolver Is Nothing Then
                     Try
                         GlobalFontSettings.FontResolver = New ResolvedorLetras()
                     Catch
-                        ' Outro componente já definiu o resolvedor de tipos de letra.
+                        ' Another component already set the font resolver.
                     End Try
                 End If
             End SyncLock
         End Sub
 
-        ''' <summary>O texto cortado (com "…") para caber na largura.</summary>
+        ''' <summary>The text cut (with "…") to fit the width.</summary>
         Public Shared Function Corta(g As XGraphics, texto As String, f As XFont, largura As Double) As String
             If String.IsNullOrEmpty(texto) Then Return ""
             If g.MeasureString(texto, f).Width <= largura Then Return texto
@@ -219,7 +219,7 @@ Namespace Telerik.Reporting.Processing
             Return t & "…"
         End Function
 
-        ''' <summary>O texto em linhas que cabem na largura (quebra nas mudanças de linha e entre palavras).</summary>
+        ''' <summary>The text in lines that fit the width (breaking at line breaks and between words).</summary>
         Public Shared Function Quebra(g As XGraphics, texto As String, f As XFont, largura As Double) As List(Of String)
             Dim res As New List(Of String)
             For Each paragrafo In If(texto, "").Replace(vbCrLf, vbLf).Split(CChar(vbLf))
