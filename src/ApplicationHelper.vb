@@ -1,6 +1,6 @@
-' Classe própria do projeto (Faturacao.Web.ApplicationHelper), em falta no src: ligações, dados de
-' acesso da escola da sessão, regras por escola (NIF) e o bloqueio de geração de documentos.
-' Chamada também como Web.ApplicationHelper e Utils.ApplicationHelper (propriedade de Utils).
+' The project's own class (Faturacao.Web.ApplicationHelper), missing from src: connections, the session
+' school's access data, per-school rules (by NIF) and the lock on document generation.
+' Also called as Web.ApplicationHelper and Utils.ApplicationHelper (a property of Utils).
 Imports System.Configuration
 Imports System.Web
 Imports Gizmox.WebGUI.Forms
@@ -11,8 +11,8 @@ Public Class ApplicationHelper
 
 #Region "Imagens das grelhas"
     ''' <summary>
-    ''' As imagens partilhadas das grelhas (StylerInit) ficam prontas na primeira utilização desta
-    ''' classe, que todos os menus fazem ao abrir.
+    ''' The grids' shared images (StylerInit) are ready on the first use of this class, which every
+    ''' menu makes when it opens.
     ''' </summary>
     Shared Sub New()
         Try
@@ -35,8 +35,8 @@ Public Class ApplicationHelper
 
 #Region "Sessão"
     ''' <summary>
-    ''' Valores guardados na sessão do pedido atual; sem pedido HTTP (testes, tarefas) ficam num
-    ''' dicionário partilhado do processo.
+    ''' Values kept in the current request's session. Without an HTTP request (tests, tasks) they go
+    ''' in a dictionary shared by the process.
     ''' </summary>
     Private Shared ReadOnly _semSessao As New Dictionary(Of String, Object)
     Private Shared ReadOnly _lockSessao As New Object
@@ -65,7 +65,7 @@ Public Class ApplicationHelper
 
 #Region "Ligações"
     ''' <summary>
-    ''' Ligação à base de dados da escola (IdentificacaoCnnStr do ficheiro de configuração).
+    ''' Connection to the school database (IdentificacaoCnnStr in the configuration file).
     ''' </summary>
     Public Shared Function GetCnnStrIdent() As String
         Dim cnn = ConfigurationManager.ConnectionStrings("IdentificacaoCnnStr")
@@ -78,7 +78,7 @@ Public Class ApplicationHelper
     End Function
 
     ''' <summary>
-    ''' Ligação à base de dados dos códigos postais (MISICnnStr); sem ela, a da escola.
+    ''' Connection to the postal codes database (MISICnnStr), or else the school's.
     ''' </summary>
     Public Shared Function GetCnnStrMISI() As String
         Dim cnn = ConfigurationManager.ConnectionStrings("MISICnnStr")
@@ -87,8 +87,8 @@ Public Class ApplicationHelper
     End Function
 
     ''' <summary>
-    ''' Ligação à base de dados dos utilizadores: a que o programa anfitrião passa aos menus; se
-    ''' nenhuma foi passada, UtilizadoresCnnStr do ficheiro de configuração.
+    ''' Connection to the users database: the one the host program passes to the menus, or
+    ''' UtilizadoresCnnStr in the configuration file if none was passed.
     ''' </summary>
     Public Shared Property CnnUtilizadores As String
         Get
@@ -106,8 +106,8 @@ Public Class ApplicationHelper
 
 #Region "Dados de acesso"
     ''' <summary>
-    ''' Dados de acesso ao serviço de faturação da escola da sessão (lidos da base de dados na
-    ''' primeira chamada ou em SetDadosAcesso).
+    ''' Access data of the session school's invoicing service (read from the database on the first
+    ''' call or in SetDadosAcesso).
     ''' </summary>
     Public Shared Function DadosAcesso() As AcessoServico
         Dim acesso = TryCast(LeSessao("Faturacao_Session_DadosAcesso"), AcessoServico)
@@ -119,7 +119,7 @@ Public Class ApplicationHelper
     End Function
 
     ''' <summary>
-    ''' Volta a ler os dados de acesso (depois de gravados noutro ecrã).
+    ''' Reads the access data again (after another screen saved it).
     ''' </summary>
     Public Shared Sub SetDadosAcesso()
         Dim api As New Global.Faturacao.API.V1.AcessoAoServico(GetCnnStrIdent())
@@ -127,7 +127,7 @@ Public Class ApplicationHelper
     End Sub
 
     ''' <summary>
-    ''' Taxa de câmbio euro/metical que o programa anfitrião passa aos menus.
+    ''' Euro/metical exchange rate that the host program passes to the menus.
     ''' </summary>
     Public Shared Property TaxaEuroMeticais As Double
         Get
@@ -146,8 +146,8 @@ Public Class ApplicationHelper
     Private Shared ReadOnly _lockGeracao As New Object
 
     ''' <summary>
-    ''' Verdadeiro enquanto um utilizador está a emitir documentos: partilhado por todas as
-    ''' sessões da aplicação, para que outro utilizador não emita ao mesmo tempo.
+    ''' True while a user is issuing documents. Shared by all the application's sessions, so that
+    ''' another user does not issue at the same time.
     ''' </summary>
     Public Shared Property EstaAGerarDocumentoAgenda As Boolean
         Get
@@ -163,8 +163,8 @@ Public Class ApplicationHelper
     End Property
 
     ''' <summary>
-    ''' Uma agenda não pode ser gravada enquanto outro utilizador está a gerar documentos, nem se
-    ''' deixou de existir na base de dados.
+    ''' An agenda cannot be saved while another user is generating documents, nor if it no longer
+    ''' exists in the database.
     ''' </summary>
     Public Shared Function VerificaSePodeGravarAgenda(agenda As Global.Faturacao.DBASE.Models.Agenda.Agenda) As Boolean
         If agenda Is Nothing Then Return False
@@ -185,7 +185,7 @@ Public Class ApplicationHelper
 
 #Region "Escolas (NIF)"
     ''' <summary>
-    ''' Verifica se o NIF está na lista (separada por vírgulas) da definição indicada.
+    ''' Checks whether the NIF is in the comma-separated list of the given setting.
     ''' </summary>
     Private Shared Function NifNaDefinicao(chave As String, nif As String) As Boolean
         If String.IsNullOrWhiteSpace(nif) Then Return False
@@ -195,7 +195,7 @@ Public Class ApplicationHelper
     End Function
 
     ''' <summary>
-    ''' NIF da escola da sessão ("" sem pedido HTTP).
+    ''' NIF of the session's school ("" without an HTTP request).
     ''' </summary>
     Friend Shared Function NifSessao() As String
         If HttpContext.Current Is Nothing OrElse HttpContext.Current.Session Is Nothing Then Return ""
@@ -263,8 +263,8 @@ Public Class ApplicationHelper
     End Function
 
     ''' <summary>
-    ''' Escolas que usam o número de processo do aluno como código de cliente (em vez do NIF):
-    ''' as da definição ou as que o configuraram nos dados de acesso.
+    ''' Schools that use the student's process number as client code (instead of the NIF): those in
+    ''' the setting or those that set it in the access data.
     ''' </summary>
     Public Shared Function IsNIF_NumProcessoCodigoCliente(nif As String) As Boolean
         If NifNaDefinicao("NIFsNumProcessoCodigoCliente", nif) Then Return True
@@ -274,14 +274,14 @@ Public Class ApplicationHelper
     End Function
 
     ''' <summary>
-    ''' Escolas fora de Portugal não comunicam séries à AT.
+    ''' Schools outside Portugal do not communicate series to the AT.
     ''' </summary>
     Private Shared Function EscolaEstrangeira(nif As String) As Boolean
         Return IsNIFAngola(nif) OrElse IsNIFMocambique(nif) OrElse IsNIFSaoTome(nif)
     End Function
 
     ''' <summary>
-    ''' Moeda dos documentos da escola.
+    ''' Currency of the school's documents.
     ''' </summary>
     Public Shared Function GetMoeda(nif As String) As String
         If IsNIFAngola(nif) Then Return "Kz"
@@ -291,7 +291,7 @@ Public Class ApplicationHelper
     End Function
 
     ''' <summary>
-    ''' Texto do campo que identifica o cliente (NIF, NUIT ou código de entidade).
+    ''' Caption of the field that identifies the client (NIF, NUIT or entity code).
     ''' </summary>
     Public Shared Function GetTxtEntidade(nif As String) As String
         If IsNIF_NumProcessoCodigoCliente(nif) Then Return "Cód. Entidade"
@@ -300,8 +300,8 @@ Public Class ApplicationHelper
     End Function
 
     ''' <summary>
-    ''' Verdadeiro quando as séries do tipo de documento têm de ser comunicadas à AT (escolas
-    ''' portuguesas, documentos fiscais). TipoDoc.None pergunta se a escola comunica séries.
+    ''' True when the document type's series must be communicated to the AT (Portuguese schools,
+    ''' tax documents). TipoDoc.None asks whether the school communicates series.
     ''' </summary>
     Public Shared Function ComunicaSerie(nif As String, tipo As TipoDoc) As Boolean
         If EscolaEstrangeira(nif) Then Return False
@@ -345,7 +345,7 @@ Public Class ApplicationHelper
     End Function
 
     ''' <summary>
-    ''' Documentos de adiantamento: escola da definição ou que ativou o uso de adiantamentos.
+    ''' Advance documents: schools in the setting or that turned on the use of advances.
     ''' </summary>
     Public Shared Function TemAcessoAdiantamentos(nif As String, acesso As AcessoServico) As Boolean
         If NifNaDefinicao("NIFsAdiantamentos", nif) Then Return True
@@ -355,8 +355,8 @@ Public Class ApplicationHelper
 
 #Region "Permissões"
     ''' <summary>
-    ''' Verdadeiro quando já foram configuradas permissões para algum funcionário (algum tem pelo
-    ''' menos uma permissão concedida; o serviço devolve sempre uma entrada por funcionalidade).
+    ''' True once permissions were set for some staff member (someone has at least one permission
+    ''' granted; the service always returns one entry per feature).
     ''' </summary>
     Public Shared Function TemPermissoesConfiguradas() As Boolean
         Dim srv As New Global.Faturacao.Services.PermissoesService(GetCnnStrIdent(), CnnUtilizadores)
@@ -368,7 +368,7 @@ Public Class ApplicationHelper
 
 #Region "Documentos"
     ''' <summary>
-    ''' Séries ativas do tipo de documento de recibo indicado.
+    ''' Active series of the given receipt document type.
     ''' </summary>
     Public Shared Function GetSeriesRecibo(codTipoDoc As String) As List(Of SeriesDocs)
         Dim api As New Global.Faturacao.API.V1.AcessoAoServico(GetCnnStrIdent())
@@ -378,9 +378,9 @@ Public Class ApplicationHelper
     End Function
 
     ''' <summary>
-    ''' Modos de pagamento que servem a natureza do tipo de documento: um documento a crédito
-    ''' (natureza "C", ex.: nota de crédito) só aceita modos que não sejam de cheque (Tipo 1);
-    ''' tipos não configurados aceitam todos.
+    ''' Payment methods that fit the document type's side: a credit document (side "C", e.g. a
+    ''' credit note) only accepts methods that are not cheques (Tipo 1). Types not configured accept
+    ''' all.
     ''' </summary>
     Public Shared Function FiltraModosPorNatureza(lista As List(Of ModosPagamento), codTipoDoc As String, acesso As AcessoServico) As List(Of ModosPagamento)
         If lista Is Nothing Then Return New List(Of ModosPagamento)
@@ -394,8 +394,8 @@ Public Class ApplicationHelper
     End Function
 
     ''' <summary>
-    ''' Falso quando a conta bancária é exigida (escola com contas de caixa e opção "exigir conta
-    ''' bancária no documento") e não foi escolhida.
+    ''' False when the bank account is required (school with cash accounts and the "require bank
+    ''' account on the document" option) and none was chosen.
     ''' </summary>
     Public Shared Function ValidaContaBancariaPreenchida(nif As String, modoPag As String, contaVisivel As Boolean, contaEscolhida As Boolean) As Boolean
         If Not contaVisivel OrElse contaEscolhida Then Return True
@@ -406,8 +406,8 @@ Public Class ApplicationHelper
     End Function
 
     ''' <summary>
-    ''' Nas escolas que usam o número de processo como código de cliente, os alunos sem NIF (ou
-    ''' com NIF anonimizado) passam a ser identificados pelo número de processo.
+    ''' In schools that use the process number as client code, students without a NIF (or with an
+    ''' anonymized one) are identified by the process number.
     ''' </summary>
     Public Shared Sub VerificaTrocaNIFPorNumProcesso(nifEscola As String, dcAlunos As Dictionary(Of Integer, DadosAluno))
         If dcAlunos Is Nothing Then Exit Sub
@@ -431,9 +431,9 @@ Public Class ApplicationHelper
     End Function
 
     ''' <summary>
-    ''' Recalcula o desconto de uma linha: com desconto em valor, calcula a percentagem; com
-    ''' desconto em percentagem, calcula o valor. O valor final é o valor sem desconto menos o
-    ''' desconto (arredondados a 2 casas).
+    ''' Recomputes a line's discount: with a discount amount, computes the percentage; with a
+    ''' percentage, computes the amount. The final value is the value before discount minus the
+    ''' discount (rounded to 2 places).
     ''' </summary>
     Public Shared Sub CalculaDescontoAtualizaTextBox(txtValorSemDesconto As TextBox, txtDesconto As TextBox, txtDescontoPercent As TextBox, txtValor As TextBox, descontoEmValor As Boolean)
         Dim semDesconto = LeValor(txtValorSemDesconto)

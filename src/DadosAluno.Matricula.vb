@@ -1,5 +1,5 @@
-' Membro em falta da classe DadosAluno (lido pelo mapa de pendentes de JMapaPendentes): o último
-' ano letivo em que o aluno esteve matriculado (Nothing quando não é conhecido).
+' Missing member of the DadosAluno class (read by the pending map of JMapaPendentes): the last
+' school year the student was enrolled in (Nothing when unknown).
 Partial Public Class DadosAluno
 
     Public Property UltimoAnoLetivoMatricula As Integer?

@@ -1,6 +1,6 @@
-' Membros em falta da classe DocumentosSeries: FillTipos preenche a grelha com os tipos de
-' documento dos dados de acesso (descrição, tipo, série por defeito e as ações); o clique nas
-' imagens escolhe a série, edita o tipo, edita as definições dos mapas ou elimina o tipo.
+' Missing members of the DocumentosSeries class: FillTipos fills the grid with the access data's
+' document types (description, type, default series and the actions). Clicking the images picks
+' the series, edits the type, edits the map settings or deletes the type.
 Imports Gizmox.WebGUI.Forms
 Imports Faturacao.ExternalServices
 Imports Faturacao.ExternalServices.Domain

@@ -1,10 +1,10 @@
-' Membros em falta da classe DocumentosService (usados por CtrlCorrigeRecibos): os recibos que o
-' programa de faturação tem e que a faturação da escola não registou, e o seu registo.
+' Missing members of the DocumentosService class (used by CtrlCorrigeRecibos): the receipts the
+' invoicing program has that the school's invoicing did not record, and recording them.
 Imports Faturacao.ExternalServices
 Imports Faturacao.ExternalServices.Domain
 
 ''' <summary>
-''' Recibo do programa de faturação sem registo na faturação da escola.
+''' Receipt of the invoicing program not recorded in the school's invoicing.
 ''' </summary>
 Public Class DocumentosARetificar
     Public Property Historico As DocumentosHistorico
@@ -39,8 +39,8 @@ End Class
 Partial Public Class DocumentosService
 
     ''' <summary>
-    ''' Recibos não anulados do programa de faturação (tipos do módulo de recibos) que não existem
-    ''' nos recibos registados pela faturação da escola.
+    ''' Non-annulled receipts of the invoicing program (receipt module types) that are missing from
+    ''' the receipts recorded by the school's invoicing.
     ''' </summary>
     Public Function GetListaRecibosSoPrimavera(nifEscola As String) As List(Of DocumentosARetificar)
         Dim lista As New List(Of DocumentosARetificar)
@@ -66,8 +66,8 @@ Partial Public Class DocumentosService
     End Function
 
     ''' <summary>
-    ''' Regista na faturação da escola os recibos indicados (com as suas linhas), na agenda a que o
-    ''' recibo se refere.
+    ''' Records the given receipts (with their lines) in the school's invoicing, on the agenda the
+    ''' receipt refers to.
     ''' </summary>
     Public Sub GravaReciboDoPrimavera(recibos As List(Of DocumentosARetificar))
         If recibos Is Nothing OrElse recibos.Count = 0 Then Exit Sub

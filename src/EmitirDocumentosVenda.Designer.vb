@@ -1,5 +1,5 @@
-' Ecrã próprio do projeto em falta no src (Faturacao.Web.EmitirDocumentosVenda): desenho da emissão de um
-' documento de venda avulso (cliente, tipo, série, data, modo de pagamento, linhas e total).
+' The project's own screen, missing from src (Faturacao.Web.EmitirDocumentosVenda): layout of issuing a
+' one-off sales document (client, type, series, date, payment method, lines and total).
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class EmitirDocumentosVenda
     Inherits MilaLia.Core.Web.UserControlBase

@@ -1,7 +1,7 @@
-' Ecrã próprio do projeto em falta no src (Faturacao.Web.EmitirDocumentosVenda): emissão de um documento de venda
-' avulso (fora das agendas) para um cliente - separador "Vendas (Outros)" do MenuVendas e "Processamento > Outros"
-' do MenuFaturacaoDiversos. Cliente (JListaClientes), linhas (JDadosLinhaDocumento), tipo, série e modo de
-' pagamento; o documento é criado no programa de faturação, guardado e os resultados vão para JResultadosFaturacao.
+' The project's own screen, missing from src (Faturacao.Web.EmitirDocumentosVenda): issues a one-off sales
+' document (outside the agendas) for a client, from the "Vendas (Outros)" tab of MenuVendas and "Processamento >
+' Outros" of MenuFaturacaoDiversos. Client (JListaClientes), lines (JDadosLinhaDocumento), type, series and payment
+' method. The document is created in the invoicing program and saved, and the results go to JResultadosFaturacao.
 Imports System.Data
 Imports Gizmox.WebGUI.Forms
 Imports Faturacao.API.V1
@@ -89,7 +89,7 @@ Public Class EmitirDocumentosVenda
         Dim msgErro As String = ""
         Dim lst = New WsFaturacaoDocumentosV2(_dadosAcesso).GetModosPagamento(msgErro, False)
         If lst IsNot Nothing Then
-            ' O débito direto só é gerado a partir das agendas.
+            ' Direct debit is only generated from agendas.
             lst.RemoveAll(Function(x) x.CodMov = "DD")
             For Each modo In lst
                 dt.Rows.Add(modo.CodMov, modo.CodMov & " - " & modo.Desc)
@@ -242,7 +242,7 @@ Public Class EmitirDocumentosVenda
         MyMsg.YN("Deseja Criar Documento?", Sub() Emitir(doc))
     End Sub
 
-    ''' <summary>Cria o documento no programa de faturação, grava o log e o documento de venda (sem agenda).</summary>
+    ''' <summary>Creates the document in the invoicing program and saves the log and the sales document (no agenda).</summary>
     Private Sub Emitir(doc As Documento)
         _listaResultados = New List(Of ResultadosFaturacao)
         Dim Utilizador As String = Utils.DaNomeUtilizador()

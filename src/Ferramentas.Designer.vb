@@ -1,5 +1,5 @@
-' Ecrã próprio do projeto em falta no src (Faturacao.Web.Ferramentas): desenho do separador de ferramentas
-' (um separador por ferramenta e o separador das ferramentas em janela).
+' The project's own screen, missing from src (Faturacao.Web.Ferramentas): layout of the tools tab (one tab
+' per tool and the tab of the tools that open in a window).
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class Ferramentas
     Inherits MilaLia.Core.Web.UserControlBase

@@ -1,8 +1,8 @@
-' Ecrã próprio do projeto em falta no src (Faturacao.Web.Ferramentas): separador "Ferramentas (Venda / CC)" do
-' MenuConfiguracao e do MenuFaturacaoDiversos (utilizadores Inovar). Junta as ferramentas que nenhum ecrã aloja e
-' que recebem estes dados (e-mail da escola, ano letivo e anos letivos): cada uma num separador, preenchido quando é
-' escolhido, e as ferramentas em janela (JRelacaoDocumentosV3, JCorrigeDadosDocumentos, JRecuperarRecibos,
-' JOpcoesReciclar) no primeiro separador.
+' The project's own screen, missing from src (Faturacao.Web.Ferramentas): the "Ferramentas (Venda / CC)" tab of
+' MenuConfiguracao and MenuFaturacaoDiversos (Inovar users). It gathers the tools no other screen hosts and that
+' take these data (school e-mail, school year and school years): each in a tab, filled when chosen, and the tools
+' that open in a window (JRelacaoDocumentosV3, JCorrigeDadosDocumentos, JRecuperarRecibos, JOpcoesReciclar) in the
+' first tab.
 Imports Gizmox.WebGUI.Forms
 Imports Faturacao.API.V1
 Imports Faturacao.ExternalServices.Domain
@@ -16,7 +16,7 @@ Public Class Ferramentas
     Private _UtilizadorInovar As Boolean
     Private _AnoLetivo As Integer
     Private _ListaAnos As New List(Of Integer)
-    ''' <summary>Separadores já preenchidos (cada ferramenta é preenchida uma vez, na primeira escolha).</summary>
+    ''' <summary>Tabs already filled (each tool is filled once, when first chosen).</summary>
     Private _Preenchidos As New HashSet(Of String)
 
 #End Region
@@ -41,7 +41,7 @@ Public Class Ferramentas
         VerificaTabs()
     End Sub
 
-    ''' <summary>Preenche a ferramenta do separador escolhido, na primeira vez que é escolhido.</summary>
+    ''' <summary>Fills the chosen tab's tool the first time it is chosen.</summary>
     Private Sub VerificaTabs()
         Dim Tab As TabPage = TabControlFerramentas.SelectedItem
         If Tab Is Nothing OrElse _Preenchidos.Contains(Tab.Name) Then Exit Sub
@@ -74,7 +74,7 @@ Public Class Ferramentas
         End Select
     End Sub
 
-    ''' <summary>Alteração concorrente numa agenda: a ferramenta é preenchida de novo.</summary>
+    ''' <summary>Concurrent change to an agenda: the tool is filled again.</summary>
     Private Sub ErroConcurrencialAgendas()
         MyMsg.W("Não pode guardar porque houve alterações na agenda por parte de outro utilizador. A agenda foi recarregada")
         _Preenchidos.Remove(TabControlFerramentas.SelectedItem.Name)

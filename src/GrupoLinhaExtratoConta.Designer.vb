@@ -1,5 +1,5 @@
-' Ecrã próprio do projeto em falta no src (Faturacao.Web.GrupoLinhaExtratoConta): desenho do painel de detalhe
-' de um cliente no extrato de conta corrente.
+' The project's own screen, missing from src (Faturacao.Web.GrupoLinhaExtratoConta): layout of a client's
+' detail panel in the current account statement.
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class GrupoLinhaExtratoConta
     Inherits MilaLia.Core.Web.UserControlBase

@@ -1,5 +1,5 @@
-' Ecrã próprio do projeto em falta no src (Faturacao.Web.GrupoLinhaExtratoConta): painel de detalhe de um
-' cliente no extrato de conta corrente (JExtratoContaCorrente), com um documento por linha e o saldo acumulado.
+' The project's own screen, missing from src (Faturacao.Web.GrupoLinhaExtratoConta): a client's detail panel in
+' the current account statement (JExtratoContaCorrente), with one document per line and the running balance.
 Imports System.Drawing
 Imports MilaLia.Reporting
 
@@ -48,7 +48,7 @@ Partial Public Class GrupoLinhaExtratoConta
             End If
         Next
 
-        ' Cada linha ocupa 20 px sobre uma base de 21.
+        ' Each line takes 20 px on a base of 21.
         Me.Height = Lista.Count * 20 + 21
         Me.AjustaLV(LarguraLVpai)
     End Sub

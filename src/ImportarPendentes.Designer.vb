@@ -1,5 +1,5 @@
-' Ecrã próprio do projeto em falta no src (Faturacao.Web.ImportarPendentes): desenho da importação de pendentes
-' (ano letivo, tipos de documento a débito e a crédito, ficheiro Excel, grelha das linhas e total).
+' The project's own screen, missing from src (Faturacao.Web.ImportarPendentes): layout of the pending import
+' (school year, debit and credit document types, Excel file, grid of the lines and total).
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class ImportarPendentes
     Inherits MilaLia.Core.Web.UserControlBase

@@ -1,9 +1,9 @@
-' Ecrã próprio do projeto em falta no src (Faturacao.Web.ImportarPendentes): "Utilitários > Importar pendentes" do
-' MenuContasCorrentes e "Processamento > Importar Pendentes" do MenuFaturacaoDiversos. Lê de um ficheiro Excel os
-' valores em dívida (ou a crédito) de cada aluno (Processo, Nome, NIF, Morada, Código Postal, Localidade, País,
-' IVA, Valor, Descrição, Tipo D/C) e cria os documentos pendentes de conta corrente no ano letivo escolhido,
-' pelo DocumentosService (ValidaDadosImportacaoPendentes, ProcessaDadosImportacaoPendentes, CriaPendentes).
-' Versão geral do ImportarPendentesAngola.
+' The project's own screen, missing from src (Faturacao.Web.ImportarPendentes): "Utilitários > Importar pendentes" of
+' MenuContasCorrentes and "Processamento > Importar Pendentes" of MenuFaturacaoDiversos. Reads from an Excel file
+' each student's amounts owed (or in credit) (Processo, Nome, NIF, Morada, Código Postal, Localidade, País, IVA,
+' Valor, Descrição, Tipo D/C) and creates the pending current account documents in the chosen school year through
+' DocumentosService (ValidaDadosImportacaoPendentes, ProcessaDadosImportacaoPendentes, CriaPendentes).
+' General version of ImportarPendentesAngola.
 Imports System.ComponentModel
 Imports System.Data
 Imports System.IO
@@ -72,7 +72,7 @@ Public Class ImportarPendentes
     End Sub
 
     Private Sub PreencheComboAnoLetivo()
-        ' Sem lista de anos são mostrados os três últimos; o ano letivo começa em setembro.
+        ' Without a list of years the last three are shown. The school year starts in September.
         If ListaAnosLetivos.Count = 0 Then
             ListaAnosLetivos.AddRange(New Integer() {Date.Now.Year - 2, Date.Now.Year - 1, Date.Now.Year})
         End If
@@ -143,7 +143,7 @@ Public Class ImportarPendentes
         PreencheGrid()
     End Sub
 
-    ''' <summary>Valor de uma célula com ponto ou vírgula decimal ("12.50" ou "12,50").</summary>
+    ''' <summary>Value of a cell with a decimal point or comma ("12.50" or "12,50").</summary>
     Private Function LerDecimal(Texto As String) As Decimal
         Dim Valor As Decimal = 0
         If String.IsNullOrEmpty(Texto) Then Return 0
@@ -275,7 +275,7 @@ Public Class ImportarPendentes
             Msg = "Foram criados (" & ListaSI.Count & ") documentos com sucesso. "
         End If
 
-        ' As linhas tratadas saem da lista, com ou sem sucesso (o resultado fica no ficheiro Excel).
+        ' Handled lines leave the list, whether they succeeded or not (the result is in the Excel file).
         For Each Reg In LstDocGravar
             LstPendentes.Remove(Reg)
         Next

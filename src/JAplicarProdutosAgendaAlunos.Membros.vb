@@ -1,15 +1,15 @@
-' Membros de JAplicarProdutosAgendaAlunos que o ecrã chama e que faltavam no src:
-' o filtro da lista de alunos pela periodicidade escolhida no combo.
+' Members of JAplicarProdutosAgendaAlunos that the screen calls and that were missing from src:
+' filtering the student list by the periodicity chosen in the combo.
 
 Partial Public Class JAplicarProdutosAgendaAlunos
 
     ''' <summary>
-    ''' Periodicidade escolhida no combo (0 = sem filtro); usada por ComparaPeriodicidade.
+    ''' Periodicity chosen in the combo (0 = no filter), used by ComparaPeriodicidade.
     ''' </summary>
     Private Periodicidade As Integer
 
     ''' <summary>
-    ''' Indica se a agenda do aluno da linha tem a periodicidade escolhida.
+    ''' Whether the agenda of the row's student has the chosen periodicity.
     ''' </summary>
     Private Function ComparaPeriodicidade(ByVal Item As DadosLista) As Boolean
         If Item Is Nothing OrElse Item.Agenda Is Nothing Then Return False

@@ -1,5 +1,5 @@
-' Ecrã próprio do projeto em falta no src (Faturacao.Web.JAtividadesExtra): desenho da lista dos
-' alunos inscritos nas atividades extra.
+' The project's own screen, missing from src (Faturacao.Web.JAtividadesExtra): layout of the list of
+' students enrolled in extra activities.
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class JAtividadesExtra
     Inherits MilaLia.Core.Web.FormBase

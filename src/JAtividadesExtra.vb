@@ -1,5 +1,5 @@
-' Ecrã próprio do projeto em falta no src (Faturacao.Web.JAtividadesExtra): lista, por atividade
-' extra, os alunos inscritos (com a turma dos dados dos alunos do ano) e as datas da inscrição.
+' The project's own screen, missing from src (Faturacao.Web.JAtividadesExtra): lists, per extra activity,
+' the enrolled students (with the class from the year's student data) and the enrolment dates.
 Imports System.Collections
 
 Public Class JAtividadesExtra

@@ -1,5 +1,5 @@
-' Membro em falta da classe JCriarRemBancariaDocs: lê, para os clientes dos documentos a cobrar, os
-' documentos com valor que pode ser descontado (JDocsDescontarCobrancasBanc.DocumentosParaDescontar).
+' Missing member of the JCriarRemBancariaDocs class: reads, for the clients of the documents to collect,
+' the documents with an amount that can be deducted (JDocsDescontarCobrancasBanc.DocumentosParaDescontar).
 Imports Faturacao.ExternalServices.Domain
 
 Partial Public Class JCriarRemBancariaDocs

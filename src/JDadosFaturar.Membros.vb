@@ -1,14 +1,14 @@
-' Membros de JDadosFaturar que o ecrã chama e que faltavam no src: a validação das séries
-' dos documentos a emitir (existência, validade na data do documento e comunicação à AT).
+' Members of JDadosFaturar that the screen calls and that were missing from src: checking the series
+' of the documents to issue (existence, validity on the document date and communication to the AT).
 Imports MilaLia.Core
 Imports Faturacao.ExternalServices.Domain
 
 Partial Public Class JDadosFaturar
 
     ''' <summary>
-    ''' Valida a série de cada documento a emitir para o seu tipo e data (notas de crédito com a
-    ''' data das notas de crédito, os outros com a data do documento). Os erros ficam em
-    ''' _LstErrosSeries e no lbErrosSeries; com MostrarErro também são mostrados numa mensagem.
+    ''' Checks the series of each document to issue for its type and date (credit notes with the
+    ''' credit notes' date, the others with the document date). Errors go to _LstErrosSeries and
+    ''' lbErrosSeries; with MostrarErro they are also shown in a message.
     ''' </summary>
     Private Function SeriesValidas(Optional ByVal MostrarErro As Boolean = False) As Boolean
         _LstErrosSeries.Clear()

@@ -1,7 +1,7 @@
-' Membros em falta da classe JDocsDescontarCobrancasBanc: CarregaDados volta a ler, para o cliente
-' do documento a cobrar e entre as datas escolhidas, os documentos com valor a descontar (notas de
-' crédito e adiantamentos não anulados com valor pendente); o clique na grelha imprime o documento
-' ou atualiza os totais escolhidos. DocumentosParaDescontar também serve JCriarRemBancariaDocs.
+' Missing members of the JDocsDescontarCobrancasBanc class: CarregaDados reads again, for the client of
+' the document to collect and between the chosen dates, the documents with an amount to deduct (credit
+' notes and advances, not annulled, with an amount pending). A grid click prints the document or updates
+' the chosen totals. DocumentosParaDescontar also serves JCriarRemBancariaDocs.
 Imports Gizmox.WebGUI.Forms
 Imports Faturacao.ExternalServices
 Imports Faturacao.ExternalServices.Domain
@@ -9,8 +9,8 @@ Imports Faturacao.ExternalServices.Domain
 Partial Public Class JDocsDescontarCobrancasBanc
 
     ''' <summary>
-    ''' Notas de crédito e adiantamentos dos clientes indicados (por NIF), não anulados e com valor
-    ''' pendente, com data entre dataInicio e dataFim.
+    ''' Credit notes and advances of the given clients (by NIF), not annulled and with an amount
+    ''' pending, dated between dataInicio and dataFim.
     ''' </summary>
     Friend Shared Function DocumentosParaDescontar(acesso As AcessoServico, nifs As List(Of String), dataInicio As Date, dataFim As Date) As List(Of DocumentosHistorico)
         Dim resultado As New List(Of DocumentosHistorico)

@@ -1,5 +1,5 @@
-' Ecrã próprio do projeto em falta no src (Faturacao.Web.JEditarLinhaDocumentoComentario): desenho
-' da janela que edita uma linha de comentário de um documento.
+' The project's own screen, missing from src (Faturacao.Web.JEditarLinhaDocumentoComentario): layout of
+' the window that edits a comment line of a document.
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class JEditarLinhaDocumentoComentario
     Inherits MilaLia.Core.Web.FormBase

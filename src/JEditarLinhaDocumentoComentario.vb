@@ -1,5 +1,5 @@
-' Ecrã próprio do projeto em falta no src (Faturacao.Web.JEditarLinhaDocumentoComentario): edita o
-' texto de uma linha de comentário de um documento (nota de crédito) e devolve-a em GravouDados.
+' The project's own screen, missing from src (Faturacao.Web.JEditarLinhaDocumentoComentario): edits the
+' text of a comment line of a document (credit note) and returns it in GravouDados.
 Public Class JEditarLinhaDocumentoComentario
     Inherits MilaLia.Core.Web.FormBase
 

@@ -1,5 +1,5 @@
-' Membro em falta da classe JExtratoContaCorrente: chave tipo de documento + série, no formato das
-' chaves de DocumentosGeralService.GetHashSerieConfig ("TIPO|SERIE").
+' Missing member of the JExtratoContaCorrente class: the document type + series key, in the format of
+' the keys of DocumentosGeralService.GetHashSerieConfig ("TIPO|SERIE").
 Partial Public Class JExtratoContaCorrente
 
     Private Shared Function CriaChave(tipoDoc As String, serie As String) As String

@@ -1,12 +1,12 @@
-' Membros de JGestaoDocumentos que o ecrã chama e que faltavam no src: o prefixo dos códigos dos
-' tipos de documento de venda que o separador "Documentos de Venda" lista.
+' Members of JGestaoDocumentos that the screen calls and that were missing from src: the code prefix
+' of the sales document types that the "Documentos de Venda" tab lists.
 Imports System.Configuration
 
 Partial Public Class JGestaoDocumentos
 
     ''' <summary>
-    ''' Prefixo dos códigos dos tipos de documento de venda a listar (definição "CodDocSD_SE" do
-    ''' App.config). Sem definição o prefixo é vazio e entram todos os tipos configurados.
+    ''' Code prefix of the sales document types to list ("CodDocSD_SE" setting in App.config).
+    ''' Without the setting the prefix is empty and all configured types are listed.
     ''' </summary>
     Private ReadOnly Property CodDocSD_SE As String
         Get

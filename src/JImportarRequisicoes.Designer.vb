@@ -1,5 +1,5 @@
-' Ecrã próprio do projeto em falta no src (Faturacao.Web.JImportarRequisicoes): desenho da janela de importação de
-' requisições (mês, data de faturação, linhas a lançar e avisos).
+' The project's own screen, missing from src (Faturacao.Web.JImportarRequisicoes): layout of the requisition
+' import window (month, invoicing date, lines to post and warnings).
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class JImportarRequisicoes
     Inherits MilaLia.Core.Web.FormBase

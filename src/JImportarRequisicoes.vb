@@ -1,7 +1,7 @@
-' Ecrã próprio do projeto em falta no src (Faturacao.Web.JImportarRequisicoes): "Obter requisições" da lista de
-' produtos (ListaProdutosCtrl). Lê as requisições dos alunos (clientes com o nº de processo) feitas no programa
-' de faturação no mês escolhido, mostra as linhas a lançar nas agendas do ano letivo (ProdutosService.
-' ProcessaRequisicoes_Agendas) com os avisos, e grava-as nas agendas (ProdutosService.SaveRequisicoes).
+' The project's own screen, missing from src (Faturacao.Web.JImportarRequisicoes): "Obter requisições" of the
+' product list (ListaProdutosCtrl). Reads the students' requisitions (clients by process number) made in the
+' invoicing program in the chosen month, shows the lines to post on the school year's agendas (ProdutosService.
+' ProcessaRequisicoes_Agendas) with the warnings, and saves them on the agendas (ProdutosService.SaveRequisicoes).
 Imports Gizmox.WebGUI.Forms
 Imports Faturacao.ExternalServices.Domain
 Imports Faturacao.ExternalServices.WebServiceFaturacao.Documentos
@@ -31,7 +31,7 @@ Public Class JImportarRequisicoes
         Me.DicAlunos = If(DicAlunos, New Dictionary(Of Integer, DadosAluno))
         lblAnoLetivo.Text = "Ano letivo " & Utils.GetAnoLetivoTexto(AnoLetivo)
 
-        ' Meses do ano letivo, de setembro a agosto.
+        ' Months of the school year, September to August.
         Dim dt As New System.Data.DataTable()
         dt.Columns.Add("ID", GetType(String))
         dt.Columns.Add("Descricao", GetType(String))

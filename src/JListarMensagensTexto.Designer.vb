@@ -1,5 +1,5 @@
-' Ecrã próprio do projeto em falta no src (Faturacao.Web.JListarMensagensTexto): desenho da janela
-' que mostra uma lista de mensagens (erros ou avisos), uma por linha.
+' The project's own screen, missing from src (Faturacao.Web.JListarMensagensTexto): layout of the window
+' that shows a list of messages (errors or warnings), one per line.
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class JListarMensagensTexto
     Inherits MilaLia.Core.Web.FormBase

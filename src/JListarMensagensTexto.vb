@@ -1,5 +1,5 @@
-' Ecrã próprio do projeto em falta no src (Faturacao.Web.JListarMensagensTexto): mostra as
-' mensagens recebidas (erros de validação, resultados de uma importação), uma por linha.
+' The project's own screen, missing from src (Faturacao.Web.JListarMensagensTexto): shows the messages
+' received (validation errors, results of an import), one per line.
 Public Class JListarMensagensTexto
     Inherits MilaLia.Core.Web.FormBase
 
@@ -8,7 +8,7 @@ Public Class JListarMensagensTexto
     End Sub
 
     ''' <summary>
-    ''' Mensagens a mostrar; o título, quando indicado, substitui "Mensagens".
+    ''' Messages to show. The title, when given, replaces "Mensagens".
     ''' </summary>
     Public Sub PopulateForm(mensagens As List(Of String), Optional titulo As String = "")
         If Not String.IsNullOrWhiteSpace(titulo) Then

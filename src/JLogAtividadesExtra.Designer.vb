@@ -1,5 +1,5 @@
-' Ecrã próprio do projeto em falta no src (Faturacao.Web.JLogAtividadesExtra): desenho da consulta do log das
-' atividades extra (datas, lista dos registos).
+' The project's own screen, missing from src (Faturacao.Web.JLogAtividadesExtra): layout of the extra
+' activities log query (dates, list of entries).
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class JLogAtividadesExtra
     Inherits MilaLia.Core.Web.FormBase

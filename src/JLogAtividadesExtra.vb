@@ -1,6 +1,6 @@
-' Ecrã próprio do projeto em falta no src (Faturacao.Web.JLogAtividadesExtra): "Consulta LOG" da configuração das
-' atividades extra (JConfAtividadesExtraPlano). Mostra, entre duas datas, os registos do log da aplicação que
-' dizem respeito às atividades extra e aos seus planos (LogsService.ReadAll).
+' The project's own screen, missing from src (Faturacao.Web.JLogAtividadesExtra): "Consulta LOG" of the extra
+' activities settings (JConfAtividadesExtraPlano). Shows, between two dates, the application log entries about
+' extra activities and their plans (LogsService.ReadAll).
 Imports Gizmox.WebGUI.Forms
 Imports Faturacao.Logs
 Imports Faturacao.Logs.Models
@@ -22,7 +22,7 @@ Public Class JLogAtividadesExtra
         CarregaDados()
     End Sub
 
-    ''' <summary>Um registo é das atividades extra quando o menu, a ação ou o detalhe falam de atividades.</summary>
+    ''' <summary>An entry belongs to extra activities when its menu, action or detail mentions activities.</summary>
     Private Function EDeAtividades(Reg As LogGeral) As Boolean
         Dim Texto As String = (Reg.Log.FromMenu & " " & Reg.Log.ActionDetailsDescription & " " & Reg.DETALHESLOG).ToUpperInvariant()
         Return Texto.Contains("ATIVIDADE") OrElse Texto.Contains("ACTIVIDADE")

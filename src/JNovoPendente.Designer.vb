@@ -1,5 +1,5 @@
-' Ecrã próprio do projeto em falta no src (Faturacao.Web.JNovoPendente): desenho da janela do novo documento
-' pendente (cliente, tipo, data, linhas e total).
+' The project's own screen, missing from src (Faturacao.Web.JNovoPendente): layout of the new pending
+' document window (client, type, date, lines and total).
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class JNovoPendente
     Inherits MilaLia.Core.Web.FormBase

@@ -1,7 +1,7 @@
-' Ecrã próprio do projeto em falta no src (Faturacao.Web.JNovoPendente): "Novo Documento Pendente" para o cliente
-' escolhido (OperacoesContaCorrente, JRecebimentos). Tipo de documento de conta corrente, data e linhas
-' (JEditarLinhaDocumentoPen); o pendente é criado no programa de faturação (CriaPendente) e, quando vem de uma
-' agenda, fica registado nos pendentes dessa agenda. No fim avisa o chamador com GravouPendentes.
+' The project's own screen, missing from src (Faturacao.Web.JNovoPendente): "Novo Documento Pendente" for the
+' chosen client (OperacoesContaCorrente, JRecebimentos). Current account document type, date and lines
+' (JEditarLinhaDocumentoPen). The document is created in the invoicing program (CriaPendente) and, when it comes
+' from an agenda, recorded in that agenda's pending documents. At the end it tells the caller with GravouPendentes.
 Imports System.Data
 Imports Gizmox.WebGUI.Forms
 Imports Faturacao.DBASE.Models.Documentos
@@ -133,7 +133,7 @@ Public Class JNovoPendente
             If Agenda IsNot Nothing Then documento.RefIdAgenda = Agenda.ID
             Novo = New WsFaturacaoDocumentosV2(DadosAcesso).CriaPendente(documento, Obs)
 
-            ' O pendente de uma agenda fica também nos documentos pendentes da agenda (conta corrente do aluno).
+            ' A pending document from an agenda also goes in the agenda's pending documents (the student's current account).
             If Novo IsNot Nothing AndAlso Agenda IsNot Nothing AndAlso Agenda.ID > 0 Then
                 Dim Reg As New DocumentoPendenteCC(0, Novo.IDdoc, Novo.Cliente.CodEntidade, DCliente.Nome, DCliente.Nif, Novo.TipoDocumento, Novo.TipoDocExterno,
                                                    Novo.Serie, Novo.Numero, Novo.DataDoc, Novo.DataVencimento, Novo.TotalDocumento, Novo.Anulado, Novo.CAE,

@@ -1,5 +1,5 @@
-' Ecrã próprio do projeto em falta no src (Faturacao.Web.JObservacoesInternas): desenho da janela
-' das observações internas de um documento.
+' The project's own screen, missing from src (Faturacao.Web.JObservacoesInternas): layout of the window
+' with a document's internal notes.
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class JObservacoesInternas
     Inherits MilaLia.Core.Web.FormBase

@@ -1,5 +1,5 @@
-' Ecrã próprio do projeto em falta no src (Faturacao.Web.JObservacoesInternas): lê e grava a
-' observação interna de um documento (serviço de observações do programa de faturação).
+' The project's own screen, missing from src (Faturacao.Web.JObservacoesInternas): reads and saves a
+' document's internal note (the invoicing program's notes service).
 Imports Faturacao.ExternalServices.WebServiceFaturacao.Documentos
 
 Public Class JObservacoesInternas

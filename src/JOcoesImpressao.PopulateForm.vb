@@ -1,6 +1,6 @@
-' Membros em falta da classe JOcoesImpressao: PopulateForm recebe o documento a imprimir e a lista
-' dos documentos gerados, lê o histórico e os e-mails dos clientes, preenche os combos e o e-mail;
-' CheckMostraPanelA5 só mostra a opção de papel A5 para recibos.
+' Missing members of the JOcoesImpressao class: PopulateForm takes the document to print and the list of
+' generated documents, reads the history and the clients' e-mails, and fills the combos and the e-mail.
+' CheckMostraPanelA5 shows the A5 paper option only for receipts.
 Imports Faturacao.ExternalServices
 Imports Faturacao.ExternalServices.Domain
 
@@ -40,7 +40,7 @@ Partial Public Class JOcoesImpressao
     End Sub
 
     ''' <summary>
-    ''' O papel A5 só existe para recibos (tipos do módulo de recibos).
+    ''' A5 paper exists only for receipts (receipt module types).
     ''' </summary>
     Private Sub CheckMostraPanelA5(tipoDoc As String)
         Dim mostra As Boolean = False

@@ -1,5 +1,5 @@
-' Membro em falta da classe JOpcoesEstatisticas: lista os tipos de documento de venda da escola
-' ("código - descrição"), todos marcados.
+' Missing member of the JOpcoesEstatisticas class: lists the school's sales document types
+' ("code - description"), all checked.
 Imports Faturacao.ExternalServices.Domain
 
 Partial Public Class JOpcoesEstatisticas

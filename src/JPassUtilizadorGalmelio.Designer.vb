@@ -1,5 +1,5 @@
-' Ecrã próprio do projeto em falta no src (Faturacao.Web.JPassUtilizadorGalmelio): desenho da janela
-' que pede a palavra-passe antes de enviar uma nova versão do serviço.
+' The project's own screen, missing from src (Faturacao.Web.JPassUtilizadorGalmelio): layout of the window
+' that asks for the password before sending a new version of the service.
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class JPassUtilizadorGalmelio
     Inherits MilaLia.Core.Web.FormBase

@@ -1,6 +1,6 @@
-' Ecrã próprio do projeto em falta no src (Faturacao.Web.JPassUtilizadorGalmelio): pede a
-' palavra-passe do dia das operações restritas (Faturacao.Helpers.Utils.PassDiariaValida) e só
-' com ela levanta GravouDados.
+' The project's own screen, missing from src (Faturacao.Web.JPassUtilizadorGalmelio): asks for the daily
+' password of restricted operations (Faturacao.Helpers.Utils.PassDiariaValida) and raises GravouDados only
+' with it.
 Public Class JPassUtilizadorGalmelio
     Inherits MilaLia.Core.Web.FormBase
 

@@ -1,14 +1,14 @@
-' Membros de JRecebimentos que o ecrã chama e que faltavam no src: os dados da sessão que a tarefa
-' de criação do recibo recebe (DoCriarRecibo) e o critério das linhas que passam à lista de
-' avisos de cobrança por concluir (documentos pendentes de conta corrente).
+' Members of JRecebimentos that the screen calls and that were missing from src: the session data the
+' receipt creation task takes (DoCriarRecibo) and the rule for the lines that go to the list of open
+' collection notices (pending current account documents).
 Imports System.Web
 Imports Faturacao.ExternalServices.Domain
 Imports Faturacao.DBASE.Models.Documentos
 
 Partial Public Class JRecebimentos
 
-    ' A criação do recibo corre fora do pedido web (sem sessão): os dados da sessão que a tarefa
-    ' recebe são lidos quando o ecrã abre.
+    ' Receipt creation runs outside the web request (no session), so the session data the task takes
+    ' are read when the screen opens.
     Private _IDSessao As String = ""
     Private _NumCasasDec As Integer = 2
 
@@ -18,7 +18,7 @@ Partial Public Class JRecebimentos
     End Sub
 
     ''' <summary>
-    ''' Identificador da sessão web de quem cria o recibo ("" sem sessão).
+    ''' Id of the web session of whoever creates the receipt ("" without a session).
     ''' </summary>
     Private ReadOnly Property IDSessao As String
         Get
@@ -27,7 +27,7 @@ Partial Public Class JRecebimentos
     End Property
 
     ''' <summary>
-    ''' Casas decimais com que a escola arredonda os valores (as mesmas do total a regularizar).
+    ''' Decimal places the school rounds amounts to (the same as the total to settle).
     ''' </summary>
     Private ReadOnly Property NumCasasDec As Integer
         Get
@@ -36,7 +36,7 @@ Partial Public Class JRecebimentos
     End Property
 
     ''' <summary>
-    ''' Verdadeiro quando todos os documentos a pagar são de consumidor final.
+    ''' True when all the documents to pay are for the final consumer.
     ''' </summary>
     Private ReadOnly Property bConsumidorFinal As Boolean
         Get
@@ -50,9 +50,9 @@ Partial Public Class JRecebimentos
     End Property
 
     ''' <summary>
-    ''' Trabalho da barra de progresso: recebe os dados da sessão e do ecrã lidos antes de a
-    ''' tarefa arrancar (sessão, casas decimais, consumidor final, acesso, configuração geral,
-    ''' NIF da escola) e cria o recibo (e o recibo de adiantamento do excesso) com Executar.
+    ''' Work of the progress bar: takes the session and screen data read before the task starts
+    ''' (session, decimal places, final consumer, access, general settings, school NIF) and creates
+    ''' the receipt (and the advance receipt for any excess) with Executar.
     ''' </summary>
     Private Sub DoCriarRecibo(ByVal idSessao As String, ByVal numCasasDec As Integer, ByVal consumidorFinal As Boolean,
                               ByVal dadosAcesso As AcessoServico, ByVal confGeral As ExternalServices.Domain.ConfiguracoesGerais, ByVal nifEscola As String,
@@ -60,13 +60,13 @@ Partial Public Class JRecebimentos
                               ByVal numCheque As String, ByVal bancoCheque As String, ByVal idBanco As String, ByVal contaBancaria As String)
         Me.DadosAcesso = dadosAcesso
         Me._ConfGeral = confGeral
-        ' O excesso entregue fica com as casas decimais da escola.
+        ' The excess paid keeps the school's decimal places.
         Executar(Utils.Arredonda(valorExcesso, numCasasDec), criaReciboAdiantamento, tipoRAD, numCheque, bancoCheque, idBanco, contaBancaria)
     End Sub
 
     ''' <summary>
-    ''' Uma linha do recibo entra na lista de avisos por concluir quando liquida um aviso de
-    ''' cobrança (tipo de documento de origem configurado como aviso de cobrança) com valor recebido.
+    ''' A receipt line goes to the list of open notices when it settles a collection notice (source
+    ''' document type set up as a collection notice) with an amount received.
     ''' </summary>
     Private Function PodeEntrarListaAVConclusao(ByVal Linha As LinhaDocumentoDeLiquidacao) As Boolean
         If Linha Is Nothing OrElse Linha.ValorRecebido = 0 Then Return False

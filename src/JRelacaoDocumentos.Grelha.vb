@@ -1,6 +1,6 @@
-' Membro em falta da classe JRelacaoDocumentos (ligado em New a DGDocumentos.CellClick): escolher
-' uma linha guarda-a e ativa o botão anular conforme as permissões; a imagem imprime o documento
-' (recibos pelo caminho dos recibos).
+' Missing member of the JRelacaoDocumentos class (wired in New to DGDocumentos.CellClick): choosing a
+' row keeps it and enables the annul button by permission. The image prints the document (receipts
+' through the receipts path).
 Imports Gizmox.WebGUI.Forms
 Imports Faturacao.ExternalServices
 Imports Faturacao.ExternalServices.Domain

@@ -1,5 +1,5 @@
-' Ecrã próprio do projeto em falta no src (Faturacao.Web.JRelacaoDocumentosDuplicados): desenho da
-' lista dos documentos que parecem duplicados.
+' The project's own screen, missing from src (Faturacao.Web.JRelacaoDocumentosDuplicados): layout of the
+' list of documents that look duplicated.
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class JRelacaoDocumentosDuplicados
     Inherits MilaLia.Core.Web.FormBase

@@ -1,6 +1,6 @@
-' Ecrã próprio do projeto em falta no src (Faturacao.Web.JRelacaoDocumentosDuplicados): procura no
-' programa de faturação os documentos não anulados que parecem emitidos em duplicado (mesmo
-' cliente, tipo de documento, data e total) e mostra-os agrupados.
+' The project's own screen, missing from src (Faturacao.Web.JRelacaoDocumentosDuplicados): looks in the
+' invoicing program for non-annulled documents that look issued twice (same client, document type, date
+' and total) and shows them grouped.
 Imports Faturacao.ExternalServices.Domain
 
 Public Class JRelacaoDocumentosDuplicados
@@ -11,7 +11,7 @@ Public Class JRelacaoDocumentosDuplicados
     End Sub
 
     ''' <summary>
-    ''' Procura os duplicados de todos os clientes, ou só do cliente (NIF/código) indicado.
+    ''' Looks for duplicates of all clients, or only of the given client (NIF/code).
     ''' </summary>
     Public Sub PopulateForm(acesso As AcessoServico, cliente As String)
         dgtContribuinte.HeaderText = ApplicationHelper.GetTxtEntidade(ApplicationHelper.NifSessao())

@@ -1,5 +1,5 @@
-' Membro em falta da classe JRelacaoDocumentosMultas (ligado em New a DGDocumentos.CellClick):
-' escolher uma linha guarda-a; a imagem imprime a multa da linha.
+' Missing member of the JRelacaoDocumentosMultas class (wired in New to DGDocumentos.CellClick):
+' choosing a row keeps it. The image prints the row's fine.
 Imports Gizmox.WebGUI.Forms
 
 Partial Public Class JRelacaoDocumentosMultas

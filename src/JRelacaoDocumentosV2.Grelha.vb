@@ -1,5 +1,5 @@
-' Membro em falta da classe JRelacaoDocumentosV2 (ligado em New a DGDocumentos.CellClick): a imagem
-' imprime o documento da linha; os tipos do módulo de recibos seguem o caminho dos recibos.
+' Missing member of the JRelacaoDocumentosV2 class (wired in New to DGDocumentos.CellClick): the image
+' prints the row's document. Receipt module types take the receipts path.
 Imports Gizmox.WebGUI.Forms
 Imports Faturacao.ExternalServices
 Imports Faturacao.ExternalServices.Domain

@@ -1,5 +1,5 @@
-' Membro em falta da classe JRelacaoDocumentosV3 (ligado em New a DGAgendasSemDoc.CellContentClick):
-' a imagem imprime o documento da linha; os tipos do módulo de recibos seguem o caminho dos recibos.
+' Missing member of the JRelacaoDocumentosV3 class (wired in New to DGAgendasSemDoc.CellContentClick):
+' the image prints the row's document. Receipt module types take the receipts path.
 Imports Gizmox.WebGUI.Forms
 Imports Faturacao.ExternalServices
 Imports Faturacao.ExternalServices.Domain

@@ -1,5 +1,5 @@
-' Membro em falta da classe JResultadosFaturacao: recebe os resultados de uma emissão e os dados de
-' acesso, prepara o envio por e-mail (emissor, assunto e mensagem da escola) e mostra a grelha.
+' Missing member of the JResultadosFaturacao class: takes the results of an issue run and the access
+' data, prepares sending by e-mail (the school's sender, subject and message) and shows the grid.
 Imports Faturacao.ExternalServices.Domain
 
 Partial Public Class JResultadosFaturacao

@@ -1,5 +1,5 @@
-' Membro em falta da classe JResultadosRecibos: imprime o recibo escolhido no diálogo de opções
-' (envia o PDF ao utilizador) e, se pedido, envia-o por e-mail a cada destinatário.
+' Missing member of the JResultadosRecibos class: prints the receipt chosen in the options dialog
+' (sends the PDF to the user) and, if asked, e-mails it to each recipient.
 Imports Faturacao.ExternalServices.Domain
 Imports Faturacao.ExternalServices.WebServiceFaturacao.Documentos
 

@@ -1,5 +1,5 @@
-' Ecrã próprio do projeto em falta no src (Faturacao.Web.JSeries): desenho do diálogo de escolha da
-' série de um tipo de documento.
+' The project's own screen, missing from src (Faturacao.Web.JSeries): layout of the dialog that picks a
+' document type's series.
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class JSeries
     Inherits MilaLia.Core.Web.FormBase

@@ -1,5 +1,5 @@
-' Ecrã próprio do projeto em falta no src (Faturacao.Web.JSeries): lista as séries de um tipo de
-' documento (as do programa de faturação) e devolve a escolhida no evento EscolheuSerie.
+' The project's own screen, missing from src (Faturacao.Web.JSeries): lists a document type's series
+' (those of the invoicing program) and returns the chosen one in the EscolheuSerie event.
 Imports Gizmox.WebGUI.Forms
 Imports Faturacao.ExternalServices
 Imports Faturacao.ExternalServices.Domain
@@ -16,8 +16,8 @@ Public Class JSeries
     End Sub
 
     ''' <summary>
-    ''' Mostra as séries do tipo de documento codTipoDoc (só as ativas, salvo com
-    ''' incluirInativas); o título usa a descrição do tipo, quando conhecida.
+    ''' Shows the series of document type codTipoDoc (active ones only, unless incluirInativas).
+    ''' The title uses the type's description when known.
     ''' </summary>
     Public Sub PopulateForm(codTipoDoc As String, titulo As String, incluirInativas As Boolean, conf As ConfigTipoDoc)
         Dim api As New Global.Faturacao.API.V1.AcessoAoServico(ApplicationHelper.GetCnnStrIdent())
@@ -35,7 +35,7 @@ Public Class JSeries
     End Sub
 
     ''' <summary>
-    ''' Data de uma série (data, ou número aaaaMMdd); sem data fica vazio.
+    ''' Date of a series (a date, or a yyyyMMdd number). Without a date it is empty.
     ''' </summary>
     Private Shared Function DataSerie(valor As Object) As String
         If valor Is Nothing Then Return ""

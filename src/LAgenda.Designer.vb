@@ -1,5 +1,5 @@
-' Ecrã próprio do projeto em falta no src (Faturacao.Web.LAgenda): desenho da agenda de pagamentos do aluno
-' (barra de botões, lista agrupada das linhas e totais).
+' The project's own screen, missing from src (Faturacao.Web.LAgenda): layout of the student's payment agenda
+' (button bar, grouped list of the lines and totals).
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class LAgenda
     Inherits MilaLia.Core.Web.UserControlBase

@@ -1,7 +1,7 @@
-' Ecrã próprio do projeto em falta no src (Faturacao.Web.LAgenda): a agenda de pagamentos de um aluno num ano
-' letivo (separador Faturação do MenuFaturacao, separador do aluno do MenuVendas e janela JAgenda). Mostra as
-' linhas agrupadas (GrupoLinhaAgenda) e abre os ecrãs da agenda: criar linhas, faturar, adiantamentos, notas de
-' crédito, recibos e gestão de documentos.
+' The project's own screen, missing from src (Faturacao.Web.LAgenda): a student's payment agenda for a school
+' year (Faturação tab of MenuFaturacao, the student tab of MenuVendas and the JAgenda window). Shows the lines
+' grouped (GrupoLinhaAgenda) and opens the agenda's screens: create lines, invoice, advances, credit notes,
+' receipts and document management.
 Imports System.Drawing
 Imports Gizmox.WebGUI.Forms
 Imports Faturacao.API.V1
@@ -34,8 +34,8 @@ Public Class LAgenda
     End Sub
 
     ''' <summary>
-    ''' Mostra a agenda do aluno no ano letivo. Sem agenda ainda gravada, a agenda é procurada pelo aluno e ano;
-    ''' se não existir é criada ao adicionar a primeira linha.
+    ''' Shows the student's agenda for the school year. With no agenda saved yet, it is looked up by student and
+    ''' year; if there is none, it is created when the first line is added.
     ''' </summary>
     Public Sub PopulateForm(Aluno As DadosAluno, Agenda As Agenda, AnoLetivo As Integer)
         Me.Aluno = Aluno
@@ -59,7 +59,7 @@ Public Class LAgenda
     End Sub
 
     ''' <summary>
-    ''' Lê de novo as linhas da agenda e os responsáveis do aluno e reconstrói a lista.
+    ''' Reads the agenda lines and the student's guardians again and rebuilds the list.
     ''' </summary>
     Private Sub Recarrega()
         LVAgenda.Items.Clear()
@@ -74,7 +74,7 @@ Public Class LAgenda
         End If
 
         If Agenda IsNot Nothing AndAlso Agenda.ID > 0 Then
-            ' A agenda é lida de novo para que as gravações partam da versão atual.
+            ' The agenda is read again so that saves start from the current version.
             Dim AgendaAtual = ApiAgenda.GetAgenda(Agenda.ID)
             If AgendaAtual IsNot Nothing Then Agenda = AgendaAtual
             LstLinhas = ApiAgenda.GetLinhasAgendas(Agenda.ID)
@@ -114,8 +114,8 @@ Public Class LAgenda
 #Region "Lista agrupada"
 
     ''' <summary>
-    ''' As linhas faturadas ficam juntas por documento, as linhas em processamento pelo identificador da geração e as
-    ''' restantes pelo produto e descrição. As notas de crédito das linhas formam grupos próprios.
+    ''' Invoiced lines are grouped by document, lines being processed by the generation id, and the rest by
+    ''' product and description. The lines' credit notes form groups of their own.
     ''' </summary>
     Private Function AgrupaLinhas(Linhas As List(Of LinhaAgenda)) As List(Of LinhaAgendaAgrupada)
         Dim DcGrupos As New Dictionary(Of String, LinhaAgendaAgrupada)
@@ -173,7 +173,7 @@ Public Class LAgenda
         AddHandler PanelGrupo.AtualizarLista, AddressOf Recarrega
 
         Dim Estado As String = EstadoGrupo(Grupo)
-        ' Os grupos por faturar abrem-se logo, para que as linhas possam ser marcadas para faturar.
+        ' Groups not yet invoiced open at once, so their lines can be ticked for invoicing.
         PanelGrupo.Visible = (Estado = "Por faturar")
 
         Dim Total As Double
@@ -229,7 +229,7 @@ Public Class LAgenda
         Return Lst
     End Function
 
-    ''' <summary>As linhas marcadas "Para Faturar" em todos os grupos, pela ordem em que aparecem.</summary>
+    ''' <summary>The lines ticked "Para Faturar" in all groups, in the order they appear.</summary>
     Private Function GetLinhasSeleccionadas() As List(Of LinhaAgenda)
         Dim Lst As New List(Of LinhaAgenda)
         For Each Grupo In GetGrupos()
@@ -264,7 +264,7 @@ Public Class LAgenda
 #Region "Gravação de linhas"
 
     ''' <summary>
-    ''' Garante que o aluno tem agenda gravada no ano letivo (criada vazia, com o NIF do aluno).
+    ''' Makes sure the student has an agenda saved for the school year (created empty, with the student's NIF).
     ''' </summary>
     Private Function GaranteAgenda() As Boolean
         If Agenda IsNot Nothing AndAlso Agenda.ID > 0 Then Return True
@@ -293,7 +293,7 @@ Public Class LAgenda
         Return True
     End Function
 
-    ''' <summary>Novas linhas criadas em JCriaLinhaAgenda: aplicadas à agenda tal como o JMultiproduto faz.</summary>
+    ''' <summary>New lines created in JCriaLinhaAgenda, applied to the agenda as JMultiproduto does.</summary>
     Private Sub GravouLinhasNovas(Linhas As List(Of LinhaAgenda))
         If Linhas Is Nothing OrElse Linhas.Count = 0 Then Exit Sub
         If Not PodeGravar() Then Exit Sub
@@ -305,7 +305,7 @@ Public Class LAgenda
         Recarrega()
     End Sub
 
-    ''' <summary>Linha alterada (JEditarLinhaFaturar, JDadosDocumento): grava a linha e a agenda.</summary>
+    ''' <summary>Changed line (JEditarLinhaFaturar, JDadosDocumento): saves the line and the agenda.</summary>
     Private Sub GravouLinha(Linha As LinhaAgenda)
         If Linha Is Nothing Then Exit Sub
         If Not PodeGravar() Then Exit Sub
@@ -315,7 +315,7 @@ Public Class LAgenda
         Recarrega()
     End Sub
 
-    ''' <summary>Edição avançada: a linha ou, quando vem Nothing, a lista de linhas agrupadas.</summary>
+    ''' <summary>Advanced edit: the line or, when Nothing comes, the list of grouped lines.</summary>
     Private Sub GravouLinhaAvancada(Linha As LinhaAgenda, LinhasAgr As List(Of LinhaAgenda))
         If Not PodeGravar() Then Exit Sub
         Dim User As String = Utils.DaNomeUtilizador()
@@ -379,7 +379,7 @@ Public Class LAgenda
         frm.ShowDialog()
     End Sub
 
-    ''' <summary>Dados do documento da linha faturada: o grupo (documento) escolhido na lista.</summary>
+    ''' <summary>Document data of the invoiced line: the group (document) chosen in the list.</summary>
     Private Sub BtDadosDocumento_Click(sender As Object, e As EventArgs) Handles BtDadosDocumento.Click
         Dim Item As ListViewItem = LVAgenda.SelectedItem
         Dim Grupo As LinhaAgendaAgrupada = Nothing
@@ -429,8 +429,8 @@ Public Class LAgenda
     End Sub
 
     ''' <summary>
-    ''' Cria os documentos confirmados em JDadosFaturar (DocumentosService.CriaDocumentoVendaAgenda) e mostra os
-    ''' resultados.
+    ''' Creates the documents confirmed in JDadosFaturar (DocumentosService.CriaDocumentoVendaAgenda) and shows
+    ''' the results.
     ''' </summary>
     Private Sub ConfirmouFaturar(Documentos As Object, GeraCobrancaDD As Boolean)
         Dim ListaDocs As List(Of Documento) = TryCast(Documentos, List(Of Documento))
@@ -505,7 +505,7 @@ Public Class LAgenda
         Recarrega()
     End Sub
 
-    ''' <summary>Correção dos valores das linhas que não batem com o total do documento, nos anos das agendas do aluno.</summary>
+    ''' <summary>Fixes the values of lines that do not match the document total, in the years of the student's agendas.</summary>
     Private Sub BtErrosTotais_Click(sender As Object, e As EventArgs) Handles BtErrosTotais.Click
         Dim Anos As New List(Of Integer)
         If Aluno IsNot Nothing Then

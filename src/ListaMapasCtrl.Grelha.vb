@@ -1,5 +1,5 @@
-' Membro em falta da classe ListaMapasCtrl: preenche a grelha com os mapas de ListaMapas (uma linha
-' por mapa, com a imagem de imprimir; a linha guarda o InfoMapas em Tag).
+' Missing member of the ListaMapasCtrl class: fills the grid with the maps of ListaMapas (one row per map,
+' with the print image; the row keeps the InfoMapas in Tag).
 Imports Faturacao.ExternalServices.WebServiceFaturacao.Mapas
 
 Partial Public Class ListaMapasCtrl

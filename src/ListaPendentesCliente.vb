@@ -1,6 +1,6 @@
-' Relatório próprio do projeto em falta no src (Faturacao.Web.ListaPendentesCliente): a lista dos
-' documentos pendentes de todos os clientes até uma data (MapasService.ImprimeMapaPendentes), em
-' PDF através do desenhador de relatórios (Telerik.Reporting).
+' The project's own report, missing from src (Faturacao.Web.ListaPendentesCliente): the list of all
+' clients' pending documents up to a date (MapasService.ImprimeMapaPendentes), as PDF through the report
+' renderer (Telerik.Reporting).
 Imports System.Data
 Imports System.Globalization
 
@@ -36,7 +36,7 @@ Public Class ListaPendentesCliente
     End Sub
 
     ''' <summary>
-    ''' Uma linha por documento (ordenada por cliente e data) e a linha dos totais.
+    ''' One line per document (sorted by client and date) and the totals line.
     ''' </summary>
     Private Function TabelaDados() As DataTable
         Dim dt As New DataTable("Pendentes")

@@ -1,5 +1,5 @@
-' Módulo próprio do projeto (Faturacao.Web.MyResources), em falta no src: devolve a imagem da pasta
-' Resources/Icons que DesignerResources.Enums.vb associa a cada ícone (recurso incorporado).
+' The project's own module (Faturacao.Web.MyResources), missing from src: returns the image from the
+' Resources/Icons folder that DesignerResources.Enums.vb ties to each icon (an embedded resource).
 Imports System.ComponentModel
 Imports System.Reflection
 Imports Gizmox.WebGUI.Common.Resources
@@ -9,7 +9,7 @@ Friend Module MyResources
     Private ReadOnly _nomesRecursos As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
 
     ''' <summary>
-    ''' Nome do ficheiro (Description) do ícone.
+    ''' File name (Description) of the icon.
     ''' </summary>
     Friend Function GetNomeFicheiro(icon As MyResourcesIcons) As String
         Dim campo = GetType(MyResourcesIcons).GetField([Enum].GetName(GetType(MyResourcesIcons), icon))
@@ -19,7 +19,7 @@ Friend Module MyResources
     End Function
 
     ''' <summary>
-    ''' Nome do recurso incorporado do ficheiro (o que termina em ".Icons.ficheiro" ou ".ficheiro").
+    ''' Name of the file's embedded resource (the one ending in ".Icons.file" or ".file").
     ''' </summary>
     Friend Function GetNomeRecurso(ficheiro As String) As String
         SyncLock _nomesRecursos
@@ -35,7 +35,7 @@ Friend Module MyResources
     End Function
 
     ''' <summary>
-    ''' Imagem do ícone, como recurso incorporado nesta assembly.
+    ''' The icon's image, as a resource embedded in this assembly.
     ''' </summary>
     Friend Function GetIcon(icon As MyResourcesIcons) As AssemblyResourceHandle
         Return New AssemblyResourceHandle(GetType(MyResourcesIcons), GetNomeRecurso(GetNomeFicheiro(icon)))

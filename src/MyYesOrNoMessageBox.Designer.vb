@@ -1,5 +1,5 @@
-' Ecrã próprio do projeto em falta no src (Faturacao.Web.MyYesOrNoMessageBox): desenho da pergunta Sim / Não
-' (mensagem e botões Sim, Não e Fechar), com o aspeto do MyOwnMessageBox.
+' The project's own screen, missing from src (Faturacao.Web.MyYesOrNoMessageBox): layout of the Yes / No
+' question (message and Sim, Não and Fechar buttons), looking like MyOwnMessageBox.
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class MyYesOrNoMessageBox
     Inherits MilaLia.Core.Web.FormBase

@@ -1,6 +1,6 @@
-' Ecrã próprio do projeto em falta no src (Faturacao.Web.MyYesOrNoMessageBox): a pergunta Sim / Não que o MyMsg.YN
-' e o JEditarMandatos mostram (par do MyOwnMessageBox). O botão escolhido fecha a janela e só depois avisa o
-' chamador (BotaoSimClicked / BotaoNaoClicked); o botão Fechar, quando visível, fecha sem responder.
+' The project's own screen, missing from src (Faturacao.Web.MyYesOrNoMessageBox): the Yes / No question that
+' MyMsg.YN and JEditarMandatos show (the pair of MyOwnMessageBox). The chosen button closes the form and only
+' then tells the caller (BotaoSimClicked / BotaoNaoClicked). The Fechar button, when visible, closes without answering.
 Public Class MyYesOrNoMessageBox
 
     Public Event BotaoSimClicked(sender As Object, e As EventArgs)
@@ -14,7 +14,7 @@ Public Class MyYesOrNoMessageBox
         InitializeComponent()
     End Sub
 
-    ''' <summary>O texto, o título e o botão Fechar são lidos ao abrir, depois de o chamador os indicar.</summary>
+    ''' <summary>The text, title and Fechar button are read on opening, after the caller sets them.</summary>
     Private Sub MyYesOrNoMessageBox_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.Text = If(String.IsNullOrEmpty(_TituloMensagem), "AVISO", _TituloMensagem)
         Me.txtMsg.Text = _ConteudoMensagem

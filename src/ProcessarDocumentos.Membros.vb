@@ -1,7 +1,7 @@
-' Membros de ProcessarDocumentos que o ecrã chama e que faltavam no src: as permissões (ISecure),
-' a atribuição dos NIFs às agendas, o preenchimento da grelha das linhas de agenda a faturar e os
-' handlers dos botões, dos filtros e da grelha (processar, notas de crédito, anulações, avisos,
-' documentos criados, reparar, Excel).
+' Members of ProcessarDocumentos that the screen calls and that were missing from src: permissions
+' (ISecure), assigning NIFs to agendas, filling the grid of agenda lines to invoice, and the handlers
+' of the buttons, filters and grid (process, credit notes, annulments, warnings, created documents,
+' repair, Excel).
 Imports MilaLia.Core
 Imports Gizmox.WebGUI.Forms
 Imports Faturacao.ExternalServices.Domain
@@ -14,7 +14,7 @@ Partial Public Class ProcessarDocumentos
 
     Partial Public Class InfoProcessar
         ''' <summary>
-        ''' Número de processo do aluno da linha.
+        ''' Process number of the row's student.
         ''' </summary>
         Public Property NumProcesso As Int32
     End Class
@@ -22,8 +22,8 @@ Partial Public Class ProcessarDocumentos
 #Region "Permissões e dados"
 
     ''' <summary>
-    ''' Processar (emitir faturas) só com a permissão de emitir faturas, quando há permissões
-    ''' configuradas; utilizadores Inovar, o utilizador 5, administradores e serviços podem sempre.
+    ''' Processing (issuing invoices) needs the issue-invoices permission when permissions are set up.
+    ''' Inovar users, user 5, administrators and services always can.
     ''' </summary>
     Public Sub ConfiguraPermissoes() Implements ISecure.ConfiguraPermissoes
         Dim IdUtil As Integer = SessionHelper.PKUtilizador
@@ -32,7 +32,7 @@ Partial Public Class ProcessarDocumentos
             Exit Sub
         End If
 
-        ' Sem permissões configuradas o botão fica como no designer.
+        ' With no permissions set up, the button stays as in the designer.
         If Not ApplicationHelper.TemPermissoesConfiguradas Then Exit Sub
 
         Dim Serv As New PermissoesService(ApplicationHelper.GetCnnStrIdent(), ApplicationHelper.CnnUtilizadores)
@@ -44,8 +44,8 @@ Partial Public Class ProcessarDocumentos
     End Sub
 
     ''' <summary>
-    ''' Antes de listar, dá às agendas sem NIF o NIF (ou o nº de processo, nas escolas que o usam
-    ''' como código de cliente) que o aluno tem na ficha da escola.
+    ''' Before listing, gives agendas without a NIF the NIF (or the process number, in schools that
+    ''' use it as client code) that the student has in the school's record.
     ''' </summary>
     Private Sub VerAtribNifs()
         Dim AlServ As New Services.AlunosService
@@ -53,8 +53,8 @@ Partial Public Class ProcessarDocumentos
     End Sub
 
     ''' <summary>
-    ''' Indica se a linha é paga por débito direto: documento já emitido pago por DD, ou, por
-    ''' emitir, o pagador (responsável ou NIF da agenda) com mandato ativo.
+    ''' Whether the line is paid by direct debit: a document already issued paid by DD or, not yet
+    ''' issued, the payer (guardian or agenda NIF) has an active mandate.
     ''' </summary>
     Private Function LinhaDebitoDireto(ByVal Linha As LinhaAgenda, ByVal AgendaLinha As Agenda) As Boolean
         If Not String.IsNullOrEmpty(Linha.IDdoc) Then Return _hDocDD.Contains(Linha.IDdoc)
@@ -67,8 +67,8 @@ Partial Public Class ProcessarDocumentos
     End Function
 
     ''' <summary>
-    ''' Preenche a grelha com as linhas de agenda do período carregado que passam os filtros
-    ''' (produto, plano, ano, turma, nº de processo, processados, débitos diretos).
+    ''' Fills the grid with the loaded period's agenda lines that pass the filters (product, plan,
+    ''' year, class, process number, processed, direct debits).
     ''' </summary>
     Private Sub PreencheLista()
         DGDocumentosProcessar.Rows.Clear()
@@ -134,7 +134,7 @@ Partial Public Class ProcessarDocumentos
             Dim Row As DataGridViewRow = DGDocumentosProcessar.Rows(Idx)
             Row.Tag = New InfoLinhaAgenda(Info.IdAluno, Linha)
             Row.Cells(dgtAluno.Index).ToolTipText = Info.NomeAluno
-            ' Linhas com ordem de criação de documento sem resposta (ver Reparar).
+            ' Lines with a document creation order and no answer (see Reparar).
             If String.IsNullOrEmpty(Linha.IDdoc) AndAlso Not String.IsNullOrEmpty(Linha.LinhaGuid) Then
                 Row.DefaultCellStyle.BackColor = System.Drawing.Color.LightCoral
             End If
@@ -145,7 +145,7 @@ Partial Public Class ProcessarDocumentos
     End Sub
 
     ''' <summary>
-    ''' Totais da grelha: registos, linhas marcadas e os seus valores (sem e com desconto).
+    ''' Grid totals: records, ticked lines and their values (without and with discount).
     ''' </summary>
     Private Sub AtualizaTotais()
         Dim Selecionadas As List(Of InfoLinhaAgenda) = GetAgendasSelecionadas()
@@ -157,7 +157,7 @@ Partial Public Class ProcessarDocumentos
     End Sub
 
     ''' <summary>
-    ''' Recarrega os dados do período e os combos (pela ordem de PopulateForm) e volta a listar.
+    ''' Reloads the period's data and the combos (in PopulateForm's order) and lists again.
     ''' </summary>
     Private Sub RecarregaLista()
         If DcAlunos Is Nothing Then Exit Sub
@@ -178,7 +178,7 @@ Partial Public Class ProcessarDocumentos
 #Region "Eventos"
 
     Private Sub ProcessarDocumentos_Load(sender As Object, e As EventArgs) Handles Me.Load
-        ' Período por omissão: o mês corrente (só antes de haver dados carregados).
+        ' Default period: the current month (only before any data is loaded).
         If _DataInicial = Date.MinValue Then
             Dim Hoje As Date = Date.Today
             DpDataInicio.Value = New Date(Hoje.Year, Hoje.Month, 1)
@@ -188,7 +188,7 @@ Partial Public Class ProcessarDocumentos
     End Sub
 
     Private Sub Label4_Click(sender As Object, e As EventArgs) Handles Label4.Click
-        ' "Em Processamento ...": clique para atualizar o estado.
+        ' "Em Processamento ...": click to refresh the state.
         PnlProcessamento.Visible = ApplicationHelper.EstaAGerarDocumentoAgenda
         If Not PnlProcessamento.Visible Then RecarregaLista()
     End Sub
@@ -217,7 +217,7 @@ Partial Public Class ProcessarDocumentos
     End Sub
 
     Private Sub TxtProcesso_TextChanged(sender As Object, e As EventArgs) Handles TxtProcesso.TextChanged
-        ' Apagado o nº de processo, volta a lista de todos os alunos.
+        ' With the process number cleared, the list of all students comes back.
         If TxtProcesso.Focused AndAlso String.IsNullOrWhiteSpace(TxtProcesso.Text) Then PreencheLista()
     End Sub
 
@@ -237,7 +237,7 @@ Partial Public Class ProcessarDocumentos
     End Sub
 
     Private Sub chkApenasDD_CheckedChanged(sender As Object, e As EventArgs) Handles chkApenasDD.CheckedChanged
-        ' Apenas e Excluir débitos diretos não se combinam.
+        ' "Apenas" and "Excluir" direct debits do not combine.
         If chkApenasDD.Checked Then chkExcluirDD.Checked = False
         PreencheLista()
     End Sub
@@ -261,7 +261,7 @@ Partial Public Class ProcessarDocumentos
         If e.ColumnIndex = dgChkProcessar.Index Then
             AtualizaTotais()
         ElseIf e.ColumnIndex = dgImgEditar.Index Then
-            ' Só se editam linhas ainda por faturar.
+            ' Only lines not yet invoiced are edited.
             If Not String.IsNullOrEmpty(Info.LinhaAgenda.IDdoc) Then Exit Sub
             Dim AgendaLinha As Agenda = ListaAgendas.Find(Function(x) x.ID = Info.LinhaAgenda.AgendaID)
             Dim Frm As New JEditarLinhaFaturar
@@ -317,7 +317,7 @@ Partial Public Class ProcessarDocumentos
 
     Private Sub btAvisosFaturacao_Click(sender As Object, e As EventArgs) Handles btAvisosFaturacao.Click
         If DcAlunos Is Nothing Then Exit Sub
-        ' Os alunos da grelha; as linhas marcadas (ou todas, sem nenhuma marcada).
+        ' The grid's students; the ticked lines (or all, if none is ticked).
         Dim Linhas As List(Of InfoLinhaAgenda) = GetAgendasSelecionadas()
         If Linhas.Count = 0 Then
             Linhas = DGDocumentosProcessar.Rows.Cast(Of DataGridViewRow).Select(Function(r) TryCast(r.Tag, InfoLinhaAgenda)).Where(Function(x) x IsNot Nothing).ToList
@@ -334,7 +334,7 @@ Partial Public Class ProcessarDocumentos
     End Sub
 
     Private Sub btNotasCredito_Click(sender As Object, e As EventArgs) Handles btNotasCredito.Click
-        ' Notas de crédito sobre as linhas marcadas já faturadas.
+        ' Credit notes on the ticked lines already invoiced.
         Dim Linhas As List(Of LinhaAgenda) = GetLinhasSelecionadas().FindAll(Function(x) Not String.IsNullOrEmpty(x.IDdoc))
         If Linhas.Count = 0 Then
             MyMsg.W("Selecione as linhas já processadas para as quais pretende emitir notas de crédito")
@@ -359,9 +359,9 @@ Partial Public Class ProcessarDocumentos
     End Sub
 
     ''' <summary>
-    ''' Linhas que deram ordem de criação de documento (com GUID) e ficaram sem documento: se o
-    ''' documento com esse GUID foi registado, as linhas ficam ligadas a ele; senão o GUID é
-    ''' retirado para as linhas poderem voltar a ser processadas.
+    ''' Lines that gave a document creation order (with a GUID) and were left without a document: if
+    ''' the document with that GUID was recorded, the lines are linked to it; otherwise the GUID is
+    ''' removed so the lines can be processed again.
     ''' </summary>
     Private Sub btReparar_Click(sender As Object, e As EventArgs) Handles btReparar.Click
         If ApplicationHelper.EstaAGerarDocumentoAgenda Then
@@ -410,14 +410,14 @@ Partial Public Class ProcessarDocumentos
             Exit Sub
         End If
 
-        ' Só as linhas marcadas ainda por faturar.
+        ' Only ticked lines not yet invoiced.
         Dim Selecionadas As List(Of InfoLinhaAgenda) = GetAgendasSelecionadas().FindAll(Function(x) String.IsNullOrEmpty(x.LinhaAgenda.IDdoc) AndAlso String.IsNullOrEmpty(x.LinhaAgenda.LinhaGuid))
         If Selecionadas.Count = 0 Then
             MyMsg.W("Selecione as linhas que pretende processar")
             Exit Sub
         End If
 
-        ' Os NIFs inválidos dos alunos e responsáveis das linhas ficam disponíveis no botão Avisos.
+        ' Invalid NIFs of the lines' students and guardians are available from the Avisos button.
         AvisosNif.Clear()
         AvisosNif.AddRange(GetAvisosNifsInvalidos())
         BtAvisos.Visible = AvisosNif.Count > 0
@@ -443,8 +443,8 @@ Partial Public Class ProcessarDocumentos
     End Sub
 
     ''' <summary>
-    ''' Confirmados os dados em JDadosFaturar: cria os documentos das agendas (com a cobrança por
-    ''' débito direto, se pedida) numa tarefa com barra de progresso e mostra os resultados.
+    ''' Once the data are confirmed in JDadosFaturar: creates the agendas' documents (with the direct
+    ''' debit collection, if asked) in a task with a progress bar and shows the results.
     ''' </summary>
     Private Sub ConfirmouFaturarDocs(ByVal Documentos As Object, ByVal GerarCobrancaDD As Boolean)
         ListaDocs = TryCast(Documentos, List(Of Documento))
@@ -484,7 +484,7 @@ Partial Public Class ProcessarDocumentos
         ApplicationHelper.EstaAGerarDocumentoAgenda = False
         PnlProcessamento.Visible = False
         If _ErroBarraProgresso <> "" Then MyMsg.W(_ErroBarraProgresso)
-        ' As notas de crédito incluídas já foram emitidas.
+        ' The credit notes included were already issued.
         _LNC = Nothing
         RecarregaLista()
         If ListaResultados.Count > 0 Then

@@ -1,5 +1,5 @@
-' Liga o duplo clique da grelha das multas ao método dg_CellDoubleClick de UCMultas, que tinha
-' perdido a cláusula Handles (abre a multa para edição).
+' Wires the fines grid's double click to UCMultas.dg_CellDoubleClick, which had lost its Handles
+' clause (opens the fine for editing).
 Partial Public Class UCMultas
 
     Private Sub dg_CellDoubleClick_Liga(sender As Object, e As Gizmox.WebGUI.Forms.DataGridViewCellEventArgs) Handles dg.CellDoubleClick

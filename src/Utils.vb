@@ -1,6 +1,6 @@
-' Classe própria do projeto (Faturacao.Web.Utils), em falta no src: validações (NIF, IBAN, SWIFT,
-' e-mail, código postal), envio de e-mail, PDF e Excel, anos letivos e meses, combos, e os limites
-' da versão de teste. Distinta de Faturacao.Helpers.Utils (back end).
+' The project's own class (Faturacao.Web.Utils), missing from src: checks (NIF, IBAN, SWIFT, e-mail,
+' postal code), sending e-mail, PDF and Excel, school years and months, combos, and the trial version's
+' limits. Not the same as Faturacao.Helpers.Utils (back end).
 Imports System.Configuration
 Imports System.Data
 Imports System.Globalization
@@ -16,7 +16,7 @@ Public Class Utils
 
 #Region "Acesso às outras classes de ajuda"
     ''' <summary>
-    ''' Utils.ApplicationHelper.X e Utils.SessionHelper.X chegam às mesmas classes partilhadas.
+    ''' Utils.ApplicationHelper.X and Utils.SessionHelper.X reach the same shared classes.
     ''' </summary>
     Public Shared ReadOnly Property ApplicationHelper As Global.Faturacao.Web.ApplicationHelper
         Get
@@ -33,7 +33,7 @@ Public Class Utils
 
 #Region "Números"
     ''' <summary>
-    ''' Arredonda às casas indicadas, com as metades para longe do zero (2,345 -> 2,35).
+    ''' Rounds to the given places, halves away from zero (2,345 -> 2,35).
     ''' </summary>
     Public Shared Function Arredonda(valor As Decimal, casas As Integer) As Decimal
         If casas < 0 Then casas = 0
@@ -49,8 +49,8 @@ Public Class Utils
 
 #Region "SQL"
     ''' <summary>
-    ''' Lista para uma cláusula IN: (1,2,3) ou ('a','b'). Sem delimitador, os valores que não são
-    ''' números vão entre plicas. As plicas dos valores são duplicadas. Lista vazia dá (NULL).
+    ''' List for an IN clause: (1,2,3) or ('a','b'). Without a delimiter, values that are not numbers
+    ''' go in quotes. Quotes in values are doubled. An empty list gives (NULL).
     ''' </summary>
     Public Shared Function BuildIN(lista As IEnumerable(Of String), Optional delimitador As String = "'") As String
         If lista Is Nothing Then Return "(NULL)"
@@ -75,15 +75,15 @@ Public Class Utils
     End Function
 
     ''' <summary>
-    ''' Divide uma lista em blocos de, no máximo, o tamanho indicado (para cláusulas IN): o mesmo
-    ''' que Faturacao.Helpers.Utils.
+    ''' Splits a list into chunks of at most the given size (for IN clauses), as
+    ''' Faturacao.Helpers.Utils does.
     ''' </summary>
     Public Shared Function GetSplittedList(Of T)(lista As IEnumerable(Of T), tamanho As Integer) As List(Of List(Of T))
         Return Global.Faturacao.Helpers.Utils.GetSplittedList(lista, tamanho)
     End Function
 
     ''' <summary>
-    ''' Períodos mensais entre as duas datas: o mesmo que Faturacao.Helpers.Utils.
+    ''' Monthly periods between the two dates, as Faturacao.Helpers.Utils does.
     ''' </summary>
     Public Shared Function GetSplittedListDatasPorMes(dataInicio As Date, dataFim As Date) As List(Of PeriodoDatas)
         Return Global.Faturacao.Helpers.Utils.GetSplittedListDatasPorMes(dataInicio, dataFim)
@@ -92,9 +92,9 @@ Public Class Utils
 
 #Region "Validações"
     ''' <summary>
-    ''' NIF português: 9 algarismos, primeiro algarismo válido e dígito de controlo (módulo 11).
-    ''' Com NIFEscola de uma escola estrangeira (Angola, Moçambique, São Tomé), aceita qualquer
-    ''' identificação só com algarismos e letras.
+    ''' Portuguese NIF: 9 digits, a valid first digit and the check digit (modulo 11).
+    ''' With the NIFEscola of a foreign school (Angola, Mozambique, São Tomé), any id made only of
+    ''' digits and letters is accepted.
     ''' </summary>
     Public Shared Function ValidaNIF(nif As String, Optional NIFEscola As String = "") As Boolean
         If String.IsNullOrWhiteSpace(nif) Then Return False
@@ -120,7 +120,7 @@ Public Class Utils
     End Function
 
     ''' <summary>
-    ''' Como ValidaNIF, mas o NIF de consumidor final (999999990) não conta como NIF do cliente.
+    ''' As ValidaNIF, but the final consumer NIF (999999990) does not count as a client NIF.
     ''' </summary>
     Public Shared Function ValidaNIF_v2(nif As String, NIFEscola As String) As Boolean
         If String.IsNullOrWhiteSpace(nif) OrElse nif.Trim() = "999999990" Then Return False
@@ -134,7 +134,7 @@ Public Class Utils
     End Function
 
     ''' <summary>
-    ''' Código postal português: 0000-000.
+    ''' Portuguese postal code: 0000-000.
     ''' </summary>
     Public Shared Function CodigoPostalValido(codigo As String) As Boolean
         If String.IsNullOrWhiteSpace(codigo) Then Return False
@@ -144,7 +144,7 @@ Public Class Utils
     Private Const PadraoEmail As String = "^[A-Za-z0-9._%+'-]+@[A-Za-z0-9-]+(\.[A-Za-z0-9-]+)*\.[A-Za-z]{2,}$"
 
     ''' <summary>
-    ''' Um endereço de e-mail.
+    ''' An e-mail address.
     ''' </summary>
     Public Shared Function IsValidEmail(email As String) As Boolean
         If String.IsNullOrWhiteSpace(email) Then Return False
@@ -152,8 +152,8 @@ Public Class Utils
     End Function
 
     ''' <summary>
-    ''' Com apenasUmEndereco, o texto tem de ser um só endereço válido; sem, pode ter vários
-    ''' separados por ";" ou ",", todos válidos. Vazio nunca é válido.
+    ''' With apenasUmEndereco the text must be a single valid address; without it, it may hold several
+    ''' separated by ";" or ",", all valid. Empty is never valid.
     ''' </summary>
     Public Shared Function EEmailValido(email As String, apenasUmEndereco As Boolean) As Boolean
         If String.IsNullOrWhiteSpace(email) Then Return False
@@ -168,8 +168,8 @@ Public Class Utils
     End Function
 
     ''' <summary>
-    ''' IBAN (ISO 13616): país, dígitos de controlo e conta; os 4 primeiros caracteres passam para
-    ''' o fim, as letras passam a números (A=10 ... Z=35) e o resto da divisão por 97 tem de ser 1.
+    ''' IBAN (ISO 13616): country, check digits and account. The first 4 characters move to the end,
+    ''' letters become numbers (A=10 ... Z=35) and the remainder of division by 97 must be 1.
     ''' </summary>
     Public Shared Function IsValidIBAN(iban As String) As Boolean
         If String.IsNullOrWhiteSpace(iban) Then Return False
@@ -186,8 +186,8 @@ Public Class Utils
     End Function
 
     ''' <summary>
-    ''' Código SWIFT/BIC: 4 letras do banco, 2 do país, 2 da localidade e, opcionalmente, 3 do
-    ''' balcão.
+    ''' SWIFT/BIC code: 4 letters for the bank, 2 for the country, 2 for the location and, optionally,
+    ''' 3 for the branch.
     ''' </summary>
     Public Shared Function IsValidSwift(swift As String) As Boolean
         If String.IsNullOrWhiteSpace(swift) Then Return False
@@ -197,9 +197,9 @@ Public Class Utils
 
 #Region "Utilizador e ligação"
     ''' <summary>
-    ''' Nome do utilizador da sessão: o da tabela de utilizadores (ligação de utilizadores); sem
-    ''' registo, o nome que o programa anfitrião guardou na sessão ou o número do utilizador (fora
-    ''' de um pedido HTTP, o utilizador do sistema).
+    ''' Name of the session's user: the one in the users table (users connection); without a record,
+    ''' the name the host program kept in the session or the user number (outside an HTTP request,
+    ''' the system user).
     ''' </summary>
     Public Shared Function DaNomeUtilizador() As String
         If HttpContext.Current Is Nothing OrElse HttpContext.Current.Session Is Nothing Then Return Environment.UserName
@@ -219,9 +219,9 @@ Public Class Utils
     End Function
 
     ''' <summary>
-    ''' Testa a ligação ao serviço de faturação: volta a ler os dados de acesso (acabados de gravar
-    ''' noutro ecrã) e liga à base de dados onde o serviço trabalha. Em caso de erro devolve a
-    ''' mensagem em erro.
+    ''' Tests the connection to the invoicing service: reads the access data again (just saved in
+    ''' another screen) and connects to the database the service works on. On error it returns the
+    ''' message in erro.
     ''' </summary>
     Public Shared Function TestarLigacao(ByRef erro As String) As Boolean
         Try
@@ -240,7 +240,7 @@ Public Class Utils
     End Function
 
     ''' <summary>
-    ''' Pasta física onde o programa grava os ficheiros que envia ao utilizador (PastaDownloads).
+    ''' Physical folder where the program saves the files it sends to the user (PastaDownloads).
     ''' </summary>
     Public Shared Function GetPhysicalWebPath(controlo As Object) As String
         Dim pasta = ConfigurationManager.AppSettings("PastaDownloads")
@@ -260,7 +260,7 @@ Public Class Utils
     End Function
 
     ''' <summary>
-    ''' Envia um documento (PDF) por e-mail. Devolve "" quando enviado; senão, o erro.
+    ''' E-mails a document (PDF). Returns "" when sent, else the error.
     ''' </summary>
     Public Shared Function EnviaEmail(documento As Byte(), emailDe As String, emailPara As String, assunto As String, mensagem As String, nomeFicheiro As String, acesso As AcessoServico, dadosEmail As DadosEmailAlunos) As String
         Dim anexos As New List(Of DTOAnexoEmail)
@@ -271,9 +271,9 @@ Public Class Utils
     End Function
 
     ''' <summary>
-    ''' Envia um e-mail com anexos pelo servidor SMTP da escola (dados de acesso), ou pelo do
-    ''' programa anfitrião, ou pelo do ficheiro de configuração (SmtpHost/SmtpPort). Devolve ""
-    ''' quando enviado; senão, o erro.
+    ''' Sends an e-mail with attachments through the school's SMTP server (access data), or the host
+    ''' program's, or the one in the configuration file (SmtpHost/SmtpPort). Returns "" when sent,
+    ''' else the error.
     ''' </summary>
     Public Shared Function EnviaEmail(emailDe As String, emailPara As String, assunto As String, mensagem As String, anexos As List(Of DTOAnexoEmail), acesso As AcessoServico, dadosEmail As DadosEmailAlunos) As String
         If String.IsNullOrWhiteSpace(emailPara) Then Return "Não indicou o email do destinatário."
@@ -293,7 +293,7 @@ Public Class Utils
             smtp = PrimeiroPreenchido(dados.SMTP, ConfigurationManager.AppSettings("SmtpHost"))
             login = If(dados.Login, "")
             pass = If(dados.PassWord, "")
-            ' A porta é a do servidor escolhido: sem servidor do anfitrião, vale a da configuração.
+            ' The port is the chosen server's: without a host server, the configured one applies.
             porta = If(dados.Porta > 0 AndAlso Not String.IsNullOrWhiteSpace(dados.SMTP), dados.Porta.ToString(), "")
             ssl = dados.SSL
         End If
@@ -313,8 +313,8 @@ Public Class Utils
     End Function
 
     ''' <summary>
-    ''' Chave do cliente de um documento: o código de entidade nas escolas que usam o número de
-    ''' processo como código de cliente; senão, o NIF.
+    ''' Client key of a document: the entity code in schools that use the process number as client
+    ''' code, else the NIF.
     ''' </summary>
     Private Shared Function ChaveCliente(nif As String, codEntidade As String) As String
         If Global.Faturacao.Web.ApplicationHelper.IsNIF_NumProcessoCodigoCliente(Global.Faturacao.Web.ApplicationHelper.NifSessao()) AndAlso
@@ -323,8 +323,8 @@ Public Class Utils
     End Function
 
     ''' <summary>
-    ''' E-mails do cliente de cada documento, por IdDoc (lidos da ficha do cliente no programa de
-    ''' faturação; um pedido por cliente).
+    ''' E-mails of each document's client, by IdDoc (read from the client's record in the invoicing
+    ''' program; one request per client).
     ''' </summary>
     Public Shared Function GetEmailsDocumentosPorNifEnt(documentos As List(Of DocumentoGeral), acesso As AcessoServico) As Dictionary(Of String, List(Of String))
         Dim resultado As New Dictionary(Of String, List(Of String))
@@ -345,7 +345,7 @@ Public Class Utils
     End Function
 
     ''' <summary>
-    ''' Documentos completos (com o cliente) agrupados por cliente, para o envio por e-mail.
+    ''' Full documents (with the client) grouped by client, for sending by e-mail.
     ''' </summary>
     Public Shared Function GetDadosEnvioEmailDocumentosV2(documentos As List(Of DocumentoGeral), acesso As AcessoServico) As Dictionary(Of String, List(Of Documento))
         Dim resultado As New Dictionary(Of String, List(Of Documento))
@@ -381,8 +381,8 @@ Public Class Utils
     End Function
 
     ''' <summary>
-    ''' Uma linha de erro por documento cujo cliente não tem e-mail válido (lista vazia: todos
-    ''' válidos).
+    ''' One error line per document whose client has no valid e-mail (an empty list: all
+    ''' valid).
     ''' </summary>
     Public Shared Function EmailsValidos(documentos As List(Of Documento), NIFEscola As String) As List(Of String)
         Dim erros As New List(Of String)
@@ -402,8 +402,8 @@ Public Class Utils
     End Function
 
     ''' <summary>
-    ''' Texto com o(s) IBAN da escola para imprimir nos documentos: o IBAN dedicado, quando usado;
-    ''' senão, as contas das configurações gerais.
+    ''' Text with the school's IBAN(s) to print on documents: the dedicated IBAN when used, else the
+    ''' accounts in the general settings.
     ''' </summary>
     Public Shared Function TextoParaIBAN(acesso As AcessoServico) As String
         If acesso IsNot Nothing AndAlso acesso.UtilizaIBANdedicado AndAlso Not String.IsNullOrWhiteSpace(acesso.IBANdedicado) Then
@@ -428,7 +428,7 @@ Public Class Utils
 
 #Region "PDF e Excel"
     ''' <summary>
-    ''' Junta vários PDF num só, pela ordem da lista.
+    ''' Joins several PDFs into one, in list order.
     ''' </summary>
     Public Shared Function JuntarVariosPDFsNumSo(pdfs As List(Of Stream)) As Byte()
         Using saida As New PdfSharp.Pdf.PdfDocument()
@@ -452,8 +452,8 @@ Public Class Utils
     End Function
 
     ''' <summary>
-    ''' Lê a primeira folha de um ficheiro Excel (xls ou xlsx); a primeira linha dá os nomes das
-    ''' colunas.
+    ''' Reads the first sheet of an Excel file (xls or xlsx). The first row gives the column
+    ''' names.
     ''' </summary>
     Public Shared Function LerExcel(ficheiro As String, extensao As String) As DataTable
         Dim dt As New DataTable()
@@ -529,14 +529,14 @@ Public Class Utils
     End Function
 
     ''' <summary>
-    ''' Livro Excel 2007 (xlsx) com os dados da tabela: o mesmo que Faturacao.Helpers.Utils.
+    ''' Excel 2007 workbook (xlsx) with the table's data, as Faturacao.Helpers.Utils does.
     ''' </summary>
     Public Shared Function ExportToNewByteArrayExcel2007(dt As DataTable) As Byte()
         Return Global.Faturacao.Helpers.Utils.ExportToNewByteArrayExcel2007(dt)
     End Function
 
     ''' <summary>
-    ''' Livro Excel no formato XML 2003 (SpreadsheetML), que o Excel abre como .xls.
+    ''' Excel workbook in XML 2003 format (SpreadsheetML), which Excel opens as .xls.
     ''' </summary>
     Public Shared Function ExportToNewByteArrayExcel_v1(dt As DataTable) As Byte()
         Dim sb As New StringBuilder()
@@ -570,8 +570,8 @@ Public Class Utils
 
 #Region "Ficheiros"
     ''' <summary>
-    ''' Extrai o zip para a pasta indicada e devolve o nome de cada ficheiro extraído com a sua
-    ''' data. A palavra-passe só é usada quando não é vazia.
+    ''' Extracts the zip into the given folder and returns each extracted file's name with its
+    ''' date. The password is used only when not empty.
     ''' </summary>
     Public Shared Function DeCompress(ficheiroZip As String, pastaDestino As String, password As String) As Dictionary(Of String, Date)
         Dim resultado As New Dictionary(Of String, Date)
@@ -595,7 +595,7 @@ Public Class Utils
     End Function
 
     ''' <summary>
-    ''' Versão (FileVersion) e configuração de compilação (AssemblyConfiguration) de uma dll.
+    ''' Version (FileVersion) and build configuration (AssemblyConfiguration) of a dll.
     ''' </summary>
     Public Shared Function GetVersaoFicheiro(ficheiro As String) As Global.Faturacao.Helpers.WebAPIAtualizacao.Versao
         Dim versao As New Global.Faturacao.Helpers.WebAPIAtualizacao.Versao()
@@ -615,7 +615,7 @@ Public Class Utils
 
 #Region "Anos letivos, meses e combos"
     ''' <summary>
-    ''' Ano letivo como número (o ano civil em que começa): 2023, "2023" ou "2023/2024" dão 2023.
+    ''' School year as a number (the calendar year it starts in): 2023, "2023" or "2023/2024" give 2023.
     ''' </summary>
     Public Shared Function GetAnoLetivo(anoLetivo As Object) As Integer
         If anoLetivo Is Nothing OrElse TypeOf anoLetivo Is DBNull Then Return 0
@@ -628,7 +628,7 @@ Public Class Utils
     End Function
 
     ''' <summary>
-    ''' Texto do ano letivo: 2023 dá "2023/2024".
+    ''' School year text: 2023 gives "2023/2024".
     ''' </summary>
     Public Shared Function GetAnoLetivoTexto(anoLetivo As Object) As String
         Dim ano = GetAnoLetivo(anoLetivo)
@@ -639,7 +639,7 @@ Public Class Utils
     Private Shared ReadOnly Meses As String() = {"Janeiro", "Fevereiro", "Março", "Abril", "Maio", "Junho", "Julho", "Agosto", "Setembro", "Outubro", "Novembro", "Dezembro"}
 
     ''' <summary>
-    ''' Nome do mês (1 a 12) em português.
+    ''' Month name (1 to 12) in Portuguese.
     ''' </summary>
     Public Shared Function NomeDoMes(mes As Object) As String
         Dim n As Integer
@@ -649,8 +649,8 @@ Public Class Utils
     End Function
 
     ''' <summary>
-    ''' Número do mês pelo nome (sem distinguir maiúsculas nem acentos: "marco" e "Março" dão 3);
-    ''' 0 para um nome desconhecido.
+    ''' Month number from its name (ignoring case and accents: "marco" and "Março" give 3);
+    ''' 0 for an unknown name.
     ''' </summary>
     Public Shared Function DevolveMesNumero(nomeMes As String) As Integer
         If String.IsNullOrWhiteSpace(nomeMes) Then Return 0
@@ -662,7 +662,7 @@ Public Class Utils
     End Function
 
     ''' <summary>
-    ''' Texto sem acentos e em minúsculas (para pesquisas).
+    ''' Text without accents, in lower case (for searches).
     ''' </summary>
     Public Shared Function RemoveAccentsAndDiacriticsAndCase(texto As String) As String
         If texto Is Nothing Then Return ""
@@ -684,8 +684,8 @@ Public Class Utils
     End Class
 
     ''' <summary>
-    ''' Preenche o combo com os anos letivos (valor: o ano; texto: "2023/2024"), do mais recente
-    ''' para o mais antigo.
+    ''' Fills the combo with the school years (value: the year; text: "2023/2024"), newest
+    ''' first.
     ''' </summary>
     Public Shared Sub PreencheComboAnoLetivo(combo As ComboBox, anos As List(Of Integer), NIFEscola As String)
         Dim itens = If(anos, New List(Of Integer)).Distinct().OrderByDescending(Function(x) x).Select(Function(a) New ItemCombo(a, GetAnoLetivoTexto(a))).ToList()
@@ -696,7 +696,7 @@ Public Class Utils
     End Sub
 
     ''' <summary>
-    ''' Periodicidades de pagamento da agenda (valor: meses de cada período; 0: nenhuma/todas).
+    ''' Payment periodicities of the agenda (value: months per period; 0: none/all).
     ''' </summary>
     Public Shared Sub PreencheComboPeriodicidade(combo As ComboBox)
         Dim itens As New List(Of ItemCombo) From {
@@ -715,28 +715,28 @@ Public Class Utils
 
 #Region "Validadores das caixas de texto"
     ''' <summary>
-    ''' Número decimal positivo (vírgula ou ponto decimal), ex.: 12,50.
+    ''' Positive decimal number (comma or point as decimal separator), e.g. 12,50.
     ''' </summary>
     Public Shared Function PositiveDecimal() As TextBoxValidation
         Return New TextBoxValidation("PositiveDecimal", "^\d+([.,]\d+)?$", "Indique um valor numérico positivo.")
     End Function
 
     ''' <summary>
-    ''' Número decimal positivo ou negativo, ex.: -12,50.
+    ''' Positive or negative decimal number, e.g. -12,50.
     ''' </summary>
     Public Shared Function PositiveNegativeDecimal() As TextBoxValidation
         Return New TextBoxValidation("PositiveNegativeDecimal", "^-?\d+([.,]\d+)?$", "Indique um valor numérico.")
     End Function
 
     ''' <summary>
-    ''' Número decimal positivo ou negativo, aceitando a caixa vazia.
+    ''' Positive or negative decimal number, allowing an empty box.
     ''' </summary>
     Public Shared Function PositiveAndNegativeDecimal_V2() As TextBoxValidation
         Return New TextBoxValidation("PositiveAndNegativeDecimal_V2", "^(-?\d+([.,]\d+)?)?$", "Indique um valor numérico.")
     End Function
 
     ''' <summary>
-    ''' Número inteiro positivo, aceitando a caixa vazia.
+    ''' Positive whole number, allowing an empty box.
     ''' </summary>
     Public Shared Function PositiveIntegerComVazios() As TextBoxValidation
         Return New TextBoxValidation("PositiveIntegerComVazios", "^\d*$", "Indique um número inteiro positivo.")
@@ -745,8 +745,8 @@ Public Class Utils
 
 #Region "Dados para criar documentos"
     ''' <summary>
-    ''' Avisos sobre dados do aluno que estragam os documentos: NIF inválido, sem morada ou sem
-    ''' número de processo (quando é o código de cliente). Lista vazia: nada a assinalar.
+    ''' Warnings on student data that spoil the documents: invalid NIF, no address or no process
+    ''' number (when it is the client code). An empty list: nothing to report.
     ''' </summary>
     Public Shared Function DetetaDadosInvalidosParaCriarDocs(cnnIdent As String, idAluno As Integer, NIFEscola As String) As List(Of String)
         Dim avisos As New List(Of String)
@@ -786,7 +786,7 @@ Public Class Utils
     End Function
 
     ''' <summary>
-    ''' Na versão de teste, no máximo 20 produtos (não anulados).
+    ''' In the trial version, at most 20 products (not annulled).
     ''' </summary>
     Public Shared ReadOnly Property TemPermissaoParaAdicionarProdutos As Boolean
         Get
@@ -798,7 +798,7 @@ Public Class Utils
     End Property
 
     ''' <summary>
-    ''' Na versão de teste, no máximo 5 planos no ano letivo.
+    ''' In the trial version, at most 5 plans in the school year.
     ''' </summary>
     Public Shared Function TemPermissaoParaAdicionarPlanos() As Boolean
         Dim api As New Global.Faturacao.API.V1.PlanosDePagamento(Global.Faturacao.Web.ApplicationHelper.GetCnnStrIdent())
@@ -807,7 +807,7 @@ Public Class Utils
     End Function
 
     ''' <summary>
-    ''' Na versão de teste, no máximo 25 agendas no ano letivo.
+    ''' In the trial version, at most 25 agendas in the school year.
     ''' </summary>
     Public Shared Function TemPermissaoParaAdicionarAgendas() As Boolean
         Dim srv As New Global.Faturacao.DBASE.Services.Agendas.AgendaService()
@@ -816,7 +816,7 @@ Public Class Utils
     End Function
 
     ''' <summary>
-    ''' Na versão de teste, no máximo 25 responsáveis dos alunos com agenda no ano letivo.
+    ''' In the trial version, at most 25 guardians of students with an agenda in the school year.
     ''' </summary>
     Public Shared Function TemPermissaoParaAdicionarResponsaveis() As Boolean
         Dim srv As New Global.Faturacao.DBASE.Services.Agendas.AgendaService()

@@ -1,6 +1,6 @@
-' Classe própria do projeto (Faturacao.Web.Services.CEPAservice), em falta no src: lê o ficheiro de
-' retorno dos débitos diretos SEPA que o banco devolve (zip com relatórios pain.002, ou o XML) e
-' devolve uma linha por transação com o estado do grupo e o motivo da devolução/rejeição.
+' The project's own class (Faturacao.Web.Services.CEPAservice), missing from src: reads the SEPA direct
+' debit return file the bank sends back (a zip with pain.002 reports, or the XML) and returns one line per
+' transaction with the group status and the reason for the return/rejection.
 Imports System.Globalization
 Imports System.IO
 Imports System.IO.Compression
@@ -11,18 +11,18 @@ Namespace Services
     Public Class CEPAservice
 
         ''' <summary>
-        ''' Uma transação do relatório de retorno (ou o grupo, quando o relatório não traz
-        ''' transações).
+        ''' A transaction of the return report (or the group, when the report has no
+        ''' transactions).
         ''' </summary>
         Public Class LinhaRetornoDD
-            ''' <summary>Identificação da mensagem SEPA original (MsgId da remessa).</summary>
+            ''' <summary>Id of the original SEPA message (the collection's MsgId).</summary>
             Public Property GrpMsgId As String = ""
-            ''' <summary>Estado do grupo (ACCP, RJCT, PART, ...).</summary>
+            ''' <summary>Group status (ACCP, RJCT, PART, ...).</summary>
             Public Property CodigoCabecalho As String = ""
             Public Property DescricaoCodigoCabecalho As String = ""
-            ''' <summary>Referência da cobrança (EndToEndId original).</summary>
+            ''' <summary>Collection reference (the original EndToEndId).</summary>
             Public Property ReferenciaDoc As String = ""
-            ''' <summary>Código do motivo (AM04, MD01, MS02, ...).</summary>
+            ''' <summary>Reason code (AM04, MD01, MS02, ...).</summary>
             Public Property CodigoMotivoReversao As String = ""
             Public Property MensagemCodigoMotivoReversao As String = ""
         End Class
@@ -46,7 +46,7 @@ Namespace Services
             {"RR04", "Motivo regulamentar"}, {"SL01", "Serviço específico do banco"}}
 
         ''' <summary>
-        ''' Lê todos os relatórios XML do zip (ou o próprio ficheiro, se for XML).
+        ''' Reads all XML reports in the zip (or the file itself, if it is XML).
         ''' </summary>
         Public Function OpenZipFileRetornoDD(ficheiro As String) As List(Of LinhaRetornoDD)
             Dim linhas As New List(Of LinhaRetornoDD)
@@ -99,8 +99,8 @@ Namespace Services
         End Function
 
         ''' <summary>
-        ''' Relatório de estado pain.002: um grupo (OrgnlGrpInfAndSts) e as transações
-        ''' (TxInfAndSts), diretamente ou dentro de OrgnlPmtInfAndSts.
+        ''' pain.002 status report: a group (OrgnlGrpInfAndSts) and the transactions (TxInfAndSts),
+        ''' directly or inside OrgnlPmtInfAndSts.
         ''' </summary>
         Private Shared Function LeRelatorio(s As Stream) As List(Of LinhaRetornoDD)
             Dim linhas As New List(Of LinhaRetornoDD)
@@ -122,7 +122,7 @@ Namespace Services
             For Each tx In transacoes
                 Dim referencia = Texto(tx, "OrgnlEndToEndId")
                 Dim motivo = Texto(tx, "StsRsnInf", "Rsn", "Cd")
-                ' Transação aceite sem motivo: código 0000 (cobrança efetuada), o que permite emitir o recibo.
+                ' Transaction accepted with no reason: code 0000 (collected), which lets the receipt be issued.
                 If motivo = "" AndAlso Texto(tx, "TxSts") <> "RJCT" AndAlso Texto(tx, "TxSts") <> "PDNG" Then motivo = "0000"
                 Dim mensagem = Descricao(Motivos, motivo)
                 Dim adicional = Texto(tx, "StsRsnInf", "AddtlInf")
