@@ -1,5 +1,5 @@
-' Serviços de dados Faturacao.API.V1: dados de acesso da escola, artigos, planos de pagamento,
-' responsáveis financeiros, agendas de pagamento e observações de documentos, em PostgreSQL.
+' Data services of Faturacao.API.V1: the school's access data, products, payment plans,
+' financial guardians, payment agendas and document notes, on PostgreSQL.
 Imports System.Collections.Generic
 Imports System.Data
 Imports System.Linq
@@ -13,7 +13,7 @@ Namespace API
 
     Namespace BE
 
-        ''' <summary>Dados do credor SEPA tal como o ecrã de dados financeiros os edita (com o identificador do credor).</summary>
+        ''' <summary>SEPA creditor data as the financial data screen edits it (with the creditor identifier).</summary>
         Public Class DadosCredor
             Inherits Global.Faturacao.ExternalServices.Domain.DadosCredor
             Public Property IdCredor As String
@@ -23,7 +23,7 @@ Namespace API
 
     Namespace V1
 
-        ''' <summary>Registo dos dados de acesso da escola (registo 1): tipos de documento, séries, e-mail, ...</summary>
+        ''' <summary>The school's access record (record 1): document types, series, e-mail, ...</summary>
         Public Class AcessoAoServico
             Private ReadOnly CnnStr As String
 
@@ -31,7 +31,7 @@ Namespace API
                 Me.CnnStr = cnnStr
             End Sub
 
-            ''' <summary>Devolve o registo de acesso pedido, ou Nothing se ainda não foi gravado.</summary>
+            ''' <summary>Returns the requested access record, or Nothing if it was never saved.</summary>
             Public Function [Get](id As Integer) As AcessoServico
                 Return Bd.LerUm(Of AcessoServico)(CnnStr, "acessoservico", id)
             End Function
@@ -42,7 +42,7 @@ Namespace API
                 Bd.Gravar(CnnStr, "acessoservico", acesso)
             End Sub
 
-            ''' <summary>Séries do programa de faturação; com anos, só as que valem nalgum desses anos.</summary>
+            ''' <summary>Series of the invoicing program. With years given, only those valid in one of them.</summary>
             Public Function GetListaSeries(Optional anoInicio As Integer = 0, Optional anoFim As Integer = 0) As List(Of SeriesDocs)
                 Dim sql = "SELECT tipo_doc, serie, descricao, codigo_at, estado_com, resposta_at, inativa, data_inicial, data_final FROM ws_series"
                 Dim dt As DataTable
@@ -70,7 +70,7 @@ Namespace API
                 Return lista
             End Function
 
-            ''' <summary>Séries dos tipos de documento de recibo e de estorno de recibo configurados.</summary>
+            ''' <summary>Series of the configured receipt and receipt-reversal document types.</summary>
             Public Function GetListaSeriesRecibos() As List(Of SeriesDocs)
                 Dim acesso = Me.Get(1)
                 Dim tiposRecibo As New HashSet(Of String)
@@ -101,7 +101,7 @@ Namespace API
             End Function
         End Class
 
-        ''' <summary>Artigos (produtos) da escola.</summary>
+        ''' <summary>The school's products.</summary>
         Public Class ArtigosServicos
             Private ReadOnly CnnStr As String
 
@@ -109,7 +109,7 @@ Namespace API
                 Me.CnnStr = cnnStr
             End Sub
 
-            ''' <summary>Artigos; os anulados só quando pedidos.</summary>
+            ''' <summary>Products. Cancelled ones only when asked for.</summary>
             Public Function [Get](Optional incluirAnulados As Boolean = False) As List(Of Artigos)
                 If incluirAnulados Then Return Bd.Ler(Of Artigos)(CnnStr, "artigos", "")
                 Return Bd.Ler(Of Artigos)(CnnStr, "artigos", "NOT anulado")
@@ -119,7 +119,7 @@ Namespace API
                 Return Me.Get(incluirAnulados).ToDictionary(Function(x) x.Id)
             End Function
 
-            ''' <summary>Artigos pela referência.</summary>
+            ''' <summary>Products by reference.</summary>
             Public Function GetDcArtigosReferencia(Optional incluirAnulados As Boolean = False) As Dictionary(Of String, Artigos)
                 Dim dc As New Dictionary(Of String, Artigos)
                 For Each a In Me.Get(incluirAnulados)
@@ -129,13 +129,13 @@ Namespace API
                 Return dc
             End Function
 
-            ''' <summary>Há outro artigo (Id diferente) com a mesma referência?</summary>
+            ''' <summary>Whether another product (different Id) has the same reference.</summary>
             Public Function ExisteArtigoReferencia(id As Integer, referencia As String) As Boolean
                 Return Bd.Existe(CnnStr, "SELECT 1 FROM artigos WHERE UPPER(referencia) = UPPER(@ref) AND id <> @id AND NOT anulado",
                                  "ref", If(referencia, "").Trim(), "id", id)
             End Function
 
-            ''' <summary>Um artigo usado em linhas de planos de pagamento não pode ser apagado.</summary>
+            ''' <summary>A product used in payment plan lines cannot be deleted.</summary>
             Public Function PodeApagar(id As Integer) As Boolean
                 Return Not Bd.Existe(CnnStr, "SELECT 1 FROM linhasplano WHERE idproduto = @id", "id", id)
             End Function
@@ -154,7 +154,7 @@ Namespace API
             End Sub
         End Class
 
-        ''' <summary>Cópia local dos artigos do programa de faturação externo.</summary>
+        ''' <summary>Local copy of the external invoicing program's products.</summary>
         Public Class ArtigosExternosServicos
             Private ReadOnly CnnStr As String
 
@@ -167,7 +167,7 @@ Namespace API
             End Sub
         End Class
 
-        ''' <summary>Planos de pagamento e as suas linhas.</summary>
+        ''' <summary>Payment plans and their lines.</summary>
         Public Class PlanosDePagamento
             Private ReadOnly CnnStr As String
 
@@ -191,7 +191,7 @@ Namespace API
                 Return lista
             End Function
 
-            ''' <summary>Um plano com as suas linhas, ou Nothing.</summary>
+            ''' <summary>A plan with its lines, or Nothing.</summary>
             Public Function [Get](id As Integer) As PlanoPagamento
                 Return Completa(Bd.Ler(Of PlanoPagamento)(CnnStr, "planospagamento", "id = @id", "id", id)).FirstOrDefault()
             End Function
@@ -204,7 +204,7 @@ Namespace API
                 Return Completa(Bd.Ler(Of PlanoPagamento)(CnnStr, "planospagamento", "id = ANY(@ids)", "ids", ids.ToArray()))
             End Function
 
-            ''' <summary>Planos com alguma linha a faturar entre as duas datas.</summary>
+            ''' <summary>Plans with a line to invoice between the two dates.</summary>
             Public Function GetPeriodo(dataInicio As Date, dataFim As Date) As List(Of PlanoPagamento)
                 Dim ids = Bd.Q(CnnStr, "SELECT DISTINCT idplano FROM linhasplano WHERE datafaturacao BETWEEN @ini AND @fim",
                                "ini", dataInicio.Date, "fim", dataFim.Date).Rows.Cast(Of DataRow).Select(Function(r) CInt(r(0))).ToList()
@@ -215,7 +215,7 @@ Namespace API
                 Return Bd.Ler(Of PlanoPagamento)(CnnStr, "planospagamento", "anoletivo = @ano", "ano", anoLetivo).ToDictionary(Function(p) p.Id, Function(p) p.Nome)
             End Function
 
-            ''' <summary>Alunos cujas agendas do ano têm linhas de cada plano.</summary>
+            ''' <summary>Students whose agendas for the year have lines of each plan.</summary>
             Public Function GetDcIdsAlunosAssociados(anoLetivo As Integer) As Dictionary(Of Integer, List(Of AlunoPlanoPagamento))
                 Dim dt = Bd.Q(CnnStr, "SELECT l.idplano, a.idaluno, BOOL_AND(COALESCE(l.iddoc, '') <> '') AS sofatura " &
                               "FROM linhasagenda l INNER JOIN agendas a ON a.id = l.idagenda " &
@@ -232,13 +232,13 @@ Namespace API
                 Return dc
             End Function
 
-            ''' <summary>Há outro plano do mesmo ano com o mesmo nome?</summary>
+            ''' <summary>Whether another plan of the same year has the same name.</summary>
             Public Function ExisteNomePlano(id As Integer, nome As String, anoLetivo As Integer) As Boolean
                 Return Bd.Existe(CnnStr, "SELECT 1 FROM planospagamento WHERE UPPER(nome) = UPPER(@nome) AND anoletivo = @ano AND id <> @id",
                                  "nome", If(nome, "").Trim(), "ano", anoLetivo, "id", id)
             End Function
 
-            ''' <summary>Grava o plano e substitui as suas linhas.</summary>
+            ''' <summary>Saves the plan and replaces its lines.</summary>
             Public Sub Save(plano As PlanoPagamento)
                 Dim linhas = plano.LinhasPlano
                 Dim ano As Integer = 0
@@ -273,7 +273,7 @@ Namespace API
                 Bd.Apagar(CnnStr, "planospagamento", plano.Id)
             End Sub
 
-            ''' <summary>Cópia do plano (com as linhas, datas passadas para o novo ano letivo), ainda por gravar.</summary>
+            ''' <summary>Unsaved copy of the plan, with its lines and the dates moved to the new school year.</summary>
             Public Function CopiarPlano(plano As PlanoPagamento, novoAnoLetivo As Integer) As PlanoPagamento
                 Dim novo = Bd.Copia(plano)
                 Dim difAnos = 0
@@ -297,8 +297,8 @@ Namespace API
             End Function
 
             ''' <summary>
-            ''' Atualiza preço e IVA das linhas dos planos a partir do artigo; com aplicarNasAgendas, as agendas que têm
-            ''' esses planos são refeitas (linhas por faturar a partir de hoje).
+            ''' Updates the price and VAT of the plans' lines from the product. With aplicarNasAgendas, the agendas
+            ''' that use those plans are rebuilt (lines not yet invoiced, from today on).
             ''' </summary>
             Public Sub AtualizarPrecosComBaseNoProduto(planos As List(Of PlanoPagamento), idUtilizador As String, utilizador As String, aplicarNasAgendas As Boolean)
                 Dim artigos = New ArtigosServicos(CnnStr).GetDcArtigos(True)
@@ -321,12 +321,12 @@ Namespace API
                 Next
             End Sub
 
-            ''' <summary>Planos sem séries definidas recebem as séries por defeito dos tipos de documento.</summary>
+            ''' <summary>Plans without series get the default series of the document types.</summary>
             Public Sub AplicarSeriesPlanosSemSeries()
                 AplicaSeries(False)
             End Sub
 
-            ''' <summary>Todos os planos passam a usar as séries por defeito dos tipos de documento.</summary>
+            ''' <summary>All plans switch to the default series of the document types.</summary>
             Public Sub RecalcularSeriesPlanos()
                 AplicaSeries(True)
             End Sub
@@ -342,7 +342,7 @@ Namespace API
             End Sub
         End Class
 
-        ''' <summary>Responsáveis financeiros dos alunos.</summary>
+        ''' <summary>The students' financial guardians.</summary>
         Public Class ResponsaveisFinanceiros
             Private ReadOnly CnnStr As String
 
@@ -350,12 +350,12 @@ Namespace API
                 Me.CnnStr = cnnStr
             End Sub
 
-            ''' <summary>Todos os responsáveis.</summary>
+            ''' <summary>All guardians.</summary>
             Public Function [Get]() As List(Of Responsavel)
                 Return Bd.Ler(Of Responsavel)(CnnStr, "responsaveis", "")
             End Function
 
-            ''' <summary>O responsável com o Id indicado (Nothing se não existir).</summary>
+            ''' <summary>The guardian with the given Id (Nothing if there is none).</summary>
             Public Function [Get](id As Integer) As Responsavel
                 Return Bd.LerUm(Of Responsavel)(CnnStr, "responsaveis", id)
             End Function
@@ -372,13 +372,13 @@ Namespace API
                 Return Bd.Ler(Of Responsavel)(CnnStr, "responsaveis", "idaluno = ANY(@ids)", "ids", idsAlunos.ToArray())
             End Function
 
-            ''' <summary>O aluno já tem outro responsável com este NIF/entidade?</summary>
+            ''' <summary>Whether the student already has another guardian with this NIF/entity.</summary>
             Public Function ExisteResponsavelAluno(id As Integer, nif As String, idAluno As Decimal) As Boolean
                 Return Bd.Existe(CnnStr, "SELECT 1 FROM responsaveis WHERE idaluno = @aluno AND UPPER(nif) = UPPER(@nif) AND id <> @id",
                                  "aluno", CInt(idAluno), "nif", If(nif, "").Trim(), "id", id)
             End Function
 
-            ''' <summary>Um responsável usado em linhas de agenda não pode ser apagado.</summary>
+            ''' <summary>A guardian used in agenda lines cannot be deleted.</summary>
             Public Function PodeApagar(id As Integer) As Boolean
                 Return Not Bd.Existe(CnnStr, "SELECT 1 FROM linhasagenda WHERE idresponsavel = @id", "id", id)
             End Function
@@ -399,8 +399,8 @@ Namespace API
             End Sub
 
             ''' <summary>
-            ''' As percentagens dos responsáveis ativos do aluno têm de somar 100; diferenca = 100 - soma.
-            ''' Sem responsáveis ativos é o próprio aluno que paga (linhas sem responsável), o que é válido.
+            ''' The percentages of the student's active guardians must add up to 100; diferenca = 100 - sum.
+            ''' With no active guardians the student pays (lines without a guardian), which is valid.
             ''' </summary>
             Public Function TotalContribuicaoResponsaveisValido(idAluno As Integer, ByRef diferenca As Double) As Boolean
                 Dim ativos = GetResponsaveisAluno(idAluno).Where(Function(r) Not r.Inativo).ToList()
@@ -412,7 +412,7 @@ Namespace API
             End Function
         End Class
 
-        ''' <summary>Agendas de pagamento vistas pela API (ligação própria).</summary>
+        ''' <summary>Payment agendas as the API sees them (own connection).</summary>
         Public Class AgendasDePagamentos
             Private ReadOnly CnnStr As String
 
@@ -421,7 +421,7 @@ Namespace API
             End Sub
         End Class
 
-        ''' <summary>Observações guardadas por documento.</summary>
+        ''' <summary>Notes kept per document.</summary>
         Public Class APIDocumentoObservacoes
             Private ReadOnly CnnStr As String
 
@@ -429,7 +429,7 @@ Namespace API
                 Me.CnnStr = cnnStr
             End Sub
 
-            ''' <summary>Ids dos documentos que têm observações.</summary>
+            ''' <summary>Ids of the documents that have notes.</summary>
             Public Function GetIdsDocComObservacoes() As HashSet(Of String)
                 Dim hs As New HashSet(Of String)
                 For Each r As DataRow In Bd.Q(CnnStr, "SELECT id_doc FROM ws_observacoes WHERE observacao <> ''").Rows
@@ -439,7 +439,7 @@ Namespace API
             End Function
         End Class
 
-        ''' <summary>Configuração IfThenPay (versão anterior: um único registo).</summary>
+        ''' <summary>IfThenPay configuration (earlier version: a single record).</summary>
         Public Class IFTHENPAYConfig
             Public Property APIKEY As String
             Public Property Ativo As Boolean

@@ -1,5 +1,5 @@
-' Serviços de dados Faturacao.API.V2: famílias de artigos, credor SEPA, ficheiros SEPA, mandatos,
-' remessas bancárias (cobranças por débito direto) e configuração IfThenPay, em PostgreSQL.
+' Data services of Faturacao.API.V2: product families, SEPA creditor, SEPA files, mandates,
+' bank collections (direct debits) and the IfThenPay configuration, on PostgreSQL.
 Imports System.Collections.Generic
 Imports System.Data
 Imports System.Linq
@@ -10,7 +10,7 @@ Imports Faturacao.ExternalServices.Domain
 
 Namespace API.V2
 
-    ''' <summary>Famílias e subfamílias dos artigos.</summary>
+    ''' <summary>Product families and subfamilies.</summary>
     Public Class APIFamilias
         Private ReadOnly CnnStr As String
 
@@ -41,7 +41,7 @@ Namespace API.V2
         End Sub
     End Class
 
-    ''' <summary>Dados do credor SEPA da escola (um registo por id).</summary>
+    ''' <summary>The school's SEPA creditor data (one record per id).</summary>
     Public Class DadosDoCredor
         Private ReadOnly CnnStr As String
 
@@ -49,14 +49,14 @@ Namespace API.V2
             Me.CnnStr = cnnStr
         End Sub
 
-        ''' <summary>Dados do credor gravados, ou Nothing se ainda não foram preenchidos.</summary>
+        ''' <summary>The saved creditor data, or Nothing if not filled in yet.</summary>
         Public Function [Get](id As Integer) As API.BE.DadosCredor
             Dim dt = Bd.Q(CnnStr, "SELECT dados FROM dadoscredor WHERE id = @id", "id", id)
             If dt.Rows.Count = 0 Then Return Nothing
             Return Bd.DeJson(Of API.BE.DadosCredor)(Bd.Texto(dt.Rows(0), "dados"))
         End Function
 
-        ''' <summary>Grava os dados do credor (registo 1) e devolve-os como ficaram gravados.</summary>
+        ''' <summary>Saves the creditor data (record 1) and returns it as saved.</summary>
         Public Function Save(dados As DadosCredor) As API.BE.DadosCredor
             Dim d As New API.BE.DadosCredor With {.NomeCredor = dados.NomeCredor, .NumSEPA = dados.NumSEPA, .IBAN = dados.IBAN, .BIC = dados.BIC}
             If TypeOf dados Is API.BE.DadosCredor Then d.IdCredor = DirectCast(dados, API.BE.DadosCredor).IdCredor
@@ -66,7 +66,7 @@ Namespace API.V2
         End Function
     End Class
 
-    ''' <summary>Ficheiros SEPA gerados para as remessas.</summary>
+    ''' <summary>SEPA files generated for the collections.</summary>
     Public Class FichSEPA
         Private ReadOnly CnnStr As String
 
@@ -83,7 +83,7 @@ Namespace API.V2
             Return f
         End Function
 
-        ''' <summary>O ficheiro com o id dado, ou Nothing.</summary>
+        ''' <summary>The file with the given id, or Nothing.</summary>
         Public Function [Get](id As Integer) As DBASE.Services.Agendas.FicheiroSEPA
             Dim dt = Bd.Q(CnnStr, "SELECT id, msg_id, nome_ficheiro, caminho FROM ficheiros_sepa_gerados WHERE id = @id", "id", id)
             If dt.Rows.Count = 0 Then Return Nothing
@@ -99,7 +99,7 @@ Namespace API.V2
         End Function
     End Class
 
-    ''' <summary>Mandatos de débito direto dos clientes (por NIF).</summary>
+    ''' <summary>Clients' direct-debit mandates (by NIF).</summary>
     Public Class MandatosCliente
         Private ReadOnly CnnStr As String
 
@@ -133,12 +133,12 @@ Namespace API.V2
             Return Bd.Ler(Of Mandatos)(CnnStr, "mandatos", "nif = @nif", "nif", If(nif, ""))
         End Function
 
-        ''' <summary>O mandato ativo do NIF, ou Nothing.</summary>
+        ''' <summary>The active mandate of the NIF, or Nothing.</summary>
         Public Function GetNIFAtivo(nif As String) As Mandatos
             Return Bd.Ler(Of Mandatos)(CnnStr, "mandatos", "nif = @nif AND ativo", "nif", If(nif, "")).LastOrDefault()
         End Function
 
-        ''' <summary>Depois da primeira cobrança, os mandatos passam de FRST a RCUR.</summary>
+        ''' <summary>After the first collection, mandates go from FRST to RCUR.</summary>
         Public Sub MudaEstadoTipoCobranca(ids As List(Of Integer))
             For Each m In Bd.Ler(Of Mandatos)(CnnStr, "mandatos", "id = ANY(@ids)", "ids", ids.Distinct().ToArray())
                 If m.TipoCobranca <> "RCUR" Then
@@ -148,7 +148,7 @@ Namespace API.V2
             Next
         End Sub
 
-        ''' <summary>Grava o mandato; um mandato ativo desativa os outros do mesmo NIF.</summary>
+        ''' <summary>Saves the mandate. An active mandate deactivates the others of the same NIF.</summary>
         Public Function Save(mandato As Mandatos) As Mandatos
             If String.IsNullOrEmpty(mandato.TipoCobranca) Then mandato.TipoCobranca = "FRST"
             Bd.Gravar(CnnStr, "mandatos", mandato, "nif", If(mandato.NIF, ""), "ativo", mandato.AutorizacaoAtiva)
@@ -156,7 +156,7 @@ Namespace API.V2
             Return mandato
         End Function
 
-        ''' <summary>Torna este mandato o ativo do seu NIF.</summary>
+        ''' <summary>Makes this mandate the active one of its NIF.</summary>
         Public Sub SetAtivo(id As Integer)
             Dim m = Bd.LerUm(Of Mandatos)(CnnStr, "mandatos", id)
             If m Is Nothing Then Exit Sub
@@ -170,7 +170,7 @@ Namespace API.V2
         End Sub
     End Class
 
-    ''' <summary>Remessas bancárias (cobranças por débito direto) e as suas linhas.</summary>
+    ''' <summary>Bank collections (direct debits) and their lines.</summary>
     Public Class RemessasBanco
         Private ReadOnly CnnStr As String
 
@@ -198,7 +198,7 @@ Namespace API.V2
             Return Bd.Ler(Of RemessaBancaria)(CnnStr, "remessasbanco", "datacobranca BETWEEN @ini AND @fim", "ini", dataInicio.Date, "fim", dataFim.Date)
         End Function
 
-        ''' <summary>Ids dos documentos das remessas dadas (sem remessas, de todas as remessas gravadas).</summary>
+        ''' <summary>Ids of the documents in the given collections (with none given, in all saved collections).</summary>
         Public Function GetListaIdsDocumentos(Optional remessas As List(Of RemessaBancaria) = Nothing) As List(Of String)
             If remessas Is Nothing Then
                 Return Bd.Q(CnnStr, "SELECT DISTINCT iddocorig FROM linhasremessa WHERE iddocorig <> ''").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))).ToList()
@@ -207,7 +207,7 @@ Namespace API.V2
                 Select(Function(l) l.IDDocOrig).Where(Function(s) Not String.IsNullOrEmpty(s)).Distinct().ToList()
         End Function
 
-        ''' <summary>Documentos que já estão numa cobrança e não foram rejeitados.</summary>
+        ''' <summary>Documents already in a collection and not rejected.</summary>
         Public Function GetIdsDocsExistentesNasCobrancas() As HashSet(Of String)
             Dim hs As New HashSet(Of String)
             For Each r As DataRow In Bd.Q(CnnStr, "SELECT DISTINCT iddocorig FROM linhasremessa WHERE NOT rejeitada").Rows
@@ -216,21 +216,21 @@ Namespace API.V2
             Return hs
         End Function
 
-        ''' <summary>Linhas rejeitadas pelo banco; só as de documentos que não voltaram a ser cobrados, se pedido.</summary>
+        ''' <summary>Lines rejected by the bank. If asked, only those whose documents were not collected again.</summary>
         Public Function GetLinhasDocsRejeitadosNaCobrancas(soNaoRecobrados As Boolean) As List(Of LinhasRemessasBanc)
             Dim filtro = "rejeitada"
             If soNaoRecobrados Then filtro &= " AND NOT EXISTS (SELECT 1 FROM linhasremessa o WHERE o.iddocorig = linhasremessa.iddocorig AND NOT o.rejeitada AND o.id > linhasremessa.id)"
             Return Bd.Ler(Of LinhasRemessasBanc)(CnnStr, "linhasremessa", filtro)
         End Function
 
-        ''' <summary>A última linha de cobrança feita com o mandato (referência), ou Nothing.</summary>
+        ''' <summary>The last collection line made with the mandate (reference), or Nothing.</summary>
         Public Function GetInformacaoMandatoUltimaCobranca(mandatoStr As String) As LinhasRemessasBanc
             Dim ids = New MandatosCliente(CnnStr).GetDcIdStrMandato().Where(Function(kv) kv.Key = mandatoStr).Select(Function(kv) kv.Value.Id).ToArray()
             If ids.Length = 0 Then Return Nothing
             Return Bd.Ler(Of LinhasRemessasBanc)(CnnStr, "linhasremessa", "mandato = ANY(@ids)", "ids", ids).LastOrDefault()
         End Function
 
-        ''' <summary>Para cada documento, se o seu cliente tem um mandato ativo.</summary>
+        ''' <summary>For each document, whether its client has an active mandate.</summary>
         Public Function GetMandadosAtivosDosDocumentos(idsDocs As List(Of String)) As Dictionary(Of String, Boolean)
             Dim nifsAtivos = New MandatosCliente(CnnStr).GetDcNifsAtivos()
             Dim dc As New Dictionary(Of String, Boolean)
@@ -265,7 +265,7 @@ Namespace API.V2
             Return lista
         End Function
 
-        ''' <summary>Documentos pendentes a pagar por débito direto, de clientes com mandato ativo, ainda fora de cobranças.</summary>
+        ''' <summary>Pending documents paid by direct debit, of clients with an active mandate, not yet in a collection.</summary>
         Public Function GetDocumentosParaCobrancas(acesso As AcessoServico) As List(Of Documento)
             Dim jaCobrados = GetIdsDocsExistentesNasCobrancas()
             Dim nifs = New MandatosCliente(CnnStr).GetDcNifsAtivos()
@@ -273,7 +273,7 @@ Namespace API.V2
                                                           (nifs.ContainsKey(d.Cliente.Nif) OrElse nifs.ContainsKey(d.Cliente.CodEntidade)))
         End Function
 
-        ''' <summary>Documentos ainda pendentes de remessas totalmente rejeitadas até à data, para nova cobrança.</summary>
+        ''' <summary>Documents still pending from fully rejected collections up to the date, to collect again.</summary>
         Public Function GetDocsTotalmenteRejeitadosParaNovaCobranca(ateData As Date) As List(Of Documento)
             Dim ids As New HashSet(Of String)
             For Each remessa In Bd.Ler(Of RemessaBancaria)(CnnStr, "remessasbanco", "datacobranca <= @d", "d", ateData.Date)
@@ -288,7 +288,7 @@ Namespace API.V2
             Return Documentos("id_doc = ANY(@ids)", "ids", ids.ToArray()).FindAll(Function(d) Not jaCobrados.Contains(d.IDdoc))
         End Function
 
-        ''' <summary>Cria e grava a remessa com uma linha por documento (com o mandato ativo do cliente).</summary>
+        ''' <summary>Creates and saves the collection with one line per document (with the client's active mandate).</summary>
         Public Function ProcessaRemBancariaAgendaDocs(anoLetivo As Integer, docs As List(Of Documento), dataCobranca As Date, acesso As AcessoServico) As RemessaBancaria
             Dim nifs = New MandatosCliente(CnnStr).GetDcNifsAtivos()
             Dim remessa As New RemessaBancaria
@@ -325,7 +325,7 @@ Namespace API.V2
         End Function
     End Class
 
-    ''' <summary>Configuração IfThenPay (um registo).</summary>
+    ''' <summary>IfThenPay configuration (one record).</summary>
     Public Class IFTHENPAYConfig
         Inherits V1.IFTHENPAYConfig
     End Class
@@ -337,7 +337,7 @@ Namespace API.V2
             Me.CnnStr = cnnStr
         End Sub
 
-        ''' <summary>A configuração gravada, ou uma inativa e vazia.</summary>
+        ''' <summary>The saved configuration, or an inactive empty one.</summary>
         Public Function [Get]() As IFTHENPAYConfig
             Dim dt = Bd.Q(CnnStr, "SELECT dados FROM ifthenpayconfig WHERE id = 1")
             If dt.Rows.Count = 0 Then Return New IFTHENPAYConfig
@@ -351,7 +351,7 @@ Namespace API.V2
         End Function
     End Class
 
-    ''' <summary>Barra de progresso de tarefas longas: corre a tarefa noutra linha de execução e avisa quando termina.</summary>
+    ''' <summary>Progress bar for long tasks: runs the task on another thread and signals when it ends.</summary>
     Public Class TaskBar
 
         Public Class MProgressValueEventArgs
@@ -396,7 +396,7 @@ Namespace API.V2
                 RaiseEvent DataReceived(Me, New MDataReceivedEventArgs With {.Titulo = If(String.IsNullOrEmpty(titulo), _Titulo, titulo), .Mensagem = mensagem})
             End Sub
 
-            ''' <summary>Corre a tarefa até ao fim e lança Terminou (também quando a tarefa falha).</summary>
+            ''' <summary>Runs the task to the end and raises Terminou (also when the task fails).</summary>
             Public Sub RunTask(tarefa As Action)
                 Try
                     tarefa()
