@@ -1,5 +1,5 @@
-' Serviços de dados Faturacao.DBASE.Services.Agendas: agendas de pagamento dos alunos (uma por aluno e
-' ano letivo) e as suas linhas (produtos a faturar), aplicação e remoção de planos, em PostgreSQL.
+' Data services of Faturacao.DBASE.Services.Agendas: students' payment agendas (one per student and
+' school year) and their lines (products to invoice), applying and removing plans, on PostgreSQL.
 Imports System.Collections.Generic
 Imports System.Data
 Imports System.Linq
@@ -14,19 +14,19 @@ Imports Faturacao.ExternalServices.WebServiceFaturacao.Mapas
 
 Namespace DBASE.Services.Agendas
 
-    ''' <summary>Ficheiro SEPA tal como o serviço de cobranças o devolve (com o caminho onde foi gravado).</summary>
+    ''' <summary>SEPA file as the collections service returns it (with the path where it was saved).</summary>
     Public Class FicheiroSEPA
         Inherits Global.Faturacao.DBASE.FicheiroSEPA
         Public Property PathFile As String = ""
     End Class
 
-    ''' <summary>Linhas de agenda mostradas juntas (mesmo documento ou mesmo produto).</summary>
+    ''' <summary>Agenda lines shown together (same document or same product).</summary>
     Public Class LinhaAgendaAgrupada
         Public Property Linhas As New List(Of LinhaAgenda)
         Public Property SaoNotasDeCredito As Boolean
     End Class
 
-    ''' <summary>Registo (em JSON no log) de um produto retirado da agenda de um aluno.</summary>
+    ''' <summary>Record (as JSON in the log) of a product taken off a student's agenda.</summary>
     Public Class ProdutoAgendaRemoveLog
         Public Property IdAluno As Integer
         Public Property NumProcesso As String
@@ -50,7 +50,7 @@ Namespace DBASE.Services.Agendas
         End Sub
     End Class
 
-    ''' <summary>Agendas de pagamento e linhas de agenda.</summary>
+    ''' <summary>Payment agendas and agenda lines.</summary>
     Public Class AgendaService
         Private ReadOnly CnnStr As String
 
@@ -66,7 +66,7 @@ Namespace DBASE.Services.Agendas
             Return agenda
         End Function
 
-        ''' <summary>GetAgenda(id) devolve a agenda com esse id; GetAgenda(idAluno, anoLetivo) a do aluno nesse ano.</summary>
+        ''' <summary>GetAgenda(id) returns the agenda with that id; GetAgenda(idAluno, anoLetivo) the student's agenda for that year.</summary>
         Public Function GetAgenda(id As Integer) As Agenda
             Return Bd.LerUm(Of Agenda)(CnnStr, "agendas", id)
         End Function
@@ -80,7 +80,7 @@ Namespace DBASE.Services.Agendas
             Return Bd.Ler(Of Agenda)(CnnStr, "agendas", "anoletivo = @ano AND nif = @nif", "ano", anoLetivo, "nif", If(nif, "")).FirstOrDefault()
         End Function
 
-        ''' <summary>Agenda a que pertence o documento (linhas faturadas com ele ou documento guardado na agenda), ou Nothing.</summary>
+        ''' <summary>Agenda the document belongs to (lines invoiced with it, or document stored in the agenda), or Nothing.</summary>
         Public Function GetAgendaIdDoc(idDoc As String) As Agenda
             Dim id = New Documentos.DocumentosGeralService().GetIdAgendaDoDocumento(idDoc)
             If id = 0 Then Return Nothing
@@ -101,12 +101,12 @@ Namespace DBASE.Services.Agendas
             Return Bd.Ler(Of Agenda)(CnnStr, "agendas", "anoletivo = @ano", "ano", anoLetivo)
         End Function
 
-        ''' <summary>Agendas do ano com uma tabela de descontos atribuída.</summary>
+        ''' <summary>The year's agendas that have a discount table.</summary>
         Public Function GetAgendasComConfiguracaoDescontos(anoLetivo As Integer) As List(Of Agenda)
             Return GetAgendasAnoLetivo(anoLetivo).FindAll(Function(a) a.IdDesconto > 0)
         End Function
 
-        ''' <summary>Agendas com linhas (não removidas) do plano.</summary>
+        ''' <summary>Agendas with (not removed) lines of the plan.</summary>
         Public Function GetAgendasComPlano(idPlano As Integer) As List(Of Agenda)
             Return Bd.Ler(Of Agenda)(CnnStr, "agendas", "id IN (SELECT idagenda FROM linhasagenda WHERE idplano = @p AND NOT planoremovido)", "p", idPlano)
         End Function
@@ -119,7 +119,7 @@ Namespace DBASE.Services.Agendas
             Return Bd.Ler(Of Agenda)(CnnStr, "agendas", "id = ANY(@ids)", "ids", ids.ToArray())
         End Function
 
-        ''' <summary>Id da agenda → ano letivo.</summary>
+        ''' <summary>Agenda id → school year.</summary>
         Public Function GetDcIdAgendaAno() As Dictionary(Of Integer, Integer)
             Dim dc As New Dictionary(Of Integer, Integer)
             For Each r As DataRow In Bd.Q(CnnStr, "SELECT id, anoletivo FROM agendas").Rows
@@ -132,13 +132,13 @@ Namespace DBASE.Services.Agendas
             Return Bd.Q(CnnStr, "SELECT DISTINCT idaluno FROM agendas ORDER BY idaluno").Rows.Cast(Of DataRow).Select(Function(r) CInt(r(0))).ToList()
         End Function
 
-        ''' <summary>Planos com linhas nas agendas dadas.</summary>
+        ''' <summary>Plans with lines in the given agendas.</summary>
         Public Function GetIdsPlanoEmAgendas(idsAgendas As IEnumerable(Of Integer)) As List(Of Integer)
             Return Bd.Q(CnnStr, "SELECT DISTINCT idplano FROM linhasagenda WHERE idagenda = ANY(@ids) AND idplano > 0 AND NOT planoremovido",
                         "ids", idsAgendas.ToArray()).Rows.Cast(Of DataRow).Select(Function(r) CInt(r(0))).ToList()
         End Function
 
-        ''' <summary>Para cada agenda, os NIF dos responsáveis das suas linhas (ou do aluno, sem linhas com responsável).</summary>
+        ''' <summary>For each agenda, the NIFs of its lines' guardians (or the student's, with no guardian lines).</summary>
         Public Function GetDcIdAgendaNifsResponsaveis(agendas As List(Of Agenda), dcResponsaveis As Dictionary(Of Integer, Responsavel)) As Dictionary(Of Integer, List(Of String))
             Dim dc As New Dictionary(Of Integer, List(Of String))
             Dim linhas = GetDicIdAgendaLinhasAgenda(agendas.Select(Function(a) a.ID).ToList())
@@ -162,14 +162,14 @@ Namespace DBASE.Services.Agendas
             Return dc
         End Function
 
-        ''' <summary>Atualiza o NIF da agenda quando o do aluno mudou.</summary>
+        ''' <summary>Updates the agenda's NIF when the student's has changed.</summary>
         Public Sub TrataNIFAluno(agenda As Agenda, nif As String, utilizador As String)
             If agenda Is Nothing OrElse String.IsNullOrEmpty(nif) OrElse agenda.NIF = nif Then Exit Sub
             agenda.NIF = nif
             SaveAgenda(agenda, utilizador)
         End Sub
 
-        ''' <summary>Id do documento → aluno da agenda onde foi faturado.</summary>
+        ''' <summary>Document id → student of the agenda where it was invoiced.</summary>
         Public Function IDDocumentoIDAluno(idsDocs As IEnumerable(Of String)) As Dictionary(Of String, Integer)
             Dim dc As New Dictionary(Of String, Integer)
             Dim ids = idsDocs.Where(Function(s) s IsNot Nothing).ToArray()
@@ -188,7 +188,7 @@ Namespace DBASE.Services.Agendas
 
         Private Function LerLinhas(filtro As String, ParamArray pares() As Object) As List(Of LinhaAgenda)
             Dim lista = Bd.Ler(Of LinhaAgenda)(CnnStr, "linhasagenda", filtro, pares)
-            ' o id da agenda volta como número (a propriedade é Object)
+            ' The agenda id comes back as a number (the property is Object).
             For Each l In lista
                 l.AgendaID = CInt(Val(l.AgendaID))
             Next
@@ -222,8 +222,8 @@ Namespace DBASE.Services.Agendas
         End Function
 
         ''' <summary>
-        ''' Por aluno, as linhas ainda por faturar com data de faturação no período (sem as linhas cujo id
-        ''' está em idsLinhasFiltrar).
+        ''' Per student, the lines not yet invoiced whose invoicing date is in the period (leaving out the lines whose id
+        ''' is in idsLinhasFiltrar).
         ''' </summary>
         Public Function GetDicIdAlunoLinhasAgendasParaFaturar(idsAlunos As List(Of Integer), dataInicio As Date, dataFim As Date, idsLinhasFiltrar As HashSet(Of Integer)) As Dictionary(Of Integer, List(Of LinhaAgenda))
             Dim agendas = Bd.Ler(Of Agenda)(CnnStr, "agendas", "idaluno = ANY(@ids)", "ids", idsAlunos.ToArray())
@@ -250,7 +250,7 @@ Namespace DBASE.Services.Agendas
                       "linhaguid", If(linha.LinhaGuid, ""), "datafaturacao", linha.DataFaturacaoEsperada.Date, "planoremovido", linha.PlanoRemovido)
         End Sub
 
-        ''' <summary>Uma linha já faturada (ou com nota de crédito) não pode ser apagada nem editada.</summary>
+        ''' <summary>An invoiced line (or one with a credit note) cannot be deleted or edited.</summary>
         Public Function PodeApagarEditarLinhaAgenda(linha As LinhaAgenda) As Boolean
             If linha Is Nothing Then Return False
             Return String.IsNullOrEmpty(linha.IDdoc) AndAlso String.IsNullOrEmpty(linha.IdDocNC)
@@ -261,19 +261,19 @@ Namespace DBASE.Services.Agendas
             Bd.Apagar(CnnStr, "linhasagenda", linha.ID)
         End Sub
 
-        ''' <summary>Já existe outra linha (id diferente) na agenda com o mesmo plano, produto e data de faturação?</summary>
+        ''' <summary>Whether the agenda has another line (different id) with the same plan, product and invoicing date.</summary>
         Public Function ExisteLinhaAgenda(idAgenda As Object, idPlano As Integer, idProduto As Integer, dataFaturacao As Date, idLinha As Integer) As Boolean
             Return Bd.Existe(CnnStr, "SELECT 1 FROM linhasagenda WHERE idagenda = @a AND idplano = @p AND idproduto = @prod AND datafaturacao = @d AND id <> @id",
                              "a", CInt(Val(idAgenda)), "p", idPlano, "prod", idProduto.ToString(), "d", dataFaturacao.Date, "id", idLinha)
         End Function
 
-        ''' <summary>Como a anterior, só para o mesmo responsável.</summary>
+        ''' <summary>As above, for the same guardian only.</summary>
         Public Function ExisteLinhaAgenda(idAgenda As Object, idPlano As Integer, idProduto As Integer, dataFaturacao As Date, idResponsavel As Integer, idLinha As Integer) As Boolean
             Return Bd.Existe(CnnStr, "SELECT 1 FROM linhasagenda WHERE idagenda = @a AND idplano = @p AND idproduto = @prod AND datafaturacao = @d AND idresponsavel = @r AND id <> @id",
                              "a", CInt(Val(idAgenda)), "p", idPlano, "prod", idProduto.ToString(), "d", dataFaturacao.Date, "r", idResponsavel, "id", idLinha)
         End Function
 
-        ''' <summary>Retira o produto das agendas do ano: apaga as linhas ainda não faturadas desse produto.</summary>
+        ''' <summary>Takes the product off the year's agendas: deletes the lines of that product not yet invoiced.</summary>
         Public Sub ApagaProdutosAgenda(anoLetivo As Integer, idProduto As String, referencia As Object, nomeProduto As Object, descricao As String)
             Dim linhas = LerLinhas("idproduto = @prod AND COALESCE(iddoc, '') = '' AND COALESCE(iddocnc, '') = '' AND idagenda IN (SELECT id FROM agendas WHERE anoletivo = @ano)",
                                    "prod", If(idProduto, ""), "ano", anoLetivo)
@@ -289,7 +289,7 @@ Namespace DBASE.Services.Agendas
             Next
         End Sub
 
-        ''' <summary>Liga as linhas ainda sem documento ao documento emitido.</summary>
+        ''' <summary>Links the lines still without a document to the issued document.</summary>
         Public Sub AtualizaDadosDocumentoLinhasAgendaSemDocumento(linhas As List(Of LinhaAgenda), descricaoDocumento As String, idDoc As String, utilizador As String)
             For Each l In linhas
                 Dim atual = Bd.LerUm(Of LinhaAgenda)(CnnStr, "linhasagenda", l.ID)
@@ -300,7 +300,7 @@ Namespace DBASE.Services.Agendas
             Next
         End Sub
 
-        ''' <summary>Liga as linhas sem nota de crédito à nota de crédito emitida.</summary>
+        ''' <summary>Links the lines without a credit note to the issued credit note.</summary>
         Public Sub AtualizaDadosNotaCreditoLinhasAgendaSemDocumento(linhas As List(Of LinhaAgenda), descricaoNC As String, idDocNC As String, utilizador As String)
             For Each l In linhas
                 Dim atual = Bd.LerUm(Of LinhaAgenda)(CnnStr, "linhasagenda", l.ID)
@@ -311,7 +311,7 @@ Namespace DBASE.Services.Agendas
             Next
         End Sub
 
-        ''' <summary>Grava nas linhas ainda sem documento o GUID do documento em preparação que cada linha já tem (LinhaGuid).</summary>
+        ''' <summary>Saves on the lines still without a document the GUID of the document being prepared that each line already has (LinhaGuid).</summary>
         Public Sub AtualizaLinhaGUIDLinhasAgendaSemDocumento(linhas As List(Of LinhaAgenda), utilizador As String)
             For Each l In linhas
                 If l.ID = 0 Then Continue For
@@ -320,7 +320,7 @@ Namespace DBASE.Services.Agendas
             Next
         End Sub
 
-        ''' <summary>Tira o GUID às linhas que continuam sem documento (o documento não chegou a ser emitido).</summary>
+        ''' <summary>Clears the GUID of the lines still without a document (the document was never issued).</summary>
         Public Sub RetiraLinhaGUIDLinhasAgendaSemDocumento(linhas As List(Of LinhaAgenda), utilizador As String)
             For Each l In linhas
                 If l.ID = 0 Then Continue For
@@ -338,7 +338,7 @@ Namespace DBASE.Services.Agendas
             Bd.X(CnnStr, "UPDATE linhasagenda SET dados = @d WHERE id = @id", "d", Bd.ParaJson(l), "id", id)
         End Sub
 
-        ''' <summary>Cria as linhas de agenda de um documento externo ligado à agenda (a partir das linhas do documento).</summary>
+        ''' <summary>Creates the agenda lines of an outside document linked to the agenda (from the document's lines).</summary>
         Public Function CriaLinhasDocumento(doc As DocumentosHistorico, utilizador As String, dcLinhasDoc As Dictionary(Of String, List(Of LinhaPendentes)), agenda As Agenda, acesso As AcessoServico) As List(Of LinhaAgenda)
             Dim lista As New List(Of LinhaAgenda)
             Dim idDoc As String = doc.Iddoc
@@ -377,20 +377,20 @@ Namespace DBASE.Services.Agendas
 
 #Region "Planos"
 
-        ''' <summary>O plano está na agenda (linhas não removidas)?</summary>
+        ''' <summary>Whether the plan is in the agenda (lines not removed).</summary>
         Public Function PlanoNaAgenda(agenda As Agenda, idPlano As Integer, linhas As List(Of LinhaAgenda)) As Boolean
             If linhas Is Nothing Then Return False
             Return linhas.Exists(Function(l) l.IdPlano = idPlano AndAlso Not l.PlanoRemovido)
         End Function
 
-        ''' <summary>O plano só está na agenda por linhas já faturadas (as restantes foram removidas)?</summary>
+        ''' <summary>Whether the plan is in the agenda only through invoiced lines (the rest were removed).</summary>
         Public Function PlanoNaAgendaSoComFatura(agenda As Agenda, idPlano As Integer, linhas As List(Of LinhaAgenda)) As Boolean
             If linhas Is Nothing Then Return False
             Dim doPlano = linhas.FindAll(Function(l) l.IdPlano = idPlano)
             Return doPlano.Count > 0 AndAlso doPlano.TrueForAll(Function(l) Not String.IsNullOrEmpty(l.IDdoc))
         End Function
 
-        ''' <summary>Avisos antes de aplicar o plano: produtos cuja data de aplicabilidade já passou, plano sem linhas.</summary>
+        ''' <summary>Warnings before applying the plan: products whose applicability date has passed, plan without lines.</summary>
         Public Function PreValidarAplicarPlano(plano As PlanoPagamento, agenda As Agenda, data As Date, linhas As List(Of LinhaAgenda)) As List(Of String)
             Dim msgs As New List(Of String)
             If plano Is Nothing Then Return msgs
@@ -408,7 +408,7 @@ Namespace DBASE.Services.Agendas
             Return msgs
         End Function
 
-        ''' <summary>Avisos antes de retirar o plano: as linhas já faturadas ficam na agenda.</summary>
+        ''' <summary>Warnings before removing the plan: the invoiced lines stay in the agenda.</summary>
         Public Function PreValidarRemovarPlano(plano As PlanoPagamento, agenda As Agenda, linhas As List(Of LinhaAgenda)) As List(Of String)
             Dim msgs As New List(Of String)
             If plano Is Nothing OrElse linhas Is Nothing Then Return msgs
@@ -419,7 +419,7 @@ Namespace DBASE.Services.Agendas
             Return msgs
         End Function
 
-        ''' <summary>Retira o plano da agenda: apaga as linhas por faturar e marca as faturadas como de plano removido.</summary>
+        ''' <summary>Takes the plan off the agenda: deletes the lines not yet invoiced and marks the invoiced ones as of a removed plan.</summary>
         Public Sub DeletePlanoAgendaManterFaturas(agenda As Agenda, idPlano As Integer, linhas As List(Of LinhaAgenda), utilizador As String)
             If agenda Is Nothing Then Exit Sub
             For Each l In GetLinhasAgendas(agenda.ID).FindAll(Function(x) x.IdPlano = idPlano)
@@ -432,7 +432,7 @@ Namespace DBASE.Services.Agendas
             Next
         End Sub
 
-        ''' <summary>Percentagem de desconto de cada produto segundo a tabela de descontos da agenda.</summary>
+        ''' <summary>Discount percentage of each product by the agenda's discount table.</summary>
         Public Function GetIdProdutosTaxasTabela(idDesconto As Integer, acesso As AcessoServico, anoLetivo As Decimal, cnn As String) As Dictionary(Of Integer, Double)
             Dim dc As New Dictionary(Of Integer, Double)
             If idDesconto <= 0 Then Return dc
@@ -448,11 +448,11 @@ Namespace DBASE.Services.Agendas
         End Function
 
         ''' <summary>
-        ''' Aplica o plano à agenda do aluno no ano (cria a agenda se não existir): uma linha por linha do plano e por
-        ''' responsável (valor repartido pela percentagem de contribuição), com o desconto da tabela da agenda.
-        ''' Com regenerar, as linhas por faturar do plano são refeitas; as faturadas ficam e não são repetidas.
-        ''' Produtos cuja data de aplicabilidade passou não são aplicados, salvo incluirExpirados.
-        ''' idPlano = 0 só recalcula os descontos das linhas por faturar.
+        ''' Applies the plan to the student's agenda for the year (creating the agenda if missing): one line per plan line and
+        ''' per guardian (amount split by contribution percentage), with the discount of the agenda's table.
+        ''' With regenerar, the plan's lines not yet invoiced are rebuilt; invoiced ones stay and are not repeated.
+        ''' Products whose applicability date has passed are not applied, unless incluirExpirados.
+        ''' idPlano = 0 only recalculates the discounts of the lines not yet invoiced.
         ''' </summary>
         Public Function AplicarPlano(idPlano As Integer, idAluno As Integer, anoLetivo As Decimal, data As Date, nifAluno As String,
                                      incluirExpirados As Boolean, regenerar As Boolean, cnn As String, utilizador As String, acesso As AcessoServico) As Agenda
@@ -488,7 +488,7 @@ Namespace DBASE.Services.Agendas
                 Next
                 existentes = GetLinhasAgendas(agenda.ID)
             End If
-            ' o plano volta a estar na agenda
+            ' The plan is in the agenda again.
             For Each l In existentes.FindAll(Function(x) x.IdPlano = idPlano AndAlso x.PlanoRemovido)
                 l.PlanoRemovido = False
                 SaveLinhaAgenda(l, utilizador)
@@ -503,7 +503,7 @@ Namespace DBASE.Services.Agendas
                 Dim idProduto As Integer = lp.IdProduto
                 Dim dataFat As Date = lp.DataFaturacaoEsperada.Date
 
-                ' responsáveis que pagam este produto (todos, se nenhum o tem indicado)
+                ' Guardians who pay this product (all of them, if none has it set).
                 Dim pagantes = responsaveis.FindAll(Function(r) r.IdsProdutos IsNot Nothing AndAlso r.IdsProdutos.Contains(idProduto))
                 If pagantes.Count = 0 Then pagantes = responsaveis
                 Dim partes As New List(Of KeyValuePair(Of Integer, Double))
@@ -519,7 +519,7 @@ Namespace DBASE.Services.Agendas
 
                 For Each parte In partes
                     Dim idResp = parte.Key
-                    ' uma linha do plano já na agenda (faturada ou não) não é repetida
+                    ' A plan line already in the agenda (invoiced or not) is not repeated.
                     If existentes.Exists(Function(x) x.IdPlano = idPlano AndAlso CStr(x.IdProduto) = idProduto.ToString() AndAlso
                                              x.DataFaturacaoEsperada.Date = dataFat AndAlso x.IdResponsavel = idResp) Then Continue For
                     Dim l As New LinhaAgenda
@@ -561,10 +561,10 @@ Namespace DBASE.Services.Agendas
             l.PrecoUnitario = Math.Round(l.Valor / l.Quantidade, 4)
         End Sub
 
-        ''' <summary>Volta a aplicar o plano (com as linhas refeitas a partir da data) a todas as agendas que o têm.</summary>
+        ''' <summary>Applies the plan again (lines rebuilt from the date) to every agenda that has it.</summary>
         Public Sub RegenerarAgendasComPlano(idPlano As Integer, data As Date, idUtilizador As String, origem As String, utilizador As String, cnn As String, acesso As AcessoServico)
             For Each a In GetAgendasComPlano(idPlano)
-                ' as linhas por faturar anteriores à data ficam como estão
+                ' Lines not yet invoiced before the date stay as they are.
                 For Each l In GetLinhasAgendas(a.ID).FindAll(Function(x) x.IdPlano = idPlano AndAlso PodeApagarEditarLinhaAgenda(x) AndAlso x.DataFaturacaoEsperada.Date >= data.Date)
                     Bd.Apagar(CnnStr, "linhasagenda", l.ID)
                 Next
@@ -573,8 +573,8 @@ Namespace DBASE.Services.Agendas
         End Sub
 
         ''' <summary>
-        ''' Aplica uma linha (cópia) à agenda com o desconto da tabela; com verificarRepetida não a aplica se a agenda já
-        ''' tem o mesmo produto na mesma data para o mesmo responsável (devolve False).
+        ''' Applies a line (a copy) to the agenda with the table's discount. With verificarRepetida it is not applied when the
+        ''' agenda already has the same product on the same date for the same guardian (returns False).
         ''' </summary>
         Public Function AplicarLinhaAgenda(agenda As Agenda, linha As LinhaAgenda, cnn As String, utilizador As Object, verificarRepetida As Boolean,
                                            taxas As Dictionary(Of Integer, Double), acesso As AcessoServico) As Boolean
@@ -613,7 +613,7 @@ Namespace DBASE.Services.Agendas
             Return dc
         End Function
 
-        ''' <summary>Os documentos pendentes agrupados pelo responsável financeiro (id) cujo NIF/entidade os deve.</summary>
+        ''' <summary>Pending documents grouped by the financial guardian (id) whose NIF/entity owes them.</summary>
         Public Function GetPendentesPorResponsavelFinanceiro(pendentes As List(Of DocumentosPendentes), acesso As AcessoServico) As Dictionary(Of Integer, ResponsavelDocumentoPendente)
             Dim dc As New Dictionary(Of Integer, ResponsavelDocumentoPendente)
             Dim responsaveis = New API.V1.ResponsaveisFinanceiros(CnnStr).Get()
@@ -643,8 +643,8 @@ Namespace DBASE.Services.Agendas
         End Function
 
         ''' <summary>
-        ''' Para cada aluno com documentos pendentes (da lista escolhida), os pendentes dele e dos irmãos (de todos os pendentes),
-        ''' com os e-mails dos responsáveis.
+        ''' For each student with pending documents (from the chosen list), his and his siblings' pending documents (from all
+        ''' pending ones), with the guardians' e-mails.
         ''' </summary>
         Public Function GetPendentesPorFamilia(pendentes As List(Of DocumentosPendentes), todosPendentes As List(Of DocumentosPendentes)) As Dictionary(Of Integer, PendestesPorFamilia)
             Dim dc As New Dictionary(Of Integer, PendestesPorFamilia)

@@ -1,5 +1,5 @@
-' Serviços de dados da faturação (Faturacao.DBASE): ligação comum e acesso às tabelas em PostgreSQL.
-' Os dados são lidos e gravados através do SQL do framework (MilaLia.Core.SQL), sempre com parâmetros.
+' Data services of the invoicing (Faturacao.DBASE): the shared connection and table access on PostgreSQL.
+' Data is read and written through the framework's SQL (MilaLia.Core.SQL), always with parameters.
 Imports System.Collections.Generic
 Imports System.Configuration
 Imports System.Data
@@ -11,21 +11,21 @@ Imports ServiceStack.Text
 Namespace DBASE
 
     ''' <summary>
-    ''' Ligação usada pelos serviços que se constroem sem parâmetros (New AgendaService, ...).
-    ''' Os menus chamam CheckConnection com a ligação da escola ao abrir.
+    ''' Connection used by the services built without arguments (New AgendaService, ...).
+    ''' The menus call CheckConnection with the school's connection when they open.
     ''' </summary>
     Public Module BaseService
 
         Private _cnnStr As String
 
-        ''' <summary>Guarda a ligação e confirma que a base de dados responde.</summary>
+        ''' <summary>Keeps the connection and checks that the database answers.</summary>
         Public Sub CheckConnection(cnnStr As String)
             If String.IsNullOrEmpty(cnnStr) Then Throw New ArgumentException("Ligação à base de dados não definida.")
             _cnnStr = cnnStr
             Bd.Q(cnnStr, "SELECT 1")
         End Sub
 
-        ''' <summary>Ligação atual; sem CheckConnection usa a IdentificacaoCnnStr da configuração.</summary>
+        ''' <summary>Current connection. Without CheckConnection, the configuration's IdentificacaoCnnStr is used.</summary>
         Public Function CnnStr() As String
             If String.IsNullOrEmpty(_cnnStr) Then
                 Dim cs = ConfigurationManager.ConnectionStrings("IdentificacaoCnnStr")
@@ -37,8 +37,8 @@ Namespace DBASE
     End Module
 
     ''' <summary>
-    ''' Acesso às tabelas: consultas com parâmetros (pares nome, valor) e registos guardados como
-    ''' colunas de pesquisa mais o objeto inteiro em JSON (coluna dados).
+    ''' Table access: queries with parameters (name, value pairs), and records stored as
+    ''' search columns plus the whole object as JSON (column dados).
     ''' </summary>
     Friend Module Bd
 
@@ -57,7 +57,7 @@ Namespace DBASE
             Return lista
         End Function
 
-        ''' <summary>Consulta; pares = "nome", valor, "nome2", valor2, ...</summary>
+        ''' <summary>Query. pares = "name", value, "name2", value2, ...</summary>
         Public Function Q(cnn As String, sql As String, ParamArray pares() As Object) As DataTable
             Dim lista = Parametros(pares)
             If lista.Count = 0 Then Return MilaLia.Core.SQL.Q(cnn, sql, MilaLia.Core.SQL.EmptyParam)
@@ -65,7 +65,7 @@ Namespace DBASE
             Return MilaLia.Core.SQL.Q(cnn, sql, ps)
         End Function
 
-        ''' <summary>Execução sem resultado; pares = "nome", valor, ...</summary>
+        ''' <summary>Runs with no result. pares = "name", value, ...</summary>
         Public Sub X(cnn As String, sql As String, ParamArray pares() As Object)
             Dim lista = Parametros(pares)
             If lista.Count = 0 Then
@@ -108,7 +108,7 @@ Namespace DBASE
             Return JsonSerializer.DeserializeFromString(Of T)(json)
         End Function
 
-        ''' <summary>Cópia profunda de um objeto através do JSON.</summary>
+        ''' <summary>Deep copy of an object through JSON.</summary>
         Public Function Copia(Of T)(obj As T) As T
             If obj Is Nothing Then Return Nothing
             Return DeJson(Of T)(ParaJson(obj))
@@ -145,7 +145,7 @@ Namespace DBASE
             End If
         End Sub
 
-        ''' <summary>Lê os registos de uma tabela (id, dados) que cumprem o filtro.</summary>
+        ''' <summary>Reads the records (id, dados) of a table that match the filter.</summary>
         Public Function Ler(Of T)(cnn As String, tabela As String, filtro As String, ParamArray pares() As Object) As List(Of T)
             Dim sql = "SELECT id, dados FROM " & tabela
             If Not String.IsNullOrEmpty(filtro) Then sql &= " WHERE " & filtro
@@ -165,8 +165,8 @@ Namespace DBASE
         End Function
 
         ''' <summary>
-        ''' Grava o objeto: atualiza o registo com o seu Id, ou cria-o (devolvendo o novo Id, que fica no objeto).
-        ''' colunas = "coluna", valor, ... (colunas de pesquisa além de dados).
+        ''' Saves the object: updates the record with its Id, or creates it (returning the new Id, which is set on the object).
+        ''' colunas = "column", value, ... (search columns besides dados).
         ''' </summary>
         Public Function Gravar(cnn As String, tabela As String, obj As Object, ParamArray colunas() As Object) As Integer
             Dim id = LeId(obj)
@@ -187,7 +187,7 @@ Namespace DBASE
             cols.Add("dados")
             Dim sql = "INSERT INTO " & tabela & " (" & String.Join(", ", cols) & ") VALUES (" &
                       String.Join(", ", cols.Select(Function(n) "@" & n)) & ") RETURNING id"
-            ' o JSON é gerado depois de definido o id
+            ' The JSON is built after the id is set.
             Dim novoId As Integer
             If id > 0 Then
                 pares.Add("dados") : pares.Add(ParaJson(obj))

@@ -1,5 +1,5 @@
-' Serviços de dados Faturacao.DBASE.Services.Documentos: registo local dos documentos emitidos para as agendas
-' (vendas, recibos, pendentes de conta corrente, multas), documentos incobráveis e configuração das séries, em PostgreSQL.
+' Data services of Faturacao.DBASE.Services.Documentos: the local record of documents issued for the agendas
+' (sales, receipts, current-account pending documents, fines), bad debts and series settings, on PostgreSQL.
 Imports System.Collections.Generic
 Imports System.Data
 Imports System.Linq
@@ -12,7 +12,7 @@ Imports Faturacao.ExternalServices.WebServiceFaturacao
 
 Namespace DBASE.Services.Documentos
 
-    ''' <summary>Consultas que juntam os vários documentos guardados.</summary>
+    ''' <summary>Queries that join the various stored documents.</summary>
     Public Class DocumentosGeralService
         Private ReadOnly CnnStr As String
 
@@ -20,7 +20,7 @@ Namespace DBASE.Services.Documentos
             CnnStr = BaseService.CnnStr()
         End Sub
 
-        ''' <summary>A agenda tem documentos emitidos (linhas faturadas ou documentos guardados)?</summary>
+        ''' <summary>Whether the agenda has issued documents (invoiced lines or stored documents).</summary>
         Public Function AgendaTemDocumentos(idAgenda As Integer) As Boolean
             Return Bd.Existe(CnnStr, "SELECT 1 FROM linhasagenda WHERE idagenda = @a AND (COALESCE(iddoc, '') <> '' OR COALESCE(iddocnc, '') <> '') " &
                              "UNION ALL SELECT 1 FROM documentosvenda WHERE idagenda = @a AND NOT anulado " &
@@ -31,7 +31,7 @@ Namespace DBASE.Services.Documentos
             Return Bd.Existe(CnnStr, "SELECT 1 FROM docsincobraveis WHERE tipodoc = @t AND serie = @s AND numero = @n", "t", tipoDoc, "s", serie, "n", numero)
         End Function
 
-        ''' <summary>Marca o documento como incobrável; devolve o registo gravado (Nothing se não ficou gravado).</summary>
+        ''' <summary>Marks the document as a bad debt. Returns the saved record (Nothing if it was not saved).</summary>
         Public Function SaveDocumentoIncobravel(tipoDoc As String, serie As String, numero As String, utilizador As String) As DataRow
             Bd.X(CnnStr, "INSERT INTO docsincobraveis (tipodoc, serie, numero, utilizador) VALUES (@t, @s, @n, @u) ON CONFLICT DO NOTHING",
                  "t", tipoDoc, "s", serie, "n", numero, "u", If(utilizador, ""))
@@ -43,7 +43,7 @@ Namespace DBASE.Services.Documentos
             Bd.X(CnnStr, "DELETE FROM docsincobraveis WHERE tipodoc = @t AND serie = @s AND numero = @n", "t", tipoDoc, "s", serie, "n", numero)
         End Sub
 
-        ''' <summary>Conta corrente da agenda: documentos de venda e pendentes a débito, recibos a crédito, com o saldo acumulado.</summary>
+        ''' <summary>The agenda's current account: sales and pending documents as debits, receipts as credits, with the running balance.</summary>
         Public Function GetContaCorrenteAgenda(idAgenda As Integer, acesso As AcessoServico) As List(Of ContaCorrente)
             Dim lista As New List(Of ContaCorrente)
             Dim incobraveis As New HashSet(Of String)
@@ -56,7 +56,7 @@ Namespace DBASE.Services.Documentos
                     If t.TipoIdent = TipoDoc.NotaCredito Then tiposCredito.Add(CStr(t.CodTipoDoc))
                 Next
             End If
-            ' séries configuradas para não aparecer na conta corrente
+            ' Series set not to show in the current account.
             Dim seriesOcultas As New HashSet(Of String)
             For Each c In Bd.Ler(Of SerieConfig)(CnnStr, "serieconfig", "")
                 If Not c.MostrarNaContaCorrente Then seriesOcultas.Add(If(c.TipoDoc, "").Trim() & "|" & If(c.Serie, "").Trim())
@@ -78,7 +78,7 @@ Namespace DBASE.Services.Documentos
                                  c.NifCliente = nif
                                  c.NomeCliente = nome
                                  c.CodEntidade = codEnt
-                                 ' o documento do movimento (a conta corrente geral exclui estes do "Sem Agenda" pelo seu id)
+                                 ' The movement's document. The general current account leaves these out of "Sem Agenda" by their id.
                                  c.IdentDoc = New InfoDocGerado With {.IDdoc = idDoc, .TipoDoc = tipo, .Serie = serie, .Numero = numero,
                                                                       .CodigoEntidade = codEnt, .NifEntidade = nif, .NomeCliente = nome}
                                  c.Incobravel = incobraveis.Contains(tipo & "|" & serie & "|" & numero)
@@ -103,7 +103,7 @@ Namespace DBASE.Services.Documentos
             Return lista
         End Function
 
-        ''' <summary>Linhas dos recibos que liquidaram cada documento.</summary>
+        ''' <summary>Lines of the receipts that settled each document.</summary>
         Public Function GetDcIdDocsRecibos(idsDocs As List(Of String)) As Dictionary(Of String, List(Of LinhasLiquidacao))
             Dim dc As New Dictionary(Of String, List(Of LinhasLiquidacao))
             Dim idsRecibos = Bd.Q(CnnStr, "SELECT DISTINCT id_recibo FROM ws_liquidacoes WHERE id_doc = ANY(@ids) AND NOT anulada", "ids", idsDocs.ToArray()).
@@ -118,7 +118,7 @@ Namespace DBASE.Services.Documentos
             Return dc
         End Function
 
-        ''' <summary>NIF (ou código de cliente, se aceite) → nome, dos clientes dos documentos da agenda.</summary>
+        ''' <summary>NIF (or client code, if accepted) → name, for the clients of the agenda's documents.</summary>
         Public Function GetDcNIFNomesEmDocumentos(idAgenda As Integer, aceitaCodigoCliente As Boolean) As Dictionary(Of String, String)
             Dim dc As New Dictionary(Of String, String)
             For Each d In New DocumentosVendaService().GetDocumentosAgenda(idAgenda)
@@ -133,7 +133,7 @@ Namespace DBASE.Services.Documentos
             Return Bd.Ler(Of DocumentoDeVenda)(CnnStr, "documentosvenda", "modopag = 'DD' AND NOT anulado")
         End Function
 
-        ''' <summary>Chaves "TIPO|SERIE" das séries configuradas cujo envio por e-mail é o indicado (False: séries que não se enviam).</summary>
+        ''' <summary>"TIPO|SERIE" keys of the configured series whose e-mail sending is as given (False: series not sent).</summary>
         Public Function GetHashSerieConfig(permiteEnvioPorEmail As Boolean) As HashSet(Of String)
             Dim hs As New HashSet(Of String)
             For Each c In Bd.Ler(Of SerieConfig)(CnnStr, "serieconfig", "")
@@ -151,7 +151,7 @@ Namespace DBASE.Services.Documentos
             Return config
         End Function
 
-        ''' <summary>Agenda onde o documento (id, ou tipo, série e número) foi guardado; 0 se nenhuma.</summary>
+        ''' <summary>Agenda where the document (id, or type, series and number) was stored; 0 if none.</summary>
         Public Function GetIdAgendaDoDocumento(idDoc As String) As Integer
             For Each consulta In {"SELECT idagenda FROM documentosvenda WHERE iddoc = @d",
                              "SELECT idagenda FROM documentosliquidacao WHERE iddoc = @d",
@@ -177,7 +177,7 @@ Namespace DBASE.Services.Documentos
         End Function
     End Class
 
-    ''' <summary>Documentos de venda emitidos para as agendas.</summary>
+    ''' <summary>Sales documents issued for the agendas.</summary>
     Public Class DocumentosVendaService
         Private ReadOnly CnnStr As String
 
@@ -212,27 +212,27 @@ Namespace DBASE.Services.Documentos
             Return Bd.Ler(Of DocumentoDeVenda)(CnnStr, "documentosvenda", "id = ANY(@ids)", "ids", ids.ToArray())
         End Function
 
-        ''' <summary>Todos os documentos guardados.</summary>
+        ''' <summary>All stored documents.</summary>
         Public Function GetDocumentosAgenda() As List(Of DocumentoDeVenda)
             Return Bd.Ler(Of DocumentoDeVenda)(CnnStr, "documentosvenda", "")
         End Function
 
-        ''' <summary>Os documentos da agenda.</summary>
+        ''' <summary>The agenda's documents.</summary>
         Public Function GetDocumentosAgenda(idAgenda As Integer) As List(Of DocumentoDeVenda)
             Return Bd.Ler(Of DocumentoDeVenda)(CnnStr, "documentosvenda", "idagenda = @a", "a", idAgenda)
         End Function
 
-        ''' <summary>Os documentos das agendas indicadas.</summary>
+        ''' <summary>The documents of the given agendas.</summary>
         Public Function GetDocumentosAgenda(idsAgendas As List(Of Integer)) As List(Of DocumentoDeVenda)
             Return Bd.Ler(Of DocumentoDeVenda)(CnnStr, "documentosvenda", "idagenda = ANY(@a)", "a", If(idsAgendas, New List(Of Integer)).ToArray())
         End Function
 
-        ''' <summary>Os documentos da agenda dos tipos indicados.</summary>
+        ''' <summary>The agenda's documents of the given types.</summary>
         Public Function GetDocumentosAgenda(idAgenda As Integer, tiposDoc As List(Of String)) As List(Of DocumentoDeVenda)
             Return Bd.Ler(Of DocumentoDeVenda)(CnnStr, "documentosvenda", "idagenda = @a AND tipodoc = ANY(@t)", "a", idAgenda, "t", If(tiposDoc, New List(Of String)).ToArray())
         End Function
 
-        ''' <summary>Documentos do período dos tipos indicados (todos os tipos se a lista for vazia).</summary>
+        ''' <summary>Documents of the period of the given types (all types if the list is empty).</summary>
         Public Function GetDocumentosAgenda(dataInicio As Date, dataFim As Date, tiposDoc As List(Of String)) As List(Of DocumentoDeVenda)
             If tiposDoc Is Nothing OrElse tiposDoc.Count = 0 Then
                 Return Bd.Ler(Of DocumentoDeVenda)(CnnStr, "documentosvenda", "datadoc BETWEEN @i AND @f", "i", dataInicio.Date, "f", dataFim.Date)
@@ -240,7 +240,7 @@ Namespace DBASE.Services.Documentos
             Return Bd.Ler(Of DocumentoDeVenda)(CnnStr, "documentosvenda", "datadoc BETWEEN @i AND @f AND tipodoc = ANY(@t)", "i", dataInicio.Date, "f", dataFim.Date, "t", tiposDoc.ToArray())
         End Function
 
-        ''' <summary>Documentos do período das agendas indicadas (e dos tipos, se dados).</summary>
+        ''' <summary>Documents of the period of the given agendas (and types, if given).</summary>
         Public Function GetDocumentosAgendaIdsAgenda(dataInicio As Date, dataFim As Date, idsAgendas As List(Of Integer), Optional tiposDoc As IEnumerable(Of Object) = Nothing) As List(Of DocumentoDeVenda)
             Dim lista = Bd.Ler(Of DocumentoDeVenda)(CnnStr, "documentosvenda", "datadoc BETWEEN @i AND @f AND idagenda = ANY(@a)",
                                                     "i", dataInicio.Date, "f", dataFim.Date, "a", idsAgendas.ToArray())
@@ -252,8 +252,8 @@ Namespace DBASE.Services.Documentos
         End Function
 
         ''' <summary>
-        ''' Anula o documento no registo local e liberta as linhas da agenda que faturava (voltam a poder ser faturadas);
-        ''' numa nota de crédito, as linhas perdem a ligação à nota.
+        ''' Cancels the document in the local record and frees the agenda lines it invoiced, so they can be invoiced again.
+        ''' For a credit note, the lines lose their link to the note.
         ''' </summary>
         Public Function AnulaDocumento(idDoc As String, utilizador As String) As Boolean
             If String.IsNullOrEmpty(idDoc) Then Return False
@@ -295,13 +295,13 @@ Namespace DBASE.Services.Documentos
             Bd.Gravar(CnnStr, "documentosmulta", multa, "iddocorig", If(multa.IdDocOrig, ""), "iddocmulta", If(multa.IdDocMulta, ""))
         End Sub
 
-        ''' <summary>O documento já deu origem a uma multa (que não foi anulada)?</summary>
+        ''' <summary>Whether the document already gave rise to a fine that was not cancelled.</summary>
         Public Function ExisteDocMultaOrig(idDocOrig As String, idDocMulta As String) As Boolean
             Return Bd.Existe(CnnStr, "SELECT 1 FROM documentosmulta m WHERE m.iddocorig = @o AND (@m = '' OR m.iddocmulta = @m) " &
                              "AND NOT EXISTS (SELECT 1 FROM ws_documentos w WHERE w.id_doc = m.iddocmulta AND w.anulado)", "o", If(idDocOrig, ""), "m", If(idDocMulta, ""))
         End Function
 
-        ''' <summary>Id da multa → id do documento que a originou.</summary>
+        ''' <summary>Fine id → id of the document it came from.</summary>
         Public Function GetDictIdMulta_IdDocOrigem(idsMultas As List(Of String)) As Dictionary(Of String, String)
             Dim dc As New Dictionary(Of String, String)
             For Each m In Bd.Ler(Of DocumentoMulta)(CnnStr, "documentosmulta", "iddocmulta = ANY(@ids)", "ids", idsMultas.ToArray())
@@ -314,7 +314,7 @@ Namespace DBASE.Services.Documentos
 
     End Class
 
-    ''' <summary>Documentos de liquidação (recibos) guardados para as agendas.</summary>
+    ''' <summary>Settlement documents (receipts) stored for the agendas.</summary>
     Public Class DocumentosLiquidacaoService
         Private ReadOnly CnnStr As String
 
@@ -340,7 +340,7 @@ Namespace DBASE.Services.Documentos
             Return Bd.Existe(CnnStr, "SELECT 1 FROM documentosliquidacao WHERE iddoc = @d", "d", CStr(If(idRecibo, "")))
         End Function
 
-        ''' <summary>O recibo guardado, ou Nothing.</summary>
+        ''' <summary>The stored receipt, or Nothing.</summary>
         Public Function GetDocumento(idRecibo As Object) As DocumentoDeLiquidacao
             Return Bd.Ler(Of DocumentoDeLiquidacao)(CnnStr, "documentosliquidacao", "iddoc = @d", "d", CStr(If(idRecibo, ""))).FirstOrDefault()
         End Function
@@ -350,7 +350,7 @@ Namespace DBASE.Services.Documentos
                                                      "i", dataInicio.Date, "f", dataFim.Date, "a", idsAgendas.ToArray())
         End Function
 
-        ''' <summary>Anula o recibo no registo local (ou apaga-o, com as linhas, se pedido).</summary>
+        ''' <summary>Cancels the receipt in the local record (or deletes it with its lines, if asked).</summary>
         Public Function AnulaDocumento(idRecibo As String, apagar As Boolean, utilizador As String) As Boolean
             Dim doc = GetDocumento(idRecibo)
             If doc Is Nothing Then Return False
@@ -364,8 +364,8 @@ Namespace DBASE.Services.Documentos
         End Function
 
         ''' <summary>
-        ''' Guarda o recibo emitido (documento do programa de faturação) na agenda, com uma linha por documento liquidado
-        ''' (lidas das liquidações do programa). estorno marca o recibo como estorno.
+        ''' Stores the issued receipt (a document of the invoicing program) in the agenda, with one line per settled document
+        ''' (read from the program's settlements). estorno marks the receipt as a reversal.
         ''' </summary>
         Public Function GravaReciboLinhas(recibo As Documento, idAgenda As Integer, estorno As Boolean, acesso As AcessoServico, utilizador As String) As ReciboLinhas
             Dim nif As String = "", nome As String = "", codEnt As String = ""
@@ -387,7 +387,7 @@ Namespace DBASE.Services.Documentos
         End Function
     End Class
 
-    ''' <summary>Documentos pendentes de conta corrente (notas de lançamento, ...) guardados para as agendas.</summary>
+    ''' <summary>Current-account pending documents (debit notes, ...) stored for the agendas.</summary>
     Public Class DocumentosPendentesCCService
         Private ReadOnly CnnStr As String
 
@@ -413,7 +413,7 @@ Namespace DBASE.Services.Documentos
                                                    "i", dataInicio.Date, "f", dataFim.Date, "a", idsAgendas.ToArray())
         End Function
 
-        ''' <summary>Anula o documento no registo local (ou apaga-o, se pedido).</summary>
+        ''' <summary>Cancels the document in the local record (or deletes it, if asked).</summary>
         Public Function AnulaDocumento(idDoc As String, apagar As Boolean, utilizador As String) As Boolean
             Dim doc = Bd.Ler(Of DocumentoPendenteCC)(CnnStr, "documentospendentescc", "iddoc = @d", "d", If(idDoc, "")).FirstOrDefault()
             If doc Is Nothing Then Return False
@@ -427,7 +427,7 @@ Namespace DBASE.Services.Documentos
         End Function
     End Class
 
-    ''' <summary>Registo de ações sobre documentos (fac_logs).</summary>
+    ''' <summary>Log of actions on documents (fac_logs).</summary>
     Public Class FacLogService
         Private ReadOnly CnnStr As String
 

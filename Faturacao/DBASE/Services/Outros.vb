@@ -1,5 +1,5 @@
-' Serviços de dados Faturacao.DBASE.Services.Cliente, .Cobrancas e .Multibanco: contactos e e-mails institucionais,
-' referências Multibanco dos documentos, configuração dos serviços de pagamento e registo dos pagamentos, em PostgreSQL.
+' Data services of Faturacao.DBASE.Services.Cliente, .Cobrancas and .Multibanco: contacts and institutional e-mails,
+' Multibanco references of documents, payment service settings and the log of payments, on PostgreSQL.
 Imports System.Collections.Generic
 Imports System.Data
 Imports System.Linq
@@ -11,7 +11,7 @@ Imports ServiceStack.Text
 
 Namespace DBASE.Services.Cliente
 
-    ''' <summary>Contactos dos clientes e e-mails institucionais dos alunos.</summary>
+    ''' <summary>Clients' contacts and students' institutional e-mails.</summary>
     Public Class ClienteService
         Private ReadOnly CnnStr As String
 
@@ -25,7 +25,7 @@ Namespace DBASE.Services.Cliente
             End Get
         End Property
 
-        ''' <summary>Grava o e-mail institucional do aluno (um registo por aluno).</summary>
+        ''' <summary>Saves the student's institutional e-mail (one record per student).</summary>
         Public Sub SaveAlunoEmailInstitucional(aluno As AlunoEmailInstitucional, utilizador As String)
             If aluno.ID = 0 Then
                 Dim id = Bd.Escalar(CnnStr, "SELECT id FROM alunoemailinstitucional WHERE idaluno = @a", "a", aluno.IdAluno)
@@ -38,7 +38,7 @@ Namespace DBASE.Services.Cliente
             Bd.Apagar(CnnStr, "alunoemailinstitucional", id)
         End Sub
 
-        ''' <summary>O contacto guardado do cliente, ou Nothing.</summary>
+        ''' <summary>The client's stored contact, or Nothing.</summary>
         Public Function GetClienteContacto(codEntidade As String) As ClienteContacto
             Dim dt = Bd.Q(CnnStr, "SELECT codentidade, email FROM clientecontacto WHERE codentidade = @c", "c", If(codEntidade, ""))
             If dt.Rows.Count = 0 Then Return Nothing
@@ -56,7 +56,7 @@ End Namespace
 
 Namespace DBASE.Services.Cobrancas
 
-    ''' <summary>Referências de pagamento dos documentos.</summary>
+    ''' <summary>Payment references of documents.</summary>
     Public Class ReferenciasDocService
         Private ReadOnly CnnStr As String
 
@@ -64,7 +64,7 @@ Namespace DBASE.Services.Cobrancas
             CnnStr = BaseService.CnnStr()
         End Sub
 
-        ''' <summary>Id do documento → referência Multibanco em vigor (não cancelada).</summary>
+        ''' <summary>Document id → current (not cancelled) Multibanco reference.</summary>
         Public Function DaDicIdDocReferenciaMBDoDocumento(idsDocs As List(Of String)) As Dictionary(Of String, String)
             Dim dc As New Dictionary(Of String, String)
             For Each r As DataRow In Bd.Q(CnnStr, "SELECT id_doc, entidade, referencia FROM ws_referencias_mb WHERE id_doc = ANY(@ids) AND NOT cancelada ORDER BY id",
@@ -79,7 +79,7 @@ End Namespace
 
 Namespace DBASE.Services.Multibanco
 
-    ''' <summary>Configurações dos serviços de pagamento por referência (Eupago, IfThenPay, IZIpay); só um está ativo.</summary>
+    ''' <summary>Settings of the reference payment services (Eupago, IfThenPay, IZIpay). Only one is active.</summary>
     Public Class ConfigMultibancoService
         Private ReadOnly CnnStr As String
 
@@ -93,12 +93,12 @@ Namespace DBASE.Services.Multibanco
             End Get
         End Property
 
-        ''' <summary>A configuração ativa da classe indicada, ou Nothing.</summary>
+        ''' <summary>The active setting of the given class, or Nothing.</summary>
         Public Function GetConfiguracaoAtiva(classname As String) As ConfigMultibanco
             Return Bd.Ler(Of ConfigMultibanco)(CnnStr, "configmultibanco", "ativo AND classname = @c", "c", If(classname, "")).FirstOrDefault()
         End Function
 
-        ''' <summary>Grava a configuração e devolve o id; ao ativar uma, as outras ficam inativas.</summary>
+        ''' <summary>Saves the setting and returns its id. Activating one makes the others inactive.</summary>
         Public Function SaveConfiguracao(config As ConfigMultibanco, utilizador As String) As Integer
             If config.ID = 0 AndAlso Not String.IsNullOrEmpty(config.Classname) Then
                 Dim id = Bd.Escalar(CnnStr, "SELECT id FROM configmultibanco WHERE classname = @c ORDER BY id LIMIT 1", "c", config.Classname)
@@ -114,7 +114,7 @@ Namespace DBASE.Services.Multibanco
             Return novoId
         End Function
 
-        ''' <summary>O serviço de referências do serviço de pagamento ativo, ou Nothing se nenhum está ativo.</summary>
+        ''' <summary>The reference service of the active payment service, or Nothing if none is active.</summary>
         Public Function GetService() As IReferenciasMultibanco
             Dim ativa = Bd.Ler(Of ConfigMultibanco)(CnnStr, "configmultibanco", "ativo").FirstOrDefault()
             If ativa Is Nothing OrElse String.IsNullOrEmpty(ativa.JsonModel) Then Return Nothing
@@ -131,7 +131,7 @@ Namespace DBASE.Services.Multibanco
         End Function
     End Class
 
-    ''' <summary>Registo dos pagamentos por referência recebidos.</summary>
+    ''' <summary>Log of the reference payments received.</summary>
     Public Class LogPagamentoMBService
         Private ReadOnly CnnStr As String
 

@@ -1,5 +1,5 @@
-' Serviços de dados Faturacao.DBASE.Services: tabelas de descontos, lançamentos tipo de vários produtos,
-' produto a faturar por ciclo (refeições do SIGE) e planos das atividades extra, em PostgreSQL.
+' Data services of Faturacao.DBASE.Services: discount tables, multi-product standard entries,
+' the product to invoice per school level (SIGE meals) and plans of the extra activities, on PostgreSQL.
 Imports System.Collections.Generic
 Imports System.Data
 Imports System.Linq
@@ -12,7 +12,7 @@ Imports Faturacao.ExternalServices.Domain
 
 Namespace DBASE.Services
 
-    ''' <summary>Descontos por tabela e lançamentos tipo de vários produtos.</summary>
+    ''' <summary>Discounts per table and multi-product standard entries.</summary>
     Public Class ProdutosGeralService
         Private ReadOnly CnnStr As String
 
@@ -48,7 +48,7 @@ Namespace DBASE.Services
             Return Bd.LerUm(Of LancTipoMultiProduto)(CnnStr, "lanctipomultiproduto", id)
         End Function
 
-        ''' <summary>Cria o lançamento tipo (descrição) do ano.</summary>
+        ''' <summary>Creates the year's standard entry (description).</summary>
         Public Function SaveLancTipoMultiProduto(anoLetivo As Integer, descricao As String, utilizador As String) As LancTipoMultiProduto
             Dim l As New LancTipoMultiProduto With {.AnoLetivo = anoLetivo, .Descricao = descricao}
             Bd.Gravar(CnnStr, "lanctipomultiproduto", l, "anoletivo", anoLetivo)
@@ -60,7 +60,7 @@ Namespace DBASE.Services
             Bd.Apagar(CnnStr, "lanctipomultiproduto", id)
         End Sub
 
-        ''' <summary>A linha do lançamento tipo com esse produto, ou Nothing.</summary>
+        ''' <summary>The standard entry's line with that product, or Nothing.</summary>
         Public Function GetLinhaTipoMultiProduto(idProduto As String, idLanc As Integer) As LinhasTipoMultiProduto
             Dim idProd As Integer
             Integer.TryParse(idProduto, idProd)
@@ -77,7 +77,7 @@ Namespace DBASE.Services
             Bd.Apagar(CnnStr, "linhastipomultiproduto", id)
         End Sub
 
-        ''' <summary>As linhas do lançamento tipo como linhas de agenda (produto, descrição, preço, IVA e quantidade).</summary>
+        ''' <summary>The standard entry's lines as agenda lines (product, description, price, VAT and quantity).</summary>
         Public Function GetLinhasAgendaTipoMultiProduto(idLanc As Integer) As List(Of LinhasAgendaTipoMultiProduto)
             Dim artigos = New API.V1.ArtigosServicos(CnnStr).GetDcArtigos(True)
             Dim lista As New List(Of LinhasAgendaTipoMultiProduto)
@@ -104,7 +104,7 @@ Namespace DBASE.Services
 
     End Class
 
-    ''' <summary>Produto a faturar por nível de ensino e tipo de refeição/escalão (refeições do SIGE).</summary>
+    ''' <summary>Product to invoice per school level and meal type/bracket (SIGE meals).</summary>
     Public Class ConfProdutoCicloService
         Private ReadOnly CnnStr As String
 
@@ -112,12 +112,12 @@ Namespace DBASE.Services
             CnnStr = BaseService.CnnStr()
         End Sub
 
-        ''' <summary>Todas as configurações (o agrupamento só muda a chave usada pelos outros métodos).</summary>
+        ''' <summary>All settings. The grouping only changes the key the other methods use.</summary>
         Public Function GetAll(agrupamento As Object) As List(Of ConfProdutoCiclo)
             Return Bd.Ler(Of ConfProdutoCiclo)(CnnStr, "confprodutociclo", "")
         End Function
 
-        ''' <summary>Chave nível + tipo de refeição/escalão → configuração.</summary>
+        ''' <summary>Key level + meal type/bracket → setting.</summary>
         Public Function GetDcIdNivelTipoRefeicaoProduto(agrupamento As AgrupamentoRefeicoesSIGE) As Dictionary(Of String, ConfProdutoCiclo)
             Dim dc As New Dictionary(Of String, ConfProdutoCiclo)
             For Each c In GetAll(agrupamento)
@@ -126,7 +126,7 @@ Namespace DBASE.Services
             Return dc
         End Function
 
-        ''' <summary>Já há outra configuração (id diferente) para o mesmo nível e tipo de refeição/escalão?</summary>
+        ''' <summary>Whether another setting (different id) exists for the same level and meal type/bracket.</summary>
         Public Function ExisteNivel(id As Integer, idNivel As Integer, idAgrupamento As Long, agrupamento As AgrupamentoRefeicoesSIGE) As Boolean
             Return GetAll(agrupamento).Exists(Function(c) c.ID <> id AndAlso c.IdNivel = idNivel AndAlso c.GetIdAgrupamento(agrupamento) = idAgrupamento)
         End Function
@@ -141,7 +141,7 @@ Namespace DBASE.Services
         End Sub
     End Class
 
-    ''' <summary>Planos de pagamento das atividades extra e repetições de planos.</summary>
+    ''' <summary>Payment plans of the extra activities and plan repetitions.</summary>
     Public Class AtividadesExtraService
         Private ReadOnly CnnStr As String
 
@@ -149,7 +149,7 @@ Namespace DBASE.Services
             CnnStr = BaseService.CnnStr()
         End Sub
 
-        ''' <summary>Atividades extra do ano com o plano associado.</summary>
+        ''' <summary>The year's extra activities with their plan.</summary>
         Public Function GetAtividadesAssociadasPlano(anoLetivo As Integer) As List(Of AtividadeExtraPlano)
             Dim lista As New List(Of AtividadeExtraPlano)
             For Each r As DataRow In Bd.Q(CnnStr, "SELECT fkatividade, fkplano, descricao FROM atividadesextraplano WHERE anoletivo = @ano ORDER BY descricao", "ano", anoLetivo).Rows
@@ -158,7 +158,7 @@ Namespace DBASE.Services
             Return lista
         End Function
 
-        ''' <summary>Grava a associação atividade → plano do ano (sem plano, a atividade fica na lista sem plano).</summary>
+        ''' <summary>Saves the activity → plan link for the year. Without a plan, the activity stays in the list with no plan.</summary>
         Public Sub SaveConfAtividadePlano(anoLetivo As Integer, lista As List(Of AtividadeExtraPlano), utilizador As String)
             For Each a In lista
                 If a.FkPlano <= 0 Then
@@ -168,7 +168,7 @@ Namespace DBASE.Services
                          "ON CONFLICT (anoletivo, fkatividade) DO UPDATE SET fkplano = EXCLUDED.fkplano, descricao = EXCLUDED.descricao, utilizador = EXCLUDED.utilizador",
                          "ano", anoLetivo, "at", a.FkAtividade, "p", a.FkPlano, "d", If(a.DescricaoAtividade, ""), "u", If(utilizador, ""))
                 End If
-                ' Cada alteração fica no log da aplicação, que o "Ver logs" da configuração (JLogAtividadesExtra) mostra.
+                ' Each change goes to the application log, which "Ver logs" in the configuration (JLogAtividadesExtra) shows.
                 Call New Global.Faturacao.Logs.LogsService(CnnStr).GravaLogGeneralizado("", "Configurar Atividades", "Atividade extra " & a.DescricaoAtividade, "Plano " & a.FkPlano, If(utilizador, ""))
             Next
         End Sub
