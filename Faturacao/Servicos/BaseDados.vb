@@ -1,5 +1,5 @@
-' Back end do produto (substitui a biblioteca Faturacao): acesso à base de dados dos serviços de negócio.
-' Corre o SQL em PostgreSQL pelo SQL da framework (MilaLia.Core.SQL), com os valores sempre como parâmetros (@p0, @p1, ...).
+' The product's back end (replaces the Faturacao library): database access for the business services.
+' Runs SQL on PostgreSQL through the framework's SQL (MilaLia.Core.SQL), values always as parameters (@p0, @p1, ...).
 Imports System.Data
 Imports Npgsql
 
@@ -7,7 +7,7 @@ Namespace Servicos
 
     Friend Module BaseDados
 
-        ''' <summary>Ligação por defeito (IdentificacaoCnnStr do ficheiro de configuração).</summary>
+        ''' <summary>Default connection (IdentificacaoCnnStr of the configuration file).</summary>
         Public Function CnnPorDefeito() As String
             Dim cs = System.Configuration.ConfigurationManager.ConnectionStrings("IdentificacaoCnnStr")
             If cs Is Nothing Then Return "Host=127.0.0.1;Database=faturacao;Username=faturacao;Password=faturacao"
@@ -16,15 +16,15 @@ Namespace Servicos
 
         Private Function Ligacao(cnn As String) As String
             If String.IsNullOrWhiteSpace(cnn) Then Return CnnPorDefeito()
-            ' Só as cadeias do PostgreSQL servem; outra coisa (p.ex. o nome de uma ligação) leva à ligação por defeito.
+            ' Only PostgreSQL connection strings are used. Anything else (e.g. a connection name) falls back to the default connection.
             If Not cnn.ToLower.Contains("host=") AndAlso Not cnn.ToLower.Contains("server=") Then Return CnnPorDefeito()
             Return cnn
         End Function
 
-        ''' <summary>Parâmetros @p0, @p1, ... do SQL da framework com os valores dados.</summary>
+        ''' <summary>Parameters @p0, @p1, ... of the framework's SQL with the given values.</summary>
         Private Function Parametros(valores As Object()) As NpgsqlParameter()
             If valores Is Nothing Then Return MilaLia.Core.SQL.EmptyParam
-            ' Um String() passado sozinho chega aqui como a própria lista de parâmetros: é um só valor (um array).
+            ' A String() passed alone arrives here as the parameter list itself. It is a single value (an array).
             If valores.GetType() IsNot GetType(Object()) Then valores = New Object() {valores}
             Dim ps(valores.Length - 1) As NpgsqlParameter
             For i = 0 To valores.Length - 1
@@ -33,24 +33,24 @@ Namespace Servicos
             Return ps
         End Function
 
-        ''' <summary>Consulta (MilaLia.Core.SQL.Q): devolve as linhas numa DataTable.</summary>
+        ''' <summary>Query (MilaLia.Core.SQL.Q): returns the rows in a DataTable.</summary>
         Public Function Q(cnn As String, sql As String, ParamArray valores As Object()) As DataTable
             Return MilaLia.Core.SQL.Q(Ligacao(cnn), sql, Parametros(valores))
         End Function
 
-        ''' <summary>Executa um comando (MilaLia.Core.SQL.X).</summary>
+        ''' <summary>Runs a command (MilaLia.Core.SQL.X).</summary>
         Public Sub X(cnn As String, sql As String, ParamArray valores As Object())
             MilaLia.Core.SQL.X(Ligacao(cnn), sql, Parametros(valores))
         End Sub
 
-        ''' <summary>Devolve o primeiro valor da primeira linha (Nothing se não houver).</summary>
+        ''' <summary>Returns the first value of the first row (Nothing if there is none).</summary>
         Public Function Escalar(cnn As String, sql As String, ParamArray valores As Object()) As Object
             Dim dt = Q(cnn, sql, valores)
             If dt.Rows.Count = 0 OrElse dt.Columns.Count = 0 OrElse dt.Rows(0).IsNull(0) Then Return Nothing
             Return dt.Rows(0)(0)
         End Function
 
-        ''' <summary>Valor de uma coluna com valor por defeito quando é nula ou não existe.</summary>
+        ''' <summary>Value of a column, with a default when it is null or missing.</summary>
         Public Function Val(Of T)(r As DataRow, coluna As String, porDefeito As T) As T
             If r Is Nothing OrElse Not r.Table.Columns.Contains(coluna) OrElse r.IsNull(coluna) Then Return porDefeito
             Try
@@ -60,7 +60,7 @@ Namespace Servicos
             End Try
         End Function
 
-        ''' <summary>Atribui uma propriedade por nome (ignora se o tipo não a tiver); converte o valor ao tipo da propriedade.</summary>
+        ''' <summary>Sets a property by name (ignored if the type lacks it), converting the value to the property's type.</summary>
         Public Sub Atribui(obj As Object, propriedade As String, valor As Object)
             If obj Is Nothing Then Exit Sub
             Dim p = obj.GetType().GetProperty(propriedade, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
@@ -85,11 +85,11 @@ Namespace Servicos
                     p.SetValue(obj, Convert.ChangeType(valor, alvo, Globalization.CultureInfo.InvariantCulture))
                 End If
             Catch
-                ' Valor que não converte para o tipo da propriedade: fica o valor que tinha.
+                ' A value that does not convert to the property's type leaves the old value.
             End Try
         End Sub
 
-        ''' <summary>Lê uma propriedade por nome; devolve porDefeito se o tipo não a tiver.</summary>
+        ''' <summary>Reads a property by name. Returns porDefeito if the type lacks it.</summary>
         Public Function Le(obj As Object, propriedade As String, Optional porDefeito As Object = Nothing) As Object
             If obj Is Nothing Then Return porDefeito
             Dim p = obj.GetType().GetProperty(propriedade, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
@@ -113,7 +113,7 @@ Namespace Servicos
             End Try
         End Function
 
-        ''' <summary>Valor de um dicionário, ou o valor por defeito se a chave não existir.</summary>
+        ''' <summary>Value from a dictionary, or the default if the key is missing.</summary>
         <System.Runtime.CompilerServices.Extension>
         Public Function ValorOu(Of TK, TV)(dic As Dictionary(Of TK, TV), chave As TK, porDefeito As TV) As TV
             If dic Is Nothing OrElse chave Is Nothing Then Return porDefeito
@@ -122,7 +122,7 @@ Namespace Servicos
             Return porDefeito
         End Function
 
-        ''' <summary>Cria um objeto do tipo indicado: com o construtor sem parâmetros ou, não havendo, com o de menos parâmetros (valores por defeito).</summary>
+        ''' <summary>Creates an object of the given type, with the parameterless constructor or else the one with fewest parameters (default values).</summary>
         Public Function NovoObjeto(tipo As Type) As Object
             Dim ctor = tipo.GetConstructor(Type.EmptyTypes)
             If ctor IsNot Nothing Then Return ctor.Invoke(Nothing)
@@ -140,8 +140,8 @@ Namespace Servicos
             Return CType(NovoObjeto(GetType(T)), T)
         End Function
 
-        ''' <summary>Cria um serviço de outra parte do back end pelo nome completo do tipo (Nothing se ainda não existir);
-        ''' com construtor (String) recebe a ligação por defeito.</summary>
+        ''' <summary>Creates a service of another part of the back end by its full type name (Nothing if it does not exist yet).
+        ''' A (String) constructor gets the default connection.</summary>
         Public Function CriaServico(nomeTipo As String) As Object
             Dim t = GetType(BaseDados).Assembly.GetType(nomeTipo, False, True)
             If t Is Nothing Then Return Nothing

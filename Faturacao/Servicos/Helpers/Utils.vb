@@ -1,6 +1,6 @@
-' Back end do produto (substitui a biblioteca Faturacao): Faturacao.Helpers.Utils.
-' Utilitários partilhados: divisão de listas em lotes, períodos mensais, validação de datas e horas,
-' exportação de uma DataTable para Excel 2007 (xlsx), textos embutidos, password diária.
+' The product's back end (replaces the Faturacao library): Faturacao.Helpers.Utils.
+' Shared helpers: splitting lists into batches, monthly periods, date and time checks,
+' export of a DataTable to Excel 2007 (xlsx), embedded texts, daily password.
 Imports System.Data
 Imports System.IO
 Imports System.Text
@@ -13,7 +13,7 @@ Namespace Helpers
         Private Sub New()
         End Sub
 
-        ''' <summary>Divide uma lista em listas de no máximo <paramref name="tamanho"/> elementos.</summary>
+        ''' <summary>Splits a list into lists of at most <paramref name="tamanho"/> items.</summary>
         Public Shared Function GetSplittedList(Of T)(lista As IEnumerable(Of T), tamanho As Integer) As List(Of List(Of T))
             Dim res As New List(Of List(Of T))
             If lista Is Nothing Then Return res
@@ -30,7 +30,7 @@ Namespace Helpers
             Return res
         End Function
 
-        ''' <summary>Divide o intervalo em períodos mensais (o primeiro começa na data inicial, o último acaba na final).</summary>
+        ''' <summary>Splits the range into monthly periods (the first starts on the start date, the last ends on the end date).</summary>
         Public Shared Function GetSplittedListDatasPorMes(dataInicio As Date, dataFim As Date) As List(Of PeriodoDatas)
             Dim res As New List(Of PeriodoDatas)
             Dim di = dataInicio.Date
@@ -46,7 +46,7 @@ Namespace Helpers
             Return res
         End Function
 
-        ''' <summary>Data válida com o dia limitado ao último dia do mês (p.ex. 31 de fevereiro passa a 28/29).</summary>
+        ''' <summary>A valid date with the day capped at the month's last day (e.g. 31 February becomes 28/29).</summary>
         Public Shared Function ValidaData(ano As Integer, mes As Integer, dia As Integer) As Date
             If mes < 1 Then mes = 1
             If mes > 12 Then mes = 12
@@ -57,7 +57,7 @@ Namespace Helpers
             Return New Date(ano, mes, dia)
         End Function
 
-        ''' <summary>Hora no formato HH:mm (00:00 a 23:59).</summary>
+        ''' <summary>Time in HH:mm format (00:00 to 23:59).</summary>
         Public Shared Function HoraValida(hora As String) As Boolean
             If String.IsNullOrWhiteSpace(hora) Then Return False
             Dim partes = hora.Trim().Split(":"c)
@@ -67,14 +67,14 @@ Namespace Helpers
             Return h >= 0 AndAlso h <= 23 AndAlso m >= 0 AndAlso m <= 59
         End Function
 
-        ''' <summary>A data com a hora e os minutos indicados (HH:mm); sem hora válida fica a data.</summary>
+        ''' <summary>The date with the given hours and minutes (HH:mm). Without a valid time the date stays as is.</summary>
         Public Shared Function AtualizaDataPorHoraMinutos(data As Date, hora As String) As Date
             If Not HoraValida(hora) Then Return data
             Dim partes = hora.Trim().Split(":"c)
             Return data.Date.AddHours(CInt(partes(0))).AddMinutes(CInt(partes(1)))
         End Function
 
-        ''' <summary>Nome do dia da semana em português.</summary>
+        ''' <summary>Name of the weekday in Portuguese.</summary>
         Public Shared Function DaDiaDaSemana(data As Date) As String
             Select Case data.DayOfWeek
                 Case DayOfWeek.Monday : Return "Segunda-feira"
@@ -87,7 +87,7 @@ Namespace Helpers
             End Select
         End Function
 
-        ''' <summary>Texto só com algarismos (e no máximo um separador decimal).</summary>
+        ''' <summary>Text with digits only (and at most one decimal separator).</summary>
         Public Shared Function IsNumeric(texto As String) As Boolean
             If String.IsNullOrWhiteSpace(texto) Then Return False
             Dim d As Decimal
@@ -95,13 +95,13 @@ Namespace Helpers
                    Decimal.TryParse(texto.Trim(), Globalization.NumberStyles.Number, Globalization.CultureInfo.CurrentCulture, d)
         End Function
 
-        ''' <summary>Os dados de acesso têm o endereço do serviço de faturação.</summary>
+        ''' <summary>Whether the access data has the invoicing service's address.</summary>
         Public Shared Function TemDadosAcesso(acesso As Object) As Boolean
             If acesso Is Nothing Then Return False
             Return Not String.IsNullOrWhiteSpace(Servicos.LeTexto(acesso, "UrlFaturar"))
         End Function
 
-        ''' <summary>Lê um recurso de texto embutido no assembly indicado (pelo nome do assembly e o fim do nome do recurso).</summary>
+        ''' <summary>Reads a text resource embedded in the given assembly (by assembly name and the end of the resource name).</summary>
         Public Shared Function LoadEmbeddedText(nomeAssembly As String, nomeRecurso As String, codificacao As Encoding) As String
             Dim asm = AppDomain.CurrentDomain.GetAssemblies().FirstOrDefault(Function(a) String.Equals(a.GetName().Name, nomeAssembly, StringComparison.OrdinalIgnoreCase))
             If asm Is Nothing Then
@@ -113,7 +113,7 @@ Namespace Helpers
             End If
             Dim nome = asm.GetManifestResourceNames().FirstOrDefault(Function(n) n.EndsWith(nomeRecurso, StringComparison.OrdinalIgnoreCase))
             If nome Is Nothing Then
-                ' Não está no assembly indicado: procura nos outros assemblies carregados.
+                ' Not in the given assembly: look in the other loaded assemblies.
                 For Each outro In AppDomain.CurrentDomain.GetAssemblies().Where(Function(a) Not a.IsDynamic)
                     nome = outro.GetManifestResourceNames().FirstOrDefault(Function(n) n.EndsWith(nomeRecurso, StringComparison.OrdinalIgnoreCase))
                     If nome IsNot Nothing Then
@@ -130,8 +130,8 @@ Namespace Helpers
             End Using
         End Function
 
-        ''' <summary>Password do dia para as operações restritas: os 6 primeiros carateres (hexadecimal) do SHA-256 de
-        ''' "chave|aaaaMMdd", sendo a chave a definição ChavePassDiaria da configuração. Sem chave, nenhuma password é válida.</summary>
+        ''' <summary>Daily password for restricted operations: the first 6 (hex) characters of the SHA-256 of
+        ''' "key|yyyyMMdd", the key being the configuration's ChavePassDiaria setting. Without a key, no password is valid.</summary>
         Public Shared Function PassDiariaValida(pass As String) As Boolean
             If String.IsNullOrWhiteSpace(pass) Then Return False
             Dim chave = System.Configuration.ConfigurationManager.AppSettings("ChavePassDiaria")
@@ -148,7 +148,7 @@ Namespace Helpers
 
 #Region "Excel 2007"
 
-        ''' <summary>Exporta a DataTable para um livro Excel 2007 (xlsx) com uma folha: cabeçalho + linhas.</summary>
+        ''' <summary>Exports the DataTable to an Excel 2007 (xlsx) workbook with one sheet: header + rows.</summary>
         Public Shared Function ExportToNewByteArrayExcel2007(dt As DataTable) As Byte()
             If dt Is Nothing Then dt = New DataTable()
             Dim folha As New StringBuilder()
@@ -215,7 +215,7 @@ Namespace Helpers
                    Security.SecurityElement.Escape(If(texto, "")) & "</t></is></c>"
         End Function
 
-        ''' <summary>Ficheiro ZIP com as entradas guardadas sem compressão.</summary>
+        ''' <summary>ZIP file with the entries stored uncompressed.</summary>
         Friend Shared Function Zip(entradas As List(Of KeyValuePair(Of String, String))) As Byte()
             Using ms As New MemoryStream()
                 Dim bw As New BinaryWriter(ms)

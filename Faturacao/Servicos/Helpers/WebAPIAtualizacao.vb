@@ -1,6 +1,6 @@
-' Back end do produto (substitui a biblioteca Faturacao): Faturacao.Helpers.WebAPIAtualizacao, IFTHENHELPER e ERVMZHelper.
-' Envio de uma nova versão (zip) para o endereço do serviço web e leitura do log de versões;
-' geração de referências Multibanco (algoritmo de referências de entidade/subentidade) para documentos.
+' The product's back end (replaces the Faturacao library): Faturacao.Helpers.WebAPIAtualizacao, IFTHENHELPER and ERVMZHelper.
+' Uploads a new version (zip) to the web service's address and reads the version log;
+' generates Multibanco references (entity/sub-entity reference algorithm) for documents.
 Imports System.Net
 Imports Faturacao.ExternalServices.Domain
 Imports Faturacao.Servicos
@@ -9,7 +9,7 @@ Namespace Helpers
 
     Public Class WebAPIAtualizacao
 
-        ''' <summary>Versão descrita no ficheiro de uma atualização.</summary>
+        ''' <summary>Version described in an update's file.</summary>
         Public Class Versao
             Public Property NumVersao As String = ""
             Public Property Config As String = ""
@@ -19,7 +19,7 @@ Namespace Helpers
             Return If(url, "").TrimEnd("/"c) & "/" & caminho
         End Function
 
-        ''' <summary>Envia o ficheiro (zip da nova versão) para o serviço no endereço indicado.</summary>
+        ''' <summary>Sends the file (zip of the new version) to the service at the given address.</summary>
         Public Function EnviarFicheiro(ficheiro As String, url As String) As ServerRequest(Of String)
             Dim ret As New ServerRequest(Of String)()
             If String.IsNullOrWhiteSpace(url) Then
@@ -46,7 +46,7 @@ Namespace Helpers
             Return ret
         End Function
 
-        ''' <summary>Lê o log de versões instaladas no serviço.</summary>
+        ''' <summary>Reads the log of versions installed on the service.</summary>
         Public Function GetLogVersao(url As String) As ServerRequest(Of String)
             Dim ret As New ServerRequest(Of String)()
             If String.IsNullOrWhiteSpace(url) Then
@@ -70,10 +70,10 @@ Namespace Helpers
 
     End Class
 
-    ''' <summary>Referências Multibanco (entidade/subentidade) dos documentos, guardadas em ws_referencias_mb.</summary>
+    ''' <summary>Multibanco references (entity/sub-entity) of documents, kept in ws_referencias_mb.</summary>
     Public Module IFTHENHELPER
 
-        ''' <summary>Referência de 9 dígitos: subentidade (3) + id (4) + 2 dígitos de controlo calculados com a entidade e o valor.</summary>
+        ''' <summary>9-digit reference: sub-entity (3) + id (4) + 2 check digits computed from the entity and the amount.</summary>
         Friend Function CalculaReferencia(entidade As String, subEntidade As String, id As Integer, valor As Decimal) As String
             Dim sub3 = Right("000" & subEntidade, 3)
             Dim id4 = Right("0000" & (id Mod 10000).ToString(), 4)
@@ -95,7 +95,7 @@ Namespace Helpers
 
         Private Sub Grava(cnn As String, idDoc As String, entidade As String, referencia As String, valor As Decimal, dataLimite As Date?,
                           gateway As String, utilizador As String)
-            ' Uma referência ativa por documento: a anterior é cancelada.
+            ' One active reference per document: the previous one is cancelled.
             BaseDados.X(cnn, "UPDATE ws_referencias_mb SET cancelada = true WHERE id_doc = @p0 AND NOT paga AND NOT cancelada", idDoc)
             BaseDados.X(cnn, "INSERT INTO ws_referencias_mb (id_doc, entidade, referencia, valor, data_limite, gateway, utilizador) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6)",
               idDoc, entidade, referencia, valor, If(dataLimite.HasValue, CObj(dataLimite.Value.Date), Nothing), gateway, If(utilizador, ""))
@@ -106,10 +106,10 @@ Namespace Helpers
             Return CInt(v)
         End Function
 
-        ''' <summary>Gera a referência IFTHENPAY de um documento (entidade e subentidade das configurações do programa).</summary>
+        ''' <summary>Generates a document's IFTHENPAY reference (entity and sub-entity from the program's settings).</summary>
         Public Sub GeraReferencia(cnn As String, idDoc As String, numDoc As String, valor As Decimal, dataDoc As Object, serie As String,
                                   utilizador As String, Optional dataLimite As Object = Nothing)
-            ' Entidade e subentidade da configuração IfThenPay (API.V2.IFTHENPAYConfigAPI); sem ela, as do programa de faturação.
+            ' Entity and sub-entity from the IfThenPay configuration (API.V2.IFTHENPAYConfigAPI); without it, those of the invoicing program.
             Dim entidade As String = ""
             Dim subEnt As String = ""
             Dim tipoCfg = GetType(IFTHENHELPER).Assembly.GetType("Faturacao.API.V2.IFTHENPAYConfigAPI", False, True)
@@ -125,7 +125,7 @@ Namespace Helpers
             Grava(cnn, idDoc, entidade, referencia, valor, If(dataLimite Is Nothing, CType(Nothing, Date?), CDate(dataLimite)), "IFTHENPAY", utilizador)
         End Sub
 
-        ''' <summary>Gera a referência de pagamento de Moçambique (entidade indicada ou a das configurações).</summary>
+        ''' <summary>Generates the Mozambique payment reference (the given entity or the configured one).</summary>
         Public Sub GeraReferenciaMZ(cnn As String, idDoc As String, numDoc As String, valor As Decimal, dataDoc As Object, serie As String,
                                     idTipo As Integer, utilizador As String, Optional dataLimite As Object = Nothing, Optional entidade As String = "")
             If String.IsNullOrEmpty(entidade) Then entidade = ERVMZHelper.EntidadeDaData1()
@@ -138,10 +138,10 @@ Namespace Helpers
 
     End Module
 
-    ''' <summary>Dados da entidade de pagamento (Moçambique).</summary>
+    ''' <summary>Payment entity data (Mozambique).</summary>
     Public Module ERVMZHelper
 
-        ''' <summary>Entidade de pagamento configurada (ws_config: EntidadeMZ).</summary>
+        ''' <summary>Configured payment entity (ws_config: EntidadeMZ).</summary>
         Public Function EntidadeDaData1() As String
             Dim v = BaseDados.Escalar(CnnPorDefeito(), "SELECT valor FROM ws_config WHERE chave = @p0", "EntidadeMZ")
             Return If(v Is Nothing, "", v.ToString())

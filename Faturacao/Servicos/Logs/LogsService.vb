@@ -1,13 +1,13 @@
-' Back end do produto (substitui a biblioteca Faturacao): Faturacao.Logs.LogsService.
-' Grava e lê os registos (logs) da faturação na tabela fac_logs: documentos emitidos, anulações,
-' planos aplicados/retirados, envio de e-mails, avisos de faturação, logs gerais e sincronização de refeições.
+' The product's back end (replaces the Faturacao library): Faturacao.Logs.LogsService.
+' Writes and reads the invoicing logs in table fac_logs: issued documents, cancellations,
+' plans applied/removed, e-mails sent, invoicing notices, general logs and meal synchronisation.
 Imports System.Data
 Imports Faturacao.Logs.Models
 Imports Faturacao.Servicos
 
 Namespace Logs
 
-    ''' <summary>Registo lido da tabela de logs.</summary>
+    ''' <summary>Record read from the log table.</summary>
     Public Class RegistoLog
         Public Property Id As Integer
         Public Property Tipo As String = ""
@@ -72,7 +72,7 @@ Namespace Logs
               tipo, If(fromMenu, ""), If(acao, ""), If(detalhes, ""), If(idUtilizador, ""), If(utilizador, ""), If(idReferencia, ""), If(dados, ""))
         End Sub
 
-        ''' <summary>Descrição curta de um documento: tipo, série e número (e o cliente).</summary>
+        ''' <summary>Short description of a document: type, series and number (and the client).</summary>
         Private Shared Function DescreveDocumento(doc As Object) As String
             If doc Is Nothing Then Return ""
             Dim tipo = LeTexto(doc, "TipoDocumento")
@@ -97,7 +97,7 @@ Namespace Logs
             Return id
         End Function
 
-        ''' <summary>Tipo do log de emissão a partir da natureza do tipo de documento nos dados de acesso
+        ''' <summary>Type of the issue log, from the nature of the document type in the access data
         ''' (EmissaoFaturaRecibo, EmissaoRecibo, EmissaoPendente, ...).</summary>
         Private Shared Function TipoEmissao(doc As Object, dadosAcesso As Object, fromMenu As String) As String
             Dim codigo = LeTexto(doc, "TipoDocumento")
@@ -119,7 +119,7 @@ Namespace Logs
             Return "Emissao" & natureza
         End Function
 
-        ''' <summary>Regista a emissão de um documento.</summary>
+        ''' <summary>Logs the issue of a document.</summary>
         Public Sub GravaLogDocumento(doc As Object, IDUtilizador As String, FromMenu As String, Utilizador As String, DadosAcesso As Object)
             If doc Is Nothing OrElse TypeOf doc Is Boolean Then
                 Grava("EmissaoDocumento", FromMenu, "Emissão de documento", "Documento não emitido", IDUtilizador, Utilizador)
@@ -129,13 +129,13 @@ Namespace Logs
                   IDUtilizador, Utilizador, IdDocumento(doc))
         End Sub
 
-        ''' <summary>Regista a anulação de um documento com o motivo/observação.</summary>
+        ''' <summary>Logs the cancellation of a document with its reason/note.</summary>
         Public Sub GravaLogAnularDocumento(doc As Object, IDUtilizador As String, FromMenu As String, Obs As String, Utilizador As String)
             Grava(TipoAnularDocumento, FromMenu, "Anulação de documento",
                   DescreveDocumento(doc) & If(String.IsNullOrEmpty(Obs), "", " - " & Obs), IDUtilizador, Utilizador, IdDocumento(doc))
         End Sub
 
-        ''' <summary>Regista a aplicação de um plano às agendas indicadas.</summary>
+        ''' <summary>Logs a plan applied to the given agendas.</summary>
         Public Sub GravaLogAplicarPlano(IdPlano As Integer, IDUtilizador As String, FromMenu As String, ListaIds As List(Of Integer), Utilizador As String)
             Dim ids = If(ListaIds, New List(Of Integer))
             Grava(TipoAplicarPlano, FromMenu, "Aplicar plano " & IdPlano,
@@ -143,35 +143,35 @@ Namespace Logs
                   IDUtilizador, Utilizador, IdPlano.ToString())
         End Sub
 
-        ''' <summary>Regista a retirada de um plano de uma agenda.</summary>
+        ''' <summary>Logs a plan removed from an agenda.</summary>
         Public Sub GravaLogRetirarPlanoAgenda(IdPlano As Integer, IdAgenda As Integer, NomePlano As String, IDUtilizador As String, FromMenu As String, Utilizador As String)
             Grava(TipoRetirarPlano, FromMenu, "Retirar plano da agenda",
                   String.Format("Plano {0} ({1}) retirado da agenda {2}", IdPlano, NomePlano, IdAgenda), IDUtilizador, Utilizador, IdAgenda.ToString())
         End Sub
 
-        ''' <summary>Regista a associação de um documento do programa externo a uma agenda.</summary>
+        ''' <summary>Logs an outside program's document linked to an agenda.</summary>
         Public Sub GravaLogAuxInserirDocumentoAgenda(doc As Object, IdAgenda As Integer, IDUtilizador As String, FromMenu As String, Mensagem As String, Utilizador As String)
             Grava(TipoInserirDocumentoAgenda, FromMenu, "Inserir documento na agenda " & IdAgenda,
                   DescreveDocumento(doc) & If(String.IsNullOrEmpty(Mensagem), "", " - " & Mensagem), IDUtilizador, Utilizador, IdAgenda.ToString())
         End Sub
 
-        ''' <summary>Regista uma ação genérica (acao = descrição da ação, detalhes = texto livre ou JSON).</summary>
+        ''' <summary>Logs a generic action (acao = the action's description, detalhes = free text or JSON).</summary>
         Public Sub GravaLogGeneralizado(IDUtilizador As String, FromMenu As String, Acao As String, Detalhes As String, Utilizador As String)
             Grava(TipoGeral, FromMenu, Acao, Detalhes, IDUtilizador, Utilizador)
         End Sub
 
-        ''' <summary>Regista a gravação de um produto com data fora do ano letivo da agenda (ou do plano).</summary>
+        ''' <summary>Logs a product saved with a date outside the agenda's (or plan's) school year.</summary>
         Public Sub GravaLogGravarProdutoComDataForaAnoLetivoAgenda(IDUtilizador As String, FromMenu As String, IdEntidade As Integer, TipoEntidade As String, Mensagem As String, Utilizador As String)
             Grava(TipoProdutoForaAnoLetivo, FromMenu, "Produto com data fora do ano letivo",
                   String.Format("{0} {1}: {2}", TipoEntidade, IdEntidade, Mensagem), IDUtilizador, Utilizador, IdEntidade.ToString())
         End Sub
 
-        ''' <summary>Regista uma sincronização de refeições consumidas (SIGE).</summary>
+        ''' <summary>Logs a synchronisation of consumed meals (SIGE).</summary>
         Public Sub GravaLogSincRefeicoesConsumidas(IDUtilizador As String, FromMenu As String, Detalhes As String, Utilizador As String)
             Grava(TipoSincRefeicoes, FromMenu, "Sincronização de refeições consumidas", Detalhes, IDUtilizador, Utilizador)
         End Sub
 
-        ''' <summary>Regista o envio (ou a falha) de um aviso de faturação por e-mail.</summary>
+        ''' <summary>Logs the sending (or failure) of an invoicing notice by e-mail.</summary>
         Public Sub GravaLogEmailAvisoFaturacao(IDUtilizador As String, FromMenu As String, Linhas As String, Mensagem As String,
                                                IdsLinhaAg As List(Of Integer), IdAluno As Integer, Processo As String, NomeAluno As String,
                                                Responsavel As String, Email As String, Utilizador As String)
@@ -183,7 +183,7 @@ Namespace Logs
                   ServiceStack.Text.JsonSerializer.SerializeToString(dados))
         End Sub
 
-        ''' <summary>Regista o envio de documentos por e-mail e devolve o log gravado.</summary>
+        ''' <summary>Logs documents sent by e-mail and returns the saved log.</summary>
         Public Function GravaLogEnvioDocumentoEmail(Documentos As List(Of EnvioDeEmail.DocsEmail), EmailPara As String, Estado As String,
                                                     NIF As String, NomeCliente As String, Erro As String, IDUtilizador As String,
                                                     FromMenu As String, Utilizador As String) As GenericLog(Of EnvioDeEmail)
@@ -204,7 +204,7 @@ Namespace Logs
             Return log
         End Function
 
-        ''' <summary>Grava um log genérico: o modelo fica guardado em JSON.</summary>
+        ''' <summary>Saves a generic log. The model is stored as JSON.</summary>
         Public Sub Save(Of T)(log As GenericLog(Of T), Utilizador As String)
             If log Is Nothing Then Exit Sub
             If log.Data = Date.MinValue Then log.Data = Date.Now
@@ -235,7 +235,7 @@ Namespace Logs
             Return (From r As DataRow In dt.Rows Select RegistoLog.DeLinha(r)).ToList()
         End Function
 
-        ''' <summary>Logs gerais com a ação indicada entre as datas (Descricao = detalhes gravados).</summary>
+        ''' <summary>General logs with the given action between the dates (Descricao = the saved details).</summary>
         Public Function GetAllLogGenerico(Acao As String, DataInicio As Date, DataFim As Date) As List(Of RegistoLog)
             Dim df = DataFim.Date.AddDays(1).AddTicks(-1)
             Dim dt = BaseDados.Q(_cnn, "SELECT * FROM fac_logs WHERE tipo = @p0 AND upper(acao) = upper(@p1) AND criado_em BETWEEN @p2 AND @p3 ORDER BY criado_em, id",
@@ -243,14 +243,14 @@ Namespace Logs
             Return (From r As DataRow In dt.Rows Select RegistoLog.DeLinha(r)).ToList()
         End Function
 
-        ''' <summary>Sincronizações de refeições SIGE gravadas (a mais recente tem o maior CreatedOn).</summary>
+        ''' <summary>Saved SIGE meal synchronisations (the latest has the largest CreatedOn).</summary>
         Public ReadOnly Property GetSincRefeicoesSIGE As List(Of RegistoLog)
             Get
                 Return LerTipo(TipoSincRefeicoes)
             End Get
         End Property
 
-        ''' <summary>Todos os logs entre as datas, com o nome do utilizador lido da ligação de utilizadores.</summary>
+        ''' <summary>All logs between the dates, with the user's name read from the users connection.</summary>
         Public Function ReadAll(DataInicio As Date, DataFim As Date, CnnUtilizadores As String) As List(Of LogGeral)
             Dim dt = BaseDados.Q(_cnn, "SELECT * FROM fac_logs WHERE criado_em BETWEEN @p0 AND @p1 ORDER BY criado_em DESC, id DESC", DataInicio, DataFim)
             Dim ids = (From r As DataRow In dt.Rows Select Val(r, "id_utilizador", "")).Where(Function(x) x <> "").Distinct().ToList()
@@ -281,7 +281,7 @@ Namespace Logs
             Return lista
         End Function
 
-        ''' <summary>Todos os envios de e-mail registados.</summary>
+        ''' <summary>All logged e-mail sends.</summary>
         Public ReadOnly Property ReadAllEnvioDeEmail As List(Of EnvioDeEmail)
             Get
                 Dim lista As New List(Of EnvioDeEmail)
@@ -297,7 +297,7 @@ Namespace Logs
             End Get
         End Property
 
-        ''' <summary>Logs de avisos de faturação enviados por e-mail.</summary>
+        ''' <summary>Logs of invoicing notices sent by e-mail.</summary>
         Public Function GetLogEmailAvisoFaturacao() As List(Of AvisosFaturacaoEmail)
             Dim lista As New List(Of AvisosFaturacaoEmail)
             For Each reg In LerTipo(TipoAvisoFaturacao)
@@ -335,7 +335,7 @@ Namespace Logs
             Return lista
         End Function
 
-        ''' <summary>Id e nome dos utilizadores que registaram logs dos tipos indicados entre as datas.</summary>
+        ''' <summary>Id and name of the users who logged entries of the given types between the dates.</summary>
         Public Function GetDicNomeUtilizador(CnnUtilizadores As String, Tipos As IEnumerable(Of String), DataInicio As Date, DataFim As Date) As Dictionary(Of String, String)
             Dim lstTipos = If(Tipos, New String() {}).ToArray()
             Dim dt = BaseDados.Q(_cnn, "SELECT id_utilizador, max(utilizador) AS utilizador FROM fac_logs WHERE tipo = ANY(@p0) AND criado_em BETWEEN @p1 AND @p2 " &
@@ -352,7 +352,7 @@ Namespace Logs
             Return dic
         End Function
 
-        ''' <summary>Nomes dos utilizadores (tabela utilizadores da ligação de utilizadores).</summary>
+        ''' <summary>User names (table utilizadores of the users connection).</summary>
         Friend Shared Function NomesUtilizadores(ids As IEnumerable(Of String), cnnUtilizadores As String) As Dictionary(Of String, String)
             Dim dic As New Dictionary(Of String, String)
             Dim nums = ids.Where(Function(x) IsNumeric(x)).Select(Function(x) CInt(x)).Distinct().ToArray()
@@ -363,7 +363,7 @@ Namespace Logs
                     dic(Val(r, "id", 0).ToString()) = Val(r, "nome", "")
                 Next
             Catch ex As Npgsql.PostgresException
-                ' Sem a tabela de utilizadores na ligação indicada: ficam os ids.
+                ' Without the users table on that connection, the ids stay.
             End Try
             Return dic
         End Function

@@ -1,6 +1,6 @@
-' Back end do produto (substitui a biblioteca Faturacao): Faturacao.Logs.ResultadoOperacao.
-' Resultado de uma operação registada (sucesso e mensagem), p.ex. o envio de um aviso de faturação.
-' (O FacLogService é o dos dados: Faturacao.DBASE.Services.Documentos.)
+' The product's back end (replaces the Faturacao library): Faturacao.Logs.ResultadoOperacao.
+' Result of a logged operation (success and message), e.g. sending an invoicing notice.
+' (FacLogService is the data one: Faturacao.DBASE.Services.Documentos.)
 
 Namespace Logs
 

@@ -1,6 +1,6 @@
-' Back end do produto (substitui a biblioteca de relatórios RelatoriosFaturacao): base dos relatórios.
-' Cada relatório é um Telerik.Reporting.Report (o substituto de stubs/Telerik.Reporting) com um título, linhas de
-' cabeçalho e uma tabela de dados; ToPDF desenha-o como PDF simples (A4) com o PDFsharp.
+' The product's back end (replaces the RelatoriosFaturacao report library): base of the reports.
+' Each report is a Telerik.Reporting.Report (the stand-in in stubs/Telerik.Reporting) with a title, header
+' lines and a data table. ToPDF draws it as a plain A4 PDF with PDFsharp.
 Imports System.Data
 Imports System.IO
 Imports PdfSharp.Drawing
@@ -9,7 +9,7 @@ Imports Letras = Telerik.Reporting.Processing.ResolvedorLetras
 
 Namespace Global.RelatoriosFaturacao
 
-    ''' <summary>Coluna de uma tabela de relatório (largura relativa e alinhamento à direita para valores).</summary>
+    ''' <summary>Column of a report table (relative width, and right alignment for amounts).</summary>
     Friend Class ColunaRelatorio
         Public Property Titulo As String
         Public Property Largura As Double
@@ -22,7 +22,7 @@ Namespace Global.RelatoriosFaturacao
         End Sub
     End Class
 
-    ''' <summary>Relatório simples: título, linhas de cabeçalho, tabela (com quebra de página) e linhas de rodapé.</summary>
+    ''' <summary>Simple report: title, header lines, table (with page breaks) and footer lines.</summary>
     Public MustInherit Class RelatorioBase
         Inherits Telerik.Reporting.Report
 
@@ -30,12 +30,12 @@ Namespace Global.RelatoriosFaturacao
         Friend Property Cabecalho As New List(Of String)
         Friend Property Colunas As New List(Of ColunaRelatorio)
         Friend Property Linhas As New List(Of String())
-        ''' <summary>Linhas de grupo: índice da linha da tabela antes da qual aparece o texto do grupo.</summary>
+        ''' <summary>Group lines: index of the table row before which the group's text appears.</summary>
         Friend Property Grupos As New Dictionary(Of Integer, String)
         Friend Property Rodape As New List(Of String)
         Friend Property Paisagem As Boolean
 
-        ''' <summary>Preenche título, cabeçalho, colunas e linhas a partir dos dados do relatório.</summary>
+        ''' <summary>Fills the title, header, columns and rows from the report's data.</summary>
         Friend MustOverride Sub Preenche()
 
         Friend Shared Function Txt(v As Object) As String
@@ -72,8 +72,8 @@ Namespace Global.RelatoriosFaturacao
             End Try
         End Function
 
-        ''' <summary>Preenche o relatório e passa o título e a tabela ao Telerik.Reporting.Report (Title e DataSource),
-        ''' para que também o desenhador de relatórios o possa mostrar.</summary>
+        ''' <summary>Fills the report and hands the title and table to the Telerik.Reporting.Report (Title and DataSource),
+        ''' so the report designer can show it too.</summary>
         Protected Sub Prepara()
             Linhas.Clear() : Cabecalho.Clear() : Colunas.Clear() : Grupos.Clear() : Rodape.Clear()
             Preenche()
@@ -97,13 +97,13 @@ Namespace Global.RelatoriosFaturacao
             Global.Faturacao.Servicos.Atribui(Me, "DataSource", dt)
         End Sub
 
-        ''' <summary>O relatório em PDF.</summary>
+        ''' <summary>The report as PDF.</summary>
         Public Overridable Function GeraPDF() As Byte()
             Prepara()
             Letras.Garante()
             Using pdf As New PdfDocument()
                 pdf.Info.Title = TituloRelatorio
-                ' Texto em WinAnsi e conteúdo sem compressão: o texto do relatório fica legível no próprio PDF.
+                ' WinAnsi text and uncompressed content, so the report's text is readable in the PDF itself.
                 pdf.Options.CompressContentStreams = False
                 Dim opcoes As New XPdfFontOptions(PdfFontEncoding.WinAnsi)
                 Dim fTitulo As New XFont("DejaVu Sans", 13, XFontStyleEx.Bold, opcoes)
@@ -188,7 +188,7 @@ Namespace Global.RelatoriosFaturacao
                     Next
                 End If
                 If g IsNot Nothing Then g.Dispose()
-                ' Número das páginas.
+                ' Page numbers.
                 For p = 0 To pdf.PageCount - 1
                     Using gp = XGraphics.FromPdfPage(pdf.Pages(p), XGraphicsPdfPageOptions.Append)
                         gp.DrawString("Página " & (p + 1) & " de " & pdf.PageCount, fNormal, XBrushes.Gray,

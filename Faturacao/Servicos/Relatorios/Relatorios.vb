@@ -1,10 +1,10 @@
-' Back end do produto (substitui a biblioteca de relatórios RelatoriosFaturacao): relatórios da faturação —
-' autorização de débito direto (mandato SEPA), mapa de IVA, nota de pagamento e recebimentos por modo de pagamento.
-' Cada um é preenchido com os seus dados e desenhado como PDF por ToPDF (ver RelatorioBase).
+' The product's back end (replaces the RelatoriosFaturacao report library): the invoicing reports:
+' direct-debit authorisation (SEPA mandate), VAT map, payment note and receipts by payment method.
+' Each is filled with its data and drawn as PDF by ToPDF (see RelatorioBase).
 
 Namespace Global.RelatoriosFaturacao
 
-    ''' <summary>Autorização de débito direto SEPA (mandato) para o devedor assinar.</summary>
+    ''' <summary>SEPA direct-debit authorisation (mandate) for the debtor to sign.</summary>
     Public Class AutorizacaoDD
         Inherits RelatorioBase
 
@@ -71,7 +71,7 @@ Namespace Global.RelatoriosFaturacao
 
     End Class
 
-    ''' <summary>Mapa de IVA por tipo de documento e código/taxa de IVA.</summary>
+    ''' <summary>VAT map by document type and VAT code/rate.</summary>
     Public Class MapaIVA
         Inherits RelatorioBase
 
@@ -129,7 +129,7 @@ Namespace Global.RelatoriosFaturacao
 
     End Class
 
-    ''' <summary>Nota de pagamento: entidade emissora e recebedora, referência de pagamento e documentos a pagar.</summary>
+    ''' <summary>Payment note: issuing and receiving entity, payment reference and documents to pay.</summary>
     Public Class NotaPagamento
         Inherits RelatorioBase
 
@@ -230,7 +230,7 @@ Namespace Global.RelatoriosFaturacao
 
     End Class
 
-    ''' <summary>Recebimentos por modo de pagamento (agrupados por modo e utilizador), com processo/NIF e documento opcionais.</summary>
+    ''' <summary>Receipts by payment method (grouped by method and user), with optional process/NIF and document.</summary>
     Public Class RecebimentosPorModoPagProcesso
         Inherits RelatorioBase
 

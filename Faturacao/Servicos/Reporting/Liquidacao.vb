@@ -1,5 +1,5 @@
-' Back end do produto (substitui a biblioteca Faturacao): Faturacao.Reporting.Liquidacao.
-' Cabeçalho de uma liquidação (recibo) tal como o programa de faturação a devolve: documento, cliente, modo de pagamento e valor.
+' The product's back end (replaces the Faturacao library): Faturacao.Reporting.Liquidacao.
+' Header of a settlement (receipt) as the invoicing program returns it: document, client, payment method and amount.
 
 Namespace Reporting
 

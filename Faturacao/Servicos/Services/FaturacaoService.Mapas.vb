@@ -1,6 +1,6 @@
-' Back end do produto (substitui a biblioteca Faturacao): Faturacao.Services.FaturacaoService — dados dos mapas.
-' Conta corrente por cliente, recebimentos por modo de pagamento, dados das estatísticas de vendas, observações do
-' extrato de conta corrente e planos das atividades extracurriculares dos alunos.
+' The product's back end (replaces the Faturacao library): Faturacao.Services.FaturacaoService, data of the maps.
+' Current account per client, receipts by payment method, sales statistics data, notes of the
+' current-account statement and plans of the students' extracurricular activities.
 Imports System.Data
 Imports Faturacao.ExternalServices.Domain
 Imports Faturacao.ExternalServices.WebServiceFaturacao
@@ -8,7 +8,7 @@ Imports Faturacao.Servicos
 
 Namespace Services
 
-    ''' <summary>Recebimento (recibo ou fatura-recibo) para o mapa de recebimentos por modo de pagamento.</summary>
+    ''' <summary>Receipt (receipt or invoice-receipt) for the map of receipts by payment method.</summary>
     Public Class RecebimentoModoPagamento
         Public Property IdDoc As String = ""
         Public Property DataDoc As Date
@@ -20,7 +20,7 @@ Namespace Services
         Public Property Total As Decimal
     End Class
 
-    ''' <summary>Linha de documento para as estatísticas de vendas.</summary>
+    ''' <summary>Document line for the sales statistics.</summary>
     Public Class LinhaEstatistica
         Public Property IdDoc As String = ""
         Public Property TipoDoc As String = ""
@@ -38,7 +38,7 @@ Namespace Services
 
     Partial Public Class FaturacaoService
 
-        ''' <summary>Conta corrente estruturada por cliente (todos, se o NIF vier vazio) entre as datas.</summary>
+        ''' <summary>Structured current account per client (all of them, if the NIF is empty) between the dates.</summary>
         Public Function GetContaCorrenteGeral(CnnStr As String, Nif As String, DataInicio As Date, DataFim As Date,
                                               IncluiDetalheLinhas As Boolean, SoContaCorrente As Boolean) As List(Of MilaLia.Reporting.ContaCorrenteEstruturada)
             Dim filtro As New FiltroDocumentos With {.DataInicio = DataInicio.Date, .DataFim = DataFim.Date}
@@ -48,7 +48,7 @@ Namespace Services
             End If
             Dim lista = ConsultasDocumentos.ContaCorrente(filtro)
             If IncluiDetalheLinhas Then
-                ' Linhas de cada documento (ListaPen) e observações do extrato.
+                ' Lines of each document (ListaPen) and the statement's notes.
                 Dim ids As New List(Of String)
                 For Each cc In lista
                     For Each l In CType(Le(cc, "LinhasDetalhe", New List(Of Object)), IEnumerable)
@@ -99,7 +99,7 @@ Namespace Services
             Return lista
         End Function
 
-        ''' <summary>Grava as observações das linhas do extrato de conta corrente indicadas (campo Obs de cada linha).</summary>
+        ''' <summary>Saves the notes of the given current-account statement lines (the Obs field of each line).</summary>
         Public Sub AtualizaObservacoesExtratoContaCorrente(DadosAcesso As Object, ApagarVazias As Boolean, Linhas As IEnumerable)
             If Linhas Is Nothing Then Exit Sub
             For Each l In Linhas
@@ -118,9 +118,9 @@ Namespace Services
             Next
         End Sub
 
-        ''' <summary>Recebimentos (documentos de liquidação e pagos no ato) entre as datas, do utilizador indicado ("0" = todos).
-        ''' Resumido: um registo por recibo; senão também o documento liquidado em cada linha. ModoPag é a descrição do modo
-        ''' (a que o ecrã de opções lista e o mapa agrupa).</summary>
+        ''' <summary>Receipts (settlement documents and those paid on the spot) between the dates, of the given user ("0" = all).
+        ''' Summarised: one record per receipt; otherwise also the settled document on each line. ModoPag is the method's description
+        ''' (the one the options screen lists and the map groups by).</summary>
         Public Function GetMapaRecebimentosModoPagamento(CnnStr As String, DataInicio As Date, DataFim As Date, IdUtilizador As String,
                                                          Resumido As Boolean) As List(Of RecebimentoModoPagamento)
             Dim res As New List(Of RecebimentoModoPagamento)
@@ -143,8 +143,8 @@ Namespace Services
             Return res
         End Function
 
-        ''' <summary>Linhas dos documentos dos tipos indicados entre as datas, para as estatísticas de vendas
-        ''' (as notas de crédito entram com valores negativos).</summary>
+        ''' <summary>Lines of the documents of the given types between the dates, for the sales statistics
+        ''' (credit notes count as negative amounts).</summary>
         Public Function GetDadosParaEstatisticas(DataInicio As Date, DataFim As Date, TipoMapa As Object, IncluirAnulados As Boolean,
                                                  TiposDoc As List(Of String)) As List(Of LinhaEstatistica)
             Dim res As New List(Of LinhaEstatistica)
@@ -165,12 +165,12 @@ Namespace Services
             Return res
         End Function
 
-        ''' <summary>Atividades extracurriculares dos alunos com o plano de pagamento associado a cada atividade no ano letivo.</summary>
+        ''' <summary>Students' extracurricular activities with the payment plan linked to each activity in the school year.</summary>
         Public Function GetPlanosAtividadesAluno(Atividades As IEnumerable, AnoLetivo As Integer) As List(Of Global.Faturacao.DTOs.AtividadeExtraAlunosPlano)
             Dim res As New List(Of Global.Faturacao.DTOs.AtividadeExtraAlunosPlano)
             If Atividades Is Nothing Then Return res
             Dim planos = PlanosDasAtividades(AnoLetivo)
-            ' Uma entrada por atividade, com os alunos nela inscritos.
+            ' One entry per activity, with the students enrolled in it.
             Dim porAtividade As New Dictionary(Of Integer, Global.Faturacao.DTOs.AtividadeExtraAlunosPlano)
             For Each a In Atividades
                 Dim idAtividade = CInt(LeDecimal(a, "IdAtividade"))
@@ -195,7 +195,7 @@ Namespace Services
             Return res
         End Function
 
-        ''' <summary>Plano associado a cada atividade (serviço de atividades extracurriculares dos dados, se existir).</summary>
+        ''' <summary>Plan linked to each activity (from the data's extracurricular activities service, if there is one).</summary>
         Private Shared Function PlanosDasAtividades(anoLetivo As Integer) As Dictionary(Of Integer, Integer)
             Dim dic As New Dictionary(Of Integer, Integer)
             Dim tipo = GetType(FaturacaoService).Assembly.GetTypes().FirstOrDefault(Function(t) t.Name = "AtividadesExtraService")

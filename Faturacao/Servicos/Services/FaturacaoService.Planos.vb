@@ -1,11 +1,11 @@
-' Back end do produto (substitui a biblioteca Faturacao): Faturacao.Services.FaturacaoService — planos das atividades extra.
-' Quando o plano associado a uma atividade extracurricular muda, as agendas com o plano antigo passam a ter o plano novo
-' (as linhas já faturadas do plano antigo ficam; as por faturar são substituídas pelas do plano novo).
+' The product's back end (replaces the Faturacao library): Faturacao.Services.FaturacaoService, plans of extra activities.
+' When the plan linked to an extracurricular activity changes, the agendas with the old plan get the new plan
+' (the old plan's invoiced lines stay; the lines not yet invoiced are replaced by the new plan's).
 Imports Faturacao.Servicos
 
 Namespace Services
 
-    ''' <summary>Resultado de um processamento: correu bem (Ok) e a mensagem.</summary>
+    ''' <summary>Result of a run: whether it went well (Ok) and the message.</summary>
     Public Class ResultadoProcessamento
         Public Property Ok As Boolean
         Public Property Message As String = ""
@@ -13,8 +13,8 @@ Namespace Services
 
     Partial Public Class FaturacaoService
 
-        ''' <summary>Aplica as alterações de plano das atividades (id da atividade -> atividade com FkPlano e FkPlanoAntigo)
-        ''' às agendas que têm o plano antigo.</summary>
+        ''' <summary>Applies the activities' plan changes (activity id -> activity with FkPlano and FkPlanoAntigo)
+        ''' to the agendas that have the old plan.</summary>
         Public Function ProcessaAlteracaoPlanoAtividadeExtra(Alteracoes As IDictionary, Utilizador As String) As ResultadoProcessamento
             Dim res As New ResultadoProcessamento With {.Ok = True}
             If Alteracoes Is Nothing OrElse Alteracoes.Count = 0 Then Return res

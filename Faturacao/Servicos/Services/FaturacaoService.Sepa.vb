@@ -1,13 +1,13 @@
-' Back end do produto (substitui a biblioteca Faturacao): Faturacao.Services.FaturacaoService — cobranças por débito direto.
-' Remessa bancária a partir dos documentos a cobrar (mandato ativo do cliente/responsável), validação das contas
-' bancárias (IBAN/BIC) e da data de cobrança, ficheiro SEPA pain.008.001.02 (previsão em texto e ficheiro gravado na pasta SEPA).
+' The product's back end (replaces the Faturacao library): Faturacao.Services.FaturacaoService, direct-debit collections.
+' Bank collection from the documents to collect (the client's/guardian's active mandate), checks of the bank
+' accounts (IBAN/BIC) and the collection date, SEPA pain.008.001.02 file (text preview and file saved in the SEPA folder).
 Imports System.Data
 Imports System.IO
 Imports System.Text
 Imports System.Xml
 Imports Faturacao.ExternalServices.Domain
 Imports Faturacao.DBASE.Models
-' (Faturacao.DBASE não é importado: o módulo Bd de lá também tem Q e X.)
+' (Faturacao.DBASE is not imported: its Bd module also has Q and X.)
 Imports Faturacao.Servicos
 
 Namespace Services
@@ -15,13 +15,13 @@ Namespace Services
     Partial Public Class FaturacaoService
 
         Friend Const PastaSEPA As String = "FICHEIROS_SEPA"
-        ''' <summary>Dias mínimos entre o envio do ficheiro e a data de cobrança.</summary>
+        ''' <summary>Minimum days between sending the file and the collection date.</summary>
         Friend Const DiasMinimosCobranca As Integer = 10
         Friend Const NamespacePain008 As String = "urn:iso:std:iso:20022:tech:xsd:pain.008.001.02"
 
 #Region "IBAN e BIC"
 
-        ''' <summary>IBAN válido: país, dígitos de controlo e o resto 1 na divisão por 97 (ISO 13616).</summary>
+        ''' <summary>Valid IBAN: country, check digits and remainder 1 when divided by 97 (ISO 13616).</summary>
         Public Shared Function IBANValido(iban As String) As Boolean
             If String.IsNullOrWhiteSpace(iban) Then Return False
             Dim s = iban.Replace(" ", "").ToUpper()
@@ -45,7 +45,7 @@ Namespace Services
             Return resto = 1
         End Function
 
-        ''' <summary>BIC/SWIFT válido: 8 ou 11 carateres (banco 4 letras, país 2 letras, localização 2, agência 3).</summary>
+        ''' <summary>Valid BIC/SWIFT: 8 or 11 characters (bank 4 letters, country 2 letters, location 2, branch 3).</summary>
         Public Shared Function BICValido(bic As String) As Boolean
             If String.IsNullOrWhiteSpace(bic) Then Return False
             Dim s = bic.Trim().ToUpper()
@@ -56,13 +56,13 @@ Namespace Services
 
 #Region "Mandatos"
 
-        ''' <summary>Mandatos ativos por NIF (API.V2.MandatosCliente).</summary>
+        ''' <summary>Active mandates by NIF (API.V2.MandatosCliente).</summary>
         Private Shared Function MandatosAtivosPorNif(cnn As String) As IDictionary
             Dim api As Object = New API.V2.MandatosCliente(cnn)
             Return TryCast(api.GetDcNifsAtivos(), IDictionary)
         End Function
 
-        ''' <summary>Todos os mandatos (API.V2.MandatosCliente), indexados pelo id e pela referência do mandato.</summary>
+        ''' <summary>All mandates (API.V2.MandatosCliente), indexed by id and by mandate reference.</summary>
         Private Shared Function MandatosPorId(cnn As String) As IDictionary
             Dim api As Object = New API.V2.MandatosCliente(cnn)
             Dim origem = TryCast(api.GetDcIdStrMandato(), IDictionary)
@@ -93,7 +93,7 @@ Namespace Services
 
 #Region "Remessa"
 
-        ''' <summary>Confirma que cada NIF tem um mandato ativo com IBAN e BIC válidos; devolve os erros encontrados.</summary>
+        ''' <summary>Checks that each NIF has an active mandate with a valid IBAN and BIC. Returns the errors found.</summary>
         Public Function ValidaContasBancarias(ListaNIFs As List(Of String), CnnStr As String) As List(Of String)
             Dim erros As New List(Of String)
             Dim mandatos = MandatosAtivosPorNif(CnnStr)
@@ -111,9 +111,9 @@ Namespace Services
             Return erros
         End Function
 
-        ''' <summary>Remessa bancária com uma linha por documento a cobrar (com o mandato ativo do responsável ou do cliente).
-        ''' A data de cobrança é o vencimento mais tardio dos documentos, e no mínimo daqui a 10 dias (o ficheiro SEPA
-        ''' tem de ser enviado ao banco entre 14 e 10 dias antes da cobrança).</summary>
+        ''' <summary>Bank collection with one line per document to collect (with the guardian's or client's active mandate).
+        ''' The collection date is the documents' latest due date, and at least 10 days from now (the SEPA file
+        ''' must reach the bank between 14 and 10 days before the collection).</summary>
         Public Function CriaRemessaComBaseDocumentos(Documentos As List(Of Documento), Ano As Integer, CnnStr As String,
                                                      Optional DadosAcesso As Object = Nothing) As RemessaBancaria
             Dim rem_ As New RemessaBancaria()
@@ -161,8 +161,8 @@ Namespace Services
             Return rem_
         End Function
 
-        ''' <summary>Valida a data de cobrança da remessa: tem de ser pelo menos 2 dias depois de hoje e não pode ser anterior ao vencimento dos documentos,
-        ''' e cada linha tem de ter mandato. Os documentos com erro vão para <paramref name="DocsInvalidos"/>.</summary>
+        ''' <summary>Checks the collection date: at least 2 days after today and not before the documents' due date,
+        ''' and every line must have a mandate. Documents with errors go to <paramref name="DocsInvalidos"/>.</summary>
         Public Function ValidaDataCobranca(Remessa As RemessaBancaria, CnnStr As String, DocsInvalidos As List(Of String)) As List(Of String)
             Dim erros As New List(Of String)
             If Remessa Is Nothing Then Return erros
@@ -203,7 +203,7 @@ Namespace Services
 
 #Region "Ficheiro SEPA"
 
-        ''' <summary>Texto SEPA: só os carateres do conjunto latino básico permitido, sem acentos, no máximo <paramref name="max"/>.</summary>
+        ''' <summary>SEPA text: only the allowed basic Latin characters, no accents, at most <paramref name="max"/>.</summary>
         Friend Shared Function TextoSEPA(texto As String, max As Integer) As String
             If texto Is Nothing Then Return ""
             Dim norm = texto.Normalize(NormalizationForm.FormD)
@@ -223,13 +223,13 @@ Namespace Services
             Return Math.Round(v, 2).ToString("0.00", Globalization.CultureInfo.InvariantCulture)
         End Function
 
-        ''' <summary>Identificação da mensagem: NIF da escola + data/hora (máx. 35 carateres).</summary>
+        ''' <summary>Message identification: the school's NIF + date/time (at most 35 characters).</summary>
         Private Shared Function NovoMsgId(nifEscola As String, remessa As RemessaBancaria) As String
             Dim s = "DD" & If(nifEscola, "") & Date.Now.ToString("yyyyMMddHHmmss") & "-" & remessa.Id
             Return TextoSEPA(s, 35)
         End Function
 
-        ''' <summary>XML pain.008.001.02 da remessa (um bloco PmtInf por tipo de sequência FRST/RCUR).</summary>
+        ''' <summary>pain.008.001.02 XML of the collection (one PmtInf block per sequence type FRST/RCUR).</summary>
         Friend Function GeraXmlSepa(Remessa As RemessaBancaria, CnnStr As String, NifEscola As String, ByRef MsgId As String) As String
             Dim credor As Object = New API.V2.DadosDoCredor(CnnStr).Get(1)
             Dim nomeCredor = TextoSEPA(LeTexto(credor, "NomeCredor"), 70)
@@ -325,13 +325,13 @@ Namespace Services
             Return e
         End Function
 
-        ''' <summary>XML SEPA da remessa, sem gravar (para validar antes de criar a cobrança).</summary>
+        ''' <summary>SEPA XML of the collection, not saved (to check before creating the collection).</summary>
         Public Function GerarSepaXMLCobrancaPrevisao(Remessa As RemessaBancaria, CnnStr As String, Optional NifEscola As String = "") As String
             Dim msgId As String = ""
             Return GeraXmlSepa(Remessa, CnnStr, NifEscola, msgId)
         End Function
 
-        ''' <summary>Cria (se preciso) a pasta dos ficheiros SEPA debaixo do caminho indicado.</summary>
+        ''' <summary>Creates (if needed) the SEPA files folder under the given path.</summary>
         Public Function CriaCaminhoSEPA(CaminhoBase As String) As Boolean
             Try
                 If String.IsNullOrWhiteSpace(CaminhoBase) Then Return False
@@ -343,7 +343,7 @@ Namespace Services
             End Try
         End Function
 
-        ''' <summary>Gera e grava o ficheiro SEPA da remessa na pasta SEPA; regista-o e devolve os seus dados (MsgId, nome, caminho).</summary>
+        ''' <summary>Generates and saves the collection's SEPA file in the SEPA folder, logs it and returns its data (MsgId, name, path).</summary>
         Public Function GerarSepaCobranca(Remessa As RemessaBancaria, CaminhoBase As String, CnnStr As String, NifEscola As String) As DBASE.Services.Agendas.FicheiroSEPA
             Dim msgId As String = ""
             Dim xml = GeraXmlSepa(Remessa, CnnStr, NifEscola, msgId)
@@ -353,7 +353,7 @@ Namespace Services
             File.WriteAllText(caminho, xml, New UTF8Encoding(False))
             Dim idFicheiro = CInt(BaseDados.Escalar(CnnStr, "INSERT INTO ficheiros_sepa_gerados (id_remessa, msg_id, nome_ficheiro, caminho, xml, nif_escola) " &
                                                   "VALUES (@p0, @p1, @p2, @p3, @p4, @p5) RETURNING id", Remessa.Id, msgId, nome, caminho, xml, If(NifEscola, "")))
-            ' A remessa gravada fica a apontar para o seu ficheiro (API.V2.RemessasBanco).
+            ' The saved collection points to its file (API.V2.RemessasBanco).
             If Remessa.Id > 0 Then
                 Remessa.IdFicheiro = idFicheiro
                 Dim tipoRem = GetType(FaturacaoService).Assembly.GetType("Faturacao.API.V2.RemessasBanco", False, True)

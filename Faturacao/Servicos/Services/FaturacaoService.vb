@@ -1,9 +1,9 @@
-' Back end do produto (substitui a biblioteca Faturacao): Faturacao.Services.FaturacaoService.
-' Regras de faturação das agendas: documentos a emitir a partir das linhas de agenda (agrupados por responsável
-' ou um por linha), notas de crédito das linhas com nota de crédito prevista, agrupamento por cliente/tipo/série,
-' séries por defeito, linhas e histórico dos documentos do programa de faturação, conta corrente, mapas e estatísticas.
-' A emissão propriamente dita é feita pelo programa de faturação (WebServiceFaturacao.*); os documentos daqui são os
-' documentos a emitir. A parte das cobranças SEPA está em FaturacaoService.Sepa.vb.
+' The product's back end (replaces the Faturacao library): Faturacao.Services.FaturacaoService.
+' Invoicing rules of the agendas: documents to issue from the agenda lines (grouped by guardian
+' or one per line), credit notes of lines with a planned credit note, grouping by client/type/series,
+' default series, lines and history of the invoicing program's documents, current account, maps and statistics.
+' The issuing itself is done by the invoicing program (WebServiceFaturacao.*); the documents here are the
+' documents to issue. The SEPA collections part is in FaturacaoService.Sepa.vb.
 Imports System.Data
 Imports Faturacao.ExternalServices
 Imports Faturacao.ExternalServices.Domain
@@ -16,7 +16,7 @@ Imports Faturacao.Servicos
 
 Namespace Services
 
-    ''' <summary>Filtro de documentos passado às consultas do programa de faturação.</summary>
+    ''' <summary>Document filter passed to the invoicing program's queries.</summary>
     Friend Class FiltroDocumentos
         Public Property LstIdsDoc As List(Of String)
         Public Property LstEntidades As List(Of String)
@@ -38,22 +38,22 @@ Namespace Services
             End Try
         End Function
 
-        ''' <summary>A escola fatura com o Inovar + SIGE (configuração ProgramaFaturacao = INOVAR_SIGE).</summary>
+        ''' <summary>The school invoices with Inovar + SIGE (setting ProgramaFaturacao = INOVAR_SIGE).</summary>
         Public Shared Function UsaInovarSIGE(nifEscola As String) As Boolean
             Return ProgramaFaturacao() = "INOVAR_SIGE"
         End Function
 
-        ''' <summary>A escola fatura com o Inovar + SAGE (configuração ProgramaFaturacao = INOVAR_SAGE).</summary>
+        ''' <summary>The school invoices with Inovar + SAGE (setting ProgramaFaturacao = INOVAR_SAGE).</summary>
         Public Shared Function UsaInovar_SAGE(nifEscola As String) As Boolean
             Return ProgramaFaturacao() = "INOVAR_SAGE"
         End Function
 
-        ''' <summary>A escola fatura com o Dalrabex (configuração ProgramaFaturacao = DALRABEX).</summary>
+        ''' <summary>The school invoices with Dalrabex (setting ProgramaFaturacao = DALRABEX).</summary>
         Public Shared Function UsaDalraBex(nifEscola As String) As Boolean
             Return ProgramaFaturacao() = "DALRABEX"
         End Function
 
-        ''' <summary>NIFs das escolas de Angola que faturam com o SIGE (configuração NifsSIGEAngola, separados por vírgulas).</summary>
+        ''' <summary>NIFs of the Angolan schools that invoice with SIGE (setting NifsSIGEAngola, comma-separated).</summary>
         Public Shared ReadOnly Property hClientesSIGE_Angola As HashSet(Of String)
             Get
                 Dim h As New HashSet(Of String)
@@ -74,7 +74,7 @@ Namespace Services
 
 #Region "Documentos a emitir a partir das agendas"
 
-        ''' <summary>Cliente do documento de uma linha: o responsável da linha (salvo se fatura em nome do aluno), senão o aluno.</summary>
+        ''' <summary>Client of a line's document: the line's guardian (unless invoicing in the student's name), else the student.</summary>
         Private Shared Function ClienteDaLinha(linha As LinhaAgenda, clienteAluno As DadosCliente, dcResponsaveis As IDictionary,
                                                usaNumProcCodCliente As Boolean, ByRef resp As Object) As DadosCliente
             resp = Nothing
@@ -105,8 +105,8 @@ Namespace Services
             Return c
         End Function
 
-        ''' <summary>Linha do documento a partir da linha de agenda: o total da linha fica igual ao valor da agenda
-        ''' (com desconto e IVA), com o preço unitário sem IVA e sem desconto.</summary>
+        ''' <summary>Document line from the agenda line: the line total equals the agenda amount
+        ''' (with discount and VAT), with the unit price before VAT and discount.</summary>
         Friend Shared Function LinhaDocumento(linha As LinhaAgenda, dcProdutos As IDictionary, isAngola As Boolean) As LinhasDocumento
             Dim qtd As Double = If(linha.Quantidade > 0, linha.Quantidade, 1)
             Dim desconto As Double = linha.Desconto
@@ -167,16 +167,16 @@ Namespace Services
             Else
                 doc.DescricaoDoc &= "; " & linha.Descricao
             End If
-            ' O vencimento é a data de faturação esperada mais tardia das linhas.
+            ' The due date is the lines' latest expected invoicing date.
             If linha.DataFaturacaoEsperada > doc.DataVencimento Then doc.DataVencimento = linha.DataFaturacaoEsperada
         End Sub
 
-        ''' <summary>Linhas da agenda que ainda não foram faturadas e têm valor.</summary>
+        ''' <summary>Agenda lines not yet invoiced that have an amount.</summary>
         Private Shared Function LinhasAFaturar(lista As List(Of LinhaAgenda)) As List(Of LinhaAgenda)
             Return If(lista, New List(Of LinhaAgenda)).Where(Function(l) l IsNot Nothing AndAlso String.IsNullOrEmpty(l.IDdoc) AndAlso Not l.PlanoRemovido).ToList()
         End Function
 
-        ''' <summary>Um documento por cliente (responsável ou aluno) com todas as linhas da agenda desse cliente.</summary>
+        ''' <summary>One document per client (guardian or student) with all of that client's agenda lines.</summary>
         Public Function GeraListaDocumentosAgendaAgrupado(IdAgenda As Integer, Ano As Integer, Cliente As DadosCliente, TipoDoc As String,
                                                           DataDoc As Date, DataVencimento As Date, DcProdutos As IDictionary, DcResponsaveis As IDictionary,
                                                           LstLinhasAgenda As List(Of LinhaAgenda), UsaNumProcCodCliente As Boolean, CnnStr As String,
@@ -196,7 +196,7 @@ Namespace Services
             Return docs.Values.ToList()
         End Function
 
-        ''' <summary>Um documento por cada linha da agenda.</summary>
+        ''' <summary>One document per agenda line.</summary>
         Public Function GeraListaDocumentosAgendaIndividual(IdAgenda As Integer, Ano As Integer, Cliente As DadosCliente, TipoDoc As String,
                                                             DataDoc As Date, DataVencimento As Date, DcProdutos As IDictionary, DcResponsaveis As IDictionary,
                                                             LstLinhasAgenda As List(Of LinhaAgenda), UsaNumProcCodCliente As Boolean, CnnStr As String,
@@ -212,7 +212,7 @@ Namespace Services
             Return docs
         End Function
 
-        ''' <summary>Junta num só os documentos do mesmo cliente, tipo de documento e série (linhas e totais somados).</summary>
+        ''' <summary>Merges the documents of the same client, document type and series into one (lines and totals added).</summary>
         Public Function AgrupaDocumentosPorClienteTipoSerie(Documentos As List(Of Documento)) As List(Of Documento)
             Dim res As New List(Of Documento)
             If Documentos Is Nothing Then Return res
@@ -236,8 +236,8 @@ Namespace Services
             Return res
         End Function
 
-        ''' <summary>Notas de crédito das linhas faturadas com nota de crédito prevista até à data indicada
-        ''' (valor da nota de crédito da linha; abatem ao documento da linha).</summary>
+        ''' <summary>Credit notes of the invoiced lines with a planned credit note up to the given date
+        ''' (the line's credit note amount, deducted from the line's document).</summary>
         Public Function GeraListaNotasDeCredito(DataNotaCredito As Date, LstAgendas As List(Of Agenda), CnnStr As String,
                                                 IsMocambique As Boolean, TipoDocNC As String) As List(Of Documento)
             Dim res As New List(Of Documento)
@@ -247,7 +247,7 @@ Namespace Services
             If svc Is Nothing Then Return res
             Dim dcLinhas = TryCast(svc.GetDicIdAgendaLinhasAgenda(ids), IDictionary)
             If dcLinhas Is Nothing Then Return res
-            ' Documentos de origem: cliente e série para a nota de crédito.
+            ' Source documents: client and series for the credit note.
             Dim todas = (From k In dcLinhas.Keys, l In CType(dcLinhas(k), IEnumerable).Cast(Of LinhaAgenda)() Select l).ToList()
             Dim idsOrigem = todas.Where(Function(l) Not String.IsNullOrEmpty(l.IDdoc)).Select(Function(l) l.IDdoc).Distinct().ToArray()
             Dim origem As New Dictionary(Of String, DataRow)
@@ -291,8 +291,8 @@ Namespace Services
             Return res
         End Function
 
-        ''' <summary>Dá a cada documento a emitir o seu GUID (DocGuid) e marca as linhas de agenda do documento com esse GUID
-        ''' (LinhaGuid), para que, depois de emitido, o documento se ligue às suas linhas.</summary>
+        ''' <summary>Gives each document to issue its GUID (DocGuid) and marks the document's agenda lines with that GUID
+        ''' (LinhaGuid), so that once issued the document links to its lines.</summary>
         Public Sub AtribuirGuidsDocumentosLinhaAgenda(Documentos As List(Of Documento), DadosAcesso As Object)
             For Each doc In If(Documentos, New List(Of Documento))
                 If doc Is Nothing Then Continue For
@@ -306,7 +306,7 @@ Namespace Services
             Next
         End Sub
 
-        ''' <summary>Série por defeito do tipo de documento: a série ativa e válida hoje (a do ano corrente primeiro).</summary>
+        ''' <summary>Default series of the document type: the active series valid today (the current year's first).</summary>
         Public Function GetSeriePorDefeito(DadosAcesso As Object, TipoDoc As String) As String
             Dim v = BaseDados.Escalar(CnnPorDefeito(),
                             "SELECT serie FROM ws_series WHERE tipo_doc = @p0 AND NOT inativa AND current_date BETWEEN data_inicial AND data_final " &
@@ -351,24 +351,24 @@ Namespace Services
         Private Const SqlLinhas As String = "SELECT l.*, d.tipo_doc, d.serie, d.numero, d.cod_entidade, d.nif FROM ws_linhas_documento l " &
                                             "JOIN ws_documentos d ON d.id_doc = l.id_doc "
 
-        ''' <summary>Linhas dos documentos com data entre as datas indicadas, por id do documento.</summary>
+        ''' <summary>Lines of the documents dated between the given dates, by document id.</summary>
         Public Function GetDcIdDocLinhasDocumento(DataInicio As Date, DataFim As Date, CnnStr As String) As Dictionary(Of String, List(Of LinhaPendentes))
             Return AgrupaLinhas(BaseDados.Q(CnnStr, SqlLinhas & "WHERE d.data_doc BETWEEN @p0 AND @p1 ORDER BY l.id_doc, l.num_linha", DataInicio.Date, DataFim.Date))
         End Function
 
-        ''' <summary>Linhas dos documentos indicados, por id do documento.</summary>
+        ''' <summary>Lines of the given documents, by document id.</summary>
         Public Function GetDcIdDocLinhasDocumento(DadosAcesso As Object, LstIdsDoc As List(Of String)) As Dictionary(Of String, List(Of LinhaPendentes))
             Dim ids = If(LstIdsDoc, New List(Of String)).Where(Function(x) Not String.IsNullOrEmpty(x)).Distinct().ToArray()
             If ids.Length = 0 Then Return New Dictionary(Of String, List(Of LinhaPendentes))
             Return AgrupaLinhas(BaseDados.Q(CnnPorDefeito(), SqlLinhas & "WHERE d.id_doc = ANY(@p0) ORDER BY l.id_doc, l.num_linha", ids))
         End Function
 
-        ''' <summary>Linhas dos documentos com valor pendente, por id do documento.</summary>
+        ''' <summary>Lines of the documents with a pending amount, by document id.</summary>
         Public Function GetDcIdDocLinhasPendendentes(CnnStr As String) As Dictionary(Of String, List(Of LinhaPendentes))
             Return AgrupaLinhas(BaseDados.Q(CnnStr, SqlLinhas & "WHERE d.valor_pendente > 0 AND NOT d.anulado ORDER BY l.id_doc, l.num_linha"))
         End Function
 
-        ''' <summary>Descrição das linhas (separadas por mudança de linha) de cada documento pendente do cliente (NIF ou código).</summary>
+        ''' <summary>Description of the lines (one per text line) of each pending document of the client (NIF or code).</summary>
         Public Function GetDcIdDocDescricaoLinhasPendendentes(CnnStr As String, Nif As String) As Dictionary(Of String, String)
             Dim dic As New Dictionary(Of String, String)
             For Each par In AgrupaLinhas(BaseDados.Q(CnnStr, SqlLinhas & "WHERE d.valor_pendente > 0 AND NOT d.anulado AND (d.nif = @p0 OR d.cod_entidade = @p0) " &
@@ -378,7 +378,7 @@ Namespace Services
             Return dic
         End Function
 
-        ''' <summary>Liquidações (linhas dos recibos) de cada documento liquidado, por id do documento.</summary>
+        ''' <summary>Settlements (receipt lines) of each settled document, by document id.</summary>
         Public Function GetDcIdDocLinhasLiquidacao(CnnStr As String) As Dictionary(Of String, List(Of LinhasLiquidacao))
             Dim dic As New Dictionary(Of String, List(Of LinhasLiquidacao))
             Dim dt = BaseDados.Q(CnnStr, "SELECT l.*, r.tipo_doc AS tipo_recibo, r.serie AS serie_recibo, r.numero AS numero_recibo, r.data_doc AS data_recibo, r.modo_pag " &
@@ -403,7 +403,7 @@ Namespace Services
             Return dic
         End Function
 
-        ''' <summary>Histórico dos documentos do filtro, por id do documento.</summary>
+        ''' <summary>History of the filter's documents, by document id.</summary>
         Public Function GetDicIdDocDocumentosHistorico(CnnStr As String, Filtro As Object) As Dictionary(Of String, DocumentosHistorico)
             Dim dic As New Dictionary(Of String, DocumentosHistorico)
             For Each d In ConsultasDocumentos.Historico(Filtro)
@@ -413,7 +413,7 @@ Namespace Services
             Return dic
         End Function
 
-        ''' <summary>Documentos do programa de faturação do ano letivo que não estão associados a nenhuma linha de agenda.</summary>
+        ''' <summary>The invoicing program's documents of the school year that are linked to no agenda line.</summary>
         Public Function GetDocsPrimaveraNaoPresentesAgenda(CnnStr As String, AnoLetivo As Integer, NIFEscola As String) As List(Of DocumentosHistorico)
             Dim inicio = New Date(If(AnoLetivo > 1900, AnoLetivo, Date.Today.Year), 9, 1)
             If AnoLetivo <= 1900 Then inicio = inicio.AddYears(If(Date.Today.Month >= 9, 0, -1))
@@ -430,7 +430,7 @@ Namespace Services
             Return ConsultasDocumentos.Historico(New FiltroDocumentos With {.LstIdsDoc = ids})
         End Function
 
-        ''' <summary>Documentos de venda cujo total não é a soma das linhas (documentos inválidos).</summary>
+        ''' <summary>Sales documents whose total is not the sum of their lines (invalid documents).</summary>
         Public Function GetDocumentosVendaInvalidos(CnnStr As String) As List(Of Documento)
             Dim res As New List(Of Documento)
             Dim dt = BaseDados.Q(CnnStr, "SELECT d.* FROM ws_documentos d WHERE d.natureza = 'D' AND NOT d.anulado AND " &
@@ -442,7 +442,7 @@ Namespace Services
             Return res
         End Function
 
-        ''' <summary>Corrige os documentos indicados: total a partir das linhas e pendente = total - liquidado.</summary>
+        ''' <summary>Fixes the given documents: total from the lines, and pending = total - settled.</summary>
         Public Sub AtualizaDocumentosVendaInvalidos(CnnStr As String, LstIds As List(Of String))
             Dim ids = If(LstIds, New List(Of String)).Where(Function(x) Not String.IsNullOrEmpty(x)).Distinct().ToArray()
             If ids.Length = 0 Then Exit Sub
@@ -457,7 +457,7 @@ Namespace Services
                       "AND (SELECT t.conta_corrente FROM ws_tipos_doc t WHERE t.tipo_doc = d.tipo_doc)", ids)
         End Sub
 
-        ''' <summary>O cliente de uma linha de ws_documentos.</summary>
+        ''' <summary>The client of a ws_documentos row.</summary>
         Private Shared Function ClienteDeLinha(r As DataRow) As DadosCliente
             Dim cli = Novo(Of DadosCliente)()
             cli.Nif = Val(r, "nif", "")
@@ -498,7 +498,7 @@ Namespace Services
             Return d
         End Function
 
-        ''' <summary>Dos documentos indicados, os que são multas (documentos de multa registados em documentosmulta).</summary>
+        ''' <summary>Of the given documents, those that are fines (fine documents recorded in documentosmulta).</summary>
         Public Function GetIdsDocumentosMultas(DadosAcesso As Object, LstIdsDoc As List(Of String)) As HashSet(Of String)
             Dim res As New HashSet(Of String)
             Dim ids = If(LstIdsDoc, New List(Of String)).Where(Function(x) Not String.IsNullOrEmpty(x)).Distinct().ToArray()
@@ -513,7 +513,7 @@ Namespace Services
 
 #Region "E-mails"
 
-        ''' <summary>Envios de e-mail registados por id de documento: número de envios e erros.</summary>
+        ''' <summary>Logged e-mail sends by document id: number of sends and errors.</summary>
         Public Function GetDicIdDocDetalhesEnvioEmail() As Dictionary(Of String, DetalhesEnvioDocEmail)
             Dim dic As New Dictionary(Of String, DetalhesEnvioDocEmail)
             For Each envio In New Logs.LogsService().ReadAllEnvioDeEmail
@@ -538,7 +538,7 @@ Namespace Services
             Return dic
         End Function
 
-        ''' <summary>Ids dos documentos que já foram enviados com sucesso (em algum dos envios indicados).</summary>
+        ''' <summary>Ids of the documents already sent successfully (in any of the given sends).</summary>
         Public Function GetIdDocEnviadosComSucessoEmail(Envios As List(Of EnvioDeEmail)) As HashSet(Of String)
             Dim res As New HashSet(Of String)
             For Each e In If(Envios, New List(Of EnvioDeEmail))
@@ -555,7 +555,7 @@ Namespace Services
 
 #Region "Pré-inscrições"
 
-        ''' <summary>Marca como paga a pré-inscrição da referência Multibanco e devolve o documento associado à referência.</summary>
+        ''' <summary>Marks the pre-enrolment of the Multibanco reference as paid and returns the document linked to the reference.</summary>
         Public Function AtualizaPreInscricaoPaga(CnnStr As String, Referencia As String) As APIAlunosResponse(Of Documento)
             Dim resp = Novo(Of APIAlunosResponse(Of Documento))()
             Dim r = BaseDados.Q(CnnStr, "SELECT id_doc FROM ws_referencias_mb WHERE referencia = @p0 AND NOT cancelada ORDER BY id DESC LIMIT 1", If(Referencia, ""))

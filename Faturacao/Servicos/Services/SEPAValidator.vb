@@ -1,8 +1,8 @@
-' Back end do produto (substitui a biblioteca Faturacao): Faturacao.Services.SEPAValidator.
-' Valida um ficheiro SEPA de débitos diretos (pain.008.001.02) campo a campo: estrutura, identificações, número de
-' transações e somas de controlo, datas, montantes, IBAN/BIC, mandatos e carateres permitidos.
-' O resultado vai no evento MostraResultados (sender = texto dos erros separados por mudança de linha; "" sem erros;
-' Nothing se não foi possível validar).
+' The product's back end (replaces the Faturacao library): Faturacao.Services.SEPAValidator.
+' Checks a SEPA direct-debit file (pain.008.001.02) field by field: structure, identifications, number of
+' transactions and control sums, dates, amounts, IBAN/BIC, mandates and allowed characters.
+' The result comes in the MostraResultados event (sender = the errors' text, one per line; "" with no errors;
+' Nothing if it could not be checked).
 Imports System.Globalization
 Imports System.IO
 Imports System.Xml
@@ -13,7 +13,7 @@ Namespace Services
 
         Public Event MostraResultados(sender As Object, e As EventArgs)
 
-        ''' <summary>Valida o ficheiro SEPA no caminho indicado.</summary>
+        ''' <summary>Checks the SEPA file at the given path.</summary>
         Public Sub ValidarSEPA(Ficheiro As String)
             If String.IsNullOrEmpty(Ficheiro) OrElse Not File.Exists(Ficheiro) Then
                 RaiseEvent MostraResultados(Nothing, EventArgs.Empty)
@@ -22,7 +22,7 @@ Namespace Services
             ValidarSEPA_XML(File.ReadAllText(Ficheiro))
         End Sub
 
-        ''' <summary>Valida o texto XML SEPA.</summary>
+        ''' <summary>Checks the SEPA XML text.</summary>
         Public Sub ValidarSEPA_XML(Xml As String)
             Dim resultado As String
             Try
@@ -33,7 +33,7 @@ Namespace Services
             RaiseEvent MostraResultados(resultado, EventArgs.Empty)
         End Sub
 
-        ''' <summary>Lista dos erros encontrados no XML (vazia quando é válido).</summary>
+        ''' <summary>List of the errors found in the XML (empty when it is valid).</summary>
         Public Shared Function Valida(Xml As String) As List(Of String)
             Dim erros As New List(Of String)
             If String.IsNullOrWhiteSpace(Xml) Then

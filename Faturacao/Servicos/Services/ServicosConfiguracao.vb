@@ -1,12 +1,12 @@
-' Back end do produto (substitui a biblioteca Faturacao): serviços de configuração de Faturacao.Services —
-' ConfiguracoesGeraisService, IvaService, FamiliasService, PermissoesService e MultasServices.
+' The product's back end (replaces the Faturacao library): configuration services of Faturacao.Services:
+' ConfiguracoesGeraisService, IvaService, FamiliasService, PermissoesService and MultasServices.
 Imports System.Data
 Imports Faturacao.ExternalServices.Domain
 Imports Faturacao.Servicos
 
 Namespace Services
 
-    ''' <summary>Configurações gerais da faturação (um registo na tabela configuracoes_gerais, guardado em JSON).</summary>
+    ''' <summary>General invoicing settings (one record in table configuracoes_gerais, stored as JSON).</summary>
     Public Class ConfiguracoesGeraisService
 
         Protected ReadOnly _cnn As String
@@ -36,7 +36,7 @@ Namespace Services
 
     End Class
 
-    ''' <summary>Códigos e taxas de IVA (tabela taxas_iva).</summary>
+    ''' <summary>VAT codes and rates (table taxas_iva).</summary>
     Public Class IvaService
 
         Public Function GetListaTaxaIva(cnn As String) As List(Of CodigosIVA)
@@ -55,7 +55,7 @@ Namespace Services
             Return lista
         End Function
 
-        ''' <summary>Taxas distintas: ID = taxa, Descricao = "23%".</summary>
+        ''' <summary>Distinct rates: ID = rate, Descricao = "23%".</summary>
         Public Function GetDTTaxasIva(cnn As String) As DataTable
             Dim dt As New DataTable()
             dt.Columns.Add("ID", GetType(Integer))
@@ -67,7 +67,7 @@ Namespace Services
             Return dt
         End Function
 
-        ''' <summary>Códigos de IVA: ID = código, Descricao = descrição do código.</summary>
+        ''' <summary>VAT codes: ID = code, Descricao = the code's description.</summary>
         Public Function GetDTCodigoTaxasIva(lista As List(Of CodigosIVA)) As DataTable
             Dim dt As New DataTable()
             dt.Columns.Add("ID", GetType(String))
@@ -79,7 +79,7 @@ Namespace Services
             Return dt
         End Function
 
-        ''' <summary>Motivos de isenção dos códigos isentos: ID = código do motivo, Descricao = motivo.</summary>
+        ''' <summary>Exemption reasons of the exempt codes: ID = reason code, Descricao = reason.</summary>
         Public Function GetDTMotivosIsencaoIva(lista As List(Of CodigosIVA)) As DataTable
             Dim dt As New DataTable()
             dt.Columns.Add("ID", GetType(String))
@@ -97,8 +97,8 @@ Namespace Services
 
     End Class
 
-    ''' <summary>Famílias (tabela familias) e subfamílias (subfamilias) dos produtos.
-    ''' As gravações devolvem o texto do erro ("" quando correm bem).</summary>
+    ''' <summary>Product families (table familias) and subfamilies (subfamilias).
+    ''' Saves return the error text ("" when they succeed).</summary>
     Public Class FamiliasService
 
         Private ReadOnly _cnn As String
@@ -130,7 +130,7 @@ Namespace Services
             Return lista
         End Function
 
-        ''' <summary>Famílias para uma lista: ID = código, Descricao = descrição.</summary>
+        ''' <summary>Families for a list: ID = code, Descricao = description.</summary>
         Public Function GetDTFamilia() As DataTable
             Dim dt As New DataTable()
             dt.Columns.Add("ID", GetType(String))
@@ -184,7 +184,7 @@ Namespace Services
             End Try
         End Function
 
-        ''' <summary>Apaga a família (e as suas subfamílias) se nenhum artigo a usar.</summary>
+        ''' <summary>Deletes the family (and its subfamilies) if no product uses it.</summary>
         Public Function ApagarFamilia(familia As Familias) As String
             Dim cod = LeTexto(familia, "Familia")
             Dim usados As Integer = 0
@@ -206,7 +206,7 @@ Namespace Services
 
     End Class
 
-    ''' <summary>Pessoal (tabela utilizadores da ligação de utilizadores) e as suas permissões por funcionalidade.</summary>
+    ''' <summary>Staff (table utilizadores of the users connection) and their permissions per feature.</summary>
     Public Class PermissoesService
 
         Private ReadOnly _cnn As String
@@ -217,7 +217,7 @@ Namespace Services
             _cnnUtilizadores = cnnUtilizadores
         End Sub
 
-        ''' <summary>Funcionalidades com permissão configurável (os nomes do enumerado TipoFuncionalidade).</summary>
+        ''' <summary>Features with configurable permission (the names of the TipoFuncionalidade enum).</summary>
         Private Shared Function Funcionalidades() As Array
             Return [Enum].GetValues(GetType(TipoFuncionalidade))
         End Function
@@ -270,13 +270,13 @@ Namespace Services
             Return Monta(idFuncionario, If(nome Is Nothing, "", nome.ToString()), perms.ValorOu(idFuncionario, New Dictionary(Of String, Boolean)))
         End Function
 
-        ''' <summary>Grava as permissões de cada funcionário e devolve a lista do pessoal lida de novo.</summary>
+        ''' <summary>Saves each staff member's permissions and returns the staff list read again.</summary>
         Public Function SetFuncionariosConfiguracoes(lista As List(Of FuncionarioPermissoes)) As List(Of FuncionarioPermissoes)
             For Each f In If(lista, New List(Of FuncionarioPermissoes))
                 Dim id As Integer = CInt(LeDecimal(f, "Id"))
                 If id = 0 Then id = CInt(LeDecimal(f, "IdFuncionario"))
                 If id = 0 Then
-                    ' Sem id no modelo: o funcionário é identificado pelo nome.
+                    ' With no id in the model, the staff member is found by name.
                     Dim v = BaseDados.Escalar(_cnnUtilizadores, "SELECT id FROM utilizadores WHERE nome = @p0 ORDER BY id LIMIT 1", LeTexto(f, "Nome"))
                     If v Is Nothing Then Continue For
                     id = CInt(v)
@@ -290,7 +290,7 @@ Namespace Services
             Return GetAllPessoalConfiguracoes()
         End Function
 
-        ''' <summary>Nomes dos utilizadores pelos ids (id em texto -> nome).</summary>
+        ''' <summary>User names by id (id as text -> name).</summary>
         Public Shared Function GetUtilizadores(ids As IEnumerable(Of String), cnnUtilizadores As String) As Dictionary(Of String, String)
             Return Logs.LogsService.NomesUtilizadores(ids, cnnUtilizadores)
         End Function
@@ -301,7 +301,7 @@ Namespace Services
 
     End Class
 
-    ''' <summary>Configuração das multas por atraso (tabela multas).</summary>
+    ''' <summary>Settings of late-payment fines (table multas).</summary>
     Public Class MultasServices
 
         Private ReadOnly _cnn As String
@@ -335,7 +335,7 @@ Namespace Services
             Return CLng(BaseDados.Escalar(_cnn, "SELECT count(*) FROM multas")) > 0
         End Function
 
-        ''' <summary>Grava a multa: atualiza se já tem id; senão acrescenta-a (ou substitui a do mesmo intervalo de dias).</summary>
+        ''' <summary>Saves the fine: updates it if it has an id, else adds it (or replaces the one with the same day range).</summary>
         Public Sub SaveMulta(multa As Object)
             If multa Is Nothing Then Exit Sub
             Dim id = IdDe(multa)

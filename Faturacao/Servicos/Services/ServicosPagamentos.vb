@@ -1,7 +1,7 @@
-' Back end do produto (substitui a biblioteca Faturacao): Faturacao.Services — pagamentos e serviços externos:
-' DadosMB (pagamento recebido, com o movimento do extrato bancário quando vem de um), PagamentosMBService (pagamentos
-' por referência Multibanco), NotasPagamentoService e SIGEservice (refeições do SIGE).
-' (O ExtratoBancarioService é o do programa de faturação: ExternalServices.WebServiceFaturacao.Clientes.)
+' The product's back end (replaces the Faturacao library): Faturacao.Services, payments and outside services:
+' DadosMB (a payment received, with the bank statement movement when it comes from one), PagamentosMBService (payments
+' by Multibanco reference), NotasPagamentoService and SIGEservice (SIGE meals).
+' (ExtratoBancarioService is the invoicing program's: ExternalServices.WebServiceFaturacao.Clientes.)
 Imports System.Data
 Imports System.Net
 Imports Faturacao.ExternalServices.Domain
@@ -10,7 +10,7 @@ Imports Faturacao.Servicos
 
 Namespace Services
 
-    ''' <summary>Pagamento recebido (Multibanco ou movimento bancário) e o documento que paga.</summary>
+    ''' <summary>Payment received (Multibanco or bank movement) and the document it pays.</summary>
     Public Class DadosMB
         Public Property Referencia As String = ""
         Public Property Valor As String = ""
@@ -24,8 +24,8 @@ Namespace Services
         Public Property DocumentoPrimavera As Documento
         Public Property Extrato As MovimentoExtrato
 
-        ''' <summary>Pagamento de um documento do programa de faturação (para quem recebe o pagamento: Multibanco,
-        ''' extrato bancário): preenche o documento, o cliente e o texto do documento a partir de ws_documentos.</summary>
+        ''' <summary>Payment of an invoicing program document (for whoever receives the payment: Multibanco,
+        ''' bank statement): fills the document, the client and the document's text from ws_documentos.</summary>
         Friend Shared Function DoDocumento(idDoc As String, referencia As String, valor As Decimal, dataPagamento As Date) As DadosMB
             Dim dt = BaseDados.Q(CnnPorDefeito(), "SELECT * FROM ws_documentos WHERE id_doc = @p0", If(idDoc, ""))
             Dim p As DadosMB
@@ -42,7 +42,7 @@ Namespace Services
         End Function
     End Class
 
-    ''' <summary>Movimento de um extrato bancário importado.</summary>
+    ''' <summary>Movement of an imported bank statement.</summary>
     Public Class MovimentoExtrato
         Public Property DataLancamento As Date
         Public Property DataValor As Date?
@@ -55,7 +55,7 @@ Namespace Services
         Public Property Tratado As Boolean
     End Class
 
-    ''' <summary>Pagamentos recebidos por referência Multibanco ainda por converter em recibo.</summary>
+    ''' <summary>Payments received by Multibanco reference not yet turned into a receipt.</summary>
     Public Class PagamentosMBService
 
         Private ReadOnly _acesso As Object
@@ -96,7 +96,7 @@ Namespace Services
 
     End Class
 
-    ''' <summary>Notas de pagamento (documentos de venda marcados como nota de pagamento) e os documentos que pagam.</summary>
+    ''' <summary>Payment notes (sales documents marked as payment notes) and the documents they pay.</summary>
     Public Class NotasPagamentoService
 
         Public Function GetDocumentosIds(LstIds As List(Of String)) As List(Of NotaPagamento)
@@ -151,7 +151,7 @@ Namespace Services
 
     End Class
 
-    ''' <summary>Serviço de refeições do SIGE (endereço SIGE3Url dos dados de acesso).</summary>
+    ''' <summary>SIGE meals service (address SIGE3Url of the access data).</summary>
     Public Class SIGEservice
 
         Private ReadOnly _url As String
@@ -168,7 +168,7 @@ Namespace Services
             End Using
         End Function
 
-        ''' <summary>Agrupamentos (tipos de refeição, ciclos, ...) do SIGE: id -> descrição.</summary>
+        ''' <summary>SIGE groupings (meal types, levels, ...): id -> description.</summary>
         Public Function GetAgrupamentos(Agrupamento As Object) As Dictionary(Of Long, String)
             If String.IsNullOrWhiteSpace(_url) Then Return New Dictionary(Of Long, String)
             Dim json = Pede("api/agrupamentos/" & Uri.EscapeDataString(If(Agrupamento, "").ToString()))
@@ -176,7 +176,7 @@ Namespace Services
             Return If(dic, New Dictionary(Of Long, String))
         End Function
 
-        ''' <summary>Refeições consumidas no mês (dias indicados) por aluno.</summary>
+        ''' <summary>Meals consumed in the month (given days) per student.</summary>
         Public Function GetRefeicoesSIGE(Ano As Integer, Mes As Integer, DiaInicio As Integer, DiaFim As Integer, DadosAcesso As Object) As APIResponse(Of List(Of RefeicoesConsumidas))
             Dim resp = Novo(Of APIResponse(Of List(Of RefeicoesConsumidas)))()
             If String.IsNullOrWhiteSpace(_url) Then
