@@ -1,22 +1,22 @@
-' Tipos de dados do programa: Faturacao.ExternalServices.Domain.AcessoServico, parte que lê o registo de acesso gravado
-' (através de API.V1.AcessoAoServico): e-mail da escola, séries.
+' The program's data types: Faturacao.ExternalServices.Domain.AcessoServico, the part that reads the saved access record
+' (through API.V1.AcessoAoServico): the school's e-mail, series.
 Imports System.Collections.Generic
 
 Namespace ExternalServices.Domain
 
     Partial Public Class AcessoServico
 
-        ''' <summary>Registo de acesso da escola (id 1) gravado na base de dados indicada; Nothing se ainda não existe.</summary>
+        ''' <summary>The school's access record (id 1) saved in the given database; Nothing if it does not exist yet.</summary>
         Public Shared Function Carregar(CnnIdent As String) As AcessoServico
             Return New API.V1.AcessoAoServico(CnnIdent).Get(1)
         End Function
 
-        ''' <summary>Séries dos tipos de documento do programa de faturação.</summary>
+        ''' <summary>Series of the invoicing program's document types.</summary>
         Public Shared Function CarregarSeries(CnnIdent As String) As List(Of SeriesDocs)
             Return New API.V1.AcessoAoServico(CnnIdent).GetListaSeries()
         End Function
 
-        ''' <summary>E-mail da escola guardado no registo de acesso ("" se não há).</summary>
+        ''' <summary>The school's e-mail kept in the access record ("" if none).</summary>
         Public Shared Function GetMail(CnnIdent As String) As String
             Dim Acesso = Carregar(CnnIdent)
             If Acesso Is Nothing Then Return ""
@@ -24,8 +24,8 @@ Namespace ExternalServices.Domain
         End Function
 
         ''' <summary>
-        ''' Confirma o registo de acesso da escola: se ainda não existe, cria-o com os tipos de documento (e de conta corrente) por defeito;
-        ''' se não tem e-mail e o programa da escola entregou um, guarda-o. Devolve o e-mail em uso.
+        ''' Makes sure the school's access record exists: if missing, creates it with the default document (and current-account) types.
+        ''' If it has no e-mail and the school's program handed one over, saves it. Returns the e-mail in use.
         ''' </summary>
         Public Shared Function CheckMail(CnnIdent As String, EmailEscola As String) As String
             Dim Api As New API.V1.AcessoAoServico(CnnIdent)

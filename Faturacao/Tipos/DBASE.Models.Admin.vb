@@ -1,11 +1,11 @@
-' Tipos de dados do programa: Faturacao.DBASE.Models.Admin e Faturacao.DBASE.Enumerados.
-' Só os membros que os ecrãs (src/) usam.
+' The program's data types: Faturacao.DBASE.Models.Admin and Faturacao.DBASE.Enumerados.
+' Only the members the screens (src/) use.
 Imports System.Collections.Generic
 Imports Faturacao.DBASE.Models.Documentos
 
 Namespace DBASE.Models.Admin
 
-    ''' <summary>Recibo guardado com as suas linhas.</summary>
+    ''' <summary>Stored receipt with its lines.</summary>
     Public Class ReciboLinhas
         Public Property Recibo As DocumentoDeLiquidacao
         Public Property Linhas As New List(Of LinhaDocumentoDeLiquidacao)
@@ -15,7 +15,7 @@ End Namespace
 
 Namespace DBASE.Enumerados
 
-    ''' <summary>Valor pendente de um documento.</summary>
+    ''' <summary>Pending amount of a document.</summary>
     Public Class ValorPendente
         Public Property IDDoc As String = ""
         Public Property TotalDocumento As Decimal

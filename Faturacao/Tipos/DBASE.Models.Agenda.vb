@@ -1,12 +1,12 @@
-' Tipos de dados do programa: Faturacao.DBASE.Models.Agenda (a agenda anual de cobranças de um aluno e as suas linhas).
-' Só os membros que os ecrãs (src/) usam.
+' The program's data types: Faturacao.DBASE.Models.Agenda (a student's yearly plan of charges and its lines).
+' Only the members the screens (src/) use.
 Imports System.Collections.Generic
 Imports Faturacao.ExternalServices.Domain
 
 Namespace DBASE.Models.Agenda
 
     ''' <summary>
-    ''' Agenda de um aluno num ano letivo: o plano anual de cobranças, faturado ao NIF indicado.
+    ''' A student's agenda for a school year: the yearly plan of charges, invoiced to the given NIF.
     ''' </summary>
     Public Class Agenda
         Public Property ID As Integer
@@ -14,9 +14,9 @@ Namespace DBASE.Models.Agenda
         Public Property IdAluno As Integer
         Public Property NIF As String = ""
         Public Property NumProcesso As String = ""
-        ''' <summary>Tipo de taxa de desconto aplicada ao aluno (0 = nenhum).</summary>
+        ''' <summary>Discount rate type given to the student (0 = none).</summary>
         Public Property IdDesconto As Integer
-        ''' <summary>Periodicidade das cobranças (mensal, trimestral, ...), como em Utils.PreencheComboPeriodicidade.</summary>
+        ''' <summary>Frequency of the charges (monthly, quarterly, ...), as in Utils.PreencheComboPeriodicidade.</summary>
         Public Property Periodicidade As Integer
 
         Public Sub New()
@@ -31,7 +31,7 @@ Namespace DBASE.Models.Agenda
     End Class
 
     ''' <summary>
-    ''' Linha de agenda com o aluno a que pertence.
+    ''' Agenda line with the student it belongs to.
     ''' </summary>
     Public Class InfoLinhaAgenda
         Public Property IdAluno As Integer
@@ -47,8 +47,8 @@ Namespace DBASE.Models.Agenda
     End Class
 
     ''' <summary>
-    ''' Linha da agenda de um aluno: um produto a faturar numa data, com valor, desconto e IVA,
-    ''' e os documentos (fatura, nota de crédito, nota de débito, pró-forma) que já a referem.
+    ''' A line of a student's agenda: a product to invoice on a date, with amount, discount and VAT,
+    ''' and the documents (invoice, credit note, debit note, pro forma) that already refer to it.
     ''' </summary>
     Public Class LinhaAgenda
         Public Property ID As Integer
@@ -62,29 +62,29 @@ Namespace DBASE.Models.Agenda
         Public Property Iva As Integer
         Public Property DataFaturacaoEsperada As Date
         Public Property DataAplicavel As Date
-        ''' <summary>Valor final da linha (depois do desconto).</summary>
+        ''' <summary>Final amount of the line (after discount).</summary>
         Public Property Valor As Double
-        ''' <summary>Desconto em percentagem.</summary>
+        ''' <summary>Discount as a percentage.</summary>
         Public Property Desconto As Double
-        ''' <summary>Preço sem desconto.</summary>
+        ''' <summary>Price before discount.</summary>
         Public Property PrSD As Double
         Public Property PrecoUnitario As Double
         Public Property Quantidade As Double = 1
         Public Property QuantVariavel As Boolean
         Public Property Isento As Boolean
         Public Property ValorAplicado As Double
-        ''' <summary>Documento (fatura) que faturou a linha; vazio se ainda não foi faturada.</summary>
+        ''' <summary>Document (invoice) that invoiced the line; empty if not invoiced yet.</summary>
         Public Property IDdoc As String = ""
         Public Property DescricaoDocumento As String = ""
         Public Property IdLinha As Integer
-        ' Nota de crédito
+        ' Credit note
         Public Property NC As Boolean
         Public Property DataPrevNC As Date = New Date(1900, 1, 1)
         Public Property IdDocNC As String = ""
         Public Property DescrNC As String = ""
         Public Property ValorNC As Double
         Public Property TxDescontoNC As Double
-        ' Nota de débito
+        ' Debit note
         Public Property IdDocND As String = ""
         Public Property DescrND As String = ""
         Public Property IdDocProForma As String = ""
@@ -93,7 +93,7 @@ Namespace DBASE.Models.Agenda
         Public Property CreatedBy As String = ""
         Public Property Obs As String = ""
 
-        ''' <summary>Igual a IdProduto (nome usado na faturação por produtos).</summary>
+        ''' <summary>Same as IdProduto (the name used when invoicing by product).</summary>
         Public ReadOnly Property IdArtigo As Integer
             Get
                 Return IdProduto
@@ -145,8 +145,8 @@ Namespace DBASE.Models.Agenda
         End Sub
 
         ''' <summary>
-        ''' Cópia da linha. Com ManterIds = False a cópia é uma linha nova: sem ID, sem documento
-        ''' (fatura, nota de crédito/débito, pró-forma) e com um LinhaGuid novo.
+        ''' Copy of the line. With ManterIds = False the copy is a new line: no ID, no document
+        ''' (invoice, credit/debit note, pro forma) and a new LinhaGuid.
         ''' </summary>
         Public Function Clone(ManterIds As Boolean) As LinhaAgenda
             Dim Copia = DirectCast(Me.MemberwiseClone(), LinhaAgenda)
@@ -164,10 +164,10 @@ Namespace DBASE.Models.Agenda
         End Function
 
         ''' <summary>
-        ''' Calcula o valor final de uma linha de quantidade variável: quantidade x preço unitário,
-        ''' menos o desconto (Desconto em percentagem de CemPorCento), arredondando cada passo a 2 casas;
-        ''' o preço sem desconto (PrSD) fica o preço unitário.
-        ''' Exemplo: 3 x 12,50 = 37,50; com 10% de desconto (3,75) fica 33,75.
+        ''' Computes the final amount of a variable-quantity line: quantity x unit price,
+        ''' less the discount (Desconto as a percentage of CemPorCento), rounding each step to 2 places.
+        ''' The price before discount (PrSD) becomes the unit price.
+        ''' Example: 3 x 12,50 = 37,50; with a 10% discount (3,75) it is 33,75.
         ''' </summary>
         Public Sub CalculaValorFinalQuantidadeVariavel(CemPorCento As Integer)
             Dim PrecoTotal As Decimal = Math.Round(CDec(Quantidade) * CDec(PrecoUnitario), 2, MidpointRounding.AwayFromZero)
@@ -180,9 +180,9 @@ Namespace DBASE.Models.Agenda
         End Sub
 
         ''' <summary>
-        ''' Linha de documento (para notas de crédito/débito) a partir desta linha de agenda.
-        ''' Com UsaQuantidades e a linha de quantidade variável, leva quantidade e preço unitário;
-        ''' senão vai com quantidade 1 e o valor da linha.
+        ''' Document line (for credit/debit notes) from this agenda line.
+        ''' With UsaQuantidades and a variable-quantity line, it takes the quantity and unit price;
+        ''' otherwise quantity 1 and the line's amount.
         ''' </summary>
         Public Function ConvertLinhaDocumento(Referencia As String, UsaQuantidades As Boolean) As LinhasDocumento
             Dim Linha As New LinhasDocumento
@@ -205,7 +205,7 @@ Namespace DBASE.Models.Agenda
             Return Linha
         End Function
 
-        ''' <summary>Dias que faltam até à data de faturação esperada (negativo se já passou).</summary>
+        ''' <summary>Days left until the expected invoicing date (negative if it has passed).</summary>
         Public Function DaDiasAteFaturacaoEsperada() As Integer
             Return CInt((DataFaturacaoEsperada.Date - Date.Today).TotalDays)
         End Function

@@ -1,10 +1,10 @@
-' Tipos de dados do programa: Faturacao.DBASE.Models.Cliente (contactos de clientes e e-mails institucionais de alunos).
-' Só os membros que os ecrãs (src/) usam.
+' The program's data types: Faturacao.DBASE.Models.Cliente (clients' contacts and students' institutional e-mails).
+' Only the members the screens (src/) use.
 
 Namespace DBASE.Models.Cliente
 
     ''' <summary>
-    ''' Aluno cujos documentos são enviados para o e-mail institucional (EnvAmbos: também para o e-mail do responsável).
+    ''' Student whose documents go to the institutional e-mail (EnvAmbos: to the guardian's e-mail as well).
     ''' </summary>
     Public Class AlunoEmailInstitucional
         Public Property ID As Integer
@@ -27,7 +27,7 @@ Namespace DBASE.Models.Cliente
         End Sub
     End Class
 
-    ''' <summary>Contacto (e-mail) guardado para um cliente do programa de faturação.</summary>
+    ''' <summary>Contact (e-mail) kept for a client of the invoicing program.</summary>
     Public Class ClienteContacto
         Public Property CodEntidade As String = ""
         Public Property Email As String = ""

@@ -1,11 +1,11 @@
-' Tipos de dados do programa: Faturacao.DBASE.Models.Documentos (registo local dos documentos emitidos no programa de
-' faturação: vendas, liquidações (recibos), pendentes de conta corrente, relações com agendas). Só os membros que os ecrãs usam.
+' The program's data types: Faturacao.DBASE.Models.Documentos (local record of the documents issued in the invoicing
+' program: sales, settlements (receipts), current-account pending documents, links to agendas). Only the members the screens use.
 Imports System.Collections.Generic
 Imports Faturacao.ExternalServices.Domain
 
 Namespace DBASE.Models.Documentos
 
-    ''' <summary>Tipo de venda de um documento (mensalidades ou outras vendas).</summary>
+    ''' <summary>Sale type of a document (monthly fees or other sales).</summary>
     Public Enum TipoVendaEnum
         Outras = 0
         Mensalidade = 1
@@ -13,18 +13,18 @@ Namespace DBASE.Models.Documentos
     End Enum
 
     ''' <summary>
-    ''' Documento de venda (fatura, fatura-recibo, nota de crédito/débito, ...) emitido e associado a uma agenda.
+    ''' Sales document (invoice, invoice-receipt, credit/debit note, ...) issued and linked to an agenda.
     ''' </summary>
     Public Class DocumentoDeVenda
         Public Property ID As Integer
-        ''' <summary>Identificador do documento no programa de faturação.</summary>
+        ''' <summary>The document's identifier in the invoicing program.</summary>
         Public Property ExternalIDdoc As String = ""
         Public Property CodEntidade As String = ""
         Public Property NomeEntidade As String = ""
         Public Property NIFEntidade As String = ""
-        ''' <summary>Código do tipo de documento (interno).</summary>
+        ''' <summary>Document type code (internal).</summary>
         Public Property TipoDoc As String = ""
-        ''' <summary>Código do tipo de documento no programa de faturação.</summary>
+        ''' <summary>Document type code in the invoicing program.</summary>
         Public Property TipoDocExternal As String = ""
         Public Property Serie As String = ""
         Public Property Numero As String = ""
@@ -45,14 +45,14 @@ Namespace DBASE.Models.Documentos
         Public Property TipoVenda As TipoVendaEnum
         Public Property CreatedOn As Date
 
-        ''' <summary>Igual a TipoDoc.</summary>
+        ''' <summary>Same as TipoDoc.</summary>
         Public ReadOnly Property CodTipoDoc As String
             Get
                 Return TipoDoc
             End Get
         End Property
 
-        ''' <summary>Descrição do documento, por exemplo "FT 2024/15".</summary>
+        ''' <summary>Description of the document, e.g. "FT 2024/15".</summary>
         Public ReadOnly Property Descr As String
             Get
                 Return GetDescricaoDoc()
@@ -102,7 +102,7 @@ Namespace DBASE.Models.Documentos
             Return TipoDoc & " " & Serie & "/" & Numero
         End Function
 
-        ''' <summary>Date.MinValue fica sem data.</summary>
+        ''' <summary>Date.MinValue means no date.</summary>
         Friend Shared Function SemDataMinima(Data As Date?) As Date?
             If Data.HasValue AndAlso Data.Value = Date.MinValue Then Return Nothing
             Return Data
@@ -110,7 +110,7 @@ Namespace DBASE.Models.Documentos
     End Class
 
     ''' <summary>
-    ''' Documento pendente de conta corrente (documentos em dívida que não vêm de agendas: notas de lançamento, adiantamentos, ...).
+    ''' Current-account pending document (debts that do not come from agendas: debit notes, advances, ...).
     ''' </summary>
     Public Class DocumentoPendenteCC
         Public Property ID As Integer
@@ -169,11 +169,11 @@ Namespace DBASE.Models.Documentos
     End Class
 
     ''' <summary>
-    ''' Documento de liquidação (recibo) emitido e associado a uma agenda.
+    ''' Settlement document (receipt) issued and linked to an agenda.
     ''' </summary>
     Public Class DocumentoDeLiquidacao
         Public Property ID As Integer
-        ''' <summary>Identificador do recibo no programa de faturação.</summary>
+        ''' <summary>The receipt's identifier in the invoicing program.</summary>
         Public Property ExternalIDRecibo As String = ""
         Public Property NomeCliente As String = ""
         Public Property CodEntidade As String = ""
@@ -189,7 +189,7 @@ Namespace DBASE.Models.Documentos
         Public Property CreatedOnExternal As Date?
         Public Property ModifiedOnExternal As Date?
         Public Property IdAgenda As Integer
-        ''' <summary>O recibo foi estornado; IdEstornoGerado é o documento de estorno.</summary>
+        ''' <summary>The receipt was reversed; IdEstornoGerado is the reversal document.</summary>
         Public Property Estorno As Boolean
         Public Property IdEstornoGerado As String = ""
 
@@ -223,7 +223,7 @@ Namespace DBASE.Models.Documentos
     End Class
 
     ''' <summary>
-    ''' Linha de um documento de liquidação: o documento liquidado e o valor recebido.
+    ''' Line of a settlement document: the settled document and the amount received.
     ''' </summary>
     Public Class LinhaDocumentoDeLiquidacao
         Public Property ID As Integer
@@ -260,15 +260,15 @@ Namespace DBASE.Models.Documentos
         End Function
     End Class
 
-    ''' <summary>Recibo lido do programa de faturação com as suas linhas.</summary>
+    ''' <summary>Receipt read from the invoicing program, with its lines.</summary>
     Public Class DocumentoRecibo
-        ''' <summary>Cabeçalho do recibo.</summary>
+        ''' <summary>Header of the receipt.</summary>
         Public Property Recibo As New Global.Faturacao.Reporting.Liquidacao
         Public Property LinhaRecibo As New List(Of LinhasLiquidacao)
     End Class
 
     ''' <summary>
-    ''' Documento do programa de faturação relacionado com a agenda de um aluno (para corrigir agendas sem o documento).
+    ''' Invoicing program document related to a student's agenda (to fix agendas that lack the document).
     ''' </summary>
     Public Class RelacaoAgendaDocumento
         Public Property IdAgenda As Integer
@@ -278,7 +278,7 @@ Namespace DBASE.Models.Documentos
         Public Property NomeResponsavel As String = ""
         Public Property Doc As DocumentosHistorico
         Public Property Comentario As String = ""
-        ''' <summary>NIF da entidade da agenda.</summary>
+        ''' <summary>NIF of the agenda's entity.</summary>
         Public Property EntAluno As String = ""
 
         Public Sub New(IdAgenda As Integer, AnoLetivo As Integer, NomeAluno As String, NumProcesso As Integer, NomeResponsavel As String,
@@ -294,7 +294,7 @@ Namespace DBASE.Models.Documentos
         End Sub
     End Class
 
-    ''' <summary>Documento associado a uma agenda (para os registos de log).</summary>
+    ''' <summary>Document linked to an agenda (for the log records).</summary>
     Public Class AgendaDocumento
         Public Property IdAgenda As Integer
         Public Property Doc As DocumentosHistorico
@@ -305,7 +305,7 @@ Namespace DBASE.Models.Documentos
         End Sub
     End Class
 
-    ''' <summary>Documento com as suas linhas.</summary>
+    ''' <summary>Document with its lines.</summary>
     Public Class DocLinhaDocumento
         Public Property Doc As DocumentosHistorico
         Public Property Linhas As List(Of LinhaPendentes)
@@ -316,7 +316,7 @@ Namespace DBASE.Models.Documentos
         End Sub
     End Class
 
-    ''' <summary>Relação entre um documento e a multa (nota de débito) que gerou.</summary>
+    ''' <summary>Link between a document and the fine (debit note) it gave rise to.</summary>
     Public Class DocumentoMulta
         Public Property ID As Integer
         Public Property IdDocOrig As String = ""
@@ -333,7 +333,7 @@ Namespace DBASE.Models.Documentos
     End Class
 
     ''' <summary>
-    ''' Configuração de uma série de um tipo de documento: se aparece na conta corrente e se pode ser enviada por e-mail.
+    ''' Setting of a series of a document type: whether it shows in the current account and whether it can be sent by e-mail.
     ''' </summary>
     Public Class SerieConfig
         Public Property ID As Integer

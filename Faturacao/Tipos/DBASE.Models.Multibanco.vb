@@ -1,12 +1,12 @@
-' Tipos de dados do programa: Faturacao.DBASE.Models.Multibanco (configuração dos serviços de pagamento por referência e registo dos
-' pagamentos recebidos). Só os membros que os ecrãs (src/) usam.
+' The program's data types: Faturacao.DBASE.Models.Multibanco (settings of the reference payment services and the log of
+' payments received). Only the members the screens (src/) use.
 Imports ServiceStack.Text
 
 Namespace DBASE.Models.Multibanco
 
     ''' <summary>
-    ''' Configuração de um serviço de pagamentos (Eupago, IfThenPay, IZIpay): os dados próprios do serviço vão em JSON (JsonModel)
-    ''' e Classname diz a classe desses dados.
+    ''' Setting of a payment service (Eupago, IfThenPay, IZIpay): the service's own data goes as JSON (JsonModel)
+    ''' and Classname names the class of that data.
     ''' </summary>
     Public Class ConfigMultibanco
         Public Property ID As Integer
@@ -15,7 +15,7 @@ Namespace DBASE.Models.Multibanco
         Public Property JsonModel As String = ""
         Public Property Ativo As Boolean
 
-        ''' <summary>Guarda em JsonModel os dados do serviço (e em Classname o nome da classe).</summary>
+        ''' <summary>Stores the service's data in JsonModel (and the class name in Classname).</summary>
         Public Sub SerializeModel(Modelo As Object)
             If Modelo Is Nothing Then
                 JsonModel = ""
@@ -26,7 +26,7 @@ Namespace DBASE.Models.Multibanco
         End Sub
     End Class
 
-    ''' <summary>Dados do serviço Eupago.</summary>
+    ''' <summary>Eupago service data.</summary>
     Public Class EupagoConfig
         Public Property APIKey As String = ""
         Public Property ClientId As String = ""
@@ -34,7 +34,7 @@ Namespace DBASE.Models.Multibanco
         Public Property Entidade As String = ""
     End Class
 
-    ''' <summary>Registo de um pagamento por referência recebido (ou do erro ao tratá-lo).</summary>
+    ''' <summary>Record of a reference payment received (or of the error in handling it).</summary>
     Public Class LogPagamentoMB
         Public Property ID As Integer
         Public Property Referencia As String = ""

@@ -1,5 +1,5 @@
-' Tipos de dados do programa: Faturacao.DBASE.Models.Planos (planos de pagamento: conjunto de linhas de produtos que se aplicam
-' às agendas dos alunos, com as séries a usar). Só os membros que os ecrãs (src/) usam.
+' The program's data types: Faturacao.DBASE.Models.Planos (payment plans: sets of product lines applied to
+' the students' agendas, with the series to use). Only the members the screens (src/) use.
 Imports System.Collections.Generic
 Imports System.Linq
 Imports Faturacao.ExternalServices.Domain
@@ -7,7 +7,7 @@ Imports Faturacao.ExternalServices.Domain
 Namespace DBASE.Models.Planos
 
     ''' <summary>
-    ''' Plano de pagamento de um ano letivo: as linhas (produtos e datas) a aplicar nas agendas e as séries de cada tipo de documento.
+    ''' Payment plan of a school year: the lines (products and dates) to apply to the agendas and the series of each document type.
     ''' </summary>
     Public Class PlanoPagamento
         Public Property Id As Integer
@@ -15,7 +15,7 @@ Namespace DBASE.Models.Planos
         Public Property AnoLetivo As Integer
         Public Property CriadoEm As Date = Date.Now
         Public Property LinhasPlano As New List(Of LinhasPlano)
-        ''' <summary>Série a usar em cada tipo de documento (quando não usa as séries por defeito).</summary>
+        ''' <summary>Series to use for each document type (when the default series are not used).</summary>
         Public Property LstTiposSeries As New List(Of SeriesDocs)
         Public Property UsarOutrasSeries As Boolean
 
@@ -30,8 +30,8 @@ Namespace DBASE.Models.Planos
         End Sub
 
         ''' <summary>
-        ''' Marca todas as linhas para nota de crédito com a taxa indicada (percentagem):
-        ''' o valor da nota de crédito é Valor x Taxa / 100, arredondado a 2 casas.
+        ''' Marks all lines for a credit note at the given rate (percentage):
+        ''' the credit note amount is Valor x Taxa / 100, rounded to 2 places.
         ''' </summary>
         Public Sub AplicaDescontoParaNotaDeCredito(Taxa As Decimal)
             For Each Linha In LinhasPlano
@@ -42,9 +42,9 @@ Namespace DBASE.Models.Planos
         End Sub
 
         ''' <summary>
-        ''' Preenche LstTiposSeries com a série por defeito de cada tipo de documento de venda configurado:
-        ''' para cada tipo, a primeira série em vigor na data de hoje (ou, se nenhuma estiver em vigor, a primeira do tipo).
-        ''' Sem lista de séries (Nothing), usa as séries do acesso ao serviço.
+        ''' Fills LstTiposSeries with the default series of each configured sales document type:
+        ''' for each type, the first series in force today (or, if none is in force, the type's first).
+        ''' Without a series list (Nothing), the access data's series are used.
         ''' </summary>
         Public Sub SetTiposSeriesDefault(CnnIdent As String, Series As List(Of SeriesDocs))
             Dim Acesso As AcessoServico = AcessoServico.Carregar(CnnIdent)
@@ -65,7 +65,7 @@ Namespace DBASE.Models.Planos
     End Class
 
     ''' <summary>
-    ''' Linha de um plano de pagamento: um produto a faturar numa data, com valor, desconto e o valor de nota de crédito.
+    ''' Line of a payment plan: a product to invoice on a date, with amount, discount and credit note amount.
     ''' </summary>
     Public Class LinhasPlano
         Public Property ID As Integer
@@ -77,9 +77,9 @@ Namespace DBASE.Models.Planos
         Public Property Iva As Integer
         Public Property DataFaturacaoEsperada As Date
         Public Property AplicavelAte As Date
-        ''' <summary>Preço sem desconto.</summary>
+        ''' <summary>Price before discount.</summary>
         Public Property PrSD As Double
-        ''' <summary>Desconto em percentagem.</summary>
+        ''' <summary>Discount as a percentage.</summary>
         Public Property Desconto As Double
         Public Property Valor As Double
         Public Property NotaCredito As Boolean

@@ -1,16 +1,16 @@
-' Tipos de dados do programa: Faturacao.DBASE.Models.Produto (lançamentos tipo de vários produtos de uma vez).
-' Só os membros que os ecrãs (src/) usam.
+' The program's data types: Faturacao.DBASE.Models.Produto (multi-product standard entries).
+' Only the members the screens (src/) use.
 
 Namespace DBASE.Models.Produto
 
-    ''' <summary>Lançamento tipo (conjunto de produtos e quantidades lançados de uma vez na agenda).</summary>
+    ''' <summary>Standard entry (a set of products and quantities put on the agenda at once).</summary>
     Public Class LancTipoMultiProduto
         Public Property ID As Integer
         Public Property Descricao As String = ""
         Public Property AnoLetivo As Integer
     End Class
 
-    ''' <summary>Linha (produto e quantidade) de um lançamento tipo.</summary>
+    ''' <summary>Line (product and quantity) of a standard entry.</summary>
     Public Class LinhasTipoMultiProduto
         Public Property ID As Integer
         Public Property IdLancTipoMultiProduto As Integer

@@ -1,16 +1,16 @@
-' Tipos de dados do programa: Faturacao.DBASE.Models (configuração de produtos por ciclo, taxas de desconto, repetições de planos)
-' e Faturacao.DBASE.FicheiroSEPA. Só os membros que os ecrãs (src/) usam.
+' The program's data types: Faturacao.DBASE.Models (product per school level, discount rates, plan repetitions)
+' and Faturacao.DBASE.FicheiroSEPA. Only the members the screens (src/) use.
 Imports System.Collections.Generic
 Imports Faturacao.ExternalServices.Domain
 
 Namespace DBASE
 
     ''' <summary>
-    ''' Ficheiro SEPA gerado para uma remessa de cobranças por débito direto.
+    ''' SEPA file generated for a collection of direct debits.
     ''' </summary>
     Public Class FicheiroSEPA
         Public Property Id As Integer
-        ''' <summary>Identificador da mensagem SEPA (GrpHdr/MsgId).</summary>
+        ''' <summary>SEPA message identifier (GrpHdr/MsgId).</summary>
         Public Property MsgId As String = ""
         Public Property NomeFicheiro As String = ""
         Public Property DataCriacao As Date
@@ -21,16 +21,16 @@ End Namespace
 Namespace DBASE.Models
 
     ''' <summary>
-    ''' Configuração do produto a faturar por nível de ensino (ciclo) e tipo de refeição/escalão do SIGE.
+    ''' Setting of the product to invoice per school level (cycle) and SIGE meal type/bracket.
     ''' </summary>
     Public Class ConfProdutoCiclo
         Public Property ID As Integer
         Public Property IdNivel As Integer
         Public Property IdProduto As Integer
         Public Property ValorMaximo As Double
-        ''' <summary>Id do tipo de refeição do SIGE (quando o agrupamento é por tipo de refeição).</summary>
+        ''' <summary>SIGE meal type id (when grouping by meal type).</summary>
         Public Property IdTipoRefeicao As Long = -1
-        ''' <summary>Id do escalão do SIGE (quando o agrupamento é por escalão).</summary>
+        ''' <summary>SIGE bracket id (when grouping by bracket).</summary>
         Public Property IdEscalao As Long = -1
         Public Property ComMulta As Boolean
         Public Property ValorMulta As Double
@@ -49,7 +49,7 @@ Namespace DBASE.Models
             Me.ValorMulta = ValorMulta
         End Sub
 
-        ''' <summary>Id do SIGE guardado para o agrupamento indicado.</summary>
+        ''' <summary>SIGE id kept for the given grouping.</summary>
         Public Function GetIdAgrupamento(Agrupamento As AgrupamentoRefeicoesSIGE) As Long
             If Agrupamento = AgrupamentoRefeicoesSIGE.Escalao Then Return IdEscalao
             Return IdTipoRefeicao
@@ -63,14 +63,14 @@ Namespace DBASE.Models
             End If
         End Sub
 
-        ''' <summary>Chave nível de ensino + id do agrupamento (tipo de refeição ou escalão).</summary>
+        ''' <summary>Key school level + grouping id (meal type or bracket).</summary>
         Public Shared Function GetKeyCicloTipoRefeicao(IdNivel As Integer, IdAgrupamento As String) As String
             Return IdNivel.ToString & "_" & IdAgrupamento
         End Function
     End Class
 
     ''' <summary>
-    ''' Repetição de um plano de atividades: quantas vezes (NumRepeticoes) leva a aplicar outro plano (FkPlanoRepeticao).
+    ''' Repetition of an activities plan: how many times (NumRepeticoes) it takes to apply another plan (FkPlanoRepeticao).
     ''' </summary>
     Public Class PlanoAtividadesRepeticoes
         Public Property ID As Integer
@@ -90,7 +90,7 @@ Namespace DBASE.Models
     End Class
 
     ''' <summary>
-    ''' Tipo de taxa de desconto de alunos num ano letivo (percentagens sobre alimentação e mensalidade).
+    ''' Students' discount rate type for a school year (percentages on meals and monthly fee).
     ''' </summary>
     Public Class TipoTaxaDesconto
         Public Property ID As Integer

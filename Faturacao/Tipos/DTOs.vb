@@ -1,11 +1,11 @@
-' Tipos de dados do programa: Faturacao.DTOs (atividades extra dos alunos e os planos que lhes correspondem; linhas de lançamento
-' tipo de vários produtos). Só os membros que os ecrãs (src/) usam.
+' The program's data types: Faturacao.DTOs (students' extra activities and their plans; lines of multi-product
+' standard entries). Only the members the screens (src/) use.
 Imports System.Collections.Generic
 Imports Faturacao.DBASE.Models.Agenda
 
 Namespace DTOs
 
-    ''' <summary>Atividade extra em que um aluno está inscrito (dados que o programa da escola entrega).</summary>
+    ''' <summary>Extra activity a student is enrolled in (data the school's program hands over).</summary>
     Public Class AtividadesExtraAluno
         Public Property ID As Integer
         Public Property FkAtividade As Integer
@@ -32,11 +32,11 @@ Namespace DTOs
         End Sub
     End Class
 
-    ''' <summary>Plano de pagamento associado a uma atividade extra.</summary>
+    ''' <summary>Payment plan linked to an extra activity.</summary>
     Public Class AtividadeExtraPlano
         Public Property FkAtividade As Integer
         Public Property FkPlano As Integer
-        ''' <summary>Plano que estava associado antes da alteração (0 se não havia).</summary>
+        ''' <summary>Plan linked before the change (0 if there was none).</summary>
         Public Property FkPlanoAntigo As Integer
         Public Property DescricaoAtividade As String = ""
 
@@ -50,7 +50,7 @@ Namespace DTOs
         End Sub
     End Class
 
-    ''' <summary>Uma atividade extra, o plano que lhe corresponde e os alunos inscritos.</summary>
+    ''' <summary>An extra activity, its plan and the students enrolled.</summary>
     Public Class AtividadeExtraAlunosPlano
         Public Property FkAtividade As Integer
         Public Property DescricaoAtividade As String = ""
@@ -58,7 +58,7 @@ Namespace DTOs
         Public Property Alunos As New List(Of AtividadesExtraAluno)
     End Class
 
-    ''' <summary>Linha de agenda de um lançamento tipo de vários produtos.</summary>
+    ''' <summary>Agenda line of a multi-product standard entry.</summary>
     Public Class LinhasAgendaTipoMultiProduto
         Public Property Pk_LinhasTipoMultiProduto As Integer
         Public Property LinhaAg As LinhaAgenda

@@ -1,13 +1,13 @@
-' Tipos de dados do programa: Faturacao.ExternalServices.Domain, parte da configuração de acesso ao serviço de faturação
-' (AcessoServico com os tipos de documento, e-mails, séries, modos de pagamento, contas bancárias) e os enumerados dessa configuração.
-' Só os membros que os ecrãs (src/) usam.
+' The program's data types: Faturacao.ExternalServices.Domain, the part on access to the invoicing service
+' (AcessoServico with document types, e-mails, series, payment methods, bank accounts) and that setting's enums.
+' Only the members the screens (src/) use.
 Imports System.Collections.Generic
 Imports System.Linq
 Imports Faturacao.ExternalServices
 
 Namespace ExternalServices.Domain
 
-    ''' <summary>Módulo da faturação a que pertence um tipo de documento.</summary>
+    ''' <summary>Invoicing module a document type belongs to.</summary>
     Public Enum ModuloFaturacao
         Nenhum = 0
         Venda = 1
@@ -16,7 +16,7 @@ Namespace ExternalServices.Domain
         Escola = 3
     End Enum
 
-    ''' <summary>Como se aplicam os descontos de alunos num ano letivo.</summary>
+    ''' <summary>How students' discounts apply in a school year.</summary>
     Public Enum TipoDescontoAplicacao
         PorPlano = 0
         PorPlanoUnico = 1
@@ -24,13 +24,13 @@ Namespace ExternalServices.Domain
         Tabela = 2
     End Enum
 
-    ''' <summary>Perfil de acesso de um utilizador às entradas do programa.</summary>
+    ''' <summary>A user's access profile to the program's entries.</summary>
     Public Enum TipoPerfilAcesso
         SemAcesso = 0
         AcessoTotal = 1
     End Enum
 
-    ''' <summary>Funcionalidades com permissão por funcionário.</summary>
+    ''' <summary>Features with per-staff permissions.</summary>
     Public Enum TipoFuncionalidade
         EmitirFa = 1
         AnularFa = 2
@@ -50,13 +50,13 @@ Namespace ExternalServices.Domain
         Consultas_Liquidacoes = 16
     End Enum
 
-    ''' <summary>Agrupamento das refeições do SIGE na faturação: por tipo de refeição ou por escalão.</summary>
+    ''' <summary>Grouping of SIGE meals in invoicing: by meal type or by bracket.</summary>
     Public Enum AgrupamentoRefeicoesSIGE
         TipoRefeicao = 0
         Escalao = 1
     End Enum
 
-    ''' <summary>Títulos e descrições dos agrupamentos de refeições do SIGE.</summary>
+    ''' <summary>Titles and descriptions of the SIGE meal groupings.</summary>
     Public Module AgrupamentosRefeicoesSIGE
 
         Public ReadOnly Property GetDcAgrupamentos As Dictionary(Of AgrupamentoRefeicoesSIGE, String)
@@ -79,7 +79,7 @@ Namespace ExternalServices.Domain
 
     End Module
 
-    ''' <summary>Registos de acesso ao serviço (AcessoAoServico.Get(Tipo)).</summary>
+    ''' <summary>Service access records (AcessoAoServico.Get(Tipo)).</summary>
     Public Class AcessosServicos
         Public Enum Tipo
             Tabelas = 1
@@ -87,8 +87,8 @@ Namespace ExternalServices.Domain
     End Class
 
     ''' <summary>
-    ''' Dados de acesso ao serviço de faturação da escola e a sua configuração: endereço e credenciais do serviço,
-    ''' tipos de documento, e-mails, séries, pré-inscrições, pagamentos, SIGE.
+    ''' The school's access data for the invoicing service and its settings: the service's address and credentials,
+    ''' document types, e-mails, series, pre-enrolments, payments, SIGE.
     ''' </summary>
     Partial Public Class AcessoServico
 
@@ -105,7 +105,7 @@ Namespace ExternalServices.Domain
         Public Property UsaFaturacaoPublica As Boolean
         Public Property EndPoint_Alunos As String = ""
 
-        ' Tipos de documento
+        ' Document types
         Public Property TipoDocs As New List(Of ConfigTipoDoc)
         Public Property TipoDocsCC As New List(Of TipoDocNatureza)
         Public Property TipoConfEmail As New List(Of ConfigTipoDocEmail)
@@ -134,7 +134,7 @@ Namespace ExternalServices.Domain
         Public Property AssuntoDocsVenda As String = ""
         Public Property MsgEmaiDocsVenda As String = ""
 
-        ' Documentos
+        ' Documents
         Public Property MostraNumProcDocs As Boolean
         Public Property MostrarAnoTurmaDocs As Boolean
         Public Property NaoIncluirObsRespNoDoc As Boolean
@@ -144,14 +144,14 @@ Namespace ExternalServices.Domain
         Public Property IBANdedicado As String = ""
         Public Property UtilizaIBANdedicado As Boolean
 
-        ' Pré-inscrições
+        ' Pre-enrolments
         Public Property UsaReferenciasPreInsc As Boolean
         Public Property TipoDocPreInsc As String = ""
         Public Property SeriePreInsc As String = ""
         Public Property ModoPagPreInsc As String = ""
         Public Property IdProdPreInsc As Integer
 
-        ' Pagamentos (MB Way, IZIpay) e comunicação de séries à AT
+        ' Payments (MB Way, IZIpay) and reporting series to the AT
         Public Property MBWayAtivo As Boolean
         Public Property MBwayKey As String = ""
         Public Property IZIativo As Boolean
@@ -162,14 +162,14 @@ Namespace ExternalServices.Domain
         Public Property ATserieUser As String = ""
         Public Property ATseriePass As String = ""
 
-        ' SIGE (refeições)
+        ' SIGE (meals)
         Public Property SIGE3Url As String = ""
         Public Property SincRefeiMarcadasSIGE As Boolean
         Public Property AgrupamentoRefeicoesSIGE As AgrupamentoRefeicoesSIGE
 
         ''' <summary>
-        ''' Tipo de aplicação de descontos de cada ano letivo, guardado como texto "ano=valor;ano=valor"
-        ''' (ver GetTipoDescAplicAnoLetivo / SetDescAplicAnoLetivo).
+        ''' Discount application type of each school year, stored as the text "year=value;year=value"
+        ''' (see GetTipoDescAplicAnoLetivo / SetDescAplicAnoLetivo).
         ''' </summary>
         Public Property DescAplicAnosLetivos As String = ""
 
@@ -187,14 +187,14 @@ Namespace ExternalServices.Domain
 
 #Region "Tipos de documento"
 
-        ' Grupos de identidades de tipo de documento.
+        ' Groups of document type identities.
         Private Shared ReadOnly IdentFaturas As TipoDoc() = {TipoDoc.Fatura, TipoDoc.FaturaSimplificada}
         Private Shared ReadOnly IdentFaturasRecibo As TipoDoc() = {TipoDoc.FaturaRecibo, TipoDoc.FaturaRecibo_Credito}
         Private Shared ReadOnly IdentNotasCredito As TipoDoc() = {TipoDoc.NotaCredito, TipoDoc.NotaDeCreditoCTSIMP, TipoDoc.NotaCreditoRecibo}
         Private Shared ReadOnly IdentNotasDebito As TipoDoc() = {TipoDoc.NotaDebito}
         Private Shared ReadOnly IdentProformas As TipoDoc() = {TipoDoc.Prof, TipoDoc.PedidoOrcamento, TipoDoc.PedidoOrcamentoCVY}
 
-        ''' <summary>Códigos dos tipos de documento configurados cuja identidade está na lista (sem lista: todos).</summary>
+        ''' <summary>Codes of the configured document types whose identity is in the list (no list: all).</summary>
         Public Function GetTiposDocs(Optional Tipos As List(Of TipoDoc) = Nothing) As HashSet(Of String)
             Dim Res As New HashSet(Of String)
             For Each Cfg In TiposDocsOuVazio()
@@ -203,7 +203,7 @@ Namespace ExternalServices.Domain
             Return Res
         End Function
 
-        ''' <summary>Códigos dos tipos de documento de fatura (faturas e faturas simplificadas).</summary>
+        ''' <summary>Codes of the invoice document types (invoices and simplified invoices).</summary>
         Public Function GetTiposDocsFaturas() As HashSet(Of String)
             Return GetTiposDocs(IdentFaturas.ToList())
         End Function
@@ -224,17 +224,17 @@ Namespace ExternalServices.Domain
             Return GetTiposDocs(IdentProformas.ToList())
         End Function
 
-        ''' <summary>Códigos dos tipos de documento de venda: faturas, faturas-recibo e notas de débito.</summary>
+        ''' <summary>Codes of the sales document types: invoices, invoice-receipts and debit notes.</summary>
         Public Function GetTiposDocsVendas() As HashSet(Of String)
             Return GetTiposDocs(IdentFaturas.Concat(IdentFaturasRecibo).Concat(IdentNotasDebito).ToList())
         End Function
 
-        ''' <summary>Tipos de documento configurados (código e descrição) cuja identidade está na lista.</summary>
+        ''' <summary>Configured document types (code and description) whose identity is in the list.</summary>
         Public Function GetTiposDocsInfo(Tipos As List(Of TipoDoc)) As List(Of ConfigTipoDoc)
             Return TiposDocsOuVazio().FindAll(Function(x) Tipos Is Nothing OrElse Tipos.Contains(x.TipoIdent))
         End Function
 
-        ''' <summary>Código do primeiro tipo de documento configurado com esta identidade (ativo de preferência); "" se não há.</summary>
+        ''' <summary>Code of the first configured document type with this identity (an active one first); "" if none.</summary>
         Public Function GetPrimeiroTipoDoc(Tipo As TipoDoc) As String
             Dim Lista = TiposDocsOuVazio().FindAll(Function(x) x.TipoIdent = Tipo)
             If Lista.Count = 0 Then Return ""
@@ -247,10 +247,10 @@ Namespace ExternalServices.Domain
             Return TipoDocs
         End Function
 
-        ' TipoDocumento dos tipos de venda: 1 = cobrável por débito direto, 2 = pagável por Multibanco, 0 = nenhum (o JDadosFaturar compara-o com 1 e 2).
+        ' TipoDocumento of the sales types: 1 = collectable by direct debit, 2 = payable by Multibanco, 0 = neither (JDadosFaturar compares it with 1 and 2).
         ''' <summary>
-        ''' Tipos de documento de uma configuração nova: os tipos que o programa de faturação conhece,
-        ''' com a identidade, o módulo e a natureza de cada um.
+        ''' Document types of a new setting: the types the invoicing program knows,
+        ''' with the identity, module and nature of each.
         ''' </summary>
         Public Shared Function TiposDocsPorDefeito() As List(Of ConfigTipoDoc)
             Return New List(Of ConfigTipoDoc) From {
@@ -266,7 +266,7 @@ Namespace ExternalServices.Domain
                 New ConfigTipoDoc("NL", "Nota de Lançamento", "NL", "0", ModuloFaturacao.Venda, TipoDoc.Documentos_de_terceiros, "D", True)}
         End Function
 
-        ''' <summary>Tipos de documento de conta corrente de uma configuração nova (pendentes lançados à mão), com a natureza de cada um.</summary>
+        ''' <summary>Current-account document types of a new setting (pending documents entered by hand), with the nature of each.</summary>
         Public Shared Function TiposDocsCCPorDefeito() As List(Of TipoDocNatureza)
             Return New List(Of TipoDocNatureza) From {
                 New TipoDocNatureza With {.Documento = "NL", .Descricao = "Nota de Lançamento", .TipoDocumento = "NL", .Natureza = "D"},
@@ -291,7 +291,7 @@ Namespace ExternalServices.Domain
             Return Dc
         End Function
 
-        ''' <summary>Tipo de aplicação de descontos do ano letivo (por defeito: por plano).</summary>
+        ''' <summary>Discount application type of the school year (default: per plan).</summary>
         Public Function GetTipoDescAplicAnoLetivo(AnoLetivo As Integer) As TipoDescontoAplicacao
             Dim Dc = LeDescAplic()
             If Dc.ContainsKey(AnoLetivo) Then Return Dc(AnoLetivo)
@@ -308,25 +308,25 @@ Namespace ExternalServices.Domain
 
     End Class
 
-    ''' <summary>Configuração de um tipo de documento da escola.</summary>
+    ''' <summary>Setting of one of the school's document types.</summary>
     Public Class ConfigTipoDoc
-        ''' <summary>Código do tipo de documento (por exemplo "FA").</summary>
+        ''' <summary>Document type code (e.g. "FA").</summary>
         Public Property CodTipoDoc As String = ""
         Public Property Descr As String = ""
-        ''' <summary>Tipo (código mostrado nas listas da escola; vazio usa o código).</summary>
+        ''' <summary>Type (the code shown in the school's lists; empty uses the code).</summary>
         Public Property Tipo As String = ""
-        ''' <summary>Código do tipo no programa de faturação.</summary>
+        ''' <summary>The type's code in the invoicing program.</summary>
         Public Property TipoDocumento As String = ""
         Public Property Modulo As ModuloFaturacao
         Public Property TipoIdent As TipoDoc
-        ''' <summary>"D" débito ou "C" crédito.</summary>
+        ''' <summary>"D" debit or "C" credit.</summary>
         Public Property Natureza As String = "D"
         Public Property Ativo As Boolean = True
-        ''' <summary>Série usada por defeito neste tipo de documento.</summary>
+        ''' <summary>Series used by default for this document type.</summary>
         Public Property SeriePorDefeito As String = ""
-        ''' <summary>Documentos deste tipo não entram na lista de vendas (são recibos).</summary>
+        ''' <summary>Documents of this type stay out of the sales list (they are receipts).</summary>
         Public Property TipoDocRec As Boolean
-        ' Definições dos mapas
+        ' Map settings
         Public Property EscondeDadosEmpresaMapa As Boolean
         Public Property MostraDebitoMapa As Boolean
         Public Property MsgParaMapas As String = ""
@@ -346,14 +346,14 @@ Namespace ExternalServices.Domain
             Me.Ativo = Ativo
         End Sub
 
-        ''' <summary>É o tipo de documento indicado e é uma fatura (fatura, simplificada ou fatura-recibo).</summary>
+        ''' <summary>Is the given document type and is an invoice (invoice, simplified or invoice-receipt).</summary>
         Public Function IsFactura(Codigo As String) As Boolean
             Return CodTipoDoc = Codigo AndAlso
                 (TipoIdent = TipoDoc.Fatura OrElse TipoIdent = TipoDoc.FaturaSimplificada OrElse
                  TipoIdent = TipoDoc.FaturaRecibo OrElse TipoIdent = TipoDoc.FaturaRecibo_Credito)
         End Function
 
-        ''' <summary>É o tipo de documento indicado e movimenta dinheiro (recibos e pagamentos).</summary>
+        ''' <summary>Is the given document type and moves money (receipts and payments).</summary>
         Public Function IsBanco(Codigo As String) As Boolean
             Return CodTipoDoc = Codigo AndAlso
                 (TipoIdent = TipoDoc.Recibo OrElse TipoIdent = TipoDoc.RecibosAdiantamento OrElse
@@ -361,7 +361,7 @@ Namespace ExternalServices.Domain
         End Function
     End Class
 
-    ''' <summary>Assunto e mensagem do e-mail de envio de um tipo de documento.</summary>
+    ''' <summary>Subject and message of the e-mail that sends a document type.</summary>
     Public Class ConfigTipoDocEmail
         Public Property TipoDoc As TipoDoc
         Public Property Assunto As String = ""
@@ -377,7 +377,7 @@ Namespace ExternalServices.Domain
         End Sub
     End Class
 
-    ''' <summary>Tipo de documento da conta corrente e a sua natureza ("D" débito, "C" crédito).</summary>
+    ''' <summary>Current-account document type and its nature ("D" debit, "C" credit).</summary>
     Public Class TipoDocNatureza
         Public Property Documento As String = ""
         Public Property Descricao As String = ""
@@ -387,23 +387,23 @@ Namespace ExternalServices.Domain
         Public Property OutrosDevedores As Boolean
     End Class
 
-    ''' <summary>Configurações gerais da faturação da escola.</summary>
+    ''' <summary>The school's general invoicing settings.</summary>
     Public Class ConfiguracoesGerais
         Public Property ModoPagPorDefeito As String = ""
         Public Property LstIBANs As New List(Of InfoIban)
-        ''' <summary>Conta bancária de cada modo de pagamento.</summary>
+        ''' <summary>Bank account of each payment method.</summary>
         Public Property MovsBanc As New List(Of MovimentoBancConta)
-        ''' <summary>Faturas só podem ser anuladas no mês em que foram emitidas.</summary>
+        ''' <summary>Invoices can be cancelled only in the month they were issued.</summary>
         Public Property PermitirAnularFASoNoMes As Boolean
-        ''' <summary>Ordem dos modos de pagamento nas listas (códigos).</summary>
+        ''' <summary>Order of the payment methods in the lists (codes).</summary>
         Public Property OrdModoPag As New List(Of String)
-        ''' <summary>Modos de pagamento que não aparecem nas listas (códigos).</summary>
+        ''' <summary>Payment methods left out of the lists (codes).</summary>
         Public Property ModosPagOcultar As New List(Of String)
-        ''' <summary>Casas decimais de arredondamento (Nothing: as do programa).</summary>
+        ''' <summary>Decimal places for rounding (Nothing: the program's).</summary>
         Public Property DecArred As Integer?
     End Class
 
-    ''' <summary>IBAN (e banco) mostrado nos documentos.</summary>
+    ''' <summary>IBAN (and bank) shown on the documents.</summary>
     Public Class InfoIban
         Public Property Iban As String = ""
         Public Property Banco As String = ""
@@ -417,7 +417,7 @@ Namespace ExternalServices.Domain
         End Sub
     End Class
 
-    ''' <summary>Conta bancária associada a um modo de pagamento (movimento).</summary>
+    ''' <summary>Bank account linked to a payment method (movement).</summary>
     Public Class MovimentoBancConta
         Public Property CodMov As String = ""
         Public Property ContaBanc As String = ""
@@ -432,12 +432,12 @@ Namespace ExternalServices.Domain
         End Sub
     End Class
 
-    ''' <summary>Modo de pagamento do programa de faturação.</summary>
+    ''' <summary>Payment method of the invoicing program.</summary>
     Public Class ModosPagamento
         Public Property CodMov As String = ""
         Public Property Desc As String = ""
         Public Property ContaBanc As String = ""
-        ''' <summary>Tipo do modo (0 numerário/outros, 1 banco, 2 multibanco, ...).</summary>
+        ''' <summary>Type of the method (0 cash/other, 1 bank, 2 Multibanco, ...).</summary>
         Public Property Tipo As Integer
 
         Public Sub New()
@@ -450,7 +450,7 @@ Namespace ExternalServices.Domain
         End Sub
     End Class
 
-    ''' <summary>Conta bancária do programa de faturação (conta de um banco).</summary>
+    ''' <summary>Bank account of the invoicing program (an account at a bank).</summary>
     Public Class ContasBancarias
         Public Property IdBanco As String = ""
         Public Property Conta As String = ""
@@ -458,7 +458,7 @@ Namespace ExternalServices.Domain
 
         Private Const Separador As String = "|"
 
-        ''' <summary>Identificador da conta para listas: banco e conta juntos ("banco|conta").</summary>
+        ''' <summary>Account identifier for lists: bank and account together ("bank|account").</summary>
         Public Function GetId(Optional Acesso As AcessoServico = Nothing) As String
             Return IdBanco & Separador & Conta
         End Function
@@ -476,10 +476,10 @@ Namespace ExternalServices.Domain
         End Function
     End Class
 
-    ''' <summary>Série de um tipo de documento, com o estado da comunicação à AT.</summary>
+    ''' <summary>Series of a document type, with the state of its reporting to the AT.</summary>
     Public Class SeriesDocs
 
-        ''' <summary>Estado da comunicação da série à AT.</summary>
+        ''' <summary>State of the series' reporting to the AT.</summary>
         Public Enum EstadoComunicacao
             NaoComunicada = 0
             Comunicada = 1
@@ -517,13 +517,13 @@ Namespace ExternalServices.Domain
             Return If(Dc.ContainsKey(EstadoCom), Dc(EstadoCom), "")
         End Function
 
-        ''' <summary>Cópia da série (para a associar a um plano sem partilhar o objeto).</summary>
+        ''' <summary>Copy of the series (to link it to a plan without sharing the object).</summary>
         Public Function Copia() As SeriesDocs
             Return DirectCast(Me.MemberwiseClone(), SeriesDocs)
         End Function
     End Class
 
-    ''' <summary>Série a comunicar à AT.</summary>
+    ''' <summary>Series to report to the AT.</summary>
     Public Class DocSerie
         Public Property IdExterno As String = ""
         Public Property TipoDoc As String = ""
@@ -533,7 +533,7 @@ Namespace ExternalServices.Domain
         Public Property Modulo As String = ""
     End Class
 
-    ''' <summary>Data (e série) do último documento de um tipo.</summary>
+    ''' <summary>Date (and series) of the last document of a type.</summary>
     Public Class DataUltimoDocumento
         Public Property Serie As String = ""
         Public Property Data As String = ""

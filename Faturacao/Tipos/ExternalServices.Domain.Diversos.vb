@@ -1,5 +1,5 @@
-' Tipos de dados do programa: Faturacao.ExternalServices.Domain, parte dos clientes e responsáveis, mandatos, respostas do serviço,
-' produtos (famílias, IVA), permissões, multas, mapas e SIGE. Só os membros que os ecrãs (src/) usam.
+' The program's data types: Faturacao.ExternalServices.Domain, the part on clients and guardians, mandates, service replies,
+' products (families, VAT), permissions, fines, maps and SIGE. Only the members the screens (src/) use.
 Imports System.Collections.Generic
 Imports System.Linq
 Imports System.Net
@@ -7,13 +7,13 @@ Imports Faturacao.DBASE.Models.Agenda
 
 Namespace ExternalServices.Domain
 
-    ''' <summary>Cliente do programa de faturação (aluno ou responsável).</summary>
+    ''' <summary>Client of the invoicing program (student or guardian).</summary>
     Public Class DadosCliente
         Public Property CodEntidade As String = ""
         Public Property CodCliAtribuir As String = ""
         Public Property Nome As String = ""
         Public Property Nif As String = ""
-        ''' <summary>NIF a usar nos documentos (quando difere do NIF do cliente).</summary>
+        ''' <summary>NIF to use on the documents (when it differs from the client's NIF).</summary>
         Public Property NIFFaturacao As String = ""
         Public Property Morada As String = ""
         Public Property Localidade As String = ""
@@ -31,13 +31,13 @@ Namespace ExternalServices.Domain
         Public Property ConsumidorFinal As Boolean
     End Class
 
-    ''' <summary>Responsável (encarregado, pagador) de um aluno.</summary>
+    ''' <summary>A student's guardian (parent, payer).</summary>
     Public Class Responsavel
         Public Property Id As Integer
         Public Property IdAluno As Integer
         Public Property NomeResponsavel As String = ""
         Public Property CodEntidade As String = ""
-        ''' <summary>Percentagem com que o responsável contribui (0 a 100).</summary>
+        ''' <summary>Percentage the guardian contributes (0 to 100).</summary>
         Public Property ContribuicaoPerc As Double
         Public Property FaturarEmNomeAluno As Boolean
         Public Property Parentesco As String = ""
@@ -49,13 +49,13 @@ Namespace ExternalServices.Domain
         Public Property Telefone As String = ""
         Public Property Country As String = "PT"
         Public Property Moeda As String = "EUR"
-        ''' <summary>Paga por débito direto (Nothing: não indicado).</summary>
+        ''' <summary>Pays by direct debit (Nothing: not stated).</summary>
         Public Property PagtmoDD As Boolean?
         Public Property Nif As String = ""
         Public Property NIFfaturacao As String = ""
         Public Property Inativo As Boolean
         Public Property RecebeMailDocPartilhado As Boolean
-        ''' <summary>Produtos faturados a este responsável (vazio: todos).</summary>
+        ''' <summary>Products invoiced to this guardian (empty: all).</summary>
         Public Property IdsProdutos As New List(Of Integer)
         Public Property CreatedOn As Date?
         Public Property CreatetBy As String = ""
@@ -92,7 +92,7 @@ Namespace ExternalServices.Domain
             Me.NIFfaturacao = NIFfaturacao
         End Sub
 
-        ''' <summary>Cliente do programa de faturação com os dados do responsável.</summary>
+        ''' <summary>Client of the invoicing program with the guardian's data.</summary>
         Public Function ConvertParaCliente() As DadosCliente
             Return New DadosCliente With {
                 .CodEntidade = CodEntidade,
@@ -112,7 +112,7 @@ Namespace ExternalServices.Domain
         End Function
     End Class
 
-    ''' <summary>Mandato de débito direto SEPA de um responsável.</summary>
+    ''' <summary>A guardian's SEPA direct-debit mandate.</summary>
     Public Class Mandatos
         Public Property Id As Integer
         Public Property IBAN As String = ""
@@ -124,11 +124,11 @@ Namespace ExternalServices.Domain
         Public Property Descricao As String = ""
         Public Property NIF As String = ""
         Public Property NomeCliente As String = ""
-        ''' <summary>Tipo de cobrança SEPA: "FRST", "RCUR", "OOFF", "FNAL".</summary>
+        ''' <summary>SEPA collection type: "FRST", "RCUR", "OOFF", "FNAL".</summary>
         Public Property TipoCobranca As String = "RCUR"
         Public Property EstadoEnvio As String = ""
 
-        ''' <summary>Referência do mandato (o seu número).</summary>
+        ''' <summary>Mandate reference (its number).</summary>
         Public ReadOnly Property GetMandatoStr As String
             Get
                 Return Id.ToString()
@@ -154,7 +154,7 @@ Namespace ExternalServices.Domain
         End Sub
     End Class
 
-    ''' <summary>Dados do credor (a escola) nas cobranças SEPA.</summary>
+    ''' <summary>Creditor data (the school) in SEPA collections.</summary>
     Public Class DadosCredor
         Public Property NomeCredor As String = ""
         Public Property NumSEPA As String = ""
@@ -162,7 +162,7 @@ Namespace ExternalServices.Domain
         Public Property BIC As String = ""
     End Class
 
-    ''' <summary>Dados do servidor de e-mail que o programa da escola entrega.</summary>
+    ''' <summary>E-mail server data that the school's program hands over.</summary>
     Public Class DadosEmailAlunos
         Public Property SMTP As String = ""
         Public Property Porta As Integer = 25
@@ -171,7 +171,7 @@ Namespace ExternalServices.Domain
         Public Property SSL As Boolean
     End Class
 
-    ''' <summary>Resposta de um serviço: os dados, se correu bem, a mensagem e o código HTTP.</summary>
+    ''' <summary>A service's reply: the data, whether it went well, the message and the HTTP code.</summary>
     Public Class APIResponse(Of T)
         Public Property Dados As T
         Public Property Success As Boolean
@@ -191,14 +191,14 @@ Namespace ExternalServices.Domain
         End Sub
     End Class
 
-    ''' <summary>Resposta de um pedido ao servidor da aplicação.</summary>
+    ''' <summary>Reply to a request to the application server.</summary>
     Public Class ServerRequest(Of T)
         Public Property Dados As T
         Public Property Success As Boolean
         Public Property Message As String = ""
     End Class
 
-    ''' <summary>Linha de agenda a lançar para um aluno (importação de refeições e requisições).</summary>
+    ''' <summary>Agenda line to enter for a student (import of meals and requisitions).</summary>
     Public Class AgendaAlunoLinha
         Public Property Processo As String = ""
         Public Property NomeAluno As String = ""
@@ -207,7 +207,7 @@ Namespace ExternalServices.Domain
         Public Property Ag As Global.Faturacao.DBASE.Models.Agenda.Agenda
         Public Property Linha As LinhaAgenda
         Public Property ComMulta As Boolean
-        ''' <summary>Requisição de origem (quando a linha vem de uma requisição).</summary>
+        ''' <summary>Source requisition (when the line comes from a requisition).</summary>
         Public Property Requisicao As Object
         Public Property Mensagem As String = ""
 
@@ -225,7 +225,7 @@ Namespace ExternalServices.Domain
         End Sub
     End Class
 
-    ''' <summary>Linhas de agenda de um aluno a avisar (avisos de faturação).</summary>
+    ''' <summary>A student's agenda lines to give notice of (invoicing notices).</summary>
     Public Class AlunoLinhasAgenda
         Public Property IdAluno As Integer
         Public Property Processo As String = ""
@@ -253,22 +253,22 @@ Namespace ExternalServices.Domain
         End Function
     End Class
 
-    ''' <summary>Aluno associado a um plano de pagamento.</summary>
+    ''' <summary>Student linked to a payment plan.</summary>
     Public Class AlunoPlanoPagamento
         Public Property IdAluno As Integer
         Public Property IdPlano As Integer
-        ''' <summary>O plano está na agenda do aluno apenas com linhas já faturadas.</summary>
+        ''' <summary>The plan is in the student's agenda only with invoiced lines.</summary>
         Public Property PlanoNaAgendaSoComFatura As Boolean
     End Class
 
-    ''' <summary>Agenda de um aluno vista pelos seus documentos de pagamento (para corrigir documentos e recibos).</summary>
+    ''' <summary>A student's agenda seen through its payment documents (to fix documents and receipts).</summary>
     Public Class AgendaPagamento
         Public Property ID As Integer
         Public Property AnoLetivo As Integer
         Public Property IdAluno As Integer
         Public Property NIF As String = ""
 
-        ''' <summary>Recibos (documentos de liquidação) guardados para esta agenda, do mais antigo ao mais recente.</summary>
+        ''' <summary>Receipts (settlement documents) stored for this agenda, oldest first.</summary>
         Public Function GetRecibos(CnnIdent As String) As List(Of Recibos)
             Dim Serv As New Global.Faturacao.DBASE.Services.Documentos.DocumentosLiquidacaoService()
             Dim Lista = Serv.GetDocumentosAgenda(New Date(1900, 1, 1), New Date(2999, 12, 31), New List(Of Integer) From {ID})
@@ -285,7 +285,7 @@ Namespace ExternalServices.Domain
         End Function
     End Class
 
-    ''' <summary>Linha da análise de vendas e liquidações (uma linha de documento com o estado de pagamento do documento).</summary>
+    ''' <summary>Line of the sales and settlements analysis (a document line with the document's payment state).</summary>
     Public Class AnaliseVendasLiq
         Public Property Referencia As String = ""
         Public Property Data As Date
@@ -350,10 +350,10 @@ Namespace ExternalServices.Domain
         End Sub
     End Class
 
-    ''' <summary>Mapas de estatística de vendas.</summary>
+    ''' <summary>Sales statistics maps.</summary>
     Public Class EstatisticaVendas
 
-        ''' <summary>Um mapa de estatística (agrupamento das vendas).</summary>
+        ''' <summary>A statistics map (a grouping of sales).</summary>
         Public Class Mapa
             Public Enum TipoMapa
                 Produtos = 1
@@ -385,29 +385,29 @@ Namespace ExternalServices.Domain
         End Function
     End Class
 
-    ''' <summary>Multa por pagamento em atraso: entre os dias DiaDe e DiaAte, um montante fixo ou uma taxa.</summary>
+    ''' <summary>Late-payment fine: between days DiaDe and DiaAte, a fixed amount or a rate.</summary>
     Public Class Multa
         Public Property Id As Integer
         Public Property DiaDe As Decimal
         Public Property DiaAte As Decimal
-        ''' <summary>A multa é um montante fixo (senão, uma taxa sobre o valor em dívida).</summary>
+        ''' <summary>The fine is a fixed amount (otherwise a rate on the amount owed).</summary>
         Public Property ByMontante As Boolean
         Public Property Montante As Decimal
         Public Property Taxa As Decimal
     End Class
 
-    ''' <summary>Registo de log da faturação.</summary>
+    ''' <summary>Invoicing log record.</summary>
     Public Class FacLog
         Public Property FKUtilizador As Integer
         Public Property log As String = ""
     End Class
 
     ''' <summary>
-    ''' Artigo (produto) da faturação. É o mesmo tipo para todos os ecrãs e serviços.
+    ''' Invoicing product. The same type for all screens and services.
     ''' </summary>
     Public Class Artigos
 
-        ''' <summary>Tipo de desconto de aluno que se aplica ao artigo (coluna TipoDesc).</summary>
+        ''' <summary>Student discount type that applies to the product (column TipoDesc).</summary>
         Public Class TipoDesconto
             Public Const Nenhum As Decimal = 0
             Public Const Mensalidade As Decimal = 1
@@ -456,14 +456,14 @@ Namespace ExternalServices.Domain
             Me.IdPerfilFinanc = IdPerfilFinanc
         End Sub
 
-        ''' <summary>Cópia do artigo (para editar sem mexer no original).</summary>
+        ''' <summary>Copy of the product (to edit without touching the original).</summary>
         Public Function Clone() As Artigos
             Return DirectCast(Me.MemberwiseClone(), Artigos)
         End Function
 
         ''' <summary>
-        ''' Novo artigo da faturação a partir de um artigo do programa externo (ArtigoExterno):
-        ''' copia referência, descrição, família, IVA, perfil financeiro e preço.
+        ''' New invoicing product from a product of the outside program (ArtigoExterno):
+        ''' copies reference, description, family, VAT, financial profile and price.
         ''' </summary>
         Public Shared Function Clone(ArtExterno As Object) As Artigos
             Dim Art As New Artigos
@@ -485,20 +485,20 @@ Namespace ExternalServices.Domain
 
     End Class
 
-    ''' <summary>Família de produtos.</summary>
+    ''' <summary>Product family.</summary>
     Public Class Familias
         Public Property Familia As String = ""
         Public Property Descricao As String = ""
     End Class
 
-    ''' <summary>Subfamília de produtos.</summary>
+    ''' <summary>Product subfamily.</summary>
     Public Class SubFamilias
         Public Property Familia As String = ""
         Public Property SubFamilia As String = ""
         Public Property Descricao As String = ""
     End Class
 
-    ''' <summary>Código de IVA (taxa e motivo de isenção).</summary>
+    ''' <summary>VAT code (rate and exemption reason).</summary>
     Public Class CodigosIVA
         Public Property CodIva As String = ""
         Public Property Descricao As String = ""
@@ -508,7 +508,7 @@ Namespace ExternalServices.Domain
         Public Property MotivoIsencao As String = ""
     End Class
 
-    ''' <summary>Campo de utilizador do programa de faturação (campo extra de uma tabela).</summary>
+    ''' <summary>User field of the invoicing program (an extra field of a table).</summary>
     Public Class CamposUtilizador
         Public Property Nome As String = ""
         Public Property Tabela As String = ""
@@ -525,20 +525,20 @@ Namespace ExternalServices.Domain
         End Sub
     End Class
 
-    ''' <summary>Par identificador/nome.</summary>
+    ''' <summary>Identifier/name pair.</summary>
     Public Class NamedItem
         Public Property ID As String = ""
         Public Property Name As String = ""
     End Class
 
-    ''' <summary>Permissões de um funcionário.</summary>
+    ''' <summary>A staff member's permissions.</summary>
     Public Class FuncionarioPermissoes
         Public Property IdFuncionario As Integer
         Public Property Nome As String = ""
         Public Property Permissoes As New List(Of PermissaoFuncionario)
     End Class
 
-    ''' <summary>Permissão de um funcionário numa funcionalidade.</summary>
+    ''' <summary>A staff member's permission on a feature.</summary>
     Public Class PermissaoFuncionario
         Public Property Funcionalidade As TipoFuncionalidade
         Public Property Permite As Boolean
@@ -548,7 +548,7 @@ End Namespace
 
 Namespace ExternalServices.Domain.SAGE
 
-    ''' <summary>Fornecedor do programa SAGE.</summary>
+    ''' <summary>Supplier of the SAGE program.</summary>
     Public Class Fornecedor
         Public Property SupplierID As String = ""
         Public Property OrganizationName As String = ""

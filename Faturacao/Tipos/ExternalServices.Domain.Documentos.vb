@@ -1,6 +1,6 @@
-' Tipos de dados do programa: Faturacao.ExternalServices.Domain, parte dos documentos do programa de faturação (documentos e
-' linhas, histórico, pendentes, liquidações/recibos, notas de pagamento, conta corrente, filtros).
-' Só os membros que os ecrãs (src/) usam.
+' The program's data types: Faturacao.ExternalServices.Domain, the part on the invoicing program's documents (documents and
+' lines, history, pending documents, settlements/receipts, payment notes, current account, filters).
+' Only the members the screens (src/) use.
 Imports System.Collections.Generic
 Imports System.Linq
 Imports Faturacao.DBASE.Models.Agenda
@@ -9,15 +9,15 @@ Imports Faturacao.DBASE.Models.Documentos
 Namespace ExternalServices.Domain
 
     ''' <summary>
-    ''' Documento a emitir (ou emitido) no programa de faturação: cliente, linhas, tipo/série/número, datas, valores,
-    ''' modo de pagamento e as referências à agenda e ao documento de origem.
+    ''' Document to issue (or issued) in the invoicing program: client, lines, type/series/number, dates, amounts,
+    ''' payment method and the references to the agenda and to the source document.
     ''' </summary>
     Public Class Documento
         Public Property IDdoc As String = ""
         Public Property DocGuid As String = ""
         Public Property TipoDocumento As String = ""
         Public Property TipoDocExterno As String = ""
-        ''' <summary>Código do tipo de documento escolhido na faturação (quando difere de TipoDocumento).</summary>
+        ''' <summary>Code of the document type chosen when invoicing (when it differs from TipoDocumento).</summary>
         Public Property TipoDoc As String = ""
         Public Property Serie As String = ""
         Public Property Numero As Integer
@@ -49,14 +49,14 @@ Namespace ExternalServices.Domain
         Public Property CDU_ENTFINANCEIRA As String = ""
         Public Property EmitirNC As Boolean
         Public Property IdCobrancaBancaria As Integer
-        ''' <summary>Agenda (e responsável) a que o documento pertence.</summary>
+        ''' <summary>Agenda (and guardian) the document belongs to.</summary>
         Public Property RefIdAgenda As Integer
         Public Property RefIdResponsavel As Integer
-        ''' <summary>Documento de origem (notas de crédito/débito, estornos).</summary>
+        ''' <summary>Source document (credit/debit notes, reversals).</summary>
         Public Property RefDocOrig As String = ""
         Public Property RefSerieDocOrig As String = ""
         Public Property RefTipoDocOrig As String = ""
-        ''' <summary>É (ou gera) uma nota de pagamento.</summary>
+        ''' <summary>Is (or produces) a payment note.</summary>
         Public Property NotaPagamento As Boolean
         Public Property IdNotaPagto As String
         Public Property DescricaoNotaPagto As String
@@ -69,7 +69,7 @@ Namespace ExternalServices.Domain
             Me.LinhasDoc = If(LinhasDoc, New List(Of LinhasDocumento))
         End Sub
 
-        ''' <summary>Documento a partir do seu registo no histórico do programa de faturação.</summary>
+        ''' <summary>Document from its record in the invoicing program's history.</summary>
         Public Sub New(Hist As DocumentosHistorico)
             If Hist Is Nothing Then Exit Sub
             IDdoc = Hist.Iddoc
@@ -90,7 +90,7 @@ Namespace ExternalServices.Domain
             Cliente = New DadosCliente With {.CodEntidade = Hist.Entidade, .Nome = Hist.NomeEnt, .Nif = Hist.NIF, .NIFFaturacao = Hist.NIF}
         End Sub
 
-        ''' <summary>Documento a partir de um documento pendente.</summary>
+        ''' <summary>Document from a pending document.</summary>
         Public Sub New(Pend As DocumentosPendentes)
             If Pend Is Nothing Then Exit Sub
             IDdoc = Pend.IdDoc
@@ -107,12 +107,12 @@ Namespace ExternalServices.Domain
         End Sub
     End Class
 
-    ''' <summary>Linha de um documento.</summary>
+    ''' <summary>Line of a document.</summary>
     Public Class LinhasDocumento
         Public Property IDDoc As String = ""
         Public Property Referencia As String = ""
         Public Property Descricao As String = ""
-        ''' <summary>Preço unitário sem desconto.</summary>
+        ''' <summary>Unit price before discount.</summary>
         Public Property PrSD As Double
         Public Property Quantidade As Decimal = 1
         Public Property Desconto As Double
@@ -121,9 +121,9 @@ Namespace ExternalServices.Domain
         Public Property CodigoIva As String = ""
         Public Property IvaIncluido As Boolean
         Public Property Valor As Decimal
-        ''' <summary>Linha só de texto (sem valor).</summary>
+        ''' <summary>Text-only line (no amount).</summary>
         Public Property LinhaComentario As Boolean
-        ''' <summary>Linha de agenda que a linha fatura (ou credita).</summary>
+        ''' <summary>Agenda line that this line invoices (or credits).</summary>
         Public Property RefLinhaAgenda As LinhaAgenda
 
         Public Sub New()
@@ -143,7 +143,7 @@ Namespace ExternalServices.Domain
         End Sub
     End Class
 
-    ''' <summary>Identificação de um documento (para envio por e-mail e impressão).</summary>
+    ''' <summary>Identification of a document (for e-mailing and printing).</summary>
     Public Class DocumentoGeral
         Public Property ExternalIDdoc As String = ""
         Public Property CodEntidade As String = ""
@@ -173,7 +173,7 @@ Namespace ExternalServices.Domain
 
     End Class
 
-    ''' <summary>Documento tal como está no histórico do programa de faturação.</summary>
+    ''' <summary>Document as it is in the invoicing program's history.</summary>
     Public Class DocumentosHistorico
         Public Property Iddoc As String = ""
         Public Property TipoDoc As String = ""
@@ -197,13 +197,13 @@ Namespace ExternalServices.Domain
         Public Property ReferenciaMB As String = ""
         Public Property Incobravel As Boolean
 
-        ''' <summary>Nome do documento, por exemplo "FA 2024/15".</summary>
+        ''' <summary>Name of the document, e.g. "FA 2024/15".</summary>
         Public Function GetNomeDoc() As String
             Return TipoDoc & " " & Serie & "/" & NumDoc
         End Function
     End Class
 
-    ''' <summary>Documento pendente (em dívida) de um cliente.</summary>
+    ''' <summary>A client's pending (owed) document.</summary>
     Public Class DocumentosPendentes
         Public Property IdDoc As String = ""
         Public Property TipoDoc As String = ""
@@ -245,7 +245,7 @@ Namespace ExternalServices.Domain
         End Property
     End Class
 
-    ''' <summary>Linha de um documento (pendente ou do histórico).</summary>
+    ''' <summary>Line of a document (pending or from the history).</summary>
     Public Class LinhaPendentes
         Public Property IdDoc As String = ""
         Public Property TipoDoc As String = ""
@@ -261,7 +261,7 @@ Namespace ExternalServices.Domain
         Public Property ValorTotal As Double
     End Class
 
-    ''' <summary>Linha de um recibo: o documento liquidado e os valores.</summary>
+    ''' <summary>Line of a receipt: the settled document and the amounts.</summary>
     Public Class LinhasLiquidacao
         Public Property IdLinha As Integer
         Public Property IdRecibo As String = ""
@@ -270,7 +270,7 @@ Namespace ExternalServices.Domain
         Public Property NumRecibo As String = ""
         Public Property DataRecibo As Date
         Public Property Entidade As String = ""
-        ''' <summary>Documento liquidado.</summary>
+        ''' <summary>Settled document.</summary>
         Public Property IdDoc As String = ""
         Public Property TipoDocOrig As String = ""
         Public Property SerieOrig As String = ""
@@ -290,7 +290,7 @@ Namespace ExternalServices.Domain
         End Property
     End Class
 
-    ''' <summary>Documento de liquidação (recibo) a anular ou estornar.</summary>
+    ''' <summary>Settlement document (receipt) to cancel or reverse.</summary>
     Public Class DocumentoLiquidacao
         Public Property IDdoc As String = ""
         Public Property TipoDocumento As String = ""
@@ -301,7 +301,7 @@ Namespace ExternalServices.Domain
         Public Property TotalDocumento As Double
     End Class
 
-    ''' <summary>Recibo (ou recibo em espera, com Id vazio).</summary>
+    ''' <summary>Receipt (or a receipt on hold, with an empty Id).</summary>
     Public Class Recibos
         Public Property Id As String = ""
         Public Property TipoDoc As String = ""
@@ -318,12 +318,12 @@ Namespace ExternalServices.Domain
     End Class
 
     ''' <summary>
-    ''' Nota de pagamento: pedido de pagamento de um documento (o documento de referência), com os documentos associados.
-    ''' A nota é identificada pelo documento a que se refere.
+    ''' Payment note: a request to pay a document (the reference document), with the linked documents.
+    ''' The note is identified by the document it refers to.
     ''' </summary>
     Public Class NotaPagamento
 
-        ''' <summary>Documento associado a uma nota de pagamento.</summary>
+        ''' <summary>Document linked to a payment note.</summary>
         Public Class DocumentoAssociado
             Public Property IdDoc As String = ""
             Public Property TipoDoc As String = ""
@@ -347,7 +347,7 @@ Namespace ExternalServices.Domain
         Public Property Entidade As String = ""
         Public Property Referencia As String = ""
         Public Property CreatedOn As Date
-        ''' <summary>Documento de referência.</summary>
+        ''' <summary>Reference document.</summary>
         Public Property RefIDdoc As String = ""
         Public Property RefTipoDoc As String = ""
         Public Property RefSerieDoc As String = ""
@@ -377,12 +377,12 @@ Namespace ExternalServices.Domain
             Me.Documentos = If(Documentos, New List(Of DocumentoAssociado))
         End Sub
 
-        ''' <summary>Identificador da nota de pagamento do documento indicado.</summary>
+        ''' <summary>Identifier of the payment note of the given document.</summary>
         Public Shared Function GetId(IdDoc As String) As String
             Return If(IdDoc, "").Trim()
         End Function
 
-        ''' <summary>Nome da nota de pagamento a partir do nome do documento ("NP " à frente, se não o tiver).</summary>
+        ''' <summary>Name of the payment note from the document's name ("NP " in front, if it lacks it).</summary>
         Public Shared Function GetNomeDoc(Documento As String) As String
             Dim Nome = If(Documento, "").Trim()
             If Nome = "" OrElse Nome.StartsWith("NP ", StringComparison.OrdinalIgnoreCase) Then Return Nome
@@ -390,7 +390,7 @@ Namespace ExternalServices.Domain
         End Function
     End Class
 
-    ''' <summary>Movimento da conta corrente de um cliente.</summary>
+    ''' <summary>Movement of a client's current account.</summary>
     Public Class ContaCorrente
         Public Property CodEntidade As String = ""
         Public Property NifCliente As String = ""
@@ -406,11 +406,11 @@ Namespace ExternalServices.Domain
         Public Property Saldo As Decimal
         Public Property Pendente As Decimal
         Public Property Incobravel As Boolean
-        ''' <summary>Documento do movimento.</summary>
+        ''' <summary>Document of the movement.</summary>
         Public Property IdentDoc As New InfoDocGerado
     End Class
 
-    ''' <summary>Documento do extrato de conta corrente.</summary>
+    ''' <summary>Document of the current-account statement.</summary>
     Public Class ExtratoDocumentosContaCorrente
         Public Property IdDoc As String = ""
         Public Property TipoDoc As String = ""
@@ -431,10 +431,10 @@ Namespace ExternalServices.Domain
         Public Property ReferenciaMB As String = ""
     End Class
 
-    ''' <summary>Filtro para as consultas de documentos do programa de faturação.</summary>
+    ''' <summary>Filter for the invoicing program's document queries.</summary>
     Public Class DadosFiltro
 
-        ''' <summary>Data a que se aplica o período.</summary>
+        ''' <summary>Date the period applies to.</summary>
         Public Enum DataPesquisa
             DataDocumento = 0
             DataDoc = 0
@@ -442,16 +442,16 @@ Namespace ExternalServices.Domain
             DataRecibo = 2
         End Enum
 
-        ''' <summary>Códigos de entidade (clientes); vazio: todas.</summary>
+        ''' <summary>Entity (client) codes; empty: all.</summary>
         Public Property Entidades As New List(Of String)
-        ''' <summary>Identificadores dos documentos; vazio: todos.</summary>
+        ''' <summary>Document identifiers; empty: all.</summary>
         Public Property LstIdsDoc As New List(Of String)
-        ''' <summary>Códigos dos tipos de documento; vazio: todos.</summary>
+        ''' <summary>Document type codes; empty: all.</summary>
         Public Property TiposDoc As New List(Of String)
         Public Property DataInicio As Date?
         Public Property DataFim As Date?
         Public Property TipoData As DataPesquisa = DataPesquisa.DataDocumento
-        ''' <summary>Deixa de fora os documentos anulados.</summary>
+        ''' <summary>Leaves out cancelled documents.</summary>
         Public Property ApenasNaoAnulados As Boolean
 
         Public Sub New()
@@ -483,7 +483,7 @@ Namespace ExternalServices.Domain
         End Sub
     End Class
 
-    ''' <summary>Documento de venda registado com as linhas de agenda que fatura.</summary>
+    ''' <summary>Registered sales document with the agenda lines it invoices.</summary>
     Public Class DocumentoLinhaAgenda
         Public Property Doc As DocumentoDeVenda
         Public Property LinhasAg As List(Of LinhaAgenda)
@@ -494,7 +494,7 @@ Namespace ExternalServices.Domain
         End Sub
     End Class
 
-    ''' <summary>Documento gerado (para impressão, envio e registo).</summary>
+    ''' <summary>Generated document (for printing, sending and logging).</summary>
     Public Class InfoDocGerado
         Public Property IDdoc As String = ""
         Public Property TipoDoc As String = ""
@@ -505,7 +505,7 @@ Namespace ExternalServices.Domain
         Public Property NomeCliente As String = ""
     End Class
 
-    ''' <summary>Resultado da emissão de um documento (para a lista de resultados da faturação).</summary>
+    ''' <summary>Result of issuing a document (for the invoicing results list).</summary>
     Public Class ResultadosFaturacao
         Public Property Produto As String = ""
         Public Property DescricaoProd As String = ""
@@ -522,14 +522,14 @@ Namespace ExternalServices.Domain
         Public Property TipoDocExtenal As String = ""
     End Class
 
-    ''' <summary>Resultado de um pedido sobre um documento.</summary>
+    ''' <summary>Result of a request on a document.</summary>
     Public Class DocRequestInfo
         Public Property IDdoc As String = ""
         Public Property LinhaAgGuid As String = ""
         Public Property Mensagem As String = ""
     End Class
 
-    ''' <summary>Resultado do envio de documentos por e-mail.</summary>
+    ''' <summary>Result of sending documents by e-mail.</summary>
     Public Class DetalhesEnvioDocEmail
         Public Property NumEnvios As Integer
         Public Property Erros As New List(Of String)
@@ -541,7 +541,7 @@ Namespace ExternalServices.Domain
         End Property
     End Class
 
-    ''' <summary>Linha do mapa de IVA.</summary>
+    ''' <summary>Line of the VAT map.</summary>
     Public Class MapaIva
         Public Property TipoDoc As String = ""
         Public Property DescTipoDoc As String = ""
@@ -558,7 +558,7 @@ Namespace ExternalServices.Domain
         Public Property DescontoF As Decimal
     End Class
 
-    ''' <summary>Período entre duas datas.</summary>
+    ''' <summary>Period between two dates.</summary>
     Public Class PeriodoDatas
         Public Property DataInicio As Date
         Public Property DataFim As Date

@@ -1,18 +1,18 @@
-' Tipos de dados do programa: Faturacao.ExternalServices.TipoDoc, a identidade de cada tipo de documento configurado
-' (ConfigTipoDoc.TipoIdent). Vários nomes do mesmo tipo (por exemplo FA, FT e Fatura) têm o mesmo valor.
+' The program's data types: Faturacao.ExternalServices.TipoDoc, the identity of each configured document type
+' (ConfigTipoDoc.TipoIdent). Several names of the same type (e.g. FA, FT and Fatura) have the same value.
 
 Namespace ExternalServices
 
     ''' <summary>
-    ''' Identidade de um tipo de documento (o que o documento é), independente do código que cada escola lhe dá.
-    ''' Os nomes alternativos do mesmo tipo têm o mesmo valor.
+    ''' Identity of a document type (what the document is), whatever code each school gives it.
+    ''' Other names of the same type have the same value.
     ''' </summary>
     Public Enum TipoDoc
         Nenhum = 0
         None = 0
         NoTipo = 0
 
-        ' Faturas
+        ' Invoices
         Fatura = 1
         FA = 1
         FT = 1
@@ -21,7 +21,7 @@ Namespace ExternalServices
         Facturas = 1
         Faturas = 1
 
-        ' Faturas-recibo / vendas a dinheiro
+        ' Invoice-receipts / cash sales
         FaturaRecibo = 2
         FR = 2
         Fatura_Recibo = 2
@@ -36,7 +36,7 @@ Namespace ExternalServices
         FaturaSimplificada = 4
         FaturaSimplicificada = 4
 
-        ' Notas de crédito
+        ' Credit notes
         NotaCredito = 5
         NC = 5
         Nota_de_Credito = 5
@@ -45,13 +45,13 @@ Namespace ExternalServices
         NotaDeCreditoCTSIMP = 6
         NotaCreditoRecibo = 7
 
-        ' Notas de débito
+        ' Debit notes
         NotaDebito = 8
         ND = 8
         Nota_de_Debito = 8
         Debito = 8
 
-        ' Recibos
+        ' Receipts
         Recibo = 9
         REC = 9
         Recibos = 9
@@ -66,7 +66,7 @@ Namespace ExternalServices
         AdiantamentoRecibo = 13
         RecibosNotasCredito = 14
 
-        ' Adiantamentos
+        ' Advances
         Adiantamentos = 15
         ADI = 15
         FaAd = 15
@@ -80,11 +80,11 @@ Namespace ExternalServices
         AdiantamentoFornecedor = 16
         Adiantamentos_a_fornecedores = 16
 
-        ' Notas de lançamento (documentos de terceiros: FAC/RGC)
+        ' Entry notes (third-party documents: FAC/RGC)
         Documentos_de_terceiros = 17
         Nota_de_Lançamento = 17
 
-        ' Pró-formas e orçamentos
+        ' Pro formas and quotes
         Prof = 18
         PRO = 18
         FP = 19

@@ -1,9 +1,9 @@
-' Tipos de dados do programa no espaço de nomes Faturacao: as remessas bancárias (débitos diretos SEPA).
-' Só os membros que os ecrãs (src/) usam.
+' The program's data types in the Faturacao namespace: bank collections (SEPA direct debits).
+' Only the members the screens (src/) use.
 Imports System.Collections.Generic
 
 ''' <summary>
-''' Linha de uma remessa bancária (cobrança por débito direto de um documento).
+''' Line of a bank collection (direct-debit collection of a document).
 ''' </summary>
 Public Class LinhasRemessasBanc
     Public Property IdRemessa As Integer
@@ -22,7 +22,7 @@ Public Class LinhasRemessasBanc
     Public Property CodigoReversao As String = ""
     Public Property DescricaoReversao As String = ""
 
-    ''' <summary>Nome do documento de origem, por exemplo "FA 2024/15".</summary>
+    ''' <summary>Name of the source document, e.g. "FA 2024/15".</summary>
     Public ReadOnly Property GetNomeDocOrigem As String
         Get
             Return String.Format("{0} {1}/{2}", TipoDocOrig, SerieOrig, NumeroOrig)
@@ -31,7 +31,7 @@ Public Class LinhasRemessasBanc
 End Class
 
 ''' <summary>
-''' Remessa bancária (ficheiro de cobranças por débito direto).
+''' Bank collection (file of direct-debit collections).
 ''' </summary>
 Public Class RemessaBancaria
     Public Property Id As Integer

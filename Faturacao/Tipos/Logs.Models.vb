@@ -1,11 +1,11 @@
-' Tipos de dados do programa: Faturacao.Logs.Models (conteúdo dos registos de log: envio de e-mails, avisos de faturação, logs gerais).
-' Só os membros que os ecrãs (src/) usam.
+' The program's data types: Faturacao.Logs.Models (content of the log records: e-mails sent, invoicing notices, general logs).
+' Only the members the screens (src/) use.
 Imports System.Collections.Generic
 Imports System.Linq
 
 Namespace Logs.Models
 
-    ''' <summary>Log com um modelo (os dados próprios do registo, guardados em JSON).</summary>
+    ''' <summary>Log with a model (the record's own data, stored as JSON).</summary>
     Public Class GenericLog(Of T)
         Public Property Data As Date
         Public Property FromMenu As String = ""
@@ -13,10 +13,10 @@ Namespace Logs.Models
         Public Property Model As T
     End Class
 
-    ''' <summary>Envio de documentos por e-mail (modelo do log).</summary>
+    ''' <summary>Sending documents by e-mail (the log's model).</summary>
     Public Class EnvioDeEmail
 
-        ''' <summary>Documento enviado.</summary>
+        ''' <summary>Document sent.</summary>
         Public Class DocsEmail
             Public Property IDDoc As String = ""
             Public Property NumDoc As String = ""
@@ -31,7 +31,7 @@ Namespace Logs.Models
         Public Property IDUser As String = ""
         Public Property Documentos As New List(Of DocsEmail)
 
-        ''' <summary>Todos os documentos indicados estão neste envio.</summary>
+        ''' <summary>All the given documents are in this send.</summary>
         Public Function ExisteTodos(IdsDocs As HashSet(Of String)) As Boolean
             If IdsDocs Is Nothing OrElse IdsDocs.Count = 0 Then Return True
             If Documentos Is Nothing Then Return False
@@ -40,7 +40,7 @@ Namespace Logs.Models
         End Function
     End Class
 
-    ''' <summary>Aviso de faturação enviado por e-mail a um responsável (linhas de agenda avisadas).</summary>
+    ''' <summary>Invoicing notice e-mailed to a guardian (agenda lines notified).</summary>
     Public Class AvisosFaturacaoEmail
         Public Property CriadoEm As Date
         Public Property CriadoPor As String = ""
@@ -58,10 +58,10 @@ Namespace Logs.Models
         End Function
     End Class
 
-    ''' <summary>Registo do log geral.</summary>
+    ''' <summary>Record of the general log.</summary>
     Public Class LogGeral
 
-        ''' <summary>Cabeçalho do registo.</summary>
+        ''' <summary>Header of the record.</summary>
         Public Class InfoLog
             Public Property CreatedOn As Date
             Public Property CreatedBy As String = ""
