@@ -1,9 +1,9 @@
--- Esquema da base de dados da faturação (PostgreSQL)
+-- Schema of the invoicing database (PostgreSQL)
 
 -- ===== 10-externo =====
--- Tabelas do programa de faturação externo (certificado), substituído por stubs/ExternalServices.
--- Clientes, artigos, séries e numeração, documentos e linhas, liquidações (recibos), modos de pagamento,
--- contas bancárias, CAE, países, referências Multibanco e configurações do programa externo.
+-- Tables of the external (certified) invoicing program, replaced by stubs/ExternalServices.
+-- Clients, products, series and numbering, documents and lines, settlements (receipts), payment methods,
+-- bank accounts, CAE, countries, Multibanco references and settings of the external program.
 
 CREATE TABLE IF NOT EXISTS ws_clientes (
     cod_entidade      varchar(30) PRIMARY KEY,
@@ -47,7 +47,7 @@ CREATE TABLE IF NOT EXISTS ws_artigos (
     removido          boolean NOT NULL DEFAULT false
 );
 
--- Numeração: último número emitido por tipo de documento e série
+-- Numbering: last number issued per document type and series
 CREATE TABLE IF NOT EXISTS ws_series (
     tipo_doc        varchar(10) NOT NULL,
     serie           varchar(20) NOT NULL,
@@ -63,7 +63,7 @@ CREATE TABLE IF NOT EXISTS ws_series (
     PRIMARY KEY (tipo_doc, serie)
 );
 
--- Tipos de documento do programa externo e a sua natureza em conta corrente (D = débito, C = crédito)
+-- Document types of the external program and their nature in the current account (D = debit, C = credit)
 CREATE TABLE IF NOT EXISTS ws_tipos_doc (
     tipo_doc        varchar(10) PRIMARY KEY,
     descricao       varchar(200) NOT NULL DEFAULT '',
@@ -148,7 +148,7 @@ CREATE TABLE IF NOT EXISTS ws_linhas_documento (
 );
 CREATE INDEX IF NOT EXISTS ix_ws_linhas_doc ON ws_linhas_documento (id_doc);
 
--- Liquidações: cada linha de um recibo (ou de uma nota de crédito) que abate ao pendente de um documento
+-- Settlements: each line of a receipt (or credit note) that reduces a document's pending amount
 CREATE TABLE IF NOT EXISTS ws_liquidacoes (
     id_linha          serial PRIMARY KEY,
     id_recibo         varchar(40) NOT NULL REFERENCES ws_documentos(id_doc),
@@ -191,7 +191,7 @@ CREATE TABLE IF NOT EXISTS ws_paises (
     nome    varchar(100) NOT NULL DEFAULT ''
 );
 
--- Configurações gerais do programa externo (empresa, casas decimais, credenciais da AT, ...)
+-- General settings of the external program (company, decimal places, AT credentials, ...)
 CREATE TABLE IF NOT EXISTS ws_config (
     chave   varchar(100) PRIMARY KEY,
     valor   text NOT NULL DEFAULT ''
@@ -206,7 +206,7 @@ CREATE TABLE IF NOT EXISTS ws_campos_utilizador (
     PRIMARY KEY (tabela, campo)
 );
 
--- Referências Multibanco geradas e pagamentos recebidos das entidades de pagamento
+-- Multibanco references generated and payments received from the payment entities
 CREATE TABLE IF NOT EXISTS ws_referencias_mb (
     id              serial PRIMARY KEY,
     id_doc          varchar(40) NOT NULL DEFAULT '',
@@ -227,14 +227,14 @@ ALTER TABLE ws_referencias_mb ADD COLUMN IF NOT EXISTS notificada boolean NOT NU
 CREATE INDEX IF NOT EXISTS ix_ws_refmb_doc ON ws_referencias_mb (id_doc);
 CREATE INDEX IF NOT EXISTS ix_ws_refmb_ref ON ws_referencias_mb (referencia);
 
--- Documentos de venda a ser processados (marca de "a processar")
+-- Sales documents being processed ("to process" mark)
 CREATE TABLE IF NOT EXISTS ws_processamento (
     nif_escola  varchar(20) PRIMARY KEY,
     inicio      timestamp NOT NULL DEFAULT now(),
     utilizador  varchar(100) NOT NULL DEFAULT ''
 );
 
--- Dados iniciais do programa externo
+-- Initial data of the external program
 INSERT INTO ws_tipos_doc (tipo_doc, descricao, natureza, liquidacao, conta_corrente) VALUES
  ('FA', 'Fatura', 'D', false, true),
  ('FT', 'Fatura', 'D', false, true),
@@ -266,7 +266,7 @@ INSERT INTO ws_series (tipo_doc, serie, descricao) VALUES
  ('REQ', 'A', 'Série A de requisições internas')
 ON CONFLICT (tipo_doc, serie) DO NOTHING;
 
--- Série dos recibos da escola de demonstração (tipo REC dos dados de acesso), já comunicada à AT
+-- Receipt series of the demo school (type REC of the access data), already reported to the AT
 INSERT INTO ws_series (tipo_doc, serie, descricao, codigo_at, estado_com, resposta_at) VALUES
  ('REC', 'A', 'Série A de recibos', 'JJKPRWBD', 1, 'Série comunicada com sucesso')
 ON CONFLICT (tipo_doc, serie) DO NOTHING;
@@ -300,7 +300,7 @@ INSERT INTO ws_familias (familia, descricao) VALUES
  ('PROP', 'Propinas'), ('REF', 'Refeições'), ('AEX', 'Atividades extracurriculares'), ('DIV', 'Diversos')
 ON CONFLICT (familia) DO NOTHING;
 
--- Artigos do programa de faturação externo (demonstração: a escolher em "Sincronizar produtos")
+-- Products of the external invoicing program (demo: to pick in "Sincronizar produtos")
 INSERT INTO ws_artigos (artigo, descricao, familia, cod_iva, taxa_iva, preco) VALUES
  ('EXT-TRANSP', 'Transporte escolar', 'DIV', 'ISE', 0, 25),
  ('EXT-NATACAO', 'Natação', 'AEX', 'NOR', 23, 20)
@@ -322,16 +322,16 @@ INSERT INTO ws_config (chave, valor) VALUES
 ON CONFLICT (chave) DO NOTHING;
 
 -- ===== 20-dados =====
--- Tabelas dos serviços de dados (Faturacao.API.V1/V2 e Faturacao.DBASE.Services).
--- Cada registo guarda as colunas usadas nas pesquisas e o objeto inteiro em JSON (coluna dados).
+-- Tables of the data services (Faturacao.API.V1/V2 and Faturacao.DBASE.Services).
+-- Each record keeps the columns used in searches and the whole object as JSON (column dados).
 
--- Dados de acesso da escola (registo 1): tipos de documento, séries por defeito, e-mail, serviços externos
+-- The school's access data (record 1): document types, default series, e-mail, outside services
 CREATE TABLE IF NOT EXISTS acessoservico (
     id      integer PRIMARY KEY,
     dados   text NOT NULL DEFAULT ''
 );
 
--- Artigos (produtos) da escola
+-- The school's products
 CREATE TABLE IF NOT EXISTS artigos (
     id          serial PRIMARY KEY,
     referencia  varchar(60) NOT NULL DEFAULT '',
@@ -340,19 +340,19 @@ CREATE TABLE IF NOT EXISTS artigos (
 );
 CREATE INDEX IF NOT EXISTS ix_artigos_referencia ON artigos (UPPER(referencia));
 
--- Cópia local dos artigos do programa de faturação externo
+-- Local copy of the external invoicing program's products
 CREATE TABLE IF NOT EXISTS artigosexternos (
     id      serial PRIMARY KEY,
     dados   text NOT NULL DEFAULT ''
 );
 
--- Famílias de artigos
+-- Product families
 CREATE TABLE IF NOT EXISTS familias (
     familia     varchar(30) PRIMARY KEY,
     descricao   varchar(200) NOT NULL DEFAULT ''
 );
 
--- Planos de pagamento e as suas linhas
+-- Payment plans and their lines
 CREATE TABLE IF NOT EXISTS planospagamento (
     id          serial PRIMARY KEY,
     anoletivo   integer NOT NULL DEFAULT 0,
@@ -369,7 +369,7 @@ CREATE TABLE IF NOT EXISTS linhasplano (
 CREATE INDEX IF NOT EXISTS ix_linhasplano_plano ON linhasplano (idplano);
 CREATE INDEX IF NOT EXISTS ix_linhasplano_produto ON linhasplano (idproduto);
 
--- Responsáveis financeiros dos alunos
+-- Students' financial guardians
 CREATE TABLE IF NOT EXISTS responsaveis (
     id          serial PRIMARY KEY,
     idaluno     integer NOT NULL DEFAULT 0,
@@ -378,7 +378,7 @@ CREATE TABLE IF NOT EXISTS responsaveis (
 );
 CREATE INDEX IF NOT EXISTS ix_responsaveis_aluno ON responsaveis (idaluno);
 
--- Agendas de pagamento (uma por aluno e ano letivo) e as suas linhas
+-- Payment agendas (one per student and school year) and their lines
 CREATE TABLE IF NOT EXISTS agendas (
     id          serial PRIMARY KEY,
     idaluno     integer NOT NULL DEFAULT 0,
@@ -404,7 +404,7 @@ CREATE TABLE IF NOT EXISTS linhasagenda (
 CREATE INDEX IF NOT EXISTS ix_linhasagenda_agenda ON linhasagenda (idagenda);
 CREATE INDEX IF NOT EXISTS ix_linhasagenda_doc ON linhasagenda (iddoc);
 
--- Produtos retirados das agendas
+-- Products taken off the agendas
 CREATE TABLE IF NOT EXISTS produtosagendaremovidos (
     id          serial PRIMARY KEY,
     idagenda    integer NOT NULL DEFAULT 0,
@@ -416,12 +416,12 @@ CREATE TABLE IF NOT EXISTS produtosagendaremovidos (
     dados       text NOT NULL DEFAULT ''
 );
 
--- Credor SEPA e configuração IfThenPay (um registo cada)
+-- SEPA creditor and IfThenPay configuration (one record each)
 CREATE TABLE IF NOT EXISTS dadoscredor (
     id      integer PRIMARY KEY,
     dados   text NOT NULL DEFAULT ''
 );
--- Credor SEPA da escola de demonstração (dados financeiros do menu Diversos)
+-- SEPA creditor of the demo school (financial data of the Diversos menu)
 INSERT INTO dadoscredor (id, dados) VALUES
  (1, '{"NomeCredor":"Escola de Demonstração","NumSEPA":"PT99ZZZ000111","IBAN":"PT50000201231234567890154","BIC":"CGDIPTPL"}')
 ON CONFLICT (id) DO NOTHING;
@@ -430,7 +430,7 @@ CREATE TABLE IF NOT EXISTS ifthenpayconfig (
     dados   text NOT NULL DEFAULT ''
 );
 
--- Mandatos de débito direto
+-- Direct-debit mandates
 CREATE TABLE IF NOT EXISTS mandatos (
     id      serial PRIMARY KEY,
     nif     varchar(30) NOT NULL DEFAULT '',
@@ -439,7 +439,7 @@ CREATE TABLE IF NOT EXISTS mandatos (
 );
 CREATE INDEX IF NOT EXISTS ix_mandatos_nif ON mandatos (nif);
 
--- Remessas bancárias (cobranças por débito direto) e as suas linhas
+-- Bank collections (direct debits) and their lines
 CREATE TABLE IF NOT EXISTS remessasbanco (
     id              serial PRIMARY KEY,
     datacobranca    date,
@@ -457,7 +457,7 @@ CREATE TABLE IF NOT EXISTS linhasremessa (
 );
 CREATE INDEX IF NOT EXISTS ix_linhasremessa_doc ON linhasremessa (iddocorig);
 
--- Tabelas de descontos e lançamentos tipo de vários produtos
+-- Discount tables and multi-product standard entries
 CREATE TABLE IF NOT EXISTS tipostaxasdesconto (
     id          serial PRIMARY KEY,
     anoletivo   integer NOT NULL DEFAULT 0,
@@ -476,14 +476,14 @@ CREATE TABLE IF NOT EXISTS linhastipomultiproduto (
     dados       text NOT NULL DEFAULT ''
 );
 
--- Produto a faturar por nível de ensino e tipo de refeição/escalão (SIGE)
+-- Product to invoice per school level and meal type/bracket (SIGE)
 CREATE TABLE IF NOT EXISTS confprodutociclo (
     id          serial PRIMARY KEY,
     idproduto   integer NOT NULL DEFAULT 0,
     dados       text NOT NULL DEFAULT ''
 );
 
--- Planos das atividades extra e repetições de planos
+-- Plans of the extra activities and plan repetitions
 CREATE TABLE IF NOT EXISTS atividadesextraplano (
     anoletivo   integer NOT NULL,
     fkatividade integer NOT NULL,
@@ -492,7 +492,7 @@ CREATE TABLE IF NOT EXISTS atividadesextraplano (
     utilizador  varchar(200) NOT NULL DEFAULT '',
     PRIMARY KEY (anoletivo, fkatividade)
 );
--- Atividades extra do ano de demonstração (ainda sem plano: a associar em "Configurar Atividades")
+-- Extra activities of the demo year (no plan yet: to link in "Configurar Atividades")
 INSERT INTO atividadesextraplano (anoletivo, fkatividade, fkplano, descricao) VALUES
  (2026, 12, 0, 'Natação'), (2026, 13, 0, 'Música')
 ON CONFLICT (anoletivo, fkatividade) DO NOTHING;
@@ -502,7 +502,7 @@ CREATE TABLE IF NOT EXISTS planoatividadesrepeticoes (
     dados       text NOT NULL DEFAULT ''
 );
 
--- Registo local dos documentos emitidos para as agendas
+-- Local record of the documents issued for the agendas
 CREATE TABLE IF NOT EXISTS documentosvenda (
     id          serial PRIMARY KEY,
     iddoc       varchar(40) NOT NULL DEFAULT '',
@@ -557,7 +557,7 @@ CREATE TABLE IF NOT EXISTS docsincobraveis (
     PRIMARY KEY (tipodoc, serie, numero)
 );
 
--- Configuração das séries (conta corrente, envio por e-mail)
+-- Series settings (current account, sending by e-mail)
 CREATE TABLE IF NOT EXISTS serieconfig (
     id          serial PRIMARY KEY,
     tipodoc     varchar(10) NOT NULL DEFAULT '',
@@ -565,7 +565,7 @@ CREATE TABLE IF NOT EXISTS serieconfig (
     dados       text NOT NULL DEFAULT ''
 );
 
--- E-mails institucionais dos alunos e contactos dos clientes
+-- Students' institutional e-mails and clients' contacts
 CREATE TABLE IF NOT EXISTS alunoemailinstitucional (
     id          serial PRIMARY KEY,
     idaluno     integer NOT NULL DEFAULT 0,
@@ -577,7 +577,7 @@ CREATE TABLE IF NOT EXISTS clientecontacto (
     utilizador  varchar(200) NOT NULL DEFAULT ''
 );
 
--- Serviços de pagamento por referência (um ativo) e registo dos pagamentos recebidos
+-- Reference payment services (one active) and the log of payments received
 CREATE TABLE IF NOT EXISTS configmultibanco (
     id          serial PRIMARY KEY,
     classname   varchar(100) NOT NULL DEFAULT '',
@@ -592,11 +592,11 @@ CREATE TABLE IF NOT EXISTS logpagamentosmb (
 );
 
 -- ===== 30-servicos =====
--- Tabelas dos serviços de negócio do back end (Faturacao.Services, Faturacao.Logs):
--- registos (logs), configurações gerais, utilizadores e permissões, multas, subfamílias, taxas de IVA
--- e ficheiros SEPA gerados.
+-- Tables of the back end's business services (Faturacao.Services, Faturacao.Logs):
+-- logs, general settings, users and permissions, fines, subfamilies, VAT rates
+-- and generated SEPA files.
 
--- Registo geral de ações (um tipo por log: documentos, anulações, planos, e-mails, avisos, refeições, ...)
+-- General log of actions (one type per log: documents, cancellations, plans, e-mails, notices, meals, ...)
 CREATE TABLE IF NOT EXISTS fac_logs (
     id              serial PRIMARY KEY,
     tipo            varchar(100) NOT NULL,
@@ -611,7 +611,7 @@ CREATE TABLE IF NOT EXISTS fac_logs (
 );
 CREATE INDEX IF NOT EXISTS ix_fac_logs_tipo ON fac_logs (tipo, criado_em);
 
--- Log simples por utilizador (FacLogService)
+-- Simple log per user (FacLogService)
 CREATE TABLE IF NOT EXISTS fac_log_utilizador (
     id              serial PRIMARY KEY,
     fk_utilizador   integer NOT NULL DEFAULT 0,
@@ -619,13 +619,13 @@ CREATE TABLE IF NOT EXISTS fac_log_utilizador (
     criado_em       timestamp NOT NULL DEFAULT now()
 );
 
--- Configurações gerais da faturação (um registo, guardado como JSON)
+-- General invoicing settings (one record, stored as JSON)
 CREATE TABLE IF NOT EXISTS configuracoes_gerais (
     id      integer PRIMARY KEY,
     dados   text NOT NULL DEFAULT ''
 );
 
--- Utilizadores (pessoal) da ligação de utilizadores
+-- Users (staff) of the users connection
 CREATE TABLE IF NOT EXISTS utilizadores (
     id      integer PRIMARY KEY,
     nome    varchar(200) NOT NULL DEFAULT '',
@@ -638,7 +638,7 @@ INSERT INTO utilizadores (id, nome, login) VALUES
  (5, 'Inovar', 'inovar')
 ON CONFLICT (id) DO NOTHING;
 
--- Permissões de cada funcionário por funcionalidade (EmitirFa, EmitirNc, EmitirRc, AnularFa, AnularFac, AnularNc, AnularRc)
+-- Each staff member's permissions per feature (EmitirFa, EmitirNc, EmitirRc, AnularFa, AnularFac, AnularNc, AnularRc)
 CREATE TABLE IF NOT EXISTS permissoes_funcionario (
     id_funcionario  integer NOT NULL,
     funcionalidade  varchar(40) NOT NULL,
@@ -646,7 +646,7 @@ CREATE TABLE IF NOT EXISTS permissoes_funcionario (
     PRIMARY KEY (id_funcionario, funcionalidade)
 );
 
--- Configuração das multas por atraso no pagamento
+-- Settings of late-payment fines
 CREATE TABLE IF NOT EXISTS multas (
     id              serial PRIMARY KEY,
     dia_de          numeric(8,2) NOT NULL DEFAULT 0,
@@ -656,7 +656,7 @@ CREATE TABLE IF NOT EXISTS multas (
     taxa            numeric(8,4) NOT NULL DEFAULT 0
 );
 
--- Subfamílias de produtos (as famílias estão em ws_familias)
+-- Product subfamilies (the families are in ws_familias)
 CREATE TABLE IF NOT EXISTS subfamilias (
     familia     varchar(30) NOT NULL,
     subfamilia  varchar(30) NOT NULL,
@@ -664,7 +664,7 @@ CREATE TABLE IF NOT EXISTS subfamilias (
     PRIMARY KEY (familia, subfamilia)
 );
 
--- Códigos e taxas de IVA
+-- VAT codes and rates
 CREATE TABLE IF NOT EXISTS taxas_iva (
     cod_iva                 varchar(10) PRIMARY KEY,
     descricao               varchar(200) NOT NULL DEFAULT '',
@@ -681,7 +681,7 @@ INSERT INTO taxas_iva (cod_iva, descricao, taxa, tipo_taxa, motivo_isencao, codi
  ('ISE16', 'Isento - artigo 16.º n.º 6 do CIVA', 0, 'ISE', 'Isento artigo 16.º n.º 6 do CIVA', 'M99')
 ON CONFLICT (cod_iva) DO NOTHING;
 
--- Ficheiros SEPA (pain.008) gerados para cada remessa de débitos diretos
+-- SEPA files (pain.008) generated for each direct-debit collection
 CREATE TABLE IF NOT EXISTS ficheiros_sepa_gerados (
     id              serial PRIMARY KEY,
     id_remessa      integer NOT NULL DEFAULT 0,
@@ -693,14 +693,14 @@ CREATE TABLE IF NOT EXISTS ficheiros_sepa_gerados (
     criado_em       timestamp NOT NULL DEFAULT now()
 );
 
--- Pré-inscrições pagas por referência Multibanco
+-- Pre-enrolments paid by Multibanco reference
 CREATE TABLE IF NOT EXISTS pre_inscricoes_pagas (
     referencia      varchar(40) PRIMARY KEY,
     id_doc          varchar(40) NOT NULL DEFAULT '',
     pago_em         timestamp NOT NULL DEFAULT now()
 );
 
--- Observações do extrato de conta corrente por documento
+-- Current-account statement notes per document
 CREATE TABLE IF NOT EXISTS observacoes_extrato (
     id_doc      varchar(40) PRIMARY KEY,
     observacao  text NOT NULL DEFAULT '',
