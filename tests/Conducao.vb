@@ -1,10 +1,10 @@
-' Ajudas comuns dos testes que conduzem os ecrãs: procurar controlos pelo nome, ler campos, carregar em botões e ler a base de dados.
+' Shared helpers for the tests that drive the screens: find controls by name, read fields, click buttons and read the database.
 Imports System.Reflection
 Imports WF = System.Windows.Forms
 
 Friend Module Conducao
 
-    ''' <summary>Primeiro controlo do tipo T (e com o nome dado, se dado) dentro de raiz.</summary>
+    ''' <summary>First control of type T (with the given name, if any) inside raiz.</summary>
     Friend Function Procura(Of T As WF.Control)(raiz As WF.Control, Optional nome As String = Nothing) As T
         For Each c As WF.Control In raiz.Controls
             If TypeOf c Is T AndAlso (nome Is Nothing OrElse c.Name = nome) Then Return CType(c, T)
@@ -26,7 +26,7 @@ Friend Module Conducao
         Return CType(obj.GetType().GetProperty(nome, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.IgnoreCase).GetValue(obj), T)
     End Function
 
-    ''' <summary>Carrega num botão como o utilizador (dispara o Click).</summary>
+    ''' <summary>Clicks a button as the user does (raises Click).</summary>
     Friend Sub Clica(botao As Object)
         GetType(WF.Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(botao, New Object() {EventArgs.Empty})
     End Sub

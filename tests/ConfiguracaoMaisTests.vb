@@ -1,6 +1,6 @@
-' Testes de mais trabalhos do menu de configuração (FormConf / MenuConfiguracao): tipos de documento,
-' mensagens de e-mail por tipo e acesso ao serviço de faturação, abertos pelo arranque como o programa
-' da escola os abre (utilizador Inovar, que vê estes separadores e botões), na base de dados PostgreSQL local.
+' Tests of more jobs of the configuration menu (FormConf / MenuConfiguracao): document types,
+' e-mail messages per type and access to the invoicing service, opened by the start as the school's
+' program opens them (an Inovar user, who sees these tabs and buttons), on the local PostgreSQL database.
 Imports System.IO
 Imports System.Reflection
 Imports Xunit
@@ -13,7 +13,7 @@ Public Class ConfiguracaoMaisTests
         MyBase.New("FormConf", "inovar")
     End Sub
 
-    ''' <summary>Corre acao e repõe no fim os dados de acesso (registo 1) como estavam.</summary>
+    ''' <summary>Runs acao and at the end puts the access data (record 1) back as it was.</summary>
     Private Shared Sub RepoeAcesso(acao As Action)
         Dim original = Escalar("SELECT dados FROM acessoservico WHERE id = 1")
         Try
@@ -25,8 +25,8 @@ Public Class ConfiguracaoMaisTests
     End Sub
 
     ''' <summary>
-    ''' SIGE da escola substituído, só durante o teste: um pequeno servidor HTTP em 127.0.0.1 que responde a
-    ''' cada pedido com o JSON que resposta dá para o caminho pedido. Devolve o endereço a usar em SIGE3Url.
+    ''' The school's SIGE, replaced for the test only: a small HTTP server on 127.0.0.1 that answers
+    ''' each request with the JSON that resposta gives for the requested path. Returns the address to use in SIGE3Url.
     ''' </summary>
     Private Shared Function SigeLocal(resposta As Func(Of String, String), ByRef escuta As Net.Sockets.TcpListener) As String
         Dim servidor As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
@@ -49,7 +49,7 @@ Public Class ConfiguracaoMaisTests
                         End Using
                     Loop
                 Catch
-                    ' Servidor parado no fim do teste.
+                    ' Server stopped at the end of the test.
                 End Try
             End Sub) With {.IsBackground = True}
         t.Start()
@@ -73,7 +73,7 @@ Public Class ConfiguracaoMaisTests
                     End Sub
                 Janelas("JEditarTipoDocumentos", preenche, Sub() Clica(Procura(Of WF.Button)(ctrl, "btNovoTipoDoc")))
                 Assert.Contains("""CodTipoDoc"":""KFT""", CStr(Escalar("SELECT dados FROM acessoservico WHERE id = 1")))
-                ' O mesmo código outra vez: o aviso da verificação.
+                ' The same code again: the check's warning.
                 Janelas("JEditarTipoDocumentos", preenche, Sub() Clica(Procura(Of WF.Button)(ctrl, "btNovoTipoDoc")))
                 Assert.Contains(_textos, Function(t) t.Contains("Já existe um tipo de documento com este código KFT"))
             End Sub)
@@ -122,7 +122,7 @@ Public Class ConfiguracaoMaisTests
             End Sub)
     End Sub
 
-    ''' <summary>Abre o separador Ferramentas e nele o separador da ferramenta dada; devolve o controlo da ferramenta.</summary>
+    ''' <summary>Opens the Ferramentas tab and in it the given tool's tab. Returns the tool's control.</summary>
     Private Function FerramentaConfiguracao(nome As String) As WF.Control
         Dim tabs = Procura(Of WF.TabControl)(Separador("TabFerramentas"), "TabControlFerramentas")
         Dim pagina = tabs.TabPages.Cast(Of WF.TabPage)().First(Function(p) p.Name = nome)
@@ -131,7 +131,7 @@ Public Class ConfiguracaoMaisTests
         Return pagina.Controls(0)
     End Function
 
-    ''' <summary>Uma linha de almoço (ainda por faturar) na agenda de 2026 do Bruno (aluno 2), criada se preciso.</summary>
+    ''' <summary>A lunch line (not yet invoiced) on Bruno's (student 2) 2026 agenda, created if needed.</summary>
     Private Shared Sub AlmocoNaAgendaConfiguracao(descricao As String)
         Dim ag As New Global.Faturacao.DBASE.Services.Agendas.AgendaService()
         Dim agenda = ag.GetAgenda(2, 2026)
@@ -141,19 +141,19 @@ Public Class ConfiguracaoMaisTests
                                                                                      .Referencia = "ALMOCO", .Valor = 3.5, .DataFaturacaoEsperada = New Date(2026, 10, 1)}, "testes")
     End Sub
 
-    ''' <summary>Apaga as agendas criadas depois de maximo e repõe a numeração (outros testes contam com a agenda 1 do aluno 1).</summary>
+    ''' <summary>Deletes the agendas created after maximo and resets the numbering (other tests count on agenda 1 of student 1).</summary>
     Private Shared Sub ApagaAgendasNovasConfiguracao(maximo As Long)
         Escalar("DELETE FROM agendas WHERE id > @p0", maximo)
         Escalar("SELECT setval(pg_get_serial_sequence('agendas', 'id'), greatest(@p0, 1), @p0 > 0)", maximo)
     End Sub
 
-    ''' <summary>Corre acao e repõe no fim as configurações gerais (registo 1) como estavam.</summary>
+    ''' <summary>Runs acao and at the end puts the general settings (record 1) back as they were.</summary>
     Private Shared Sub RepoeConfGerais(acao As Action)
         Dim original = Escalar("SELECT dados FROM configuracoes_gerais WHERE id = 1")
         Try
             acao()
         Finally
-            ' Sem registo antes, o gravado fica (outros testes leem o registo 1).
+            ' With no record before, the saved one stays (other tests read record 1).
             If original IsNot Nothing Then Escalar("UPDATE configuracoes_gerais SET dados = @p0 WHERE id = 1", original)
         End Try
     End Sub
@@ -257,7 +257,7 @@ Public Class ConfiguracaoMaisTests
                             End Sub,
                             Sub() Clica(Procura(Of WF.Button)(lista, "btReload")))
                     Assert.Empty(_textos)
-                    ' Preço importado sem IVA: 20 com 23% dá 24,60.
+                    ' Imported price without VAT: 20 at 23% gives 24,60.
                     Assert.Equal(24.6D, CDec(Escalar("SELECT (dados::json->>'Preco')::numeric FROM artigos WHERE referencia = 'EXT-NATACAO'")))
                     Assert.True(Procura(Of WF.DataGridView)(lista, "DGProdutos").Rows.Cast(Of WF.DataGridViewRow)().Any(Function(r) r.Tag IsNot Nothing AndAlso r.Tag.Referencia = "EXT-NATACAO"))
                 End Sub)
@@ -315,7 +315,7 @@ Public Class ConfiguracaoMaisTests
                         linha.Cells(CInt(Campo(f, "dgtMensalidade").Index)).Value = "10"
                         linha.Cells(CInt(Campo(f, "dgChkAtivo").Index)).Value = True
                         GetType(WF.DataGridView).GetMethod("OnCellValidated", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grelha, New Object() {New WF.DataGridViewCellEventArgs(CInt(Campo(f, "dgtAlimentacao").Index), linha.Index)})
-                        ' Sem o tipo de desconto 'Tabela' no ano, a aplicação em massa é recusada.
+                        ' Without the 'Tabela' discount type for the year, the bulk application is refused.
                         Clica(Procura(Of WF.Button)(f, "btAplicarDescontos"))
                         Clica(Procura(Of WF.Button)(f, "btGravar"))
                     End Sub,
@@ -359,7 +359,7 @@ Public Class ConfiguracaoMaisTests
                     Dim ctrl = Separador("TabconfiguracoesGerais").Controls(0)
                     Procura(Of WF.CheckBox)(ctrl, "chkUsarAdiantamentos").Checked = True
                     Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "btGravarConfAdiantamento")))
-                    ' O tipo de recibo de adiantamento (RA) é criado no programa de faturação se ainda lá não existir.
+                    ' The advance receipt type (RA) is created in the invoicing program if it is not there yet.
                     Assert.Contains(_textos, Function(t) t.Contains("Tipo de documento RA - Recibo de Adiantamento"))
                     Assert.Equal("true", CStr(Escalar("SELECT dados::json->>'UsaDocsAdiantamentos' FROM acessoservico WHERE id = 1")))
                     Assert.Equal(1L, CLng(Escalar("SELECT count(*) FROM ws_tipos_doc WHERE tipo_doc = 'RA'")))
@@ -408,7 +408,7 @@ Public Class ConfiguracaoMaisTests
                     Sub(f)
                         Dim idAlmoco = CInt(Escalar("SELECT id FROM artigos WHERE referencia = 'ALMOCO'"))
                         Campo(f, "selecaoProduto").SetProdutoSelecionado(idAlmoco)
-                        ' Cada "G" que muda os valores calculados só os mostra; o seguinte continua.
+                        ' Each "G" that changes the computed values only shows them; the next one goes on.
                         Dim grava = Sub(quantidade As String)
                                         Procura(Of WF.TextBox)(f, "txtQuantidade").Text = quantidade
                                         Clica(Procura(Of WF.Button)(f, "BtGravar"))
@@ -438,7 +438,7 @@ Public Class ConfiguracaoMaisTests
         Try
             RepoeAcesso(
                 Sub()
-                    ' O ano usa o desconto por 'Tabela' (Configurações Gerais).
+                    ' The year uses the 'Tabela' discount (Configurações Gerais).
                     Escalar("UPDATE acessoservico SET dados = jsonb_set(dados::jsonb, '{DescAplicAnosLetivos}', '""2026=2""')::text WHERE id = 1")
                     Dim ctrl = Separador("TabconfiguracoesGerais").Controls(0)
                     Dim aplica As Action(Of WF.Form) =
@@ -512,7 +512,7 @@ Public Class ConfiguracaoMaisTests
         Try
             RepoeAcesso(
                 Sub()
-                    ' O SIGE da escola: o Bruno (processo 102, 6.º ano) consumiu 20 almoços (tipo de refeição 1) no mês.
+                    ' The school's SIGE: Bruno (process 102, 6th year) ate 20 lunches (meal type 1) in the month.
                     Dim url = SigeLocal(Function(c) "[{""processo"":""102"",""Marcadas"":21,""consumidas"":20,""ComMulta"":false,""IdAgrupamentoRefeicao"":""1""}]", sige)
                     Escalar("UPDATE acessoservico SET dados = jsonb_set(dados::jsonb, '{SIGE3Url}', to_jsonb(@p0::text))::text WHERE id = 1", url)
                     Dim idAlmoco = CInt(Escalar("SELECT id FROM artigos WHERE referencia = 'ALMOCO'"))
@@ -593,7 +593,7 @@ Public Class ConfiguracaoMaisTests
     Public Sub J10_ObtemRequisicoesParaAsAgendas()
         Dim maxLinhas = CLng(Escalar("SELECT coalesce(max(id), 0) FROM linhasagenda"))
         Dim maxAgendas = CLng(Escalar("SELECT coalesce(max(id), 0) FROM agendas"))
-        ' Requisição feita no programa de faturação pelo aluno 102 (Bruno) e outra de um cliente que não é aluno.
+        ' A requisition made in the invoicing program by student 102 (Bruno), and another by a client who is not a student.
         Escalar("INSERT INTO ws_documentos (id_doc, tipo_doc, serie, numero, data_doc, cod_entidade, nome_cliente) VALUES ('K10-1', 'REQ', 'K10', 1, '2026-10-05', '102', 'Bruno Miguel Costa'), ('K10-2', 'REQ', 'K10', 2, '2026-10-06', '999', 'Outro')")
         Escalar("INSERT INTO ws_linhas_documento (id_doc, num_linha, artigo, descricao, total_linha) VALUES ('K10-1', 1, 'ALMOCO', 'Almoço', 7), ('K10-2', 1, 'ALMOCO', 'Almoço', 3.5)")
         Try
@@ -652,7 +652,7 @@ Public Class ConfiguracaoMaisTests
         Try
             AlmocoNaAgendaConfiguracao("Almoço de outubro")
             Dim ctrl = FerramentaConfiguracao("TabCtrlListagemProdutosDeAlunos")
-            ' O combo já mostra 2026 ao abrir (sem a listagem): escolhe-se outro ano e de novo 2026.
+            ' The combo already shows 2026 on opening (without the listing): pick another year and then 2026 again.
             Procura(Of WF.ComboBox)(ctrl, "CmbAnoLetivo").SelectedValue = 2025
             Procura(Of WF.ComboBox)(ctrl, "CmbAnoLetivo").SelectedValue = 2026
             Dim dados = CType(Procura(Of WF.DataGridView)(ctrl, "dgLista").DataSource, DataTable)
@@ -670,7 +670,7 @@ Public Class ConfiguracaoMaisTests
 
     <Fact>
     Public Sub Ferramentas_RegistoDePagamentosMultibanco()
-        ' Pagamento por referência recebido hoje (registado pelo tratamento dos pagamentos do serviço Multibanco).
+        ' Reference payment received today (recorded by the handling of the Multibanco service's payments).
         Call New Global.Faturacao.DBASE.Services.Multibanco.LogPagamentoMBService().Save("123456789", Date.Now, 24.6D, "", "K-MB", "K-DOC-1", "FA K/1")
         Try
             Dim ctrl = FerramentaConfiguracao("TabCtrLogPagamentosMB")
@@ -692,7 +692,7 @@ Public Class ConfiguracaoMaisTests
                         Procura(Of WF.TextBox)(f, "txtUrlOrdemReciclar").Text = "http://127.0.0.1:8085/WebApiEscola"
                         Procura(Of WF.TextBox)(f, "txtAppPool").Text = ""
                         Clica(Procura(Of WF.Button)(f, "btGravarOutro"))
-                        ' O nome da app pool lê-se do endereço do serviço.
+                        ' The app pool name is read from the service address.
                         Procura(Of WF.TextBox)(f, "txtUrlReciclar").Text = "http://127.0.0.1:8085/WebApiEscola"
                         Clica(Procura(Of WF.Button)(f, "btVerificar"))
                         Clica(Procura(Of WF.Button)(f, "btGravarOutro"))
@@ -708,7 +708,7 @@ Public Class ConfiguracaoMaisTests
 
     <Fact>
     Public Sub Ferramentas_CorrigeDatasDosDocumentos()
-        ' Fatura-recibo emitida hoje no programa de faturação, com a cópia local (documentosvenda) datada de há 40 dias.
+        ' Invoice-receipt issued today in the invoicing program, with the local copy (documentosvenda) dated 40 days ago.
         Escalar("INSERT INTO ws_documentos (id_doc, tipo_doc, serie, numero, data_doc, data_vencimento, cod_entidade, nome_cliente) VALUES ('K-COR-1', 'FR', 'KC', 1, current_date, current_date, '102', 'Bruno Miguel Costa')")
         Dim local As New Global.Faturacao.DBASE.Models.Documentos.DocumentoDeVenda With {.ExternalIDdoc = "K-COR-1", .TipoDoc = "FR", .Serie = "KC", .Numero = "1", .CodEntidade = "102",
             .NomeEntidade = "Bruno Miguel Costa", .DataDocumento = Date.Today.AddDays(-40), .DataVencimento = Date.Today.AddDays(-40)}
@@ -735,8 +735,8 @@ Public Class ConfiguracaoMaisTests
 
     <Fact>
     Public Sub Ferramentas_RecuperaRecibosDoProgramaDeFaturacao()
-        ' C14 do menu do aluno: o recibo que só o programa de faturação tem fica registado na faturação da escola.
-        ' Recibo emitido no programa de faturação que a faturação da escola não registou.
+        ' C14 of the student menu: the receipt only the invoicing program has is recorded in the school's invoicing.
+        ' Receipt issued in the invoicing program that the school's invoicing did not record.
         Escalar("INSERT INTO ws_documentos (id_doc, tipo_doc, serie, numero, data_doc, cod_entidade, nif, nome_cliente, total_documento, natureza) VALUES ('K-REC-1', 'REC', 'KR', 1, current_date, '102', '213456788', 'Bruno Miguel Costa', 10, 'C')")
         Try
             Dim ferr = Separador("TabFerramentas").Controls(0)
@@ -746,7 +746,7 @@ Public Class ConfiguracaoMaisTests
                         Dim linha = grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.Historico.Iddoc = "K-REC-1")
                         linha.Cells(CInt(Campo(Procura(Of Faturacao.Web.CtrlCorrigeRecibos)(f), "colSel").Index)).Value = True
                         Clica(Procura(Of WF.Button)(f, "BtGravar"))
-                        ' Registado, o recibo sai da lista.
+                        ' Once recorded, the receipt leaves the list.
                         Assert.DoesNotContain(grelha.Rows.Cast(Of WF.DataGridViewRow)(), Function(r) r.Tag.Historico.Iddoc = "K-REC-1")
                     End Sub,
                     Sub() Clica(Procura(Of WF.Button)(ferr, "btRecuperarRecibos")))
@@ -762,7 +762,7 @@ Public Class ConfiguracaoMaisTests
     <Fact>
     Public Sub J01_PesquisaEPermissoesPeloMenuUtilizadores()
         Dim original = Escalar("SELECT permite FROM permissoes_funcionario WHERE id_funcionario = 2 AND funcionalidade = 'AnularRc'")
-        ' O programa da escola abre também o menu de utilizadores sozinho.
+        ' The school's program also opens the users menu on its own.
         Dim menu = Host.Programa.AbreEntrada(New String() {"MenuUtilizadores"})
         Using janela As New WF.Form With {.Width = 1000, .Height = 600}
             janela.Controls.Add(menu)
@@ -798,7 +798,7 @@ Public Class ConfiguracaoMaisTests
         Dim novo = novoPlano("Plano K09 Natação 2x", 35)
         Dim maxAgendas = CLng(Escalar("SELECT coalesce(max(id), 0) FROM agendas"))
         Try
-            ' O Bruno já tem na agenda o plano antigo da atividade 12 (Natação).
+            ' Bruno's agenda already has the old plan of activity 12 (Natação).
             Escalar("UPDATE atividadesextraplano SET fkplano = @p0 WHERE anoletivo = 2026 AND fkatividade = 12", antigo.Id)
             Dim ag As New Global.Faturacao.DBASE.Services.Agendas.AgendaService()
             Dim agenda = ag.AplicarPlano(antigo.Id, 2, 2026, Date.Today, "213456788", False, True, cnn, "testes", New Global.Faturacao.API.V1.AcessoAoServico(cnn).Get(1))

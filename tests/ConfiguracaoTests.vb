@@ -1,12 +1,12 @@
-' Testes dos trabalhos dos menus de configuração (FormConf / MenuConfiguracao) e do menu geral
-' (MenuFaturacaoDiversos), abertos pelo arranque como o programa da escola os abre, na base de dados
-' PostgreSQL local. Os ecrãs são tratados pelo nome (chamada tardia), como o arranque os cria.
+' Tests of the jobs of the configuration menus (FormConf / MenuConfiguracao) and of the general menu
+' (MenuFaturacaoDiversos), opened by the start as the school's program opens them, on the local
+' PostgreSQL database. Screens are handled by name (late binding), as the start creates them.
 Imports System.IO
 Imports System.Reflection
 Imports Xunit
 Imports WF = System.Windows.Forms
 
-' Abre o menu de configuração pelo arranque (com a entrada dada) e conduz os seus ecrãs; base das classes de testes deste menu.
+' Opens the configuration menu through the start (with the given entry) and drives its screens; base of this menu's test classes.
 Public MustInherit Class TestesDoMenuConfiguracao
     Implements IDisposable
 
@@ -27,7 +27,7 @@ Public MustInherit Class TestesDoMenuConfiguracao
 
 #Region "Ajudas"
 
-    ''' <summary>Carrega na célula (linha, coluna) de uma grelha.</summary>
+    ''' <summary>Clicks the cell (row, column) of a grid.</summary>
     Protected Shared Sub ClicaCelula(grelha As WF.DataGridView, linha As Integer, coluna As Integer)
         GetType(WF.DataGridView).GetMethod("OnCellContentClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grelha, New Object() {New WF.DataGridViewCellEventArgs(coluna, linha)})
     End Sub
@@ -41,14 +41,14 @@ Public MustInherit Class TestesDoMenuConfiguracao
     End Function
 
     ''' <summary>
-    ''' Enquanto corre, cada janela modal que se abre e se chama nome é passada a acao e fechada; o
-    ''' texto das outras (avisos, perguntas: respondidas com Sim) fica em _textos.
+    ''' While it runs, each modal window that opens and is named nome is passed to acao and closed. The
+    ''' text of the others (warnings, questions answered Yes) goes to _textos.
     ''' </summary>
     Protected Sub Janelas(nome As String, acao As Action(Of WF.Form), corre As Action)
         Janelas(New Dictionary(Of String, Action(Of WF.Form)) From {{nome, acao}}, corre)
     End Sub
 
-    ''' <summary>Como a anterior, com uma ação por nome de janela.</summary>
+    ''' <summary>As above, with one action per window name.</summary>
     Protected Sub Janelas(acoes As Dictionary(Of String, Action(Of WF.Form)), corre As Action)
         Dim tratadas As New HashSet(Of WF.Form)
         Dim contexto = System.Web.HttpContext.Current
@@ -59,7 +59,7 @@ Public MustInherit Class TestesDoMenuConfiguracao
                     If f Is _janela OrElse Not f.Visible OrElse Not f.Modal OrElse tratadas.Contains(f) Then Continue For
                     If TypeOf f Is TaskBarEx.FrmProgressBar Then Continue For
                     tratadas.Add(f)
-                    ' Fora do Tick, para que as janelas que esta abrir sejam tratadas também.
+                    ' Outside the Tick, so that the windows this one opens are handled too.
                     Dim janela = f
                     f.BeginInvoke(New Action(
                         Sub()
@@ -111,7 +111,7 @@ Public Class ConfiguracaoTests
         Assert.Empty(_textos)
     End Sub
 
-    ''' <summary>Abre o separador Produtos e cria um produto pela janela de edição.</summary>
+    ''' <summary>Opens the Produtos tab and creates a product through the edit window.</summary>
     Private Function CriaProduto(referencia As String, descricao As String, preco As String) As WF.Control
         Dim lista = Separador("TabProdutos").Controls(0)
         Janelas("JEditarProdutoV2",
@@ -143,7 +143,7 @@ Public Class ConfiguracaoTests
             Assert.Empty(_textos)
             Assert.Equal(12.5D, CDec(Escalar("SELECT (dados::json->>'Preco')::numeric FROM artigos WHERE referencia = @p0", ref)))
             Assert.True(TemLinha(Procura(Of WF.DataGridView)(lista, "DGProdutos"), Function(a) a.Referencia = ref))
-            ' A mesma referência outra vez: o aviso da verificação.
+            ' The same reference again: the check's warning.
             CriaProduto(ref, "Outra", "1")
             Assert.Contains(_textos, Function(t) t.Contains("Já Existe um produto com a Referência " & ref))
         Finally
@@ -151,7 +151,7 @@ Public Class ConfiguracaoTests
         End Try
     End Sub
 
-    ''' <summary>Abre o menu de configuração como utilizador Inovar (botões só desse perfil) no separador Produtos.</summary>
+    ''' <summary>Opens the configuration menu as an Inovar user (buttons of that profile only) on the Produtos tab.</summary>
     Private Shared Function ProdutosInovarEcras(ByRef janela As WF.Form) As WF.Control
         janela = CType(Host.Programa.AbreEntrada(New String() {"FormConf", "inovar"}), WF.Form)
         janela.Show()
@@ -171,7 +171,7 @@ Public Class ConfiguracaoTests
             Dim idPlano = CInt(Escalar("SELECT id FROM planospagamento WHERE nome = @p0", nome))
             Dim janela As WF.Form = Nothing
             Dim botao = Procura(Of WF.Button)(ProdutosInovarEcras(janela), "btConfigurarAtividadesExtra")
-            ' Associa a Natação ao plano novo e grava.
+            ' Links Natação to the new plan and saves.
             Janelas("JConfAtividadesExtraPlano",
                     Sub(f)
                         Dim grelha = Procura(Of WF.DataGridView)(f, "DGDados")
@@ -180,7 +180,7 @@ Public Class ConfiguracaoTests
                         Clica(Procura(Of WF.Button)(f, "btGravar"))
                     End Sub, Sub() Clica(botao))
             Assert.Equal(idPlano, CInt(Escalar("SELECT fkplano FROM atividadesextraplano WHERE anoletivo = @p0 AND fkatividade = 12", ano)))
-            ' "Ver logs": a alteração aparece na lista.
+            ' "Ver logs": the change shows in the list.
             Dim logs As New List(Of String)
             Dim acoes As New Dictionary(Of String, Action(Of WF.Form)) From {
                 {"JConfAtividadesExtraPlano", Sub(f) Clica(Procura(Of WF.Button)(f, "btVerLogs"))},
@@ -230,7 +230,7 @@ Public Class ConfiguracaoTests
         End Try
     End Sub
 
-    ''' <summary>Abre o separador Planos e cria um plano pela janela de edição.</summary>
+    ''' <summary>Opens the Planos tab and creates a plan through the edit window.</summary>
     Private Function CriaPlano(nome As String) As WF.Control
         Dim lista = Separador("TabPlanos").Controls(0)
         Janelas("JEditarPlano",
@@ -317,7 +317,7 @@ Public Class ConfiguracaoTests
         Assert.True(File.Exists(ficheiro))
     End Sub
 
-    ''' <summary>Abre o menu geral (MenuFaturacaoDiversos) como o arranque o abre.</summary>
+    ''' <summary>Opens the general menu (MenuFaturacaoDiversos) as the start opens it.</summary>
     Private Function AbreDiversos() As WF.Control
         Dim ecra = Host.Programa.AbreEntrada(New String() {"MenuFaturacaoDiversos"})
         Dim janela As New WF.Form With {.Width = 1280, .Height = 800}
@@ -374,7 +374,7 @@ Public Class ConfiguracaoTests
             Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "BtCriarDoc")))
             Assert.Empty(_textos)
             Assert.True(CBool(Escalar("SELECT permite FROM permissoes_funcionario WHERE id_funcionario = 2 AND funcionalidade = 'EmitirFa'")))
-            ' Sem "Mostrar todos", a lista mostra só quem tem alguma permissão.
+            ' Without "Mostrar todos", the list shows only those with some permission.
             todos.Checked = False
             Dim linhas = grelha.Rows.Cast(Of WF.DataGridViewRow)().ToList()
             Assert.Contains(linhas, Function(r) CStr(r.Cells(0).Value) = "Secretaria")
@@ -502,7 +502,7 @@ Public Class ConfiguracaoTests
         End Try
     End Sub
 
-    ''' <summary>Cria um produto e um plano com duas linhas (maio e junho) desse produto.</summary>
+    ''' <summary>Creates a product and a plan with two lines (May and June) of that product.</summary>
     Private Function CriaPlanoComLinhas(nome As String, ref As String) As WF.Control
         CriaProduto(ref, "Mensalidade " & ref, "40")
         Dim lista = CriaPlano(nome)
@@ -519,7 +519,7 @@ Public Class ConfiguracaoTests
                                     cmb.SelectedIndex = cmb.Items.Cast(Of System.Data.DataRowView)().ToList().FindIndex(Function(i) CStr(i("Valor")) = "Mensalidade " & ref)
                                     Procura(Of WF.CheckBox)(f, "maio").Checked = True
                                     Procura(Of WF.CheckBox)(f, "junho").Checked = True
-                                    ' O primeiro clique só recalcula os valores mostrados; o segundo grava.
+                                    ' The first click only recalculates the values shown; the second saves.
                                     Clica(Procura(Of WF.Button)(f, "BtGravar"))
                                     If Not f.IsDisposed AndAlso f.Visible Then Clica(Procura(Of WF.Button)(f, "BtGravar"))
                                 End Sub}}
@@ -555,7 +555,7 @@ Public Class ConfiguracaoTests
     Public Sub J17_AplicaPlanoAosAlunos()
         Dim nome = "Plano K " & DateTime.Now.ToString("HHmmssfff")
         Dim ref = "TK" & DateTime.Now.ToString("HHmmssfff")
-        ' a agenda do aluno 1 no ano (o seu id depende da ordem em que os testes criaram agendas)
+        ' Student 1's agenda for the year (its id depends on the order in which the tests created agendas).
         Dim idAgenda = CInt(If(Escalar("SELECT id FROM agendas WHERE idaluno = 1 AND anoletivo = @p0", Faturacao.Web.SessionHelper.AnoLetivoInteiro), 0))
         Dim agenda = Escalar("SELECT dados FROM agendas WHERE id = @p0", idAgenda)
         Try
@@ -575,7 +575,7 @@ Public Class ConfiguracaoTests
             Assert.Contains(_textos, Function(t) t.Contains("vai ser adicionado à agenda de 1 aluno(s)"))
             Dim idPlano = CInt(Escalar("SELECT id FROM planospagamento WHERE nome = @p0", nome))
             Assert.True(2L = CLng(Escalar("SELECT count(*) FROM linhasagenda l JOIN agendas a ON a.id = l.idagenda WHERE a.idaluno = 1 AND a.anoletivo = @p1 AND l.idplano = @p0", idPlano, Faturacao.Web.SessionHelper.AnoLetivoInteiro)), String.Join(" | ", _textos))
-            ' Um plano usado numa agenda já não pode ser removido.
+            ' A plan used in an agenda can no longer be removed.
             Dim linhaPlano = grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.Nome = nome)
             grelha.CurrentCell = linhaPlano.Cells(1)
             Avisos(Sub() ClicaCelula(grelha, linhaPlano.Index, CInt(Campo(lista, "DgImgRemover").Index)))
@@ -592,7 +592,7 @@ Public Class ConfiguracaoTests
         Dim ref = "TK" & DateTime.Now.ToString("HHmmssfff")
         Try
             CriaPlanoComLinhas(nome, ref)
-            ' O produto passa a custar 45 (editado na janela do produto).
+            ' The product now costs 45 (edited in the product window).
             Dim produtos = Separador("TabProdutos").Controls(0)
             Dim dgProdutos = Procura(Of WF.DataGridView)(produtos, "DGProdutos")
             Dim linhaProduto = dgProdutos.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.Referencia = ref)
@@ -643,7 +643,7 @@ Public Class ConfiguracaoTests
             Dim ctrl = Separador("TabEMAIL").Controls(0)
             Janelas("JListaAlunosV2",
                     Sub(f)
-                        ' Sem aluno marcado: o aviso da verificação; depois marca o primeiro.
+                        ' No student ticked: the check's warning; then tick the first.
                         Clica(Procura(Of WF.Button)(f, "BtAplicar"))
                         Dim alunos = Procura(Of WF.DataGridView)(f, "DGClientes")
                         alunos.Rows(0).Cells(3).Value = True
@@ -679,7 +679,7 @@ Public Class ConfiguracaoTests
             Assert.Contains("""SeriePorDefeito"":""K26""", gravado)
         Finally
             Escalar("UPDATE acessoservico SET dados = @p0 WHERE id = 1", acesso)
-            ' As séries dos planos voltam a ser as de antes.
+            ' The plans' series go back to what they were.
             Escalar("UPDATE planospagamento p SET dados = x.value->>1 FROM json_array_elements(@p0::json) x WHERE p.id = (x.value->>0)::int", planos)
             Faturacao.Web.ApplicationHelper.SetDadosAcesso()
         End Try

@@ -1,6 +1,6 @@
-' Testes dos restantes trabalhos do menu de contas correntes (FormCC / MenuContasCorrentes): novo documento pendente,
-' recibo de uma linha cobrada, importação de pendentes e mapas do separador Consultas, abertos pelo arranque como o
-' programa da escola os abre, na base de dados PostgreSQL local. As janelas modais são tratadas quando aparecem.
+' Tests of the other jobs of the current accounts menu (FormCC / MenuContasCorrentes): new pending document,
+' receipt of a collected line, import of pending documents and the Consultas tab's maps, opened by the start as the
+' school's program opens them, on the local PostgreSQL database. Modal windows are handled as they appear.
 Imports System.IO
 Imports System.Reflection
 Imports Faturacao.ExternalServices.Domain
@@ -13,7 +13,7 @@ Partial Public Class ContasCorrentesTests
 
     #Region "Ajudas"
 
-    ''' <summary>Recetor SMTP local (porta SmtpPort da configuração): guarda cada mensagem recebida.</summary>
+    ''' <summary>Local SMTP sink (port SmtpPort of the configuration): keeps each message received.</summary>
     Friend Shared Function RecetorSmtp(recebidas As List(Of String)) As Net.Sockets.TcpListener
         Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, CInt(System.Configuration.ConfigurationManager.AppSettings("SmtpPort")))
         l.Start()
@@ -50,7 +50,7 @@ Partial Public Class ContasCorrentesTests
                         End Using
                     Loop
                 Catch
-                    ' Recetor parado.
+                    ' Sink stopped.
                 End Try
             End Sub) With {.IsBackground = True}
         t.Start()
@@ -96,7 +96,7 @@ Partial Public Class ContasCorrentesTests
         Dim d As New Documento With {.TipoDocumento = "FA", .Serie = "A", .DataDoc = Date.Today, .Cliente = cli, .ModoPag = "DD", .NifResponsavel = nif, .RefIdAgenda = ag.ID,
             .LinhasDoc = New List(Of LinhasDocumento) From {New LinhasDocumento With {.Descricao = "Propina", .Referencia = "PROP", .Valor = 27D, .Quantidade = 1, .Iva = 0}}}
         Dim fa = New WsFaturacaoDocumentosV3(Nothing).CriaDocumento(d, "", "testes").Dados
-        ' A fatura fica nos documentos de venda da agenda, como quando é emitida pela agenda.
+        ' The invoice goes into the agenda's sales documents, as when the agenda issues it.
         Call New Faturacao.DBASE.Services.Documentos.DocumentosVendaService().SaveDocumento(New Faturacao.DBASE.Models.Documentos.DocumentoDeVenda With {
             .ExternalIDdoc = fa.IDdoc, .NIFEntidade = nif, .NomeEntidade = cli.Nome, .CodEntidade = cli.CodEntidade, .TipoDoc = "FA", .Serie = "A",
             .Numero = fa.Numero.ToString(), .DataDocumento = Date.Today, .ValorTotal = 27, .ModoPag = "DD", .IdAgenda = ag.ID}, "testes")
@@ -121,7 +121,7 @@ Partial Public Class ContasCorrentesTests
         Assert.True(0D = CDec(Escalar("SELECT valor_pendente FROM ws_documentos WHERE id_doc = @p0", fa.IDdoc)), String.Join(" | ", _textos))
     End Sub
 
-    ''' <summary>Livro Excel (.xlsx) mínimo com uma folha: a primeira linha é o cabeçalho.</summary>
+    ''' <summary>Minimal Excel workbook (.xlsx) with one sheet; the first row is the header.</summary>
     Private Shared Function Xlsx(nome As String, linhas As String()()) As String
         Dim f = Path.Combine(Path.GetTempPath(), nome)
         File.Delete(f)
@@ -171,7 +171,7 @@ Partial Public Class ContasCorrentesTests
         Assert.Contains(_textos, Function(x) x.Contains("Foram criados (1) documentos com sucesso"))
     End Sub
 
-    ''' <summary>Consultas: carrega no ícone de impressão do mapa do tipo dado; a janela T que se abre é passada a acao.</summary>
+    ''' <summary>Consultas: clicks the print icon of the map of the given type; the window T that opens is passed to acao.</summary>
     Private Sub AbreMapa(Of T As WF.Form)(tipo As Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa, acao As Action(Of T))
         Avisos(Sub() Separador(Procura(Of WF.TabControl)(_menu, "TabControl1"), "TabConsultaCC"))
         Dim lm = Procura(Of Faturacao.Web.ListaMapasCtrl)(_menu)
@@ -272,12 +272,12 @@ Partial Public Class ContasCorrentesTests
 
     <Fact>
     Public Sub EnviaExtratoDeContaCorrentePorEmail()
-        ' O extrato vai para o e-mail do aluno com agenda (dados da escola).
+        ' The statement goes to the e-mail of the student with an agenda (school data).
         Dim ags As New Faturacao.DBASE.Services.Agendas.AgendaService()
         Dim nif = CStr(Escalar("SELECT nfiscal FROM i_identaluno WHERE pk_identaluno = 1"))
         Dim email = CStr(Escalar("SELECT email FROM i_identaluno WHERE pk_identaluno = 1"))
         If ags.GetAgendasAluno(1).Count = 0 Then ags.SaveAgenda(New Faturacao.DBASE.Models.Agenda.Agenda With {.IdAluno = 1, .AnoLetivo = Date.Today.Year, .NIF = nif}, "testes")
-        ' A fatura vai para o cliente do aluno com o nome do aluno: outro nome faria o menu do aluno perguntar se o muda.
+        ' The invoice goes to the student's client under the student's name; another name would make the student menu ask whether to change it.
         Fatura(nif, CStr(Escalar("SELECT nome FROM i_identaluno WHERE pk_identaluno = 1")), 14D)
         Dim recebidas As New List(Of String)
         Dim recetor = RecetorSmtp(recebidas)
@@ -309,8 +309,8 @@ Partial Public Class ContasCorrentesTests
     End Sub
 
     ''' <summary>
-    ''' Abre o menu de contas correntes como o anfitrião o abre a um utilizador Inovar (marcado na sessão antes de
-    ''' PopulateForm, que é o que mostra os separadores Multibanco, MB Way e IBAN digital) e seleciona o separador do nome dado.
+    ''' Opens the current accounts menu as the host opens it for an Inovar user (set in the session before
+    ''' PopulateForm, which is what shows the Multibanco, MB Way and IBAN digital tabs) and selects the tab with the given name.
     ''' </summary>
     Private Function SeparadorInovarPagamentos(Of T As WF.Control)(nome As String) As T
         Faturacao.Web.SessionHelper.TipoUtilizadorInovar = True
@@ -325,7 +325,7 @@ Partial Public Class ContasCorrentesTests
     <Fact>
     Public Sub CC14_EmiteRecibosDosPagamentosMultibanco()
         Assert.True(New WsFaturacaoDocumentosV3(Nothing).ComunicarSeries(New Faturacao.API.V1.AcessoAoServico(Cnn).GetListaSeries(), "escola", "senha").Success)
-        ' A escola tem a entidade de pagamento configurada; a entidade cria a referência da fatura e comunica o pagamento.
+        ' The school has the payment entity configured; the entity creates the invoice's reference and reports the payment.
         Dim srvMb As New Faturacao.DBASE.Services.Multibanco.ConfigMultibancoService()
         Dim cfg As New Faturacao.DBASE.Models.Multibanco.ConfigMultibanco With {.Servicename = "IFTHENPAY", .Ativo = True}
         cfg.SerializeModel(New Faturacao.ExternalServices.Multibanco.IFTHENPAYConfigNew With {.Entidade = "11249", .Subentidade = "123"})
@@ -349,7 +349,7 @@ Partial Public Class ContasCorrentesTests
             Janelas(Of Faturacao.Web.JReciboPagamentoMB)(Sub(j) Clica(Campo(Of WF.Control)(j, "BtGravar")), Sub() Clica(Campo(Of WF.Control)(mb, "Button1")))
             Assert.True(0D = CDec(Escalar("SELECT valor_pendente FROM ws_documentos WHERE id_doc = @p0", fa.IDdoc)), String.Join(" | ", _textos))
         Finally
-            ' as configurações dos serviços de pagamento da escola ficam como estavam
+            ' The school's payment service settings are left as they were.
             Escalar("DELETE FROM configmultibanco WHERE id NOT IN (SELECT (x.value->>0)::int FROM json_array_elements(@p0::json) x)", original)
             Escalar("UPDATE configmultibanco c SET ativo = (x.value->>1)::boolean, dados = x.value->>2 FROM json_array_elements(@p0::json) x WHERE c.id = (x.value->>0)::int", original)
         End Try
@@ -374,7 +374,7 @@ Partial Public Class ContasCorrentesTests
         Assert.Equal(1, g.Rows.Count)
         Dim col = Campo(Of WF.DataGridViewColumn)(mbw, "dgImgImprimir").Index
         g.CurrentCell = g.Rows(0).Cells(col)
-        ' Imprime o recibo e envia-o também por e-mail (recetor SMTP local).
+        ' Prints the receipt and also e-mails it (local SMTP sink).
         Dim recebidas As New List(Of String)
         Dim recetor = RecetorSmtp(recebidas)
         Try
@@ -408,7 +408,7 @@ Partial Public Class ContasCorrentesTests
         Avisos(Sub() Clica(Campo(Of WF.Control)(ib, "BtCarregarPagamentos")))
         Assert.Contains(_textos, Function(t) t.Contains("O ano da data inicial tem que ser igual ao ano da data final"))
         Campo(Of WF.DateTimePicker)(ib, "DpDataInicio").Value = Date.Today
-        ' O extrato do banco (.xlsx): a transferência do cliente (com o NIF na descrição) e uma que não corresponde a nenhum documento.
+        ' The bank statement (.xlsx): the client's transfer (with the NIF in the description) and one that matches no document.
         Dim hoje = Date.Today.ToString("yyyy-MM-dd")
         Dim extrato = Xlsx("Extrato.xlsx", {New String() {"Data Lançamento", "Descrição", "Montante"},
                                             New String() {hoje, "TRF " & nif & " PROPINA", "20"},

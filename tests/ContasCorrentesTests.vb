@@ -1,6 +1,6 @@
-' Testes dos trabalhos do menu de contas correntes (FormCC / MenuContasCorrentes), abertos pelo arranque como o
-' programa da escola os abre, na base de dados PostgreSQL local. As janelas modais que os ecrãs abrem são tratadas
-' quando aparecem.
+' Tests of the jobs of the current accounts menu (FormCC / MenuContasCorrentes), opened by the start as the
+' school's program opens them, on the local PostgreSQL database. Modal windows the screens open are handled
+' as they appear.
 Imports System.IO
 Imports System.Reflection
 Imports Faturacao.ExternalServices.Domain
@@ -40,13 +40,13 @@ Partial Public Class ContasCorrentesTests
         WF.Application.DoEvents()
     End Sub
 
-    ''' <summary>Nível da chamada de Janelas mais interior: só ela trata as janelas que se abrem.</summary>
+    ''' <summary>Depth of the innermost Janelas call: only it handles the windows that open.</summary>
     Private _nivel As Integer
 
     ''' <summary>
-    ''' Enquanto corre, cada janela modal que se abre é passada a acao (se for do tipo T) e fechada;
-    ''' o texto das outras (avisos) fica em _textos e elas são fechadas. A acao corre fora do relógio
-    ''' (BeginInvoke), para que as janelas que ela própria abre também sejam tratadas.
+    ''' While it runs, each modal window that opens is passed to acao (if it is of type T) and closed;
+    ''' the text of the others (warnings) goes to _textos and they are closed. acao runs outside the timer
+    ''' (BeginInvoke), so that the windows it opens itself are handled too.
     ''' </summary>
     Private Sub Janelas(Of T As WF.Form)(acao As Action(Of T), corre As Action)
         _nivel += 1
@@ -111,7 +111,7 @@ Partial Public Class ContasCorrentesTests
         End Using
     End Function
 
-    ''' <summary>NIF português válido e novo (dígito de controlo certo), para um cliente só deste teste.</summary>
+    ''' <summary>A valid, new Portuguese NIF (right check digit), for a client of this test only.</summary>
     Friend Shared Function NovoNif() As String
         Dim r As New Random(Guid.NewGuid().GetHashCode())
         Dim b = "2" & r.Next(1000000, 9999999).ToString()
@@ -124,7 +124,7 @@ Partial Public Class ContasCorrentesTests
         Return b & d
     End Function
 
-    ''' <summary>Emite uma fatura de hoje no programa de faturação para o NIF dado.</summary>
+    ''' <summary>Issues an invoice dated today in the invoicing program for the given NIF.</summary>
     Friend Shared Function Fatura(nif As String, nome As String, valor As Decimal) As Documento
         Dim msg As String = ""
         Dim cli = New WsFaturacaoClientes(Nothing).GuardarCliente(New DadosCliente With {.Nif = nif, .Nome = nome}, msg)
@@ -135,7 +135,7 @@ Partial Public Class ContasCorrentesTests
         Return r.Dados
     End Function
 
-    ''' <summary>Operações conta corrente: escolhe o cliente pelo "..." (JListaClientes) como o utilizador.</summary>
+    ''' <summary>Current account operations: picks the client with "..." (JListaClientes) as the user does.</summary>
     Private Function EscolheCliente(nif As String) As Faturacao.Web.OperacoesContaCorrente
         Dim op = Procura(Of Faturacao.Web.OperacoesContaCorrente)(_menu)
         Janelas(Of Faturacao.Web.JListaClientes)(
@@ -149,12 +149,12 @@ Partial Public Class ContasCorrentesTests
     End Function
 
 
-    ''' <summary>Responde "Sim" às perguntas (MyYesOrNoMessageBox) enquanto corre; os outros avisos ficam em _textos.</summary>
+    ''' <summary>Answers "Sim" to the questions (MyYesOrNoMessageBox) while it runs; other warnings go to _textos.</summary>
     Private Sub Sim(corre As Action)
         Janelas(Of Faturacao.Web.MyYesOrNoMessageBox)(Sub(j) Clica(Campo(Of WF.Control)(j, "btnSim")), corre)
     End Sub
 
-    ''' <summary>Fatura a pagar por débito direto, com o mandato ativo do cliente (gravado pela API dos mandatos).</summary>
+    ''' <summary>Invoice to be paid by direct debit, with the client's active mandate (saved through the mandates API).</summary>
     Private Shared Function FaturaDD(nif As String, valor As Decimal) As Documento
         Dim m As New Mandatos With {.NIF = nif, .NomeCliente = "Cliente DD " & nif, .IBAN = "PT50000201231234567890154", .BIC = "CGDIPTPL",
                                     .AutorizacaoAtiva = True, .TipoCobranca = "FRST", .EstadoEnvio = "Aceite", .DataAssinatura = Date.Today.AddMonths(-1)}
@@ -169,13 +169,13 @@ Partial Public Class ContasCorrentesTests
         Return r.Dados
     End Function
 
-    ''' <summary>Débito Directo: abre o separador e devolve o ecrã das cobranças.</summary>
+    ''' <summary>Débito Directo: opens the tab and returns the collections screen.</summary>
     Private Function DebitoDirecto() As Faturacao.Web.CobrancasBancarias
         Separador(Procura(Of WF.TabControl)(_menu, "TabControl1"), "TabDD")
         Return Procura(Of Faturacao.Web.CobrancasBancarias)(_menu)
     End Function
 
-    ''' <summary>Cria a cobrança (JCriarRemBancariaDocs) do documento dado, como o utilizador, e devolve o id da remessa.</summary>
+    ''' <summary>Creates the collection (JCriarRemBancariaDocs) of the given document, as the user does, and returns the collection id.</summary>
     Private Function NovaCobranca(cb As Faturacao.Web.CobrancasBancarias, doc As Documento) As Integer
         Janelas(Of Faturacao.Web.JCriarRemBancariaDocs)(
             Sub(j)
@@ -193,19 +193,19 @@ Partial Public Class ContasCorrentesTests
         Return CInt(id)
     End Function
 
-    ''' <summary>A linha da lista de cobranças (LVRemessa) da remessa dada.</summary>
+    ''' <summary>The row of the collections list (LVRemessa) for the given collection.</summary>
     Private Shared Function ItemDaRemessa(cb As Faturacao.Web.CobrancasBancarias, id As Integer) As WF.ListViewItem
         Dim lv = Campo(Of WF.ListView)(cb, "LVRemessa")
         Return lv.Items.Cast(Of WF.ListViewItem)().First(Function(i) CType(i.Tag, Faturacao.RemessaBancaria).Id = id)
     End Function
 
-    ''' <summary>Os controlos (botões, caixas) que a linha da cobrança mostra nas suas colunas.</summary>
+    ''' <summary>The controls (buttons, boxes) the collection row shows in its columns.</summary>
     Private Shared Function ControlosDoItem(item As WF.ListViewItem) As List(Of WF.Control)
         Return item.SubItems.Cast(Of WF.ListViewItem.ListViewSubItem)().OfType(Of Gizmox.WebGUI.Forms.ListViewItem.ListViewSubControlItem)().
             Select(Function(s) s.Control).ToList()
     End Function
 
-    ''' <summary>Relatório de retorno do banco (pain.002 num zip) para a transação dada da remessa.</summary>
+    ''' <summary>Bank return report (pain.002 in a zip) for the given transaction of the collection.</summary>
     Private Shared Function RelatorioBanco(idRemessa As Integer, estadoTx As String, motivo As String) As String
         Dim msgId = CStr(Escalar("SELECT msg_id FROM ficheiros_sepa_gerados WHERE id_remessa = @p0 ORDER BY id DESC LIMIT 1", idRemessa))
         Dim xml = CStr(Escalar("SELECT xml FROM ficheiros_sepa_gerados WHERE id_remessa = @p0 ORDER BY id DESC LIMIT 1", idRemessa))
@@ -225,7 +225,7 @@ Partial Public Class ContasCorrentesTests
         Return zip
     End Function
 
-    ''' <summary>Importar relatórios: o ficheiro escolhido na janela de abrir ficheiro é o dado.</summary>
+    ''' <summary>Importar relatórios: the file chosen in the open-file dialog is the given one.</summary>
     Private Sub ImportaRelatorio(cb As Faturacao.Web.CobrancasBancarias, ficheiro As String)
         Dim dlg = Campo(Of Gizmox.WebGUI.Forms.OpenFileDialog)(cb, "OpenFileDialog1")
         dlg.FileName = ficheiro
@@ -413,7 +413,7 @@ Partial Public Class ContasCorrentesTests
             Sub(j)
                 Campo(Of WF.Control)(j, "txtCliente").Text = nif
                 Clica(Campo(Of WF.Control)(j, "BtAtualizarPesquisa"))
-                ' Carregar no cliente abre o painel com os seus documentos (GrupoLinhaExtratoConta).
+                ' Clicking the client opens the panel with its documents (GrupoLinhaExtratoConta).
                 Dim lv = Campo(Of WF.ListView)(j, "LVDocumentos")
                 Dim item = CType(lv.Items(0), Gizmox.WebGUI.Forms.ListViewPanelItem)
                 item.Selected = True
@@ -431,7 +431,7 @@ Partial Public Class ContasCorrentesTests
 
     <Fact>
     Public Sub CobrancaComIbanInvalidoListaOsErros()
-        ' Fatura em débito direto de um cliente cujo mandato tem o IBAN errado.
+        ' Direct-debit invoice of a client whose mandate has a wrong IBAN.
         Dim nif = NovoNif()
         Dim cnnIdent = Faturacao.Web.ApplicationHelper.GetCnnStrIdent()
         Call New Faturacao.API.V2.MandatosCliente(cnnIdent).Save(New Mandatos With {.NIF = nif, .NomeCliente = "Cliente DD " & nif, .IBAN = "PT50000201231234567890199", .BIC = "CGDIPTPL",
@@ -440,7 +440,7 @@ Partial Public Class ContasCorrentesTests
         Dim cli = New WsFaturacaoClientes(Nothing).GuardarCliente(New DadosCliente With {.Nif = nif, .Nome = "Cliente DD " & nif}, msg)
         Dim fa = New WsFaturacaoDocumentosV3(Nothing).CriaDocumento(New Documento With {.TipoDocumento = "FA", .Serie = "A", .DataDoc = Date.Today, .Cliente = cli, .ModoPag = "DD", .NifResponsavel = nif,
             .LinhasDoc = New List(Of LinhasDocumento) From {New LinhasDocumento With {.Descricao = "Propina", .Referencia = "PROP", .Valor = 21D, .Quantidade = 1, .Iva = 0}}}, "", "testes").Dados
-        ' Novas cobranças: marca a fatura e cria a cobrança; a validação das contas mostra os erros (JListarMensagensTexto).
+        ' Novas cobranças: tick the invoice and create the collection; the account check shows the errors (JListarMensagensTexto).
         Janelas(Of Faturacao.Web.JCriarRemBancariaDocs)(
             Sub(j)
                 Dim g = Campo(Of WF.DataGridView)(j, "DGListaDocumentos")

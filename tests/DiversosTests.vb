@@ -1,6 +1,6 @@
-' Testes dos trabalhos próprios do menu geral (MenuFaturacaoDiversos) e dos ecrãs que só abrem a partir
-' da agenda (LAgenda) ou das Ferramentas, na base de dados PostgreSQL local. Os separadores só dos
-' utilizadores Inovar abrem-se chamando PopulateForm com UtilizadorInovar = True, como o programa da escola.
+' Tests of the general menu's own jobs (MenuFaturacaoDiversos) and of the screens that open only from
+' the agenda (LAgenda) or from Ferramentas, on the local PostgreSQL database. The tabs only Inovar users
+' see are opened by calling PopulateForm with UtilizadorInovar = True, as the school's program does.
 Imports System.IO
 Imports System.Reflection
 Imports Xunit
@@ -23,8 +23,8 @@ Public Class DiversosTests
 #Region "Ajudas"
 
     ''' <summary>
-    ''' Enquanto corre, cada janela modal que se abre é passada à ação do seu nome (se houver) e
-    ''' fechada; o texto das outras (avisos, perguntas: respondidas com Sim) fica em _textos.
+    ''' While it runs, each modal window that opens is passed to the action of its name (if any) and
+    ''' closed. The text of the others (warnings, questions answered Yes) goes to _textos.
     ''' </summary>
     Private Sub Janelas(acoes As Dictionary(Of String, Action(Of WF.Form)), corre As Action)
         Dim tratadas As New HashSet(Of WF.Form)
@@ -68,8 +68,8 @@ Public Class DiversosTests
     End Sub
 
     ''' <summary>
-    ''' Abre o menu geral como o arranque, mas preenchido para um utilizador Inovar (os separadores
-    ''' Importar Pendentes Angola, Ferramentas, Serviços externos e Registo de e-mails).
+    ''' Opens the general menu as the start does, but filled for an Inovar user (the tabs
+    ''' Importar Pendentes Angola, Ferramentas, Serviços externos and Registo de e-mails).
     ''' </summary>
     Private Function AbreDiversosInovar(ano As Integer, anos As List(Of Integer)) As Object
         Dim doArranque As Object = Host.Programa.AbreEntrada(New String() {"MenuFaturacaoDiversos"})
@@ -100,8 +100,8 @@ Public Class DiversosTests
 #Region "Ajudas dos mapas"
 
     ''' <summary>
-    ''' Mapas do menu geral (aberto pelo arranque): carrega no ícone de impressão do mapa do tipo dado; cada
-    ''' janela que se abre vai à ação do seu nome (as outras ficam em _textos).
+    ''' General menu maps (opened by the start): clicks the print icon of the map of the given type. Each
+    ''' window that opens goes to the action of its name (the others go to _textos).
     ''' </summary>
     Private Sub AbreMapaMapas(tipo As Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa, acoes As Dictionary(Of String, Action(Of WF.Form)))
         Dim menu = Host.Programa.AbreEntrada(New String() {"MenuFaturacaoDiversos"})
@@ -118,7 +118,7 @@ Public Class DiversosTests
         Assert.DoesNotContain(_textos, Function(t) t.StartsWith("ERRO "))
     End Sub
 
-    ''' <summary>Apaga da pasta de descargas os ficheiros do padrão dado e devolve a pasta.</summary>
+    ''' <summary>Deletes the files of the given pattern from the downloads folder and returns the folder.</summary>
     Private Shared Function LimpaDescargasMapas(padrao As String) As String
         Dim pasta = MilaLia.Core.Web.Descargas.Pasta()
         For Each f In Directory.GetFiles(pasta, padrao)
@@ -128,8 +128,8 @@ Public Class DiversosTests
     End Function
 
     ''' <summary>
-    ''' Plano de pagamento do ano letivo dado (uma mensalidade da escola de demonstração), aplicado à agenda do aluno 2
-    ''' nesse ano; o ano é só destes testes, para não contar nos limites da versão de teste dos outros.
+    ''' Payment plan of the given school year (a monthly fee of the demo school), applied to student 2's agenda
+    ''' in that year. The year belongs to these tests only, so it does not count towards the trial version's limits in the others.
     ''' </summary>
     Private Shared Function PlanoAplicadoMapas(ano As Integer) As Faturacao.DBASE.Models.Planos.PlanoPagamento
         Dim cnn = Faturacao.Web.ApplicationHelper.GetCnnStrIdent()
@@ -186,12 +186,12 @@ Public Class DiversosTests
                           GetType(Gizmox.WebGUI.Forms.OpenFileDialog).GetField("_File", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(dlg, env)
                           Avisos(Sub() ip.GetType().GetMethod("OpenFileDialog1_FileOk", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ip, New Object() {dlg, New ComponentModel.CancelEventArgs()}))
                       End Sub
-        ' Um ficheiro que não é Excel: o aviso da verificação.
+        ' A file that is not Excel: the check's warning.
         Dim txt = Path.Combine(Path.GetTempPath(), "dividas.txt")
         File.WriteAllText(txt, "x")
         escolhe(txt)
         Assert.Contains(_textos, Function(t) t.Contains("São permitidos apenas Ficheiros do tipo Excel"))
-        ' O Excel do SIGE: processo, nome e os valores em dívida de 2017 e 2018.
+        ' The SIGE Excel: process, name and the amounts owed for 2017 and 2018.
         Dim dt As New DataTable
         For Each c In {"Processo", "Nome", "2017", "2018"}
             dt.Columns.Add(c, GetType(String))
@@ -203,12 +203,12 @@ Public Class DiversosTests
         escolhe(xlsx)
         Dim grelha = CType(Campo(ip, "DGPendentes"), WF.DataGridView)
         Assert.Equal(2, grelha.Rows.Count)
-        ' Com as duas linhas o total é negativo: a verificação recusa.
+        ' With both lines the total is negative: the check refuses.
         For Each r As WF.DataGridViewRow In grelha.Rows : r.Cells(0).Value = True : Next
         _textos.Clear()
         Avisos(Sub() Clica(Campo(ip, "BtGravar")))
         Assert.Contains(_textos, Function(t) t.Contains("O total deve ser superior a zero"))
-        ' Só a dívida da Ana: cria o documento pendente na agenda de 2018.
+        ' Only Ana's debt: creates the pending document in the 2018 agenda.
         grelha.Rows(1).Cells(0).Value = False
         _textos.Clear()
         Dim antes = CLng(Escalar("SELECT count(*) FROM documentospendentescc"))
@@ -217,7 +217,7 @@ Public Class DiversosTests
             Assert.Contains(_textos, Function(t) t.Contains("Foram criados (1) documentos com sucesso"))
             Assert.Equal(antes + 1, CLng(Escalar("SELECT count(*) FROM documentospendentescc")))
         Finally
-            ' Os documentos criados no serviço de faturação, as suas linhas de pendente e as agendas de 2018.
+            ' The documents created in the invoicing service, their pending lines and the 2018 agendas.
             Escalar("DELETE FROM documentospendentescc WHERE idagenda IN (SELECT id FROM agendas WHERE anoletivo = 2018)")
             Escalar("CREATE TEMP TABLE docs_d12 AS SELECT DISTINCT id_doc FROM ws_linhas_documento WHERE descricao = @p0; " &
                     "DELETE FROM ws_linhas_documento WHERE id_doc IN (SELECT id_doc FROM docs_d12); DELETE FROM ws_documentos WHERE id_doc IN (SELECT id_doc FROM docs_d12)", "importação sige 2018")
@@ -263,7 +263,7 @@ Public Class DiversosTests
         CType(Campo(ctrl, "txtNome"), WF.TextBox).Text = nome
         Avisos(Sub() Clica(Campo(ctrl, "tbnFiltrar")))
         Assert.Contains(nome, TextoDeGrelhas(CType(Campo(ctrl, "listaEmails1"), WF.Control)))
-        ' Sem registos marcados: o aviso da verificação.
+        ' No records ticked: the check's warning.
         Avisos(Sub() Clica(Campo(ctrl, "btEnviarEmail")))
         Assert.Contains(_textos, Function(t) t.Contains("Não existem registos selecionados para envio de e-mail"))
     End Sub
@@ -297,7 +297,7 @@ Public Class DiversosTests
                    End Sub)
             Assert.True(p.Controls.Count > 0, nome)
         Next
-        ' Recuperar recibos abre a janela que contém CtrlCorrigeRecibos.
+        ' Recuperar recibos opens the window that holds CtrlCorrigeRecibos.
         Dim abriu = False
         Janelas(New Dictionary(Of String, Action(Of WF.Form)) From {{"JRecuperarRecibos", Sub(f) abriu = Procura(Of Faturacao.Web.CtrlCorrigeRecibos)(f) IsNot Nothing}},
                 Sub() Clica(Campo(ferr, "btRecuperarRecibos")))
@@ -311,7 +311,7 @@ Public Class DiversosTests
         Dim ag As New Faturacao.DBASE.Services.Agendas.AgendaService()
         Dim criada As Faturacao.DBASE.Models.Agenda.Agenda = Nothing
         If ag.GetAgenda(1, ano) Is Nothing Then criada = ag.SaveAgenda(New Faturacao.DBASE.Models.Agenda.Agenda(0, ano, 1, ""), "testes")
-        ' As notas de pagamento só aparecem a utilizadores Inovar (ou escolas de Moçambique).
+        ' Payment notes show only to Inovar users (or Mozambique schools).
         Faturacao.Web.SessionHelper.TipoUtilizadorInovar = True
         Try
             Dim menu = Host.Programa.AbreEntrada(New String() {"MenuFaturacao", "1"})
@@ -325,7 +325,7 @@ Public Class DiversosTests
                        WF.Application.DoEvents()
                    End Sub)
             Dim lg = menu.Controls.Find("LAgenda1", True).First()
-            ' "Documentos" da agenda: a gestão de documentos com os separadores de consulta.
+            ' The agenda's "Documentos": document management with the query tabs.
             Dim abertos As New List(Of String)
             Janelas(New Dictionary(Of String, Action(Of WF.Form)) From {
                     {"JGestaoDocumentos", Sub(f)
@@ -412,7 +412,7 @@ Public Class DiversosTests
     <Fact>
     Public Sub M11_ExportacoesExcelDosAlunos()
         Dim pl = PlanoAplicadoMapas(2032)
-        ' O ano letivo é o que o anfitrião põe na sessão ao abrir o menu.
+        ' The school year is the one the host puts in the session when opening the menu.
         Faturacao.Web.SessionHelper.AnoLetivoInteiro = 2032
         Try
             Dim pasta = LimpaDescargasMapas("*.xlsx")
@@ -440,7 +440,7 @@ Public Class DiversosTests
         Assert.True(File.Exists(Path.Combine(pasta, "MapaIVA.pdf")), String.Join(" | ", _textos))
     End Sub
 
-    ''' <summary>Relação de documentos: procura os documentos do NIF dado no mês (BtRefrescar) e devolve a grelha.</summary>
+    ''' <summary>Relação de documentos: searches the given NIF's documents in the month (BtRefrescar) and returns the grid.</summary>
     Private Shared Function CarregaRelacaoMapas(j As WF.Form, nif As String) As WF.DataGridView
         CType(Campo(j, "txtCliente"), WF.TextBox).Text = nif
         Clica(Campo(j, "BtRefrescar"))
@@ -464,15 +464,15 @@ Public Class DiversosTests
                                            Dim col = CType(Campo(j, "dgImgImprimir"), WF.DataGridViewColumn).Index
                                            GetType(WF.DataGridView).GetMethod("OnCellClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(g, New Object() {New WF.DataGridViewCellEventArgs(col, 0)})
                                            Clica(Campo(j, "BtExportarDados"))
-                                           ' O cliente não tem e-mail: enviar o documento marcado (respondendo Sim a enviar aos restantes) é recusado.
+                                           ' The client has no e-mail: sending the ticked document (answering Yes to sending the rest) is refused.
                                            g.Rows(0).Cells(CType(Campo(j, "dgChkSelDoc"), WF.DataGridViewColumn).Index).Value = True
                                            Clica(Campo(j, "btEnviarEmail"))
                                            Assert.Contains(_textos, Function(t) t.Contains("Não existem emails válidos para enviar documentos"))
-                                           ' Com o e-mail na ficha do cliente, o documento segue por e-mail.
+                                           ' With the e-mail on the client's record, the document goes by e-mail.
                                            Dim msg As String = ""
                                            Call New Faturacao.ExternalServices.WebServiceFaturacao.Clientes.WsFaturacaoClientes(Nothing).GuardarCliente(New Faturacao.ExternalServices.Domain.DadosCliente With {.Nif = nif, .Nome = nome, .Email = "cliente.m9@example.org"}, msg)
                                            Clica(Campo(j, "btEnviarEmail"))
-                                           ' O envio corre em segundo plano e acaba com o registo dos envios (JMostraLogsEmails).
+                                           ' Sending runs in the background and ends with the log of sends (JMostraLogsEmails).
                                            Dim limite = Date.Now.AddSeconds(30)
                                            Do While Not registou AndAlso Date.Now < limite
                                                WF.Application.DoEvents()
@@ -520,7 +520,7 @@ Public Class DiversosTests
         Dim api As New Faturacao.API.V1.ResponsaveisFinanceiros(Faturacao.Web.ApplicationHelper.GetCnnStrIdent())
         api.Save(r, "testes")
         Dim pasta = LimpaDescargasMapas("Responsaveis.xls")
-        ' A correção (duplo clique) só é dada aos utilizadores Inovar, como o anfitrião os marca na sessão.
+        ' The fix (double click) is offered only to Inovar users, as the host marks them in the session.
         Faturacao.Web.SessionHelper.TipoUtilizadorInovar = True
         Try
             AbreMapaMapas(Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa.ResponsaveisFinanceiros, New Dictionary(Of String, Action(Of WF.Form)) From {

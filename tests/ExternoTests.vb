@@ -1,4 +1,4 @@
-' Testes do substituto do programa de faturação externo (stubs/ExternalServices), através dos serviços que os ecrãs chamam.
+' Tests of the stand-in for the external invoicing program (stubs/ExternalServices), through the services the screens call.
 Imports Faturacao.ExternalServices.Domain
 Imports Faturacao.ExternalServices.WebServiceFaturacao.Clientes
 Imports Faturacao.ExternalServices.WebServiceFaturacao.Documentos
@@ -42,7 +42,7 @@ Public Class ExternoTests
         Dim f2 = Fatura(cli, Linha("Refeições", 40D, 13, 0))
         Assert.Equal(1, CInt(f1.Numero))
         Assert.Equal(2, CInt(f2.Numero))
-        ' 100 - 10% = 90 + 20,70 de IVA; 50 + 3,00 de IVA
+        ' 100 - 10% = 90 + 20,70 VAT; 50 + 3,00 VAT
         Assert.Equal(163.7D, CDec(f1.TotalDocumento))
         Assert.Equal(45.2D, CDec(f2.TotalDocumento))
     End Sub

@@ -1,15 +1,15 @@
-' Testes dos diálogos que os ecrãs do separador Faturação (LAgenda) do menu de um aluno abrem: o menu é aberto pela
-' entrada do arranque e os ecrãs são conduzidos como um utilizador; verifica-se o que fica na base de dados PostgreSQL.
+' Tests of the dialogs opened by the screens of the Faturação tab (LAgenda) of a student's menu: the menu is opened through
+' the start's entry and the screens are driven as a user would; the test checks what ends up in the PostgreSQL database.
 Imports Xunit
 Imports WF = System.Windows.Forms
 
 Partial Public Class FaturacaoAlunoTests
 
-    ' "Documentos" > JGestaoDocumentos: o ícone das observações internas de um documento da agenda abre o
-    ' JObservacoesInternas, e a observação fica gravada no programa de faturação.
+    ' "Documentos" > JGestaoDocumentos: the internal notes icon of an agenda document opens
+    ' JObservacoesInternas, and the note is saved in the invoicing program.
     <Fact>
     Public Sub C11_GravaObservacaoInternaDeUmDocumento()
-        ' o aluno 3, como no C5: as linhas do aluno 1 ficam por faturar
+        ' Student 3, as in C5: student 1's lines stay uninvoiced.
         Const Aluno3 As Integer = 3
         SeriesComunicadas()
         Dim descr = "Transporte " & Guid.NewGuid().ToString("N").Substring(0, 6)
@@ -50,8 +50,8 @@ Partial Public Class FaturacaoAlunoTests
         End Using
     End Sub
 
-    ' "Nota de crédito" > JNotasCredito: "+" > "Comentário" abre o JEditarLinhaDocumentoComentario, e o comentário
-    ' vai na nota de crédito como linha de comentário.
+    ' "Nota de crédito" > JNotasCredito: "+" > "Comentário" opens JEditarLinhaDocumentoComentario, and the comment
+    ' goes into the credit note as a comment line.
     <Fact>
     Public Sub C8_AcrescentaComentarioANotaDeCredito()
         Dim antes = MudaNifAluno(NifValido)
@@ -92,7 +92,7 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
-    ' C10: a fatura-recibo emitida pela agenda ("F", tipo FR) fica liquidada no ato e aparece na lista de recibos ("R" > JLiquidacoes).
+    ' C10: the invoice-receipt issued from the agenda ("F", type FR) is settled at once and shows in the receipts list ("R" > JLiquidacoes).
     <Fact>
     Public Sub C10_ListaAFaturaReciboNosRecibosDaAgenda()
         Dim descr = "Visita de estudo " & Guid.NewGuid().ToString("N").Substring(0, 6)

@@ -1,5 +1,5 @@
-' Testes dos trabalhos do separador Faturação (LAgenda) do menu de um aluno: o menu é aberto pela entrada do arranque
-' e os ecrãs são conduzidos como um utilizador; verifica-se o que fica na base de dados PostgreSQL.
+' Tests of the jobs of the Faturação tab (LAgenda) of a student's menu: the menu is opened through the start's entry
+' and the screens are driven as a user would; the test checks what ends up in the PostgreSQL database.
 Imports System.Configuration
 Imports Faturacao.ExternalServices.Domain
 Imports Xunit
@@ -7,14 +7,14 @@ Imports WF = System.Windows.Forms
 
 Partial Public Class FaturacaoAlunoTests
 
-    ''' <summary>As linhas da agenda do ano com esta descrição.</summary>
+    ''' <summary>The lines of the year's agenda with this description.</summary>
     Private Shared Function LinhasComDescricao(descr As String, Optional idAluno As Integer = IdAluno) As List(Of Faturacao.DBASE.Models.Agenda.LinhaAgenda)
         Dim ag As New Faturacao.DBASE.Services.Agendas.AgendaService()
         Dim agenda = ag.GetAgenda(idAluno, Faturacao.Web.SessionHelper.AnoLetivoInteiro)
         Return ag.GetLinhasAgendas(agenda.ID).FindAll(Function(l) l.Descricao = descr)
     End Function
 
-    ''' <summary>Acrescenta uma linha pela janela JCriaLinhaAgenda (botão "+" do separador Faturação).</summary>
+    ''' <summary>Adds a line through the JCriaLinhaAgenda window (the Faturação tab's "+" button).</summary>
     Private Shared Sub CriaLinha(resp As Respondedor, lg As Object, descr As String)
         Dim apiArt As New Faturacao.API.V1.ArtigosServicos(Cnn)
         Dim art = apiArt.Get().Find(Function(a) a.Referencia = "MENSTA")
@@ -26,7 +26,7 @@ Partial Public Class FaturacaoAlunoTests
                                              CallByName(Ctl(f, "selecaoProduto"), "SetProdutoSelecionado", CallType.Method, art.Id)
                                              Ctl(f, "TxtDescricao").Text = descr
                                              Ctl(f, "TxtValor").Text = "40"
-                                             ' o primeiro clique só acerta os valores com desconto (como o utilizador vê)
+                                             ' The first click only sets the discounted values (as the user sees them).
                                              Clica(Ctl(f, "BtGravar"))
                                              Clica(Ctl(f, "BtGravar"))
                                          End Sub
@@ -34,7 +34,7 @@ Partial Public Class FaturacaoAlunoTests
         Espera()
     End Sub
 
-    ' C1: "+" > JCriaLinhaAgenda acrescenta a linha à agenda do aluno.
+    ' C1: "+" > JCriaLinhaAgenda adds the line to the student's agenda.
     <Fact>
     Public Sub C1_AcrescentaLinhaAAgenda()
         Dim antes = MudaNifAluno(NifValido)
@@ -50,7 +50,7 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
-    ''' <summary>Clica no botão da linha da agenda com esta descrição (coluna 8 editar, 9 remover), como na grelha do grupo.</summary>
+    ''' <summary>Clicks the button of the agenda line with this description (column 8 edit, 9 remove), as in the group's grid.</summary>
     Private Shared Sub ClicaBotaoDaLinha(lg As Object, descr As String, coluna As Integer)
         For Each it As WF.ListViewItem In CType(Ctl(CType(lg, WF.Control), "LVAgenda"), WF.ListView).Items
             Dim grupo = TryCast(CallByName(it, "Panel", CallType.Get), WF.Control)
@@ -66,13 +66,13 @@ Partial Public Class FaturacaoAlunoTests
         Assert.Fail("Linha não encontrada: " & descr)
     End Sub
 
-    ' C2: o lápis da linha abre o JEditarLinhaAgenda e o novo valor fica gravado na linha.
+    ' C2: the line's pencil opens JEditarLinhaAgenda and the new amount is saved in the line.
     <Fact>
     Public Sub C2_EditaLinhaPorFaturar()
         Dim antes = MudaNifAluno(NifValido)
         Try
             Dim descr = "Seguro escolar " & Guid.NewGuid().ToString("N").Substring(0, 6)
-            ' o ecrã lê as datas dd-MM-yyyy com a cultura corrente: a da escola (pt-PT)
+            ' The screen reads dd-MM-yyyy dates with the current culture: the school's (pt-PT).
             Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-PT")
             Using resp As New Respondedor()
                 Dim livre As Date
@@ -86,7 +86,7 @@ Partial Public Class FaturacaoAlunoTests
                                                    End Sub
                 Dim lg = Ctl(AbreSeparador(AbreMenu(), 1), "LAgenda1")
                 CriaLinha(resp, lg, descr)
-                ' um dia do ano letivo sem outra linha do mesmo produto (a mesma data seria recusada como repetida)
+                ' A day of the school year with no other line of the same product (the same date would be refused as a repeat).
                 Dim ln = LinhasComDescricao(descr).Single()
                 Dim ag As New Faturacao.DBASE.Services.Agendas.AgendaService()
                 livre = New Date(Faturacao.Web.SessionHelper.AnoLetivoInteiro, 9, 1)
@@ -103,7 +103,7 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
-    ' C3: o caixote da linha, depois de "Deseja Eliminar?", apaga a linha e regista-o no log.
+    ' C3: the line's bin, after "Deseja Eliminar?", deletes the line and logs it.
     <Fact>
     Public Sub C3_RemoveLinhaPorFaturar()
         Dim antes = MudaNifAluno(NifValido)
@@ -123,19 +123,19 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
-    ' C5: as linhas marcadas são faturadas: JDadosFaturar > DocumentosService.CriaDocumentoVendaAgenda > JResultadosFaturacao.
+    ' C5: the ticked lines are invoiced: JDadosFaturar > DocumentosService.CriaDocumentoVendaAgenda > JResultadosFaturacao.
     <Fact>
     Public Sub C5_FaturaAsLinhasMarcadasDaAgenda()
-        ' o aluno 3 (NIF válido), que já tem agenda nos testes do processamento: o aluno 1 fica com linhas por faturar
-        ' (as notas de crédito do C8 copiam-nas) e o aluno 2 sem agenda (validações do menu de vendas)
+        ' Student 3 (valid NIF), who already has an agenda in the processing tests: student 1 keeps uninvoiced lines
+        ' (C8's credit notes copy them) and student 2 has no agenda (the sales menu's checks).
         Const Aluno3 As Integer = 3
         SeriesComunicadas()
         Dim descr = "Material escolar " & Guid.NewGuid().ToString("N").Substring(0, 6)
         Using resp As New Respondedor()
             resp.Acoes("JDadosFaturar") = Sub(f)
-                                              ' a linha não é de um plano: sem série escolhida a emissão é recusada
+                                              ' The line is not from a plan: with no series chosen, issuing is refused.
                                               Clica(Ctl(f, "BtFaturar"))
-                                              ' fatura-recibo (venda a dinheiro), com a primeira série e o primeiro modo de pagamento
+                                              ' Invoice-receipt (cash sale), with the first series and the first payment method.
                                               f.Activate()
                                               Dim tipo = CType(Ctl(f, "CmbTipoDoc"), WF.ComboBox)
                                               tipo.Focus()
@@ -162,8 +162,8 @@ Partial Public Class FaturacaoAlunoTests
         End Using
     End Sub
 
-    ' C4 (utilizador Inovar): "M" > JMultiproduto recusa linhas sem referência, guarda o lançamento tipo
-    ' (JEditarDescricao), volta a carregá-lo (JLancTipoMultiProduto) e aplica as suas linhas à agenda.
+    ' C4 (Inovar user): "M" > JMultiproduto refuses lines without a reference, saves the standard entry
+    ' (JEditarDescricao), loads it again (JLancTipoMultiProduto) and applies its lines to the agenda.
     <Fact>
     Public Sub C4_AplicaVariosProdutosDeUmLancamentoTipo()
         Dim antes = MudaNifAluno(NifValido)
@@ -193,7 +193,7 @@ Partial Public Class FaturacaoAlunoTests
                                                   Clica(Ctl(f, "btGravar"))
                                               End Sub
                 Dim lg = Ctl(AbreSeparador(AbreMenu(inovar:=True), 1), "LAgenda1")
-                ' a agenda do ano existe desde que o separador Financeiro abriu
+                ' The year's agenda exists since the Financeiro tab opened.
                 Dim almocos = LinhasComDescricao("Almoço").Count
                 Clica(Ctl(lg, "BtMultiproduto"))
                 Espera()
@@ -212,7 +212,7 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
-    ''' <summary>Emite (FA ou FR) as linhas por faturar da agenda pelo botão "F" (JDadosFaturar), como no C5.</summary>
+    ''' <summary>Issues (FA or FR) the agenda's uninvoiced lines with the "F" button (JDadosFaturar), as in C5.</summary>
     Private Shared Sub FaturaLinhasLAgenda(resp As Respondedor, lg As Object, Optional tipoDoc As String = "FA")
         SeriesComunicadas()
         resp.Acoes("JDadosFaturar") = Sub(f)
@@ -232,8 +232,8 @@ Partial Public Class FaturacaoAlunoTests
         Espera()
     End Sub
 
-    ' C6: nos resultados da faturação da agenda, a impressora da linha (JOcoesImpressao) descarrega o PDF e envia-o por
-    ' e-mail, e "I" (JOcoesVia) junta os documentos marcados num só PDF.
+    ' C6: in the agenda's invoicing results, the line's printer (JOcoesImpressao) downloads the PDF and e-mails it,
+    ' and "I" (JOcoesVia) joins the ticked documents into one PDF.
     <Fact>
     Public Sub C6_ImprimeEEnviaOsDocumentosEmitidos()
         Dim recebidas As New List(Of String)
@@ -271,7 +271,7 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
-    ''' <summary>"NV" > JProcessarNotasCredito: sem linhas, com valor inválido e, por fim, a nota de crédito de 10 para a linha faturada com esta descrição.</summary>
+    ''' <summary>"NV" > JProcessarNotasCredito: no lines, an invalid amount and, last, the credit note of 10 for the invoiced line with this description.</summary>
     Private Shared Sub NotaCreditoDeValorLAgenda(resp As Respondedor, lg As Object, descr As String)
         resp.Acoes("JListarGenerico") = Sub(f) Clica(Ctl(f, "btOk"))
         resp.Acoes("JProcessarNotasCredito") = Sub(f)
@@ -290,8 +290,8 @@ Partial Public Class FaturacaoAlunoTests
         Espera()
     End Sub
 
-    ' C9: "NV" > JProcessarNotasCredito cria, para a linha faturada marcada, a nota de crédito do valor indicado
-    ' (pré-visualizada no JListarGenerico) e marca a linha da agenda com ela.
+    ' C9: "NV" > JProcessarNotasCredito creates, for the ticked invoiced line, the credit note of the given amount
+    ' (previewed in JListarGenerico) and marks the agenda line with it.
     <Fact>
     Public Sub C9_EmiteNotaDeCreditoDeValorFixo()
         Dim descr = "Prolongamento " & Guid.NewGuid().ToString("N").Substring(0, 6)
@@ -310,7 +310,7 @@ Partial Public Class FaturacaoAlunoTests
         End Using
     End Sub
 
-    ''' <summary>O recibo que o programa de faturação passa para a fatura indicada (como o da conta corrente).</summary>
+    ''' <summary>The receipt the invoicing program issues for the given invoice (like the current account's).</summary>
     Private Shared Function ReciboDaFaturaLAgenda(idFatura As String) As Documento
         Dim ws As New Faturacao.ExternalServices.WebServiceFaturacao.Documentos.WsFaturacaoDocumentosV2(New Faturacao.API.V1.AcessoAoServico(Cnn).Get(1))
         Dim msg = ""
@@ -319,8 +319,8 @@ Partial Public Class FaturacaoAlunoTests
         Return rec
     End Function
 
-    ' C10: "LN" > JListaNotasCredito e "R" > JLiquidacoes listam as notas de crédito e os recibos da agenda; a impressora
-    ' da linha (JOcoesImpressao) descarrega o PDF e o recibo segue por e-mail.
+    ' C10: "LN" > JListaNotasCredito and "R" > JLiquidacoes list the agenda's credit notes and receipts; the line's
+    ' printer (JOcoesImpressao) downloads the PDF and the receipt goes by e-mail.
     <Fact>
     Public Sub C10_ListaEImprimeNotasDeCreditoERecibos()
         Dim recebidas As New List(Of String)
@@ -337,7 +337,7 @@ Partial Public Class FaturacaoAlunoTests
                 NotaCreditoDeValorLAgenda(resp, lg, descr)
                 Dim ln = LinhasComDescricao(descr, 3).Single()
                 Dim idNc = ln.IdDocNC
-                ' o recibo da fatura, passado na conta corrente (FormCC) e registado na agenda
+                ' The invoice's receipt, issued in the current account (FormCC) and recorded in the agenda.
                 Dim recibo = ReciboDaFaturaLAgenda(ln.IDdoc)
                 Call New Faturacao.DBASE.Services.Documentos.DocumentosLiquidacaoService().GravaReciboLinhas(recibo, ln.AgendaID, False, New Faturacao.API.V1.AcessoAoServico(Cnn).Get(1), "testes")
                 resp.Acoes("JOcoesImpressao") = Sub(f)
@@ -372,8 +372,8 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
-    ' C11 (utilizador Inovar): "D" > JGestaoDocumentos pede o documento a anular, anula a fatura escolhida depois de
-    ' confirmado, no programa de faturação e na agenda (a linha volta a estar por faturar).
+    ' C11 (Inovar user): "D" > JGestaoDocumentos asks for the document to cancel and, once confirmed, cancels the chosen
+    ' invoice in the invoicing program and in the agenda (the line is uninvoiced again).
     <Fact>
     Public Sub C11_AnulaFaturaNaGestaoDeDocumentos()
         Dim descr = "Explicações " & Guid.NewGuid().ToString("N").Substring(0, 6)
@@ -403,12 +403,12 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
-    ' C12: "DD" > JDadosDocumento corrige o registo do documento da linha faturada escolhida na agenda, depois de
-    ' recusar a data mal escrita.
+    ' C12: "DD" > JDadosDocumento fixes the record of the document of the invoiced line chosen in the agenda, after
+    ' refusing the mistyped date.
     <Fact>
     Public Sub C12_CorrigeORegistoDoDocumentoDaLinha()
         Dim descr = "Visita " & Guid.NewGuid().ToString("N").Substring(0, 6)
-        ' o ecrã lê as datas dd-MM-yyyy com a cultura corrente: a da escola (pt-PT)
+        ' The screen reads dd-MM-yyyy dates with the current culture: the school's (pt-PT).
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-PT")
         Try
             Using resp As New Respondedor()
@@ -437,8 +437,8 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
-    ' C13: "T" > JErrosTotalLinhaAgendaDocumento lista a linha faturada cujo valor já não bate com o documento, sugere o
-    ' valor do documento e grava-o depois de confirmado.
+    ' C13: "T" > JErrosTotalLinhaAgendaDocumento lists the invoiced line whose amount no longer matches the document, suggests
+    ' the document's amount and saves it once confirmed.
     <Fact>
     Public Sub C13_CorrigeOValorDaLinhaPeloTotalDoDocumento()
         Dim descr = "Teatro " & Guid.NewGuid().ToString("N").Substring(0, 6)
@@ -446,7 +446,7 @@ Partial Public Class FaturacaoAlunoTests
             Dim lg = Ctl(AbreSeparador(AbreMenu(idAluno:=3), 1), "LAgenda1")
             CriaLinha(resp, lg, descr)
             FaturaLinhasLAgenda(resp, lg)
-            ' o valor da linha faturada deixa de bater com o do documento
+            ' The invoiced line's amount no longer matches the document's.
             Dim ln = LinhasComDescricao(descr, 3).Single()
             Dim certo = ln.Valor
             ln.Valor = certo + 7
@@ -461,7 +461,7 @@ Partial Public Class FaturacaoAlunoTests
                                                                 Clica(Ctl(f, "btGravar"))
                                                                 marca()
                                                                 Clica(Ctl(f, "btSugerirCorrecao"))
-                                                                ' a grelha refeita com as sugestões volta a ter as linhas por marcar
+                                                                ' The grid rebuilt with the suggestions has the lines to tick again.
                                                                 marca()
                                                                 Clica(Ctl(f, "btGravar"))
                                                             End Sub
@@ -473,8 +473,8 @@ Partial Public Class FaturacaoAlunoTests
         End Using
     End Sub
 
-    ' C15: a impressora de uma linha faturada da agenda (GrupoLinhaAgenda > JOcoesImpressao) descarrega o documento
-    ' da linha (Fatura.pdf).
+    ' C15: the printer of an invoiced agenda line (GrupoLinhaAgenda > JOcoesImpressao) downloads the line's
+    ' document (Fatura.pdf).
     <Fact>
     Public Sub C15_DescarregaODocumentoDaLinhaFaturada()
         Dim descr = "Robótica " & Guid.NewGuid().ToString("N").Substring(0, 6)

@@ -1,6 +1,6 @@
-' Testes dos trabalhos do menu de um aluno (MenuFaturacao, separador Financeiro): o menu é aberto pela entrada do
-' arranque, como o programa da escola o abre, e os seus ecrãs são conduzidos como um utilizador (botões, grelhas,
-' janelas modais); verifica-se o que fica na base de dados PostgreSQL. Os ecrãs são lidos pelo nome dos controlos.
+' Tests of the jobs of a student's menu (MenuFaturacao, Financeiro tab): the menu is opened through the start's
+' entry, as the school's program opens it, and its screens are driven as a user would (buttons, grids,
+' modal windows); the test checks what ends up in the PostgreSQL database. Screens are read by control name.
 Imports System.Configuration
 Imports Faturacao.ExternalServices.Domain
 Imports Xunit
@@ -13,7 +13,7 @@ Partial Public Class FaturacaoAlunoTests
 
 #Region "Condução dos ecrãs"
 
-    ''' <summary>Responde às janelas modais que os ecrãs abrem, como o utilizador, e regista o que mostram.</summary>
+    ''' <summary>Answers the modal windows the screens open, as the user would, and records what they show.</summary>
     Private Class Respondedor
         Implements IDisposable
         Public ReadOnly Registo As New List(Of String)
@@ -31,7 +31,7 @@ Partial Public Class FaturacaoAlunoTests
             Dim f = WF.Application.OpenForms.Cast(Of WF.Form)().LastOrDefault(Function(x) x.Visible AndAlso x.Modal AndAlso Not x.InvokeRequired AndAlso Not Tratadas.Contains(x))
             If f Is Nothing Then Exit Sub
             Tratadas.Add(f)
-            ' sob o Mono a sessão web não passa para o BeginInvoke: repõe-se
+            ' Under Mono the web session does not carry over to BeginInvoke, so it is set again.
             Dim ctx = System.Web.HttpContext.Current
             f.BeginInvoke(New Action(Sub()
                                          System.Web.HttpContext.Current = ctx
@@ -75,7 +75,7 @@ Partial Public Class FaturacaoAlunoTests
         End Sub
     End Class
 
-    ''' <summary>As janelas onde os menus foram abertos (fechadas no fim de cada teste).</summary>
+    ''' <summary>The windows the menus were opened in (closed at the end of each test).</summary>
     Private Shared ReadOnly Janelas As New List(Of WF.Form)
 
     Private Shared Function Ctl(raiz As WF.Control, nome As String) As Object
@@ -86,7 +86,7 @@ Partial Public Class FaturacaoAlunoTests
         CType(b, WF.Button).PerformClick()
     End Sub
 
-    ''' <summary>Dispara um evento do controlo pelo seu On... (como o faria o clique do utilizador).</summary>
+    ''' <summary>Raises an event of the control through its On... method (as the user's click would).</summary>
     Private Shared Sub Dispara(c As Object, metodo As String, e As EventArgs)
         Dim m = c.GetType().GetMethods(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).
             First(Function(x) x.Name = metodo AndAlso x.GetParameters().Length = 1 AndAlso x.GetParameters()(0).ParameterType.IsAssignableFrom(e.GetType()))
@@ -108,7 +108,7 @@ Partial Public Class FaturacaoAlunoTests
         End While
     End Sub
 
-    ''' <summary>Abre o menu do aluno (MenuFaturacao) como o arranque o faz, numa janela.</summary>
+    ''' <summary>Opens the student menu (MenuFaturacao) in a window, as the start does.</summary>
     Private Shared Function AbreMenu(Optional inovar As Boolean = False, Optional idAluno As Integer = IdAluno) As WF.Control
         Faturacao.Web.SessionHelper.TipoUtilizadorInovar = inovar
         Dim menu = Host.Programa.AbreEntrada(New String() {"MenuFaturacao", idAluno.ToString()})
@@ -121,7 +121,7 @@ Partial Public Class FaturacaoAlunoTests
         Return menu
     End Function
 
-    ''' <summary>O separador Financeiro (ListaResponsaveis) do menu do aluno.</summary>
+    ''' <summary>The Financeiro tab (ListaResponsaveis) of the student menu.</summary>
     Private Shared Function AbreFinanceiro(Optional inovar As Boolean = False) As WF.Control
         Return CType(Ctl(AbreMenu(inovar), "ListaResponsaveis1"), WF.Control)
     End Function
@@ -136,7 +136,7 @@ Partial Public Class FaturacaoAlunoTests
         End Get
     End Property
 
-    ''' <summary>Põe o NIF do aluno na tabela da escola (do programa anfitrião) e devolve o que lá estava.</summary>
+    ''' <summary>Puts the student's NIF in the school's table (of the host program) and returns what was there.</summary>
     Private Shared Function MudaNifAluno(nif As String, Optional idAluno As Integer = IdAluno) As String
         Dim antes = CStr(MilaLia.Core.SQL.Q(Cnn, "SELECT NFiscal FROM I_IdentAluno WHERE PK_IdentAluno = @id", MilaLia.Core.SQL.Parameter("id", idAluno)).Rows(0)(0))
         MilaLia.Core.SQL.X(Cnn, "UPDATE I_IdentAluno SET NFiscal = @nif WHERE PK_IdentAluno = @id", MilaLia.Core.SQL.Parameter("nif", nif), MilaLia.Core.SQL.Parameter("id", idAluno))
@@ -151,7 +151,7 @@ Partial Public Class FaturacaoAlunoTests
         Return New Faturacao.ExternalServices.WebServiceFaturacao.Clientes.WsFaturacaoClientes(New Faturacao.API.V1.AcessoAoServico(Cnn).Get(1))
     End Function
 
-    ''' <summary>Retira os responsáveis do aluno (e os seus clientes de faturação), para o teste começar do zero.</summary>
+    ''' <summary>Removes the student's guardians (and their invoicing clients), so the test starts from scratch.</summary>
     Private Shared Sub SemResponsaveis()
         For Each r In Responsaveis().GetResponsaveisAluno(IdAluno)
             Clientes().RemoveCliente(r.Nif, "")
@@ -166,7 +166,7 @@ Partial Public Class FaturacaoAlunoTests
         Return r
     End Function
 
-    ''' <summary>Um artigo e um plano de três mensalidades no ano letivo da sessão, como o menu de configuração os grava.</summary>
+    ''' <summary>A product and a plan of three monthly fees in the session's school year, as the configuration menu saves them.</summary>
     Private Shared Function PlanoDeTeste() As Faturacao.DBASE.Models.Planos.PlanoPagamento
         Dim apiPl As New Faturacao.API.V1.PlanosDePagamento(Cnn)
         Dim ano = Faturacao.Web.SessionHelper.AnoLetivoInteiro
@@ -196,7 +196,7 @@ Partial Public Class FaturacaoAlunoTests
         Return False
     End Function
 
-    ''' <summary>Comunica à AT as séries configuradas (o que o ecrã ExportacaoAT do menu de configuração faz).</summary>
+    ''' <summary>Reports the configured series to the AT (what the configuration menu's ExportacaoAT screen does).</summary>
     Private Shared Sub SeriesComunicadas()
         Dim acesso = New Faturacao.API.V1.AcessoAoServico(Cnn)
         Dim ws As New Faturacao.ExternalServices.WebServiceFaturacao.Documentos.WsFaturacaoDocumentosV3(acesso.Get(1))
@@ -217,7 +217,7 @@ Partial Public Class FaturacaoAlunoTests
     Private Shared Function LinhasDoPlano(idPlano As Integer) As Integer
         Dim ag As New Faturacao.DBASE.Services.Agendas.AgendaService()
         Dim agenda = ag.GetAgenda(IdAluno, Faturacao.Web.SessionHelper.AnoLetivoInteiro)
-        ' sem responsáveis, é o aluno que paga: linhas sem responsável
+        ' With no guardians the student pays: lines without a guardian.
         Return ag.GetLinhasAgendas(agenda.ID).FindAll(Function(l) l.IdPlano = idPlano AndAlso Not l.PlanoRemovido AndAlso l.IdResponsavel = 0).Count
     End Function
 
@@ -228,7 +228,7 @@ Partial Public Class FaturacaoAlunoTests
 
 #End Region
 
-    ' A1: ao abrir, os dados do aluno que impedem documentos aparecem no JAvisos.
+    ' A1: on opening, the student's data that blocks documents shows in JAvisos.
     <Fact>
     Public Sub A1_AvisaQueONifDoAlunoNaoEValido()
         Dim antes = MudaNifAluno("245831721")
@@ -242,7 +242,7 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
-    ' B1: ao abrir o separador Financeiro, a agenda do ano existe e o aluno fica cliente do serviço de faturação.
+    ' B1: on opening the Financeiro tab, the year's agenda exists and the student becomes a client of the invoicing service.
     <Fact>
     Public Sub B1_CriaAgendaEClienteDoAluno()
         Dim antes = MudaNifAluno(NifValido)
@@ -261,7 +261,7 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
-    ' B2: os planos marcados são aplicados à agenda ("Regenerar agenda"), depois de verificada a soma das percentagens.
+    ' B2: the ticked plans are applied to the agenda ("Regenerar agenda"), after the percentages' sum is checked.
     <Fact>
     Public Sub B2_RegeneraAAgendaComOPlanoMarcado()
         Dim antes = MudaNifAluno(NifValido)
@@ -284,7 +284,7 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
-    ' B3: "Pré-Validar" pede planos marcados e mostra a pré-validação no JAvisos.
+    ' B3: "Pré-Validar" asks for ticked plans and shows the pre-validation in JAvisos.
     <Fact>
     Public Sub B3_PreValidaOsPlanosMarcados()
         Dim antes = MudaNifAluno(NifValido)
@@ -307,7 +307,7 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
-    ' B4: "+" abre o JEditarResponsaveis; o NIF inválido é recusado e o responsável válido fica gravado e cliente.
+    ' B4: "+" opens JEditarResponsaveis; an invalid NIF is refused and the valid guardian is saved and made a client.
     <Fact>
     Public Sub B4_AdicionaResponsavelQueFicaCliente()
         Dim antes = MudaNifAluno(NifValido)
@@ -315,7 +315,7 @@ Partial Public Class FaturacaoAlunoTests
             SemResponsaveis()
             Clientes().RemoveCliente("192837460", "")
             Using resp As New Respondedor()
-                resp.RespostasYN.Enqueue(False) ' não regenerar a agenda agora
+                resp.RespostasYN.Enqueue(False) ' Do not regenerate the agenda now.
                 resp.Acoes("JEditarResponsaveis") = Sub(f)
                                                         CType(Ctl(f, "CmbParentesco"), WF.ComboBox).SelectedValue = "Pai"
                                                         Ctl(f, "TxtNome").Text = "Rui Martins"
@@ -341,7 +341,7 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
-    ' B5: no JEditarResponsaveis, "Produtos" > JProdutosResponsavel escolhe os produtos que o responsável paga; ficam gravados com ele.
+    ' B5: in JEditarResponsaveis, "Produtos" > JProdutosResponsavel picks the products the guardian pays; they are saved with it.
     <Fact>
     Public Sub B5_EscolheOsProdutosDoResponsavel()
         Dim antes = MudaNifAluno(NifValido)
@@ -350,7 +350,7 @@ Partial Public Class FaturacaoAlunoTests
             PlanoDeTeste()
             Dim r = NovoResponsavel("Sofia Martins", "287654320", 100)
             Using resp As New Respondedor()
-                resp.RespostasYN.Enqueue(False) ' não regenerar a agenda agora
+                resp.RespostasYN.Enqueue(False) ' Do not regenerate the agenda now.
                 resp.Acoes("JProdutosResponsavel") = Sub(f)
                                                          CType(Ctl(f, "DGProdutos"), WF.DataGridView).Rows(0).Cells("dgChkSel").Value = True
                                                          Clica(Ctl(f, "BtAplicar"))
@@ -371,7 +371,7 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
-    ' B8: no JEditarResponsaveis, o botão dos mandatos > JEditarMandatos grava o mandato SEPA (o IBAN inválido é recusado) e imprime-o.
+    ' B8: in JEditarResponsaveis, the mandates button > JEditarMandatos saves the SEPA mandate (an invalid IBAN is refused) and prints it.
     <Fact>
     Public Sub B8_GravaEImprimeOMandatoSEPA()
         Dim antes = MudaNifAluno(NifValido)
@@ -383,7 +383,7 @@ Partial Public Class FaturacaoAlunoTests
             Dim pasta = MilaLia.Core.Web.Descargas.Pasta()
             For Each f In IO.Directory.GetFiles(pasta, "Mandato N*.pdf") : IO.File.Delete(f) : Next
             Using resp As New Respondedor()
-                resp.RespostasYN.Enqueue(False) ' não regenerar a agenda agora
+                resp.RespostasYN.Enqueue(False) ' Do not regenerate the agenda now.
                 resp.Acoes("JEditarMandatos") = Sub(f)
                                                     Clica(Ctl(f, "btAdicionarMandato"))
                                                     Ctl(f, "TxtDescricao").Text = "Mandato propinas"
@@ -412,7 +412,7 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
-    ' B6: o ícone de remover pede confirmação e apaga o responsável sem linhas na agenda.
+    ' B6: the remove icon asks for confirmation and deletes the guardian with no agenda lines.
     <Fact>
     Public Sub B6_RemoveResponsavel()
         Dim antes = MudaNifAluno(NifValido)
@@ -432,7 +432,7 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
-    ' B7 (utilizador Inovar): "Retirar Resp. da agenda" apaga o responsável escolhido depois de confirmado.
+    ' B7 (Inovar user): "Retirar Resp. da agenda" deletes the chosen guardian once confirmed.
     <Fact>
     Public Sub B7_RetiraResponsavelDaAgenda()
         Dim antes = MudaNifAluno(NifValido)
@@ -454,7 +454,7 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
-    ' B9 (utilizador Inovar): duplo clique no código de cliente > JAlterarCodigoCliente muda o código no serviço de faturação.
+    ' B9 (Inovar user): double click on the client code > JAlterarCodigoCliente changes the code in the invoicing service.
     <Fact>
     Public Sub B9_AlteraOCodigoDeClienteDoAluno()
         Dim antes = MudaNifAluno(NifValido)
@@ -487,7 +487,7 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
-    ' B10 (utilizador Inovar): a periodicidade escolhida fica gravada na agenda.
+    ' B10 (Inovar user): the chosen frequency is saved in the agenda.
     <Fact>
     Public Sub B10_GravaAPeriodicidadeDaAgenda()
         Dim antes = MudaNifAluno(NifValido)
@@ -508,7 +508,7 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
-    ' C7: no separador Faturação, "Adiantamento" > JCriarFaturasAdiantamentoAgenda cria a fatura com a linha indicada.
+    ' C7: on the Faturação tab, "Adiantamento" > JCriarFaturasAdiantamentoAgenda creates the invoice with the given line.
     <Fact>
     Public Sub C7_EmiteFaturaDeAdiantamentoDaAgenda()
         Dim antes = MudaNifAluno(NifValido)
@@ -543,7 +543,7 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
-    ' C8: "Nota de crédito" > JNotasCredito copia as linhas da agenda (JEscolherLinhas) e cria a nota de crédito.
+    ' C8: "Nota de crédito" > JNotasCredito copies the agenda lines (JEscolherLinhas) and creates the credit note.
     <Fact>
     Public Sub C8_EmiteNotaDeCreditoComLinhasDaAgenda()
         Dim antes = MudaNifAluno(NifValido)
@@ -580,7 +580,7 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
-    ' D1: o separador Conta corrente mostra uma linha por ano letivo; a linha "Sem Agenda" só tem documentos que não estão em nenhum ano.
+    ' D1: the Conta corrente tab shows one row per school year; the "Sem Agenda" row has only documents that are in no year.
     <Fact>
     Public Sub D1_ContaCorrentePorAnoLetivo()
         Dim antes = MudaNifAluno(NifValido)
@@ -604,8 +604,8 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
-    ' E12 (utilizador Inovar): Consultas > "Responsáveis financeiros" lista os responsáveis; o duplo clique abre o
-    ' JCorrigirDadosResponsaveis, que recusa o código postal mal formado e grava a correção.
+    ' E12 (Inovar user): Consultas > "Responsáveis financeiros" lists the guardians; a double click opens
+    ' JCorrigirDadosResponsaveis, which refuses the malformed postcode and saves the fix.
     <Fact>
     Public Sub E12_CorrigeResponsavelNaListaDeResponsaveis()
         Dim antes = MudaNifAluno(NifValido)
@@ -645,7 +645,7 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
-    ' E1: Consultas > "Estatísticas de vendas" pede os tipos de documento e gera o PDF das vendas do período.
+    ' E1: Consultas > "Estatísticas de vendas" asks for the document types and makes the PDF of the period's sales.
     <Fact>
     Public Sub E1_EstatisticaDeVendas()
         Dim antes = MudaNifAluno(NifValido)
@@ -669,7 +669,7 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
-    ' E2: "Documentos pendentes" abre o JMapaPendentes já filtrado no aluno; pede registos marcados e imprime a lista.
+    ' E2: "Documentos pendentes" opens JMapaPendentes already filtered on the student; asks for ticked records and prints the list.
     <Fact>
     Public Sub E2_PendentesDoAluno()
         Dim antes = MudaNifAluno(NifValido)
@@ -696,28 +696,28 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
-    ' E3: "Documentos de venda emitidos" > JOpcoesDocsEmitidos gera o PDF dos documentos do ano.
+    ' E3: "Documentos de venda emitidos" > JOpcoesDocsEmitidos makes the PDF of the year's documents.
     <Fact>
     Public Sub E3_DocumentosDeVendaEmitidos()
         FaturaMapas(12D)
         FicheiroDoMapaMapas("DocumentosVendaEmitidos", "JOpcoesDocsEmitidos", "DocsVendaEmitidos_" & Date.Today.Year & "_.pdf")
     End Sub
 
-    ' E4: "Análise de liquidações das vendas" > JOpcoesDocsEmitidosAno gera o PDF do ano.
+    ' E4: "Análise de liquidações das vendas" > JOpcoesDocsEmitidosAno makes the year's PDF.
     <Fact>
     Public Sub E4_AnaliseDeLiquidacoesDasVendas()
         FaturaMapas(13D)
         FicheiroDoMapaMapas("AnaliseLiquidacoesVendas", "JOpcoesDocsEmitidosAno", "AnaliseLiquidacoesVendas_" & Date.Today.Year & "_.pdf")
     End Sub
 
-    ' E5: "Documentos em conta corrente" > JOpcoesDocsEmitidos gera o PDF dos documentos em conta corrente.
+    ' E5: "Documentos em conta corrente" > JOpcoesDocsEmitidos makes the PDF of the current-account documents.
     <Fact>
     Public Sub E5_DocumentosEmContaCorrente()
         FaturaMapas(14D)
         FicheiroDoMapaMapas("DocsEmContaCorrente", "JOpcoesDocsEmitidos", "DocsEmContaCorrente_" & Date.Today.Year & "_.pdf")
     End Sub
 
-    ' E6: "Extrato de conta corrente" > JExtratoContaCorrente mostra a conta do aluno, pede registos marcados e imprime o extrato.
+    ' E6: "Extrato de conta corrente" > JExtratoContaCorrente shows the student's account, asks for ticked records and prints the statement.
     <Fact>
     Public Sub E6_ExtratoDeContaCorrente()
         Dim antes = MudaNifAluno(NifValido)
@@ -747,15 +747,15 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
-    ' E7: "Recebimentos por meio de pagamento" > JOpcoesDataPeriodo gera o PDF dos recebimentos do período.
+    ' E7: "Recebimentos por meio de pagamento" > JOpcoesDataPeriodo makes the PDF of the period's receipts.
     <Fact>
     Public Sub E7_RecebimentosPorMeioDePagamento()
         ReciboMapas(FaturaMapas(21D))
-        ' os modos de pagamento vêm todos marcados
+        ' All payment methods come ticked.
         FicheiroDoMapaMapas("RecebimentosPorMeioDePagamento", "JOpcoesDataPeriodo", "Recebimentos.pdf")
     End Sub
 
-    ' E8: "Planos de pagamento por aluno" abre o JOpcoesClienteAno já com o aluno e gera o PDF dos seus planos.
+    ' E8: "Planos de pagamento por aluno" opens JOpcoesClienteAno already set to the student and makes the PDF of the student's plans.
     <Fact>
     Public Sub E8_PlanosDePagamentoDoAluno()
         Dim ano = Faturacao.Web.SessionHelper.AnoLetivoInteiro
@@ -767,7 +767,7 @@ Partial Public Class FaturacaoAlunoTests
                             End Sub)
     End Sub
 
-    ' E9: "Relação de documentos emitidos" > JRelacaoDocumentos lista os documentos do aluno e exporta-os para Excel.
+    ' E9: "Relação de documentos emitidos" > JRelacaoDocumentos lists the student's documents and exports them to Excel.
     <Fact>
     Public Sub E9_RelacaoDeDocumentosDoAluno()
         Dim antes = MudaNifAluno(NifValido)
@@ -782,7 +782,7 @@ Partial Public Class FaturacaoAlunoTests
                                                        Clica(Ctl(f, "BtExportarDados"))
                                                    End Sub
                 AbreMapaMapas("RelacaoDocumentos")
-                ' a grelha lista documentos do aluno (a fatura acabada de emitir ou outros, conforme os testes já corridos) e exporta-os
+                ' The grid lists the student's documents (the invoice just issued or others, depending on the tests already run) and exports them.
                 Assert.True(resp.Registo.Any(Function(t) t.StartsWith("documentos: ") AndAlso t.Length > "documentos: ".Length), String.Join(" / ", resp.Registo))
                 Assert.True(IO.File.Exists(xls))
             End Using
@@ -791,7 +791,7 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
-    ' E10: as exportações "Alunos associados aos planos" e "Produtos por aluno" gravam os seus Excel.
+    ' E10: the exports "Alunos associados aos planos" and "Produtos por aluno" save their Excel files.
     <Fact>
     Public Sub E10_ExportaAlunosDosPlanosEProdutosPorAluno()
         Dim antes = MudaNifAluno(NifValido)
@@ -808,14 +808,14 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
-    ' E11: "Mapa de IVA" > JOpcoesData gera o PDF do IVA do período.
+    ' E11: "Mapa de IVA" > JOpcoesData makes the PDF of the period's VAT.
     <Fact>
     Public Sub E11_MapaDeIva()
         FaturaMapas(17D)
         FicheiroDoMapaMapas("MapaDeIVA", "JOpcoesData", "MapaIVA.pdf")
     End Sub
 
-    ' E13: "Declaração anual de rendimentos" só lista o NIF do aluno; pede o cliente marcado e gera a declaração.
+    ' E13: "Declaração anual de rendimentos" lists only the student's NIF; asks for the ticked client and makes the statement.
     <Fact>
     Public Sub E13_DeclaracaoAnualDeRendimentosDoAluno()
         Dim antes = MudaNifAluno(NifValido)
@@ -842,7 +842,7 @@ Partial Public Class FaturacaoAlunoTests
 
 #Region "Consultas (mapas)"
 
-    ''' <summary>Fatura do aluno (NIF válido) emitida no serviço de faturação, para os mapas terem dados.</summary>
+    ''' <summary>Invoice of the student (valid NIF) issued in the invoicing service, so the maps have data.</summary>
     Private Shared Function FaturaMapas(valor As Decimal) As Documento
         If Clientes().GetClienteNif(NifValido, "") Is Nothing Then
             Clientes().GuardarCliente(New DadosCliente With {.Nif = NifValido, .Nome = "Ana Sofia Martins", .Country = "PT", .Moeda = "EUR"}, "")
@@ -854,14 +854,14 @@ Partial Public Class FaturacaoAlunoTests
         Return r.Dados
     End Function
 
-    ''' <summary>Recibo da fatura, passado pelo serviço de faturação.</summary>
+    ''' <summary>Receipt of the invoice, issued by the invoicing service.</summary>
     Private Shared Sub ReciboMapas(fa As Documento)
         Dim msg As String = ""
         Dim ws As New Faturacao.ExternalServices.WebServiceFaturacao.Documentos.WsFaturacaoDocumentosV2(New Faturacao.API.V1.AcessoAoServico(Cnn).Get(1))
         Assert.True(ws.CriaRecibo(New List(Of Documento) From {fa}, "NUM", "A", "REC", msg, "", Date.Today, "testes", "", "", "", "") IsNot Nothing, msg)
     End Sub
 
-    ''' <summary>Separador Consultas do menu do aluno: carrega no ícone de imprimir do mapa deste tipo (as janelas ficam com o Respondedor).</summary>
+    ''' <summary>Consultas tab of the student menu: clicks the print icon of this type's map (windows are left to Respondedor).</summary>
     Private Shared Sub AbreMapaMapas(tipo As String, Optional inovar As Boolean = False)
         Dim gm = CType(Ctl(AbreSeparador(AbreMenu(inovar), 3), "DGMapas"), WF.DataGridView)
         Dim linha = gm.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag IsNot Nothing AndAlso CallByName(r.Tag, "Tipo", CallType.Get).ToString() = tipo)
@@ -869,7 +869,7 @@ Partial Public Class FaturacaoAlunoTests
         Espera()
     End Sub
 
-    ''' <summary>Abre o mapa deste tipo no menu do aluno; na janela de opções (depois de prepara) carrega em imprimir; o ficheiro fica nas descargas.</summary>
+    ''' <summary>Opens this type's map in the student menu; in the options window (after prepara) clicks print. The file lands in the downloads.</summary>
     Private Shared Sub FicheiroDoMapaMapas(tipo As String, janela As String, ficheiro As String, Optional prepara As Action(Of WF.Form) = Nothing)
         Dim antes = MudaNifAluno(NifValido)
         Try
@@ -887,7 +887,7 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
-    ''' <summary>O caminho do ficheiro na pasta de descargas, apagado antes do mapa.</summary>
+    ''' <summary>The file's path in the downloads folder, deleted before the map.</summary>
     Private Shared Function DescargaMapas(nome As String) As String
         Dim f = IO.Path.Combine(MilaLia.Core.Web.Descargas.Pasta(), nome)
         IO.File.Delete(f)

@@ -1,4 +1,4 @@
-' Regras de que os trabalhos dependem, nas classes próprias do programa (Utils, ApplicationHelper).
+' Rules the jobs depend on, in the program's own classes (Utils, ApplicationHelper).
 Imports Faturacao.DBASE.Models.Planos
 Imports Faturacao.Web
 Imports Xunit

@@ -1,5 +1,5 @@
-' Testes dos serviços de negócio do back end (Faturacao.Services, Faturacao.Logs, Faturacao.Helpers, RelatoriosFaturacao)
-' na base de dados PostgreSQL local: as regras de que os trabalhos dependem.
+' Tests of the back end's business services (Faturacao.Services, Faturacao.Logs, Faturacao.Helpers, RelatoriosFaturacao)
+' on the local PostgreSQL database: the rules the jobs depend on.
 Imports System.Configuration
 Imports Faturacao.DBASE.Models.Agenda
 Imports Faturacao.ExternalServices.Domain
@@ -42,7 +42,7 @@ Public Class ServicosNegocioTests
         Assert.Equal(200.0, agrupados.First(Function(d) d.Cliente.Nif = "111111111").TotalDocumento)
         Dim individuais = fs.GeraListaDocumentosAgendaIndividual(10, 2026, aluno, "FA", Date.Today, Date.Today, Nothing, Responsaveis(), linhas, False, Cnn, False)
         Assert.Equal(3, individuais.Count)
-        ' Com série igual, os documentos do mesmo cliente e tipo juntam-se num só.
+        ' With the same series, documents of the same client and type merge into one.
         For Each d In individuais : d.Serie = "A" : Next
         Assert.Equal(2, fs.AgrupaDocumentosPorClienteTipoSerie(individuais).Count)
     End Sub

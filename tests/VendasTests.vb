@@ -1,5 +1,5 @@
-' Testes dos trabalhos do menu de vendas (FormVendas / MenuVendas), abertos pelo arranque como o programa da escola
-' os abre, na base de dados PostgreSQL local. As janelas modais que os ecrãs abrem são tratadas quando aparecem.
+' Tests of the jobs of the sales menu (FormVendas / MenuVendas), opened by the start as the school's program
+' opens them, on the local PostgreSQL database. Modal windows the screens open are handled as they appear.
 Imports System.IO
 Imports System.Reflection
 Imports Faturacao.ExternalServices.Domain
@@ -30,7 +30,7 @@ Public Class VendasTests
 
 #Region "Ajudas"
 
-    ''' <summary>Carrega numa célula da grelha como o utilizador.</summary>
+    ''' <summary>Clicks a grid cell as the user does.</summary>
     Private Shared Sub CarregaCelula(grelha As WF.DataGridView, coluna As Integer, linha As Integer)
         GetType(WF.DataGridView).GetMethod("OnCellContentClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grelha, New Object() {New WF.DataGridViewCellEventArgs(coluna, linha)})
     End Sub
@@ -41,8 +41,8 @@ Public Class VendasTests
     End Sub
 
     ''' <summary>
-    ''' Enquanto corre, cada janela modal que se abre é passada a acao (se for do tipo T) e fechada;
-    ''' o texto das outras (avisos) fica em _textos e elas são fechadas.
+    ''' While it runs, each modal window that opens is passed to acao (if it is of type T) and closed;
+    ''' the text of the others (warnings) goes to _textos and they are closed.
     ''' </summary>
     Private Sub Janelas(Of T As WF.Form)(acao As Action(Of T), corre As Action)
         Dim tratadas As New HashSet(Of WF.Form)
@@ -71,14 +71,14 @@ Public Class VendasTests
                     If Not f.IsDisposed AndAlso f.Visible Then f.Close()
                 Next
             End Sub
-        ' O relógio corre noutro fio e pede a verificação ao fio dos ecrãs, que a faz mesmo dentro de janelas modais.
+        ' The timer runs on another thread and asks the screens' thread to check, which it does even inside modal windows.
         Using tm As New System.Threading.Timer(Sub(x) If _janela.IsHandleCreated Then _janela.BeginInvoke(olha), Nothing, 100, 100)
             corre()
         End Using
         WF.Application.DoEvents()
     End Sub
 
-    ''' <summary>Ação a fazer numa janela do tipo T que se abra dentro de outra.</summary>
+    ''' <summary>Action to take on a window of type T that opens inside another.</summary>
     Private Sub Ao(Of T As WF.Form)(acao As Action(Of T))
         _acoes(GetType(T)) = Sub(f) acao(CType(f, T))
     End Sub
@@ -101,7 +101,7 @@ Public Class VendasTests
         Return Path.Combine(MilaLia.Core.Web.Descargas.Pasta(), nome)
     End Function
 
-    ''' <summary>Emite uma fatura de hoje no programa de faturação para o NIF dado.</summary>
+    ''' <summary>Issues an invoice dated today in the invoicing program for the given NIF.</summary>
     Private Shared Function Fatura(nif As String, nome As String, valor As Decimal, Optional dias As Integer = 0, Optional email As String = "") As Documento
         Dim msg As String = ""
         Dim cli = New WsFaturacaoClientes(Nothing).GuardarCliente(New DadosCliente With {.Nif = nif, .Nome = nome, .Email = email}, msg)
@@ -118,7 +118,7 @@ Public Class VendasTests
     Public Sub MenuAbreComOsSeparadoresDoUtilizador()
         Dim tabs = Procura(Of WF.TabControl)(_menu, "TabControl1")
         Dim nomes = tabs.TabPages.Cast(Of WF.TabPage)().Select(Function(p) p.Name).ToList()
-        ' Alunos, Utilitários e Auxilios escondidos; Multas só com configuração de multas.
+        ' Alunos, Utilitários and Auxilios hidden; Multas only with fines configured.
         Assert.DoesNotContain("TabPageAlunos", nomes)
         Assert.DoesNotContain("TabUtilitarios", nomes)
         Assert.Contains("TabPageValidacoes", nomes)
@@ -180,7 +180,7 @@ Public Class VendasTests
         Assert.True(File.Exists(pdf), String.Join(" | ", _textos))
     End Sub
 
-    ''' <summary>Carrega no ícone de imprimir do mapa com a descrição dada e trata a janela de opções T.</summary>
+    ''' <summary>Clicks the print icon of the map with the given description and handles the options window T.</summary>
     Private Sub Mapa(Of T As WF.Form)(descricao As String, acao As Action(Of T))
         Dim lista = Procura(Of Faturacao.Web.ListaMapasCtrl)(Consulta("TabMapas"))
         Dim grelha = Procura(Of WF.DataGridView)(lista, "DGMapas")
@@ -207,7 +207,7 @@ Public Class VendasTests
                 For i = 0 To tipos.Items.Count - 1 : tipos.SetItemChecked(i, True) : Next
                 Clica(Procura(Of WF.Button)(j, "BtImprimir"))
             End Sub)
-        ' O nome leva as datas do período (EstatVendas_<início>_<fim>.pdf).
+        ' The name carries the period's dates (EstatVendas_<start>_<end>.pdf).
         Dim pdf = Directory.GetFiles(MilaLia.Core.Web.Descargas.Pasta(), "EstatVendas_*.pdf").Where(Function(f) File.GetLastWriteTime(f) >= antes)
         Assert.True(pdf.Any(), String.Join(" | ", _textos))
     End Sub
@@ -327,7 +327,7 @@ Public Class VendasTests
 
     <Fact>
     Public Sub DeclaracaoDeRendimentosPedeClientes()
-        ' A declaração é dos valores pagos: fatura e recibo.
+        ' The statement is of the amounts paid: invoice and receipt.
         Dim fa = Fatura("232115478", "Carla Martins", 40D)
         Dim msg As String = ""
         Assert.NotNull(New WsFaturacaoDocumentosV3(Nothing).CriaRecibo(New List(Of Documento) From {New Documento With {.IDdoc = fa.IDdoc, .TotalDocumento = 40}}, "NUM", "A", "RE", msg, "", Date.Today, "testes", "", "", "", ""))
@@ -369,7 +369,7 @@ Public Class VendasTests
                 Clica(Procura(Of WF.Button)(j, "BtExportarDados"))
                 linha.Cells("dgChkSelDoc").Value = True
                 Clica(Procura(Of WF.Button)(j, "BtImprimirTodas"))
-                ' Anular o documento escolhido na grelha
+                ' Cancel the document chosen in the grid.
                 linha = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) Campo(Of Object)(r.Tag, "Documento").IdDoc = doc.IDdoc)
                 g.CurrentCell = linha.Cells.Cast(Of WF.DataGridViewCell)().First(Function(c) c.Visible)
                 Clica(Procura(Of WF.Button)(j, "btnAnularDocumento"))
@@ -388,7 +388,7 @@ Public Class VendasTests
         Dim recibo = Novo("245831720-RECA" & rec.Numero & ".pdf")
         Dim recebidas As New List(Of String)
         Dim recetor = ContasCorrentesTests.RecetorSmtp(recebidas)
-        ' A fatura (primeira) também segue por e-mail; o recibo só é impresso.
+        ' The invoice (the first) also goes by e-mail; the receipt is only printed.
         Dim vez = 0
         Ao(Of Faturacao.Web.JOcoesImpressao)(
             Sub(o)
@@ -421,7 +421,7 @@ Public Class VendasTests
 
     <Fact>
     Public Sub RelacaoDeDocumentosEstornaOReciboQueNaoEOUltimoDaSerie()
-        ' Dois recibos na série: o primeiro já não pode ser anulado e é estornado.
+        ' Two receipts in the series: the first can no longer be cancelled and is reversed.
         Dim ws As New WsFaturacaoDocumentosV3(Nothing)
         Dim msg As String = ""
         Dim fa = Fatura("245831720", "Ana Sofia Martins", 52D)
@@ -434,7 +434,7 @@ Public Class VendasTests
         Dim vezes = 0
         Dim resultados As New List(Of String)
         Ao(Of Faturacao.Web.MyYesOrNoMessageBox)(Sub(m) Clica(Procura(Of WF.Button)(m, "btnSim")))
-        ' Sem tipo de documento de estorno, o utilizador cria-o em "Configurar séries" > "+".
+        ' With no reversal document type, the user creates it in "Configurar séries" > "+".
         Ao(Of Faturacao.Web.JConfigurarTipoDocs)(Sub(c) Clica(Procura(Of WF.Button)(c, "btNovoTipoDoc")))
         Ao(Of Faturacao.Web.JEditarTipoDocumentos)(
             Sub(t)
@@ -464,7 +464,7 @@ Public Class VendasTests
         Try
             Mapa(Of Faturacao.Web.JRelacaoDocumentos)("Relação de documentos emitidos",
                 Sub(j)
-                    ' A segunda vez já há o tipo de estorno para escolher.
+                    ' The second time there is a reversal type to choose.
                     For i = 1 To 2
                         Clica(Procura(Of WF.Button)(j, "BtRefrescar"))
                         Dim g = Procura(Of WF.DataGridView)(j, "DGDocumentos")
@@ -488,7 +488,7 @@ Public Class VendasTests
         Assert.NotEmpty(resultados)
     End Sub
 
-    ''' <summary>Abre o menu de configuração do utilizador Inovar no separador Ferramentas e corre a ação nas ferramentas.</summary>
+    ''' <summary>Opens the Inovar user's configuration menu on the Ferramentas tab and runs the action on the tools.</summary>
     Private Sub FerramentasVendas(corre As Action(Of Faturacao.Web.Ferramentas))
         Dim janela = CType(Host.Programa.AbreEntrada(New String() {"FormConf", "inovar"}), WF.Form)
         janela.Show()
@@ -500,7 +500,7 @@ Public Class VendasTests
         End Try
     End Sub
 
-    ''' <summary>Carrega no botão dado das Ferramentas, tratando a janela T.</summary>
+    ''' <summary>Clicks the given Ferramentas button, handling the window T.</summary>
     Private Sub FerramentaVendas(Of T As WF.Form)(botao As String, acao As Action(Of T))
         FerramentasVendas(Sub(f) Janelas(Of T)(acao, Sub() Clica(Procura(Of WF.Button)(f, botao))))
     End Sub
@@ -511,7 +511,7 @@ Public Class VendasTests
         Dim ag As New Faturacao.DBASE.Services.Agendas.AgendaService()
         Dim agenda = ag.GetAgenda(1, ano)
         If agenda Is Nothing Then agenda = ag.SaveAgenda(New Faturacao.DBASE.Models.Agenda.Agenda With {.IdAluno = 1, .AnoLetivo = ano, .NIF = "245831720"}, "testes")
-        ' Fatura emitida no programa de faturação sem passar pela agenda do aluno.
+        ' Invoice issued in the invoicing program without going through the student's agenda.
         Dim doc = Fatura(agenda.NIF, "Ana Sofia Martins", 17D)
         Dim xls = Novo("Documentos.xls")
         FerramentaVendas(Of Faturacao.Web.JRelacaoDocumentosV3)("btColocarDocumentosAgenda",
@@ -525,7 +525,7 @@ Public Class VendasTests
                 Clica(Procura(Of WF.Button)(j, "BtExportarDados"))
                 Clica(Procura(Of WF.Button)(j, "BtGravar"))
                 Assert.Contains(_textos, Function(x) x.Contains("Indique os documentos que pretende associar na agenda de pagamento"))
-                ' Associar pede a password do utilizador Inovar, que a escola não tem.
+                ' Associar asks for the Inovar user's password, which the school does not have.
                 linha.Cells("dgChkDocSel").Value = True
                 Ao(Of Faturacao.Web.JPassUtilizadorInovar)(
                     Sub(p)
@@ -577,12 +577,12 @@ Public Class VendasTests
         Assert.True(File.Exists(xls), String.Join(" | ", _textos))
     End Sub
 
-    ''' <summary>Gera pelo separador Multas a multa de uma fatura vencida e trata a janela de resultados com acao.</summary>
+    ''' <summary>Makes the fine of an overdue invoice through the Multas tab and handles the results window with acao.</summary>
     Private Function GeraMulta(acao As Action(Of Faturacao.Web.JResultadosFaturacao), Optional verificaSelecao As Boolean = False) As Documento
         Dim srv As New Faturacao.Services.MultasServices(Faturacao.Web.ApplicationHelper.GetCnnStrIdent())
         If Not srv.ExisteConfig() Then srv.SaveMulta(New Multa With {.DiaDe = 1, .DiaAte = 0, .ByMontante = True, .Montante = 5})
         Dim doc = Fatura("245831720", "Ana Sofia Martins", 80D, 40)
-        ' Com configuração de multas o separador aparece ao administrador.
+        ' With fines configured the tab shows to the administrator.
         Dim janela = CType(Host.Programa.AbreEntrada(New String() {"FormVendas"}), WF.Form)
         janela.Show()
         Dim menu = Procura(Of Faturacao.Web.MenuVendas)(janela)
@@ -618,7 +618,7 @@ Public Class VendasTests
         Try
             GeraMulta(Sub(r)
                       Dim g = Procura(Of WF.DataGridView)(r, "DGResultados")
-                      ' O utilizador escreve o e-mail do cliente na grelha.
+                      ' The user types the client's e-mail in the grid.
                       g.Rows(0).Cells("dgtEmail").Value = "ana.martins@example.org"
                       GetType(WF.DataGridView).GetMethod("OnCellEndEdit", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(g, New Object() {New WF.DataGridViewCellEventArgs(g.Columns("dgtEmail").Index, 0)})
                       Clica(Procura(Of WF.Button)(r, "BtEnviarEmail"))
@@ -634,7 +634,7 @@ Public Class VendasTests
         End Try
         Assert.True(recebidas.Any(Function(m) m.Contains("ana.martins@example.org")), String.Join(" | ", _textos))
         Assert.NotEmpty(logs)
-        ' A multa não é nota de pagamento: não há documentos para gerar referências.
+        ' The fine is not a payment note: there are no documents to make references for.
         Assert.Contains(_textos, Function(x) x.Contains("Selecione os documentos que pretende gerar referências"))
     End Sub
 
@@ -684,7 +684,7 @@ Public Class VendasTests
                 End Sub,
                 Sub()
                     Clica(Procura(Of WF.Button)(consulta, "btEnviarEmail"))
-                    ' O envio corre em segundo plano; no fim aparece "Concluido".
+                    ' Sending runs in the background; at the end "Concluido" appears.
                     Dim limite = Date.Now.AddSeconds(60)
                     Do While Not _textos.Any(Function(x) x.Contains("Concluido") OrElse x.StartsWith("AVISOS")) AndAlso Date.Now < limite
                         WF.Application.DoEvents()
@@ -700,7 +700,7 @@ Public Class VendasTests
 
     <Fact>
     Public Sub PlanosDePagamentoDoAlunoEscolhido()
-        ' A lista de alunos é a dos que têm agenda.
+        ' The student list is of those with an agenda.
         Dim ag As New Faturacao.DBASE.Services.Agendas.AgendaService()
         If ag.GetAgenda(1, Date.Today.Year) Is Nothing Then ag.SaveAgenda(New Faturacao.DBASE.Models.Agenda.Agenda With {.IdAluno = 1, .AnoLetivo = Date.Today.Year, .NIF = "245831720"}, "testes")
         Dim pdf = Novo("PlanoPagamentos.pdf")
@@ -724,7 +724,7 @@ Public Class VendasTests
         Assert.True(File.Exists(pdf), String.Join(" | ", _textos))
     End Sub
 
-    ''' <summary>Responsável financeiro "Pai do Bruno" do aluno 2 (criado se ainda não existe); devolve o nome.</summary>
+    ''' <summary>Financial guardian "Pai do Bruno" of student 2 (created if missing); returns the name.</summary>
     Private Shared Function PaiDoBruno() As String
         Dim nome = "Pai do Bruno"
         Dim api As New Faturacao.API.V1.ResponsaveisFinanceiros(Faturacao.Web.ApplicationHelper.GetCnnStrIdent())
@@ -766,7 +766,7 @@ Public Class VendasTests
                 Procura(Of WF.TextBox)(c, "txtNIFfaturacao").Text = "213456788"
                 Clica(Procura(Of WF.Button)(c, "BtGravar"))
             End Sub)
-        ' A correção por duplo clique é só dos utilizadores Inovar.
+        ' The double-click fix is for Inovar users only.
         Faturacao.Web.SessionHelper.TipoUtilizadorInovar = True
         Try
             Mapa(Of Faturacao.Web.JGenerico)("Responsáveis financeiros",
@@ -793,7 +793,7 @@ Public Class VendasTests
                 Clica(Procura(Of WF.Button)(j, "BtAtualizarPesquisa"))
                 Dim lv = Procura(Of WF.ListView)(j, "LVDocumentos")
                 Assert.True(lv.Items.Count > 0, String.Join(" | ", _textos))
-                ' Cada cliente tem a sua caixa "Usar" na linha.
+                ' Each client has its own "Usar" box on the row.
                 Dim usar = lv.Items.Cast(Of WF.ListViewItem)().SelectMany(Function(it) it.SubItems.Cast(Of Object)().OfType(Of Gizmox.WebGUI.Forms.ListViewItem.ListViewSubControlItem)()).Select(Function(x) x.Control).OfType(Of WF.CheckBox)().ToList()
                 For Each c In usar : c.Checked = False : Next
                 Clica(Procura(Of WF.Button)(j, "BtImprimir"))
@@ -807,7 +807,7 @@ Public Class VendasTests
 
     <Fact>
     Public Sub ExtratoDeContaCorrenteEnviadoPorEmailAoCliente()
-        ' A aluna com agenda é cliente da escola com o seu e-mail.
+        ' The student with an agenda is a client of the school with her e-mail.
         Dim ano = Faturacao.Web.SessionHelper.AnoLetivoInteiro
         Dim ag As New Faturacao.DBASE.Services.Agendas.AgendaService()
         Dim agenda = ag.GetAgenda(1, ano)
@@ -838,7 +838,7 @@ Public Class VendasTests
 
     <Fact>
     Public Sub PendentesOutrosMapasEExportacaoParaImportar()
-        ' "Outros mapas" só aparece aos utilizadores Inovar.
+        ' "Outros mapas" shows only to Inovar users.
         Faturacao.Web.SessionHelper.TipoUtilizadorInovar = True
         Fatura("213456788", "Bruno Miguel Costa", 33D)
         Dim resp = Novo("PendPorResp.pdf")
@@ -871,7 +871,7 @@ Public Class VendasTests
 
     <Fact>
     Public Sub AuxiliosProcuraDocumentosDuplicados()
-        ' Duas faturas iguais do mesmo cliente no mesmo dia.
+        ' Two identical invoices of the same client on the same day.
         Dim a = Fatura("232115478", "Carla Martins", 19.9D)
         Dim b = Fatura("232115478", "Carla Martins", 19.9D)
         Faturacao.Web.SessionHelper.TipoUtilizadorInovar = True
@@ -929,13 +929,13 @@ Public Class VendasTests
 
     <Fact>
     Public Sub ProcessamentoDasAgendasEmiteDocumentosENotasDeCredito()
-        ' A escola já comunicou à AT as séries da fatura e da nota de crédito.
+        ' The school has already reported the invoice and credit note series to the AT.
         Assert.True(New WsFaturacaoDocumentosV3(Nothing).ComunicarSeries(New List(Of SeriesDocs) From {New SeriesDocs With {.TipoDoc = "FA", .Serie = "A"}, New SeriesDocs With {.TipoDoc = "NC", .Serie = "A"}}, "escola", "senha").Success)
         Dim ag As New Faturacao.DBASE.Services.Agendas.AgendaService()
         Dim agenda = ag.GetAgenda(3, Date.Today.Year)
         If agenda Is Nothing Then agenda = ag.SaveAgenda(New Faturacao.DBASE.Models.Agenda.Agenda With {.IdAluno = 3, .AnoLetivo = Date.Today.Year, .NIF = "232115478"}, "testes")
         Dim desc = "Propina " & Guid.NewGuid().ToString("N").Substring(0, 6)
-        ' Paga a mãe (NIF válido); os NIF da escola de demonstração não passam a validação.
+        ' The mother pays (valid NIF); the demo school's NIFs do not pass the check.
         Dim api As New Faturacao.API.V1.ResponsaveisFinanceiros(Faturacao.Web.ApplicationHelper.GetCnnStrIdent())
         Dim mae = api.GetResponsaveisAluno(3).FirstOrDefault(Function(r) r.Nif = "123456789")
         If mae Is Nothing Then
@@ -944,7 +944,7 @@ Public Class VendasTests
         End If
         ag.SaveLinhaAgenda(New Faturacao.DBASE.Models.Agenda.LinhaAgenda With {.AgendaID = agenda.ID, .IdResponsavel = mae.Id, .Descricao = desc, .NomeProd = desc, .Referencia = "PROP", .Valor = 120, .PrecoUnitario = 120, .Quantidade = 1,
                                                                               .DataFaturacaoEsperada = Date.Today, .DataAplicavel = Date.Today}, "testes")
-        ' O menu é aberto depois de registado o responsável.
+        ' The menu is opened after the guardian is registered.
         Dim janela = CType(Host.Programa.AbreEntrada(New String() {"FormVendas"}), WF.Form)
         janela.Show()
         Dim proc = Procura(Of Faturacao.Web.ProcessarDocumentos)(janela)
@@ -971,7 +971,7 @@ Public Class VendasTests
         Dim gravada = ag.GetDicIdAgendaLinhasAgenda(New List(Of Integer) From {agenda.ID})(agenda.ID).First(Function(l) l.Descricao = desc)
         Assert.False(String.IsNullOrEmpty(gravada.IDdoc), String.Join(" | ", resultados.Concat(_textos)))
 
-        ' Botão "Notas de crédito": nota de crédito de 20 sobre a linha já faturada.
+        ' "Notas de crédito" button: a credit note of 20 on the already invoiced line.
         Procura(Of WF.RadioButton)(proc, "RdProcSim").Checked = True
         Avisos(Sub() Clica(Procura(Of WF.Button)(proc, "BtAtualizarPesquisa")))
         g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag IsNot Nothing AndAlso Campo(Of Object)(r.Tag, "LinhaAgenda").Descricao = desc).Cells("dgChkProcessar").Value = True
@@ -1035,11 +1035,11 @@ Public Class VendasTests
         Assert.True(CLng(Valor("SELECT count(*) FROM ws_documentos d JOIN ws_linhas_documento l ON l.id_doc = d.id_doc WHERE d.nif = @p AND l.descricao = 'Caderno' AND d.data_doc = current_date", "123456789")) > 0)
     End Sub
 
-    ' J2: nos resultados de uma emissão, "Gerar referências" abre as notas de pagamento emitidas (JDocumentosReferMultibanco)
-    ' e cria a referência Multibanco das escolhidas, pela entidade de pagamento configurada.
+    ' J2: in the results of an issue, "Gerar referências" opens the issued payment notes (JDocumentosReferMultibanco)
+    ' and creates the Multibanco reference of the chosen ones, through the configured payment entity.
     <Fact>
     Public Sub ResultadosGeramReferenciasMultibancoDasNotasDePagamento()
-        ' A escola configura a entidade de pagamento (a IfThenPay dos dados de demonstração, reposta no fim).
+        ' The school configures the payment entity (the IfThenPay of the demo data, put back at the end).
         Dim antes = Escalar("SELECT dados FROM configmultibanco WHERE classname = 'IFTHENPAYConfigNew'")
         Dim srvMb As New Faturacao.DBASE.Services.Multibanco.ConfigMultibancoService()
         Dim cfg As New Faturacao.DBASE.Models.Multibanco.ConfigMultibanco With {.Servicename = "IFTHENPAY", .Ativo = True}

@@ -1,5 +1,5 @@
 #!/usr/bin/env bash
-# Corre os testes (sob Xvfb, pois criam controlos) e imprime "N passed, N failed".
+# Runs the tests (under Xvfb, since they create controls) and prints "N passed, N failed".
 set -uo pipefail
 cd "$(dirname "$0")/.."
 export MONO_IOMAP=all
