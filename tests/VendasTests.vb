@@ -163,21 +163,30 @@ Public Class VendasTests
         Procura(Of WF.DateTimePicker)(analise, "DpDataFim").Value = Date.Today
         Avisos(Sub() Clica(Procura(Of WF.Button)(analise, "BtAtualizarPesquisa")))
         Dim pdf = Novo("EstatReceitas.pdf")
+        Dim xls = Novo("EstatReceitas.xls")
         Dim documentos As New List(Of String)
+        Dim mapas As New Queue(Of String)({"Estatística de receitas (PDF)", "Estatística de receitas (EXCEL)"})
         Ao(Of Faturacao.Web.JOpcoesEstatisticasVendasLiquid)(
             Sub(o)
                 Dim mapa = Procura(Of WF.ComboBox)(o, "cmbMapa")
-                mapa.SelectedIndex = mapa.FindStringExact("Estatística de receitas (PDF)")
+                mapa.SelectedIndex = mapa.FindStringExact(mapas.Dequeue())
                 Clica(Procura(Of WF.Button)(o, "BtImprimir"))
             End Sub)
         Janelas(Of Faturacao.Web.JGrelhaAnaliseVendasLiquidacao)(
             Sub(j)
                 documentos.AddRange(Procura(Of WF.DataGridView)(j, "DGDocumentos").Rows.Cast(Of WF.DataGridViewRow)().Select(Function(r) CStr(r.Cells("dgtDocumento").Value)))
                 Clica(Procura(Of WF.Button)(j, "BtExcel"))
+                Clica(Procura(Of WF.Button)(j, "BtExcel"))
             End Sub,
             Sub() Clica(Procura(Of WF.Button)(analise, "btVerLiquidado")))
         Assert.Contains(documentos, Function(d) d.EndsWith("FA A/" & doc.Numero))
         Assert.True(File.Exists(pdf), String.Join(" | ", _textos))
+        ' A folha Excel tem os valores de cada nível, também o recorrente (numa linha de totais gerais).
+        Dim ss As XNamespace = "urn:schemas-microsoft-com:office:spreadsheet"
+        Dim linhas = XDocument.Load(xls).Descendants(ss + "Row").Select(Function(r) r.Elements(ss + "Cell").Select(Function(c) c.Value).ToList()).ToList()
+        Dim totais = linhas.Single(Function(l) l(1) = "TOTAIS GERAIS")
+        Assert.Equal(0D, Decimal.Parse(totais(linhas(0).IndexOf("Recorrente"))))
+        Assert.True(Decimal.Parse(totais(linhas(0).IndexOf("Total Geral"))) >= 36.5D)
     End Sub
 
     ''' <summary>Carrega no ícone de imprimir do mapa com a descrição dada e trata a janela de opções T.</summary>

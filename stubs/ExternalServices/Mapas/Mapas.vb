@@ -361,8 +361,9 @@ Namespace ExternalServices.WebServiceFaturacao.Mapas
 
     ''' <summary>Linha da estatística de receitas por nível de ensino.</summary>
     Public Class EstatReceitasTipoEnsino
+        ''' <summary>Recorrente is an amount column like the other levels; pagamentoPorConta marks the "PAGAM. P/CONTA" row (not kept: nothing reads it).</summary>
         Public Sub New(referencia As String, descricao As String, infantis As Decimal, ciclo1 As Decimal, ciclo2 As Decimal, ciclo3 As Decimal,
-                       secundario As Decimal, outros As Decimal, totalGeral As Decimal, numAlunos As Decimal, recorrente As Boolean, valorPendente As Decimal)
+                       secundario As Decimal, outros As Decimal, totalGeral As Decimal, recorrente As Decimal, pagamentoPorConta As Boolean, valorPendente As Decimal)
             Me.Referencia = referencia
             Me.Descricao = descricao
             Me.Infantis = infantis
@@ -384,11 +385,11 @@ Namespace ExternalServices.WebServiceFaturacao.Mapas
         Public Property Secundario As Decimal
         Public Property Outros As Decimal
         Public Property TotalGeral As Decimal
-        Public Property Recorrente As Boolean
+        Public Property Recorrente As Decimal
         Public Property ValorPendente As Decimal
 
         Public Sub AtualizaTotalGeral()
-            TotalGeral = Infantis + Ciclo1 + Ciclo2 + Ciclo3 + Secundario + Outros
+            TotalGeral = Infantis + Ciclo1 + Ciclo2 + Ciclo3 + Secundario + Recorrente + Outros
         End Sub
 
         ''' <summary>Soma as colunas das linhas indicadas na linha de totais.</summary>
@@ -399,6 +400,7 @@ Namespace ExternalServices.WebServiceFaturacao.Mapas
                 total.Ciclo2 += l.Ciclo2
                 total.Ciclo3 += l.Ciclo3
                 total.Secundario += l.Secundario
+                total.Recorrente += l.Recorrente
                 total.Outros += l.Outros
             Next
             total.AtualizaTotalGeral()
