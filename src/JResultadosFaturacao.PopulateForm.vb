@@ -18,6 +18,12 @@ Partial Public Class JResultadosFaturacao
             txtMensagem.Text = DadosAcesso.MsgEmaiDocsVenda
         End If
 
+        ' "Gerar referências" is shown as JGestaoDocumentos decides for its own button (an active service that creates
+        ' references in real time, so not IFTHENPAYConfigNew) when the results hold payment notes, the documents it takes.
+        Dim servicoMB = New DBASE.Services.Multibanco.ConfigMultibancoService().GetService()
+        btGerarRefe.Visible = servicoMB IsNot Nothing AndAlso servicoMB.GetObjectConfigStruct().GetType() IsNot GetType(ExternalServices.Multibanco.IFTHENPAYConfigNew) AndAlso
+            DadosAcesso IsNot Nothing AndAlso ListaResultados.Exists(Function(x) DadosAcesso.GetTiposDocs(New List(Of ExternalServices.TipoDoc) From {ExternalServices.TipoDoc.NotaPagamento}).Contains(x.TipoDoc))
+
         AlteraNomesControlos()
         MostraResultados()
     End Sub

@@ -636,15 +636,14 @@ Public Class VendasTests
                           WF.Application.DoEvents()
                           Threading.Thread.Sleep(50)
                       Loop
-                      Clica(Procura(Of WF.Button)(r, "btGerarRefe"))
+                      ' A multa não é nota de pagamento: não há documentos para gerar referências.
+                      Assert.False(Procura(Of WF.Button)(r, "btGerarRefe").Visible)
                   End Sub)
         Finally
             recetor.Stop()
         End Try
         Assert.True(recebidas.Any(Function(m) m.Contains("ana.martins@example.org")), String.Join(" | ", _textos))
         Assert.NotEmpty(logs)
-        ' A multa não é nota de pagamento: não há documentos para gerar referências.
-        Assert.Contains(_textos, Function(x) x.Contains("Selecione os documentos que pretende gerar referências"))
     End Sub
 
     <Fact>
@@ -1048,15 +1047,16 @@ Public Class VendasTests
     ' e cria a referência Multibanco das escolhidas, pela entidade de pagamento configurada.
     <Fact>
     Public Sub ResultadosGeramReferenciasMultibancoDasNotasDePagamento()
-        ' A escola configura a entidade de pagamento (a IfThenPay dos dados de demonstração, reposta no fim).
-        Dim antes = Escalar("SELECT dados FROM configmultibanco WHERE classname = 'IFTHENPAYConfigNew'")
+        ' A escola configura uma entidade de pagamento que cria referências na hora (IZIpay; retirada no fim).
+        Dim antes = Escalar("SELECT dados FROM configmultibanco WHERE classname = 'IZIpayConfig'")
         Dim srvMb As New Faturacao.DBASE.Services.Multibanco.ConfigMultibancoService()
-        Dim cfg As New Faturacao.DBASE.Models.Multibanco.ConfigMultibanco With {.Servicename = "IFTHENPAY", .Ativo = True}
-        cfg.SerializeModel(New Faturacao.ExternalServices.Multibanco.IFTHENPAYConfigNew With {.Entidade = "11249", .Subentidade = "123"})
+        Dim cfg As New Faturacao.DBASE.Models.Multibanco.ConfigMultibanco With {.Servicename = "IZIpay", .Ativo = True}
+        cfg.SerializeModel(New Faturacao.ExternalServices.Multibanco.IZIpayConfig With {.ClientId = "escola", .ClientSecret = "segredo", .Entidade = "21800", .SubEntidade = "100"})
         Dim idCfg = srvMb.SaveConfiguracao(cfg, "testes")
         Dim msg As String = ""
         Call New WsFaturacaoClientes(Nothing).GuardarCliente(New DadosCliente With {.Nif = "123456789", .Nome = "Mãe da Carla"}, msg)
         Dim ids As New List(Of String)
+        Dim visivel = False
         Try
             Separador(Procura(Of WF.TabControl)(_menu, "TabControl1"), "TabVendas")
             Dim venda = Procura(Of Faturacao.Web.EmitirDocumentosVenda)(_menu)
@@ -1075,8 +1075,12 @@ Public Class VendasTests
                                                       End Sub)
             Ao(Of Faturacao.Web.MyYesOrNoMessageBox)(Sub(m) Clica(Procura(Of WF.Button)(m, "btnSim")))
             Ao(Of Faturacao.Web.JResultadosFaturacao)(Sub(r)
-                                                          For Each l As WF.DataGridViewRow In Procura(Of WF.DataGridView)(r, "DGResultados").Rows : l.Cells("dgChkSelDoc").Value = True : Next
-                                                          Clica(Procura(Of WF.Button)(r, "btGerarRefe"))
+                                                          Dim gerar = Procura(Of WF.Button)(r, "btGerarRefe")
+                                                          visivel = gerar.Visible
+                                                          For Each marca In {False, True}
+                                                              For Each l As WF.DataGridViewRow In Procura(Of WF.DataGridView)(r, "DGResultados").Rows : l.Cells("dgChkSelDoc").Value = marca : Next
+                                                              Clica(gerar)
+                                                          Next
                                                       End Sub)
             Ao(Of Faturacao.Web.JDocumentosReferMultibanco)(Sub(j)
                                                                 For Each l As WF.DataGridViewRow In Procura(Of WF.DataGridView)(j, "DGDocumentos").Rows
@@ -1095,8 +1099,10 @@ Public Class VendasTests
         Finally
             If antes Is Nothing Then Escalar("DELETE FROM configmultibanco WHERE id = @p0", idCfg) Else Escalar("UPDATE configmultibanco SET ativo = false, dados = @p0 WHERE id = @p1", antes, idCfg)
         End Try
+        Assert.True(visivel)
+        Assert.Contains(_textos, Function(x) x.Contains("Selecione os documentos que pretende gerar referências"))
         Assert.True(ids.Count = 1, String.Join(" | ", _textos))
-        Assert.Equal(1L, CLng(Valor("SELECT count(*) FROM ws_referencias_mb m JOIN ws_documentos d ON d.id_doc = m.id_doc WHERE d.tipo_doc = 'NP' AND m.id_doc = @p AND NOT m.cancelada", ids(0))))
+        Assert.Equal(1L, CLng(Valor("SELECT count(*) FROM ws_referencias_mb m JOIN ws_documentos d ON d.id_doc = m.id_doc WHERE d.tipo_doc = 'NP' AND d.nota_pagamento AND m.id_doc = @p AND NOT m.cancelada", ids(0))))
     End Sub
 
 End Class

@@ -175,6 +175,9 @@ Namespace ExternalServices.WebServiceFaturacao.Documentos
                 BdX("INSERT INTO ws_processamento (nif_escola, inicio, utilizador) VALUES (@n, now(), @u) ON CONFLICT (nif_escola) DO UPDATE SET inicio = now(), utilizador = EXCLUDED.utilizador",
                     Par("n", nifEscola), Par("u", If(utilizador, "")))
                 Dim msg As String = ""
+                ' A document of one of the school's payment-note types is issued as a payment note.
+                Dim acessoEscola = TryCast(Acesso, AcessoServico)
+                If doc IsNot Nothing AndAlso acessoEscola IsNot Nothing AndAlso acessoEscola.GetTiposDocs(New List(Of TipoDoc) From {TipoDoc.NotaPagamento}).Contains(If(doc.TipoDocumento, "")) Then doc.NotaPagamento = True
                 Dim novo = MotorFaturacao.Emite(doc, utilizador, msg)
                 If novo Is Nothing Then Return Resposta(Of Documento)(Nothing, False, msg)
                 Return Resposta(novo, True, "")
