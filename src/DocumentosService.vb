@@ -577,7 +577,7 @@ Public Class DocumentosService
 
         Dim lstTipoPagamentoAluno As HashSet(Of String) = DadosAcesso.GetTiposDocs({TipoDoc.Recibo}.ToList())
         Dim lstTipoFaturaRecibo As HashSet(Of String) = DadosAcesso.GetTiposDocsFaturasRecibo()
-        Dim lstTipoFaturas As HashSet(Of String) = DadosAcesso.GetTiposDocs({TipoDoc.Fatura}.ToList())
+        Dim lstTipoFaturas As HashSet(Of String) = DadosAcesso.GetTiposDocs({TipoDoc.Fatura, TipoDoc.NotaPagamento}.ToList())
         Dim LstTipoProforma As HashSet(Of String) = DadosAcesso.GetTiposDocsProformas()
 
 
@@ -608,7 +608,7 @@ Public Class DocumentosService
 
             Dim TipoDocAtual As String = reg.TipoDocumento
 
-            ' Only invoice types keep the payment-note flag and the amount to pay.
+            ' Only invoice and payment-note types keep the payment-note flag and the amount to pay.
             If Not lstTipoFaturas.Contains(reg.TipoDocumento) Then
                 reg.NotaPagamento = False
                 reg.ValorPagar = Nothing
@@ -667,7 +667,7 @@ Public Class DocumentosService
             If lstTipoFaturas.Contains(reg.TipoDocumento) OrElse lstTipoPagamentoAluno.Contains(reg.TipoDocumento) Then
                 Dim RegDocV As New DocumentoDeVenda(0, RegDoc.IDdoc, RegDoc.Cliente.CodEntidade, RegDoc.Cliente.Nome, RegDoc.Cliente.Nif, RegDoc.TipoDocumento, RegDoc.TipoDocExterno, RegDoc.Serie, RegDoc.Numero, RegDoc.DataDoc, RegDoc.DataVencimento, RegDoc.TotalDocumento, RegDoc.Anulado, reg.CAE, reg.DocGuid, reg.ModoPag, RegDoc.CondicoesPag, RegDoc.DataGravacao, RegDoc.DataAtualizacao, Agenda.ID, reg.CDU_ANO, reg.CDU_TURMA, reg.NotaPagamento)
 
-                ' Only invoices stamp the agenda lines with the document id and description.
+                ' Only invoices and payment notes stamp the agenda lines with the document id and description.
                 ' Receipts are just stored as sale documents.
                 If lstTipoFaturas.Contains(reg.TipoDocumento) Then
                     For Each itemLinhaDoc In reg.LinhasDoc

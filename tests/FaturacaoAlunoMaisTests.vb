@@ -162,6 +162,23 @@ Partial Public Class FaturacaoAlunoTests
         End Using
     End Sub
 
+    ' C5 (nota de pagamento): a nota fica guardada como nota de pagamento e as linhas que fatura ficam com o documento,
+    ' para não voltarem a ser faturadas.
+    <Fact>
+    Public Sub C5_NotaDePagamentoMarcaAsLinhasDaAgenda()
+        Const Aluno3 As Integer = 3
+        Dim descr = "Transporte escolar " & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Using resp As New Respondedor()
+            Dim lg = Ctl(AbreSeparador(AbreMenu(idAluno:=Aluno3), 1), "LAgenda1")
+            CriaLinha(resp, lg, descr)
+            FaturaLinhasLAgenda(resp, lg, "NP")
+            Dim ln = LinhasComDescricao(descr, Aluno3).Single()
+            Assert.True(Not String.IsNullOrEmpty(ln.IDdoc), String.Join(" / ", resp.Registo))
+            Assert.True(CBool(MilaLia.Core.SQL.Q(Cnn, "SELECT nota_pagamento FROM ws_documentos WHERE id_doc = @id AND tipo_doc = 'NP'",
+                                                 MilaLia.Core.SQL.Parameter("id", ln.IDdoc)).Rows(0)(0)))
+        End Using
+    End Sub
+
     ' C4 (utilizador Inovar): "M" > JMultiproduto recusa linhas sem referência, guarda o lançamento tipo
     ' (JEditarDescricao), volta a carregá-lo (JLancTipoMultiProduto) e aplica as suas linhas à agenda.
     <Fact>
