@@ -325,7 +325,7 @@ Partial Public Class ContasCorrentesTests
     <Fact>
     Public Sub CC14_EmiteRecibosDosPagamentosMultibanco()
         Assert.True(New WsFaturacaoDocumentosV3(Nothing).ComunicarSeries(New Faturacao.API.V1.AcessoAoServico(Cnn).GetListaSeries(), "escola", "senha").Success)
-        ' A escola tem a entidade de pagamento configurada; a entidade cria a referência da fatura e comunica o pagamento.
+        ' A escola tem a entidade de pagamento configurada, que cria a referência da fatura.
         Dim srvMb As New Faturacao.DBASE.Services.Multibanco.ConfigMultibancoService()
         Dim cfg As New Faturacao.DBASE.Models.Multibanco.ConfigMultibanco With {.Servicename = "IFTHENPAY", .Ativo = True}
         cfg.SerializeModel(New Faturacao.ExternalServices.Multibanco.IFTHENPAYConfigNew With {.Entidade = "11249", .Subentidade = "123"})
@@ -335,7 +335,8 @@ Partial Public Class ContasCorrentesTests
             Dim fa = Fatura(NovoNif(), "Cliente Multibanco", 26D)
             Assert.True(srvMb.GetService().CriaReferencias(New List(Of DocumentosHistorico) From {New DocumentosHistorico With {.Iddoc = fa.IDdoc}}, "testes", Nothing).Success)
             Dim referencia = CStr(Escalar("SELECT referencia FROM ws_referencias_mb WHERE id_doc = @p0", fa.IDdoc))
-            Call New Faturacao.ExternalServices.Multibanco.IFThenpayAPIservice.ReferenciaMBCandidaturaService().MarcarComoPago(referencia, Now, "testes")
+            ' O cliente paga num multibanco: o lado do banco escreve o pagamento na tabela da entidade de pagamento.
+            Escalar("INSERT INTO ws_pagamentos_mb (referencia, valor) VALUES (@p0, 26)", referencia)
             Dim mb = SeparadorInovarPagamentos(Of Faturacao.Web.IFTHENPAYoutros)("TabPage1")
             Campo(Of WF.DateTimePicker)(mb, "DpDataCobIni").Value = Date.Today.AddYears(-1)
             Campo(Of WF.DateTimePicker)(mb, "dpDataCobFinal").Value = Date.Today

@@ -226,6 +226,13 @@ CREATE TABLE IF NOT EXISTS ws_referencias_mb (
 ALTER TABLE ws_referencias_mb ADD COLUMN IF NOT EXISTS notificada boolean NOT NULL DEFAULT false;
 CREATE INDEX IF NOT EXISTS ix_ws_refmb_doc ON ws_referencias_mb (id_doc);
 CREATE INDEX IF NOT EXISTS ix_ws_refmb_ref ON ws_referencias_mb (referencia);
+-- Multibanco payments as the bank's side reports them (one row per payment made at an ATM or home banking)
+CREATE TABLE IF NOT EXISTS ws_pagamentos_mb (
+    id              serial PRIMARY KEY,
+    referencia      varchar(20) NOT NULL,
+    valor           numeric(14,2) NOT NULL,
+    data_pagamento  timestamp NOT NULL DEFAULT now()
+);
 
 -- Documentos de venda a ser processados (marca de "a processar")
 CREATE TABLE IF NOT EXISTS ws_processamento (

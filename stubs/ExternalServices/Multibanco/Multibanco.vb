@@ -109,9 +109,19 @@ Namespace ExternalServices.Multibanco
             BdX("UPDATE ws_documentos SET referencia_mb = '' WHERE id_doc = @d", Par("d", If(idDoc, "")))
         End Sub
 
+        ''' <summary>
+        ''' Takes the payments that the bank's side wrote into ws_pagamentos_mb: each one marks its (not cancelled)
+        ''' reference as paid, with the payment's date and amount.
+        ''' </summary>
+        Friend Shared Sub RecebePagamentos()
+            BdX("UPDATE ws_referencias_mb m SET paga = true, data_pagamento = p.data_pagamento, valor_pago = p.valor FROM ws_pagamentos_mb p " &
+                "WHERE p.referencia = m.referencia AND NOT m.cancelada AND NOT m.paga")
+        End Sub
+
         ''' <summary>Pagamentos recebidos no período pelas referências criadas (documentos ainda pendentes).</summary>
         Public Function GetListaPagamentosParaRecibo(dataInicio As Date, dataFim As Date, acesso As Object) As List(Of Global.Faturacao.Services.DadosMB)
             Dim lst As New List(Of Global.Faturacao.Services.DadosMB)
+            RecebePagamentos()
             Dim dt = BdQ("SELECT m.*, d.tipo_doc, d.serie, d.numero, d.nif, d.nome_cliente, d.cod_entidade, d.valor_pendente FROM ws_referencias_mb m " &
                        "JOIN ws_documentos d ON d.id_doc = m.id_doc WHERE m.paga AND NOT d.anulado AND d.valor_pendente > 0 " &
                        "AND m.data_pagamento::date BETWEEN @di AND @df ORDER BY m.data_pagamento", Par("di", dataInicio.Date), Par("df", dataFim.Date))
@@ -146,6 +156,7 @@ Namespace ExternalServices.Multibanco
 
         Friend Sub Verifica()
             Try
+                IReferenciasMultibanco.RecebePagamentos()
                 Dim dt = BdQ("UPDATE ws_referencias_mb SET notificada = true WHERE paga AND NOT notificada RETURNING referencia, data_pagamento, valor_pago")
                 If dt.Rows.Count = 0 Then Exit Sub
                 Dim lst = dt.Rows.Cast(Of DataRow).Select(Function(r) New IFThenpayAPIservice.Pagamento With {
