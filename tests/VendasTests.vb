@@ -163,21 +163,30 @@ Public Class VendasTests
         Procura(Of WF.DateTimePicker)(analise, "DpDataFim").Value = Date.Today
         Avisos(Sub() Clica(Procura(Of WF.Button)(analise, "BtAtualizarPesquisa")))
         Dim pdf = Novo("EstatReceitas.pdf")
+        Dim xls = Novo("EstatReceitas.xls")
         Dim documentos As New List(Of String)
+        Dim mapas As New Queue(Of String)({"Estatística de receitas (PDF)", "Estatística de receitas (EXCEL)"})
         Ao(Of Faturacao.Web.JOpcoesEstatisticasVendasLiquid)(
             Sub(o)
                 Dim mapa = Procura(Of WF.ComboBox)(o, "cmbMapa")
-                mapa.SelectedIndex = mapa.FindStringExact("Estatística de receitas (PDF)")
+                mapa.SelectedIndex = mapa.FindStringExact(mapas.Dequeue())
                 Clica(Procura(Of WF.Button)(o, "BtImprimir"))
             End Sub)
         Janelas(Of Faturacao.Web.JGrelhaAnaliseVendasLiquidacao)(
             Sub(j)
                 documentos.AddRange(Procura(Of WF.DataGridView)(j, "DGDocumentos").Rows.Cast(Of WF.DataGridViewRow)().Select(Function(r) CStr(r.Cells("dgtDocumento").Value)))
                 Clica(Procura(Of WF.Button)(j, "BtExcel"))
+                Clica(Procura(Of WF.Button)(j, "BtExcel"))
             End Sub,
             Sub() Clica(Procura(Of WF.Button)(analise, "btVerLiquidado")))
         Assert.Contains(documentos, Function(d) d.EndsWith("FA A/" & doc.Numero))
         Assert.True(File.Exists(pdf), String.Join(" | ", _textos))
+        ' A folha Excel tem os valores de cada nível, também o recorrente (numa linha de totais gerais).
+        Dim ss As XNamespace = "urn:schemas-microsoft-com:office:spreadsheet"
+        Dim linhas = XDocument.Load(xls).Descendants(ss + "Row").Select(Function(r) r.Elements(ss + "Cell").Select(Function(c) c.Value).ToList()).ToList()
+        Dim totais = linhas.Single(Function(l) l(1) = "TOTAIS GERAIS")
+        Assert.Equal(0D, Decimal.Parse(totais(linhas(0).IndexOf("Recorrente"))))
+        Assert.True(Decimal.Parse(totais(linhas(0).IndexOf("Total Geral"))) >= 36.5D)
     End Sub
 
     ''' <summary>Clicks the print icon of the map with the given description and handles the options window T.</summary>
@@ -627,15 +636,14 @@ Public Class VendasTests
                           WF.Application.DoEvents()
                           Threading.Thread.Sleep(50)
                       Loop
-                      Clica(Procura(Of WF.Button)(r, "btGerarRefe"))
+                      ' A multa não é nota de pagamento: não há documentos para gerar referências.
+                      Assert.False(Procura(Of WF.Button)(r, "btGerarRefe").Visible)
                   End Sub)
         Finally
             recetor.Stop()
         End Try
         Assert.True(recebidas.Any(Function(m) m.Contains("ana.martins@example.org")), String.Join(" | ", _textos))
         Assert.NotEmpty(logs)
-        ' The fine is not a payment note: there are no documents to make references for.
-        Assert.Contains(_textos, Function(x) x.Contains("Selecione os documentos que pretende gerar referências"))
     End Sub
 
     <Fact>
@@ -1039,15 +1047,16 @@ Public Class VendasTests
     ' and creates the Multibanco reference of the chosen ones, through the configured payment entity.
     <Fact>
     Public Sub ResultadosGeramReferenciasMultibancoDasNotasDePagamento()
-        ' The school configures the payment entity (the IfThenPay of the demo data, put back at the end).
-        Dim antes = Escalar("SELECT dados FROM configmultibanco WHERE classname = 'IFTHENPAYConfigNew'")
+        ' The school configures a payment entity that creates references on the spot (IZIpay; removed at the end).
+        Dim antes = Escalar("SELECT dados FROM configmultibanco WHERE classname = 'IZIpayConfig'")
         Dim srvMb As New Faturacao.DBASE.Services.Multibanco.ConfigMultibancoService()
-        Dim cfg As New Faturacao.DBASE.Models.Multibanco.ConfigMultibanco With {.Servicename = "IFTHENPAY", .Ativo = True}
-        cfg.SerializeModel(New Faturacao.ExternalServices.Multibanco.IFTHENPAYConfigNew With {.Entidade = "11249", .Subentidade = "123"})
+        Dim cfg As New Faturacao.DBASE.Models.Multibanco.ConfigMultibanco With {.Servicename = "IZIpay", .Ativo = True}
+        cfg.SerializeModel(New Faturacao.ExternalServices.Multibanco.IZIpayConfig With {.ClientId = "escola", .ClientSecret = "segredo", .Entidade = "21800", .SubEntidade = "100"})
         Dim idCfg = srvMb.SaveConfiguracao(cfg, "testes")
         Dim msg As String = ""
         Call New WsFaturacaoClientes(Nothing).GuardarCliente(New DadosCliente With {.Nif = "123456789", .Nome = "Mãe da Carla"}, msg)
         Dim ids As New List(Of String)
+        Dim visivel = False
         Try
             Separador(Procura(Of WF.TabControl)(_menu, "TabControl1"), "TabVendas")
             Dim venda = Procura(Of Faturacao.Web.EmitirDocumentosVenda)(_menu)
@@ -1066,8 +1075,12 @@ Public Class VendasTests
                                                       End Sub)
             Ao(Of Faturacao.Web.MyYesOrNoMessageBox)(Sub(m) Clica(Procura(Of WF.Button)(m, "btnSim")))
             Ao(Of Faturacao.Web.JResultadosFaturacao)(Sub(r)
-                                                          For Each l As WF.DataGridViewRow In Procura(Of WF.DataGridView)(r, "DGResultados").Rows : l.Cells("dgChkSelDoc").Value = True : Next
-                                                          Clica(Procura(Of WF.Button)(r, "btGerarRefe"))
+                                                          Dim gerar = Procura(Of WF.Button)(r, "btGerarRefe")
+                                                          visivel = gerar.Visible
+                                                          For Each marca In {False, True}
+                                                              For Each l As WF.DataGridViewRow In Procura(Of WF.DataGridView)(r, "DGResultados").Rows : l.Cells("dgChkSelDoc").Value = marca : Next
+                                                              Clica(gerar)
+                                                          Next
                                                       End Sub)
             Ao(Of Faturacao.Web.JDocumentosReferMultibanco)(Sub(j)
                                                                 For Each l As WF.DataGridViewRow In Procura(Of WF.DataGridView)(j, "DGDocumentos").Rows
@@ -1086,8 +1099,10 @@ Public Class VendasTests
         Finally
             If antes Is Nothing Then Escalar("DELETE FROM configmultibanco WHERE id = @p0", idCfg) Else Escalar("UPDATE configmultibanco SET ativo = false, dados = @p0 WHERE id = @p1", antes, idCfg)
         End Try
+        Assert.True(visivel)
+        Assert.Contains(_textos, Function(x) x.Contains("Selecione os documentos que pretende gerar referências"))
         Assert.True(ids.Count = 1, String.Join(" | ", _textos))
-        Assert.Equal(1L, CLng(Valor("SELECT count(*) FROM ws_referencias_mb m JOIN ws_documentos d ON d.id_doc = m.id_doc WHERE d.tipo_doc = 'NP' AND m.id_doc = @p AND NOT m.cancelada", ids(0))))
+        Assert.Equal(1L, CLng(Valor("SELECT count(*) FROM ws_referencias_mb m JOIN ws_documentos d ON d.id_doc = m.id_doc WHERE d.tipo_doc = 'NP' AND d.nota_pagamento AND m.id_doc = @p AND NOT m.cancelada", ids(0))))
     End Sub
 
 End Class
