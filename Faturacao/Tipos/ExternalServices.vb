@@ -16,7 +16,8 @@ Namespace ExternalServices
         Fatura = 1
         FA = 1
         FT = 1
-        F = 1
+        ' VD: invoices, whose lines a credit note can copy (JEscolherLinhas, with ND)
+        VD = 1
         Factura = 1
         Facturas = 1
         Faturas = 1
@@ -27,7 +28,8 @@ Namespace ExternalServices
         Fatura_Recibo = 2
         FacturasRecibo = 2
         FaturasRecibos = 2
-        VD = 2
+        ' F: cash sale ("Documento de Venda a Dinheiro"), which takes the chosen payment mode as FR does (JDadosFaturar)
+        F = 2
         Venda = 2
         NotaVenda = 2
         DocumentoVenda = 2
@@ -49,7 +51,6 @@ Namespace ExternalServices
         NotaDebito = 8
         ND = 8
         Nota_de_Debito = 8
-        Debito = 8
 
         ' Recibos
         Recibo = 9
@@ -58,6 +59,8 @@ Namespace ExternalServices
         ReciboSimplificado = 10
         ReciboCVY = 11
         RG = 12
+        ' Debito: payment documents offered beside receipts (JReciboPagamentoEmMassa's "RG" types), not debit notes
+        Debito = 12
         RecibosAdiantamento = 13
         RecibosDeAdiantamento = 13
         RecAd = 13

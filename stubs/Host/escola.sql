@@ -68,6 +68,8 @@ INSERT INTO acessoservico (id, dados) VALUES (1, '{"Id":1,"Nif":"","Secret":"","
 -- Nota de pagamento (documento a pagar por referência Multibanco), no fim dos tipos de documento da escola
 UPDATE acessoservico SET dados = replace(dados, '],"TipoDocsCC"', ',{"CodTipoDoc":"NP","Descr":"Nota de Pagamento","Tipo":"NP","TipoDocumento":"0","Modulo":"Vendas","TipoIdent":"NotaPagamento","Natureza":"D","Ativo":true,"SeriePorDefeito":"","TipoDocRec":false,"EscondeDadosEmpresaMapa":false,"MostraDebitoMapa":false,"MsgParaMapas":""}],"TipoDocsCC"')
 WHERE id = 1 AND dados NOT LIKE '%"CodTipoDoc":"NP"%';
+-- The debit note's identity is NotaDebito (Debito is that of payment documents)
+UPDATE acessoservico SET dados = replace(dados, '"TipoIdent":"Debito"', '"TipoIdent":"NotaDebito"') WHERE id = 1;
 
 -- Artigos da escola de demonstração (mensalidade e refeição, isentos de IVA)
 INSERT INTO artigos (referencia, dados) SELECT v.r, v.d FROM (VALUES
