@@ -308,7 +308,7 @@ Namespace API.V2
                 Dim m = nifs(nif)
                 Dim l As New LinhasRemessasBanc
                 l.IDDocOrig = d.IDdoc
-                l.TipoDocOrig = d.TipoDoc
+                l.TipoDocOrig = If(d.TipoDoc <> "", d.TipoDoc, d.TipoDocumento)
                 l.SerieOrig = d.Serie
                 l.NumeroOrig = CInt(d.Numero)
                 l.Referencia = l.TipoDocOrig & " " & l.SerieOrig & "/" & l.NumeroOrig
