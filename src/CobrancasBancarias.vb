@@ -217,10 +217,13 @@ Public Class CobrancasBancarias
         BtSepaVerificar.Visible = (SessionHelper.TipoUtilizadorProgramaAdministrador Or UtInovar)
 
         ' The generate button is added only for administrators or UtInovar users. For other users
-        ' the trailing columns stay empty.
+        ' its column stays empty; the re-export box takes the last column (cReExportar).
         If (UtInovar Or SessionHelper.TipoUtilizadorProgramaAdministrador) Then
             ItCabec.SubItems.Add(BtSepaVerificar)
+        Else
+            ItCabec.SubItems.Add("")
         End If
+        ItCabec.SubItems.Add(ChReExporta)
 
         ItCabec.BackColor = Corboto
         ItCabec.Font = New System.Drawing.Font(Me.Font, Drawing.FontStyle.Regular)
@@ -239,6 +242,8 @@ Public Class CobrancasBancarias
         ChTotalmenteRejeitado.Tag = ItCabec
 
         AddHandler ChTotalmenteRejeitado.Click, AddressOf AtualizaCobrancaRejeitado
+        ChReExporta.Tag = Linha
+        AddHandler ChReExporta.Click, AddressOf AtualizaCobranca
     End Sub
 
     Private Sub AjustaLV()
