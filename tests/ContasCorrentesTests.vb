@@ -175,20 +175,22 @@ Partial Public Class ContasCorrentesTests
         Return Procura(Of Faturacao.Web.CobrancasBancarias)(_menu)
     End Function
 
-    ''' <summary>Cria a cobrança (JCriarRemBancariaDocs) do documento dado, como o utilizador, e devolve o id da remessa.</summary>
-    Private Function NovaCobranca(cb As Faturacao.Web.CobrancasBancarias, doc As Documento) As Integer
+    ''' <summary>Cria a cobrança (JCriarRemBancariaDocs) dos documentos dados, como o utilizador, e devolve o id da remessa.</summary>
+    Private Function NovaCobranca(cb As Faturacao.Web.CobrancasBancarias, ParamArray docs() As Documento) As Integer
         Janelas(Of Faturacao.Web.JCriarRemBancariaDocs)(
             Sub(j)
                 Dim g = Campo(Of WF.DataGridView)(j, "DGListaDocumentos")
-                Dim linha = g.Rows.Cast(Of WF.DataGridViewRow)().FirstOrDefault(Function(x) CType(x.Tag, Documento).IDdoc = doc.IDdoc)
-                Assert.True(linha IsNot Nothing, String.Join(" / ", g.Rows.Cast(Of WF.DataGridViewRow)().Select(Function(x) String.Join(";", x.Cells.Cast(Of WF.DataGridViewCell)().Select(Function(c) CStr(c.FormattedValue))))))
                 Dim usar = Campo(Of WF.DataGridViewColumn)(j, "dgChkUsar").Index
-                Assert.False(linha.Cells(usar).ReadOnly, "linha sem mandato")
-                linha.Cells(usar).Value = True
+                For Each doc In docs
+                    Dim linha = g.Rows.Cast(Of WF.DataGridViewRow)().FirstOrDefault(Function(x) CType(x.Tag, Documento).IDdoc = doc.IDdoc)
+                    Assert.True(linha IsNot Nothing, String.Join(" / ", g.Rows.Cast(Of WF.DataGridViewRow)().Select(Function(x) String.Join(";", x.Cells.Cast(Of WF.DataGridViewCell)().Select(Function(c) CStr(c.FormattedValue))))))
+                    Assert.False(linha.Cells(usar).ReadOnly, "linha sem mandato")
+                    linha.Cells(usar).Value = True
+                Next
                 Campo(Of WF.DateTimePicker)(j, "dtDataNovaCobranca").Value = Date.Today.AddDays(14)
                 Sim(Sub() Clica(Campo(Of WF.Control)(j, "BtCriarCobranca")))
             End Sub, Sub() Clica(Campo(Of WF.Control)(cb, "btNovasCobrancas")))
-        Dim id = Escalar("SELECT max(idremessa) FROM linhasremessa WHERE iddocorig = @p0", doc.IDdoc)
+        Dim id = Escalar("SELECT max(idremessa) FROM linhasremessa WHERE iddocorig = @p0", docs(0).IDdoc)
         Assert.True(id IsNot Nothing AndAlso Not IsDBNull(id), String.Join(" | ", _textos))
         Return CInt(id)
     End Function
@@ -205,16 +207,26 @@ Partial Public Class ContasCorrentesTests
             Select(Function(s) s.Control).ToList()
     End Function
 
-    ''' <summary>Relatório de retorno do banco (pain.002 num zip) para a transação dada da remessa.</summary>
-    Private Shared Function RelatorioBanco(idRemessa As Integer, estadoTx As String, motivo As String) As String
+    ''' <summary>The SEPA file (pain.008) generated for the collection.</summary>
+    Private Shared Function XmlSepa(idRemessa As Integer) As String
+        Return CStr(Escalar("SELECT xml FROM ficheiros_sepa_gerados WHERE id_remessa = @p0 ORDER BY id DESC LIMIT 1", idRemessa))
+    End Function
+
+    ''' <summary>
+    ''' The bank's return report (pain.002 in a zip) for the collection: one transaction per EndToEndId of its SEPA file,
+    ''' with the status estado(EndToEndId) gives ("ACSC" accepted, "RJCT/AM04" rejected with the reason).
+    ''' </summary>
+    Private Shared Function RelatorioBanco(idRemessa As Integer, estado As Func(Of String, String)) As String
         Dim msgId = CStr(Escalar("SELECT msg_id FROM ficheiros_sepa_gerados WHERE id_remessa = @p0 ORDER BY id DESC LIMIT 1", idRemessa))
-        Dim xml = CStr(Escalar("SELECT xml FROM ficheiros_sepa_gerados WHERE id_remessa = @p0 ORDER BY id DESC LIMIT 1", idRemessa))
-        Dim e2e = Text.RegularExpressions.Regex.Match(xml, "<EndToEndId>([^<]*)</EndToEndId>").Groups(1).Value
-        Dim rsn = If(motivo = "", "", "<StsRsnInf><Rsn><Cd>" & motivo & "</Cd></Rsn></StsRsnInf>")
+        Dim txs = ""
+        For Each e2e As Text.RegularExpressions.Match In Text.RegularExpressions.Regex.Matches(XmlSepa(idRemessa), "<EndToEndId>([^<]*)</EndToEndId>")
+            Dim st = estado(e2e.Groups(1).Value).Split("/"c)
+            Dim rsn = If(st.Length = 1, "", "<StsRsnInf><Rsn><Cd>" & st(1) & "</Cd></Rsn></StsRsnInf>")
+            txs &= "<TxInfAndSts><OrgnlEndToEndId>" & e2e.Groups(1).Value & "</OrgnlEndToEndId><TxSts>" & st(0) & "</TxSts>" & rsn & "</TxInfAndSts>"
+        Next
         Dim rel = "<?xml version=""1.0"" encoding=""UTF-8""?><Document xmlns=""urn:iso:std:iso:20022:tech:xsd:pain.002.001.03""><CstmrPmtStsRpt>" &
                   "<GrpHdr><MsgId>RET1</MsgId></GrpHdr><OrgnlGrpInfAndSts><OrgnlMsgId>" & msgId & "</OrgnlMsgId><OrgnlMsgNmId>pain.008.001.02</OrgnlMsgNmId>" &
-                  "<GrpSts>PART</GrpSts></OrgnlGrpInfAndSts><OrgnlPmtInfAndSts><TxInfAndSts><OrgnlEndToEndId>" & e2e & "</OrgnlEndToEndId><TxSts>" & estadoTx & "</TxSts>" &
-                  rsn & "</TxInfAndSts></OrgnlPmtInfAndSts></CstmrPmtStsRpt></Document>"
+                  "<GrpSts>PART</GrpSts></OrgnlGrpInfAndSts><OrgnlPmtInfAndSts>" & txs & "</OrgnlPmtInfAndSts></CstmrPmtStsRpt></Document>"
         Dim zip = Path.Combine(Path.GetTempPath(), "retorno" & idRemessa & ".zip")
         File.Delete(zip)
         Using z = IO.Compression.ZipFile.Open(zip, IO.Compression.ZipArchiveMode.Create)
@@ -223,6 +235,11 @@ Partial Public Class ContasCorrentesTests
             End Using
         End Using
         Return zip
+    End Function
+
+    ''' <summary>The bank's return report with the same status (and reason) for every transaction of the collection.</summary>
+    Private Shared Function RelatorioBanco(idRemessa As Integer, estadoTx As String, motivo As String) As String
+        Return RelatorioBanco(idRemessa, Function(e2e) If(motivo = "", estadoTx, estadoTx & "/" & motivo))
     End Function
 
     ''' <summary>Importar relatórios: o ficheiro escolhido na janela de abrir ficheiro é o dado.</summary>
@@ -236,6 +253,79 @@ Partial Public Class ContasCorrentesTests
 
     Private Shared Function DadosRemessa(id As Integer) As String
         Return CStr(Escalar("SELECT dados FROM remessasbanco WHERE id = @p0", id))
+    End Function
+
+    ''' <summary>"Recibos" (JReciboPagamentoEmMassa): issues the receipt of the given document; returns the documents the screen offered.</summary>
+    Private Function Recibos(cb As Faturacao.Web.CobrancasBancarias, doc As Documento) As List(Of String)
+        Dim propostos As New List(Of String)
+        Janelas(Of Faturacao.Web.JReciboPagamentoEmMassa)(
+            Sub(j)
+                Dim g = Campo(Of WF.DataGridView)(j, "DG")
+                Dim sel = Campo(Of WF.DataGridViewColumn)(j, "dgChkSel").Index
+                For Each r As WF.DataGridViewRow In g.Rows
+                    propostos.Add(CType(r.Tag, DocumentosHistorico).Iddoc)
+                    r.Cells(sel).Value = (CType(r.Tag, DocumentosHistorico).Iddoc = doc.IDdoc)
+                Next
+                Clica(Campo(Of WF.Control)(j, "BtGravar"))
+            End Sub, Sub() Clica(Campo(Of WF.Control)(cb, "btRecibos")))
+        Return propostos
+    End Function
+
+    ''' <summary>
+    ''' From the start, as the school does it: student 2's monthly fee is paid by two new guardians (60% and 40%), clients of
+    ''' the invoicing program with an active mandate and a valid IBAN; a plan with it is applied to the agenda and its lines are
+    ''' invoiced in Vendas > Processamento (JDadosFaturar: invoice FA, series A). Returns the invoices, in the guardians' order.
+    ''' </summary>
+    Private Function FaturasDDDaAgenda(resps As List(Of Responsavel), ByRef plano As Faturacao.DBASE.Models.Planos.PlanoPagamento) As List(Of Documento)
+        Dim ano = Faturacao.Web.SessionHelper.AnoLetivoInteiro
+        Dim art = New Faturacao.API.V1.ArtigosServicos(Cnn).Get().Find(Function(a) a.Referencia = "MENSALIDADE")
+        Dim dataFat As New Date(ano, 9, 1)
+        plano = New Faturacao.DBASE.Models.Planos.PlanoPagamento(0, "Plano débito direto " & Guid.NewGuid().ToString("N").Substring(0, 6), ano, New List(Of Faturacao.DBASE.Models.Planos.LinhasPlano) From {
+            New Faturacao.DBASE.Models.Planos.LinhasPlano With {.IdProduto = art.Id, .NomeProduto = art.Descricao, .Referencia = art.Referencia, .Descricao = "Mensalidade 09/" & ano,
+                                                               .DataFaturacaoEsperada = dataFat, .AplicavelAte = dataFat.AddYears(2), .PrSD = 100, .Valor = 100}})
+        Call New Faturacao.API.V1.PlanosDePagamento(Cnn).Save(plano)
+        Dim ibans = {"PT50000201231234567890154", "PT50003500010000123456764"}
+        For i = 0 To 1
+            Dim nif = NovoNif()
+            Dim r As New Responsavel With {.IdAluno = 2, .NomeResponsavel = "Responsável DD " & nif, .Nif = nif, .NIFfaturacao = nif, .CodEntidade = nif, .Parentesco = "Pai",
+                                           .ContribuicaoPerc = {60, 40}(i), .IdsProdutos = New List(Of Integer) From {art.Id}}
+            Call New Faturacao.API.V1.ResponsaveisFinanceiros(Cnn).Save(r, "testes")
+            resps.Add(r)
+            Call New WsFaturacaoClientes(Nothing).GuardarCliente(New DadosCliente With {.Nif = nif, .Nome = r.NomeResponsavel}, "")
+            Call New Faturacao.API.V2.MandatosCliente(Cnn).Save(New Mandatos With {.NIF = nif, .NomeCliente = r.NomeResponsavel, .IBAN = ibans(i), .BIC = "CGDIPTPL", .IdAluno = 2, .IdResponsavel = r.Id,
+                                                                                 .AutorizacaoAtiva = True, .TipoCobranca = "FRST", .EstadoEnvio = "Aceite", .DataAssinatura = Date.Today.AddMonths(-1)})
+        Next
+        Call New Faturacao.DBASE.Services.Agendas.AgendaService().AplicarPlano(plano.Id, 2, ano, Date.Now, CStr(Escalar("SELECT NFiscal FROM I_IdentAluno WHERE PK_IdentAluno = 2")),
+                                                                             False, True, Cnn, "testes", New Faturacao.API.V1.AcessoAoServico(Cnn).Get(1))
+        Dim vendas = CType(Host.Programa.AbreEntrada(New String() {"FormVendas"}), WF.Form)
+        vendas.Show()
+        Try
+            Dim proc = Procura(Of Faturacao.Web.ProcessarDocumentos)(vendas)
+            Procura(Of WF.DateTimePicker)(proc, "DpDataInicio").Value = dataFat
+            Procura(Of WF.DateTimePicker)(proc, "DpDataFim").Value = dataFat
+            Avisos(Sub() Clica(Procura(Of WF.Button)(proc, "BtAtualizarPesquisa")))
+            For Each linha As WF.DataGridViewRow In Procura(Of WF.DataGridView)(proc, "DGDocumentosProcessar").Rows
+                linha.Cells("dgChkProcessar").Value = linha.Tag IsNot Nothing AndAlso resps.Exists(Function(r) r.Id = CInt(Campo(Of Object)(linha.Tag, "LinhaAgenda").IdResponsavel))
+            Next
+            Janelas(Of Faturacao.Web.JDadosFaturar)(
+                Sub(j)
+                    Dim series = Procura(Of WF.ComboBox)(j, "cmbSerie")
+                    j.Activate()
+                    series.Focus()
+                    series.SelectedIndex = series.FindString("A")
+                    Sim(Sub() Clica(Procura(Of WF.Button)(j, "BtFaturar")))
+                End Sub, Sub() Clica(Procura(Of WF.Button)(proc, "btProcessar")))
+        Finally
+            vendas.Close()
+        End Try
+        Dim fas As New List(Of Documento)
+        For Each r In resps
+            Dim idDoc = Escalar("SELECT id_doc FROM ws_documentos WHERE nif = @p0 AND tipo_doc = 'FA'", r.Nif)
+            Assert.True(idDoc IsNot Nothing, String.Join(" | ", _textos))
+            Assert.Equal("DD", CStr(Escalar("SELECT modo_pag FROM ws_documentos WHERE id_doc = @p0", idDoc)))
+            fas.Add(New Documento With {.IDdoc = CStr(idDoc), .Numero = CInt(Escalar("SELECT numero FROM ws_documentos WHERE id_doc = @p0", idDoc))})
+        Next
+        Return fas
     End Function
 
 #End Region
@@ -260,17 +350,6 @@ Partial Public Class ContasCorrentesTests
         Dim op = EscolheCliente(nif)
         Avisos(Sub() Clica(Campo(Of WF.Control)(op, "BtGravar")))
         Assert.Contains(_textos, Function(t) t.Contains("Indique os documentos que pretende regularizar"))
-    End Sub
-
-    <Fact>
-    Public Sub CriaCobrancaSepaDosDocumentosEmDebitoDireto()
-        Dim nif = NovoNif()
-        Dim fa = FaturaDD(nif, 55D)
-        Dim cb = DebitoDirecto()
-        Dim id = NovaCobranca(cb, fa)
-        Dim xml = CStr(Escalar("SELECT xml FROM ficheiros_sepa_gerados WHERE id_remessa = @p0 ORDER BY id DESC LIMIT 1", id))
-        Assert.Contains("<InstdAmt Ccy=""EUR"">55.00</InstdAmt>", xml)
-        Assert.Equal("RCUR", New Faturacao.API.V2.MandatosCliente(Cnn).GetNIFAtivo(nif).TipoCobranca)
     End Sub
 
     <Fact>
@@ -315,25 +394,9 @@ Partial Public Class ContasCorrentesTests
         Dim chk = ControlosDoItem(ItemDaRemessa(cb, id)).OfType(Of WF.CheckBox)().First(Function(c) c.Visible)
         Clica(chk)
         Assert.Contains("""TotalmenteRejeitada"":true", DadosRemessa(id))
-    End Sub
-
-    <Fact>
-    Public Sub EmiteRecibosDasCobrancasEfetuadas()
-        Assert.True(New WsFaturacaoDocumentosV3(Nothing).ComunicarSeries(New Faturacao.API.V1.AcessoAoServico(Cnn).GetListaSeries(), "escola", "senha").Success)
-        Dim fa = FaturaDD(NovoNif(), 41D)
-        Dim id = NovaCobranca(DebitoDirecto(), fa)
-        Dim cb = DebitoDirecto()
-        ImportaRelatorio(cb, RelatorioBanco(id, "ACSC", ""))
-        Janelas(Of Faturacao.Web.JReciboPagamentoEmMassa)(
-            Sub(j)
-                Dim g = Campo(Of WF.DataGridView)(j, "DG")
-                Dim sel = Campo(Of WF.DataGridViewColumn)(j, "dgChkSel").Index
-                For Each r As WF.DataGridViewRow In g.Rows
-                    r.Cells(sel).Value = (CType(r.Tag, DocumentosHistorico).Iddoc = fa.IDdoc)
-                Next
-                Clica(Campo(Of WF.Control)(j, "BtGravar"))
-            End Sub, Sub() Clica(Campo(Of WF.Control)(cb, "btRecibos")))
-        Assert.True(0D = CDec(Escalar("SELECT valor_pendente FROM ws_documentos WHERE id_doc = @p0", fa.IDdoc)), String.Join(" | ", _textos))
+        ' Once rejected, the collection can be marked to generate its file again at the next invoicing order.
+        Clica(ControlosDoItem(ItemDaRemessa(cb, id)).OfType(Of WF.CheckBox)().Single(Function(c) c IsNot chk AndAlso c.Visible))
+        Assert.Contains("""ReExportar"":true", DadosRemessa(id))
     End Sub
 
     <Fact>
@@ -353,22 +416,68 @@ Partial Public Class ContasCorrentesTests
         Assert.Equal(0L, CLng(Escalar("SELECT count(*) FROM linhasremessa WHERE idremessa = @p0", id)))
     End Sub
 
+    ' CC-4, CC-7, CC-9 and CC-5 in a row, from the agenda: the invoices of guardians with a mandate are issued as direct debits,
+    ' the collection writes the SEPA file, the bank's return accepts one and rejects the other, the accepted one gets its
+    ' receipt and the rejected one is collected again with its reference and settled after the next return.
     <Fact>
-    Public Sub RecobraDocumentosRejeitados()
-        Dim fa = FaturaDD(NovoNif(), 23D)
-        Dim id = NovaCobranca(DebitoDirecto(), fa)
-        Dim cb = DebitoDirecto()
-        ImportaRelatorio(cb, RelatorioBanco(id, "RJCT", "MS02"))
-        Janelas(Of Faturacao.Web.JCriarRemBancaria)(
-            Sub(j)
-                Dim g = Campo(Of WF.DataGridView)(j, "DGListaDocumentos")
-                Dim usar = Campo(Of WF.DataGridViewColumn)(j, "dgChkUsar").Index
-                For Each r As WF.DataGridViewRow In g.Rows
-                    r.Cells(usar).Value = (CType(r.Tag, Faturacao.LinhasRemessasBanc).IDDocOrig = fa.IDdoc)
-                Next
-                Sim(Sub() Clica(Campo(Of WF.Control)(j, "BtCriarCobranca")))
-            End Sub, Sub() Clica(Campo(Of WF.Control)(cb, "btReCobrarInvalidas")))
-        Assert.True(CLng(Escalar("SELECT count(*) FROM linhasremessa WHERE iddocorig = @p0 AND idremessa > @p1", fa.IDdoc, id)) = 1, String.Join(" | ", _textos))
+    Public Sub DebitoDiretoDaAgendaAteAoReciboDaRecobranca()
+        Assert.True(New WsFaturacaoDocumentosV3(Nothing).ComunicarSeries(New Faturacao.API.V1.AcessoAoServico(Cnn).GetListaSeries(), "escola", "senha").Success)
+        Dim resps As New List(Of Responsavel)
+        Dim plano As Faturacao.DBASE.Models.Planos.PlanoPagamento = Nothing
+        Try
+            Dim fas = FaturasDDDaAgenda(resps, plano)
+            Dim aceite = fas(0), rejeitada = fas(1)
+            ' New collection: each invoice goes into the SEPA file with its reference, its amount, the guardian's IBAN and mandate.
+            Dim id = NovaCobranca(DebitoDirecto(), aceite, rejeitada)
+            Dim sepa = XDocument.Parse(XmlSepa(id))
+            For i = 0 To 1
+                Dim m = New Faturacao.API.V2.MandatosCliente(Cnn).GetNIFAtivo(resps(i).Nif)
+                Dim referencia = "FA A/" & fas(i).Numero
+                Dim tx = sepa.Descendants().First(Function(e) e.Name.LocalName = "EndToEndId" AndAlso e.Value = referencia).Parent.Parent
+                Dim valor = Function(nome As String) tx.Descendants().First(Function(e) e.Name.LocalName = nome).Value
+                Assert.Equal({60D, 40D}(i), Decimal.Parse(valor("InstdAmt"), Globalization.CultureInfo.InvariantCulture))
+                Assert.Equal(m.IBAN, valor("IBAN"))
+                Assert.Equal(m.Id.ToString(), valor("MndtId"))
+                ' The mandate moves on to recurring collections.
+                Assert.Equal("RCUR", m.TipoCobranca)
+            Next
+            ' Bank return: the first accepted, the second rejected (AM04); only the accepted one is offered for a receipt.
+            Dim cb = DebitoDirecto()
+            ImportaRelatorio(cb, RelatorioBanco(id, Function(e2e) If(e2e = "FA A/" & aceite.Numero, "ACSC", "RJCT/AM04")))
+            Assert.Equal(True, Escalar("SELECT rejeitada FROM linhasremessa WHERE idremessa = @p0 AND iddocorig = @p1", id, rejeitada.IDdoc))
+            Dim propostos = Recibos(cb, aceite)
+            Assert.DoesNotContain(rejeitada.IDdoc, propostos)
+            Assert.True(0D = CDec(Escalar("SELECT valor_pendente FROM ws_documentos WHERE id_doc = @p0", aceite.IDdoc)), String.Join(" | ", _textos))
+            Assert.Equal(1L, CLng(Escalar("SELECT count(*) FROM ws_documentos WHERE nif = @p0 AND tipo_doc = 'REC'", resps(0).Nif)))
+            ' Re-collect rejected documents: the new line carries the invoice's type and reference, and so does the file.
+            Janelas(Of Faturacao.Web.JCriarRemBancaria)(
+                Sub(j)
+                    Dim g = Campo(Of WF.DataGridView)(j, "DGListaDocumentos")
+                    Dim usar = Campo(Of WF.DataGridViewColumn)(j, "dgChkUsar").Index
+                    For Each r As WF.DataGridViewRow In g.Rows
+                        r.Cells(usar).Value = (CType(r.Tag, Faturacao.LinhasRemessasBanc).IDDocOrig = rejeitada.IDdoc)
+                    Next
+                    Sim(Sub() Clica(Campo(Of WF.Control)(j, "BtCriarCobranca")))
+                End Sub, Sub() Clica(Campo(Of WF.Control)(cb, "btReCobrarInvalidas")))
+            Dim id2 = Escalar("SELECT max(idremessa) FROM linhasremessa WHERE iddocorig = @p0 AND idremessa > @p1", rejeitada.IDdoc, id)
+            Assert.True(id2 IsNot Nothing AndAlso Not IsDBNull(id2), String.Join(" | ", _textos))
+            Dim referencia2 = "FA A/" & rejeitada.Numero
+            Assert.Contains("""Referencia"":""" & referencia2 & """", CStr(Escalar("SELECT dados FROM linhasremessa WHERE idremessa = @p0", id2)))
+            Assert.Contains("<EndToEndId>" & referencia2 & "</EndToEndId>", XmlSepa(CInt(id2)))
+            ' The next return accepts it and the receipt settles the invoice.
+            cb = DebitoDirecto()
+            ImportaRelatorio(cb, RelatorioBanco(CInt(id2), "ACSC", ""))
+            Recibos(cb, rejeitada)
+            Assert.True(0D = CDec(Escalar("SELECT valor_pendente FROM ws_documentos WHERE id_doc = @p0", rejeitada.IDdoc)), String.Join(" | ", _textos))
+            Assert.Equal(1L, CLng(Escalar("SELECT count(*) FROM ws_documentos WHERE nif = @p0 AND tipo_doc = 'REC'", resps(1).Nif)))
+        Finally
+            Dim api As New Faturacao.API.V1.ResponsaveisFinanceiros(Cnn)
+            resps.ForEach(Sub(r) api.Delete(r))
+            If plano IsNot Nothing Then
+                Escalar("DELETE FROM linhasagenda WHERE idplano = @p0", plano.Id)
+                Call New Faturacao.API.V1.PlanosDePagamento(Cnn).Delete(plano)
+            End If
+        End Try
     End Sub
 
     <Fact>
