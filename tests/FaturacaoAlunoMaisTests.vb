@@ -490,4 +490,33 @@ Partial Public Class FaturacaoAlunoTests
         End Using
     End Sub
 
+    ' C8: the credit note's line copy (JEscolherLinhas) offers the agenda line already invoiced in an invoice (FA), and the
+    ' credit note created refers to that invoice.
+    <Fact>
+    Public Sub C8_CopiaParaANotaDeCreditoALinhaDeUmaFatura()
+        Dim descr = "Caderno " & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Using resp As New Respondedor()
+            Dim lg = Ctl(AbreSeparador(AbreMenu(idAluno:=3), 1), "LAgenda1")
+            CriaLinha(resp, lg, descr)
+            FaturaLinhasLAgenda(resp, lg)
+            Dim idFa = LinhasComDescricao(descr, 3).Single().IDdoc
+            Dim nif = CStr(MilaLia.Core.SQL.Q(Cnn, "SELECT nif FROM ws_documentos WHERE id_doc = @id AND tipo_doc = 'FA'", MilaLia.Core.SQL.Parameter("id", idFa)).Rows(0)(0))
+            resp.Acoes("JEscolherLinhas") = Sub(f)
+                                                For Each r As WF.DataGridViewRow In CType(Ctl(f, "DGLinhas"), WF.DataGridView).Rows
+                                                    r.Cells("dgChkProcessar").Value = (CStr(r.Cells("dgTDescricao").Value) = descr)
+                                                Next
+                                                Clica(Ctl(f, "BtCopiar"))
+                                            End Sub
+            resp.Acoes("JNotasCredito") = Sub(f)
+                                              CType(Ctl(f, "CmbClientes"), WF.ComboBox).SelectedValue = nif
+                                              Clica(Ctl(f, "BtCopiaLinhas"))
+                                              Clica(Ctl(f, "BtCriarDoc"))
+                                          End Sub
+            Clica(Ctl(lg, "BtNotaCredito"))
+            Espera()
+            Assert.True(1 = CInt(MilaLia.Core.SQL.Q(Cnn, "SELECT count(*) FROM ws_linhas_documento l JOIN ws_documentos d ON d.id_doc = l.id_doc WHERE d.tipo_doc = 'NC' AND l.id_doc_origem = @id",
+                                                     MilaLia.Core.SQL.Parameter("id", idFa)).Rows(0)(0)), String.Join(" / ", resp.Registo))
+        End Using
+    End Sub
+
 End Class
