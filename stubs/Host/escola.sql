@@ -68,6 +68,8 @@ INSERT INTO acessoservico (id, dados) VALUES (1, '{"Id":1,"Nif":"","Secret":"","
 -- Payment note (a document paid by Multibanco reference), after the school's document types
 UPDATE acessoservico SET dados = replace(dados, '],"TipoDocsCC"', ',{"CodTipoDoc":"NP","Descr":"Nota de Pagamento","Tipo":"NP","TipoDocumento":"0","Modulo":"Vendas","TipoIdent":"NotaPagamento","Natureza":"D","Ativo":true,"SeriePorDefeito":"","TipoDocRec":false,"EscondeDadosEmpresaMapa":false,"MostraDebitoMapa":false,"MsgParaMapas":""}],"TipoDocsCC"')
 WHERE id = 1 AND dados NOT LIKE '%"CodTipoDoc":"NP"%';
+-- The debit note's identity is NotaDebito (Debito is that of payment documents)
+UPDATE acessoservico SET dados = replace(dados, '"TipoIdent":"Debito"', '"TipoIdent":"NotaDebito"') WHERE id = 1;
 
 -- Items of the demo school (monthly fee and meal, VAT exempt)
 INSERT INTO artigos (referencia, dados) SELECT v.r, v.d FROM (VALUES
