@@ -311,7 +311,8 @@ Public Class ConfiguracaoMaisTests
                         Dim grelha = Procura(Of WF.DataGridView)(f, "DGDados")
                         Clica(Procura(Of WF.Button)(f, "btNovo"))
                         Dim linha = grelha.Rows(grelha.Rows.Count - 1)
-                        linha.Cells(CInt(Campo(f, "dgtAlimentacao").Index)).Value = "15"
+                        ' The rate is typed with a decimal comma, as at the school (the start's pt-PT culture).
+                        linha.Cells(CInt(Campo(f, "dgtAlimentacao").Index)).Value = "20,5"
                         linha.Cells(CInt(Campo(f, "dgtMensalidade").Index)).Value = "10"
                         linha.Cells(CInt(Campo(f, "dgChkAtivo").Index)).Value = True
                         GetType(WF.DataGridView).GetMethod("OnCellValidated", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grelha, New Object() {New WF.DataGridViewCellEventArgs(CInt(Campo(f, "dgtAlimentacao").Index), linha.Index)})
@@ -321,7 +322,7 @@ Public Class ConfiguracaoMaisTests
                     End Sub,
                     Sub() Clica(Procura(Of WF.Button)(ctrl, "btConfigDescontos")))
             Assert.True(_textos.Any(Function(t) t.Contains("Não tem configurado o tipo de desconto 'Tabela'")), String.Join(" | ", _textos))
-            Assert.Equal(15D, CDec(Escalar("SELECT (dados::json->>'TaxaAlimentacao')::numeric FROM tipostaxasdesconto WHERE id > @p0", maximo)))
+            Assert.Equal(20.5D, CDec(Escalar("SELECT (dados::json->>'TaxaAlimentacao')::numeric FROM tipostaxasdesconto WHERE id > @p0", maximo)))
         Finally
             Escalar("DELETE FROM tipostaxasdesconto WHERE id > @p0", maximo)
         End Try

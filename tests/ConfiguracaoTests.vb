@@ -625,7 +625,7 @@ Public Class ConfiguracaoTests
                     Sub(f)
                         Procura(Of WF.NumericUpDown)(f, "upDe").Value = 31
                         Procura(Of WF.NumericUpDown)(f, "upAte").Value = 60
-                        Procura(Of WF.TextBox)(f, "txtMultaPercentagem").Text = 5.5D.ToString()
+                        Procura(Of WF.TextBox)(f, "txtMultaPercentagem").Text = "5,5"
                         Clica(Procura(Of WF.Button)(f, "BtGravarMulta"))
                     End Sub,
                     Sub() Clica(Procura(Of WF.Button)(ctrl, "btnAddMulta")))

@@ -72,13 +72,11 @@ Partial Public Class FaturacaoAlunoTests
         Dim antes = MudaNifAluno(NifValido)
         Try
             Dim descr = "Seguro escolar " & Guid.NewGuid().ToString("N").Substring(0, 6)
-            ' o ecrã lê as datas dd-MM-yyyy com a cultura corrente: a da escola (pt-PT)
-            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-PT")
             Using resp As New Respondedor()
                 Dim livre As Date
                 resp.Acoes("JEditarLinhaAgenda") = Sub(f)
                                                        Ctl(f, "TxtDataFaturacao").Text = livre.ToString("dd-MM-yyyy")
-                                                       Ctl(f, "TxtAplicavelAte").Text = livre.AddMonths(1).ToString("dd-MM-yyyy")
+                                                       Ctl(f, "TxtAplicavelAte").Text = livre.AddDays(14).ToString("dd-MM-yyyy")
                                                        Ctl(f, "TxtValorSemDesconto").Text = "45"
                                                        Ctl(f, "TxtValor").Text = "45"
                                                        Clica(Ctl(f, "BtGravar"))
@@ -86,10 +84,11 @@ Partial Public Class FaturacaoAlunoTests
                                                    End Sub
                 Dim lg = Ctl(AbreSeparador(AbreMenu(), 1), "LAgenda1")
                 CriaLinha(resp, lg, descr)
-                ' um dia do ano letivo sem outra linha do mesmo produto (a mesma data seria recusada como repetida)
+                ' a December day with no other line of the same product (the same date would be refused as repeated); the
+                ' screen reads the dd-MM-yyyy dates with the culture the start gives, the school's (pt-PT)
                 Dim ln = LinhasComDescricao(descr).Single()
                 Dim ag As New Faturacao.DBASE.Services.Agendas.AgendaService()
-                livre = New Date(Faturacao.Web.SessionHelper.AnoLetivoInteiro, 9, 1)
+                livre = New Date(Faturacao.Web.SessionHelper.AnoLetivoInteiro, 12, 8)
                 While ag.ExisteLinhaAgenda(ln.AgendaID, ln.IdPlano, ln.IdProduto, livre, ln.ID)
                     livre = livre.AddDays(1)
                 End While
@@ -98,7 +97,6 @@ Partial Public Class FaturacaoAlunoTests
                 Assert.Equal(livre, LinhasComDescricao(descr).Single().DataFaturacaoEsperada.Date)
             End Using
         Finally
-            Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.InvariantCulture
             MudaNifAluno(antes)
         End Try
     End Sub
@@ -408,33 +406,27 @@ Partial Public Class FaturacaoAlunoTests
     <Fact>
     Public Sub C12_CorrigeORegistoDoDocumentoDaLinha()
         Dim descr = "Visita " & Guid.NewGuid().ToString("N").Substring(0, 6)
-        ' o ecrã lê as datas dd-MM-yyyy com a cultura corrente: a da escola (pt-PT)
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-PT")
-        Try
-            Using resp As New Respondedor()
-                resp.Acoes("JDadosDocumento") = Sub(f)
-                                                    Dim data = Ctl(f, "txtDataDoc").Text
-                                                    Ctl(f, "txtDataDoc").Text = "31-02-2026"
-                                                    Clica(Ctl(f, "BtGravar"))
-                                                    Ctl(f, "txtDataDoc").Text = data
-                                                    Ctl(f, "txtNomeCli").Text = "Cliente corrigido"
-                                                    Clica(Ctl(f, "BtGravar"))
-                                                End Sub
-                Dim lg = Ctl(AbreSeparador(AbreMenu(idAluno:=3), 1), "LAgenda1")
-                CriaLinha(resp, lg, descr)
-                FaturaLinhasLAgenda(resp, lg)
-                Dim idFa = LinhasComDescricao(descr, 3).Single().IDdoc
-                Dim lv = CType(Ctl(CType(lg, WF.Control), "LVAgenda"), WF.ListView)
-                lv.Items.Cast(Of WF.ListViewItem)().First(Function(it) TypeOf it.Tag Is Faturacao.DBASE.Services.Agendas.LinhaAgendaAgrupada AndAlso
-                                                             CType(it.Tag, Faturacao.DBASE.Services.Agendas.LinhaAgendaAgrupada).Linhas(0).IDdoc = idFa).Selected = True
-                Clica(Ctl(lg, "BtDadosDocumento"))
-                Espera()
-                Assert.True(resp.Mostrou("W: A data de documento não é válida"), String.Join(" / ", resp.Registo))
-                Assert.Equal("Cliente corrigido", New Faturacao.DBASE.Services.Documentos.DocumentosVendaService().GetDocumento(idFa).NomeEntidade)
-            End Using
-        Finally
-            Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.InvariantCulture
-        End Try
+        Using resp As New Respondedor()
+            resp.Acoes("JDadosDocumento") = Sub(f)
+                                                Dim data = Ctl(f, "txtDataDoc").Text
+                                                Ctl(f, "txtDataDoc").Text = "31-02-2026"
+                                                Clica(Ctl(f, "BtGravar"))
+                                                Ctl(f, "txtDataDoc").Text = data
+                                                Ctl(f, "txtNomeCli").Text = "Cliente corrigido"
+                                                Clica(Ctl(f, "BtGravar"))
+                                            End Sub
+            Dim lg = Ctl(AbreSeparador(AbreMenu(idAluno:=3), 1), "LAgenda1")
+            CriaLinha(resp, lg, descr)
+            FaturaLinhasLAgenda(resp, lg)
+            Dim idFa = LinhasComDescricao(descr, 3).Single().IDdoc
+            Dim lv = CType(Ctl(CType(lg, WF.Control), "LVAgenda"), WF.ListView)
+            lv.Items.Cast(Of WF.ListViewItem)().First(Function(it) TypeOf it.Tag Is Faturacao.DBASE.Services.Agendas.LinhaAgendaAgrupada AndAlso
+                                                         CType(it.Tag, Faturacao.DBASE.Services.Agendas.LinhaAgendaAgrupada).Linhas(0).IDdoc = idFa).Selected = True
+            Clica(Ctl(lg, "BtDadosDocumento"))
+            Espera()
+            Assert.True(resp.Mostrou("W: A data de documento não é válida"), String.Join(" / ", resp.Registo))
+            Assert.Equal("Cliente corrigido", New Faturacao.DBASE.Services.Documentos.DocumentosVendaService().GetDocumento(idFa).NomeEntidade)
+        End Using
     End Sub
 
     ' C13: "T" > JErrosTotalLinhaAgendaDocumento lista a linha faturada cujo valor já não bate com o documento, sugere o

@@ -28,6 +28,9 @@ Namespace Host
             SessionStateUtility.AddHttpSessionStateToContext(ctx, sessao)
             HttpContext.Current = ctx
             If configuracao IsNot Nothing Then campo.SetValue(Nothing, configuracao)
+            ' The school's web server gives every request the Portuguese culture (dd-MM-yyyy dates, decimal comma).
+            Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(Definicao("Cultura"))
+            Threading.Thread.CurrentThread.CurrentUICulture = Threading.Thread.CurrentThread.CurrentCulture
             SessionHelper.NIFEscola = Definicao("NIFEscola")
             SessionHelper.PKUtilizador = CInt(Definicao("PKUtilizador"))
             SessionHelper.AnoLetivoInteiro = CInt(Definicao("AnoLetivo"))

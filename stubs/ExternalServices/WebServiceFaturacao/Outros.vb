@@ -121,7 +121,7 @@ Namespace ExternalServices
                 Dim orig = MotorFaturacao.Le(m.IdDoc)
                 ConsultasDocumentos.Preenche(r, "Nif", m.Nif)
                 ConsultasDocumentos.Preenche(r, "Entidade", m.Nome)
-                Dim valor As Decimal = If(IsNumeric(m.ValorMulta), CDec(m.ValorMulta), 0D)
+                Dim valor As Decimal = 0D : Decimal.TryParse(m.ValorMulta, Globalization.NumberStyles.Number, Globalization.CultureInfo.InvariantCulture, valor)
                 If orig Is Nothing OrElse valor <= 0 Then
                     ConsultasDocumentos.Preenche(r, "Sucesso", False)
                     ConsultasDocumentos.Preenche(r, "Mensagem", "Sem multa a aplicar ao documento " & m.Doc)
