@@ -27,6 +27,7 @@ Partial Public Class JEditarLinhaPlanoV2
 
     Public Sub PopulateForm(Plano As PlanoPagamento, LinhaPlano As LinhasPlano)
         CnnIdent = ConfigurationManager.ConnectionStrings("IdentificacaoCnnStr").ConnectionString
+        ApiPlanos = New Faturacao.API.V1.PlanosDePagamento(CnnIdent)
 
         TxtValor.Validator = Utils.PositiveDecimal
         TxtDesconto.Validator = Utils.PositiveDecimal

@@ -552,6 +552,36 @@ Public Class ConfiguracaoTests
     End Sub
 
     <Fact>
+    Public Sub J13_EditaDataDeLinhaDoPlano()
+        ' The line's pencil: the date typed dd-MM-yyyy (the start's pt-PT culture) is the 1st of November.
+        Dim nome = "Plano E " & DateTime.Now.ToString("HHmmssfff")
+        Dim ref = "TE" & DateTime.Now.ToString("HHmmssfff")
+        Try
+            Dim lista = CriaPlanoComLinhas(nome, ref)
+            Dim grelha = Procura(Of WF.DataGridView)(lista, "DGPlanos")
+            Dim linha = grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.Nome = nome)
+            Janelas(New Dictionary(Of String, Action(Of WF.Form)) From {
+                {"JLinhasPlano", Sub(f)
+                                     Dim linhas = Procura(Of WF.DataGridView)(f, "DGLinhasPlano")
+                                     linhas.CurrentCell = linhas.Rows(0).Cells(1)
+                                     ClicaCelula(linhas, 0, CInt(Campo(Procura(Of Faturacao.Web.LinhasPlanoControl)(f), "dgImgEditar").Index))
+                                 End Sub},
+                {"JEditarLinhaPlanoV2", Sub(f)
+                                            Procura(Of WF.MaskedTextBox)(f, "TxtDataFaturacao").Text = "01-11-2026"
+                                            Procura(Of WF.MaskedTextBox)(f, "TxtAplicavelAte").Text = "30-11-2026"
+                                            ' The first click only recalculates the shown values; the second saves.
+                                            Clica(Procura(Of WF.Button)(f, "BtGravar"))
+                                            If Not f.IsDisposed AndAlso f.Visible Then Clica(Procura(Of WF.Button)(f, "BtGravar"))
+                                        End Sub}},
+                Sub() ClicaCelula(grelha, linha.Index, CInt(Campo(lista, "dgImgLinhas").Index)))
+            Dim plano = New Faturacao.API.V1.PlanosDePagamento(Faturacao.Web.ApplicationHelper.GetCnnStrIdent()).GetPorIds({CInt(linha.Tag.Id)}).Single()
+            Assert.True(plano.LinhasPlano.Exists(Function(l) l.DataFaturacaoEsperada.Date = New Date(2026, 11, 1)), String.Join(" | ", _textos))
+        Finally
+            ApagaPlanoComLinhas(nome, ref)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub J17_AplicaPlanoAosAlunos()
         Dim nome = "Plano K " & DateTime.Now.ToString("HHmmssfff")
         Dim ref = "TK" & DateTime.Now.ToString("HHmmssfff")
