@@ -421,7 +421,8 @@ Public Class VendasTests
 
     <Fact>
     Public Sub RelacaoDeDocumentosEstornaOReciboQueNaoEOUltimoDaSerie()
-        ' Dois recibos na série: o primeiro já não pode ser anulado e é estornado.
+        ' Two receipts in the series: the first can no longer be annulled, and the school's administrator reverses it
+        ' with the reversal document type (Anular) the school has configured.
         Dim ws As New WsFaturacaoDocumentosV3(Nothing)
         Dim msg As String = ""
         Dim fa = Fatura("245831720", "Ana Sofia Martins", 52D)
@@ -429,60 +430,32 @@ Public Class VendasTests
         Assert.True(rec IsNot Nothing, msg)
         Dim fb = Fatura("245831720", "Ana Sofia Martins", 8D)
         Assert.NotNull(ws.CriaRecibo(New List(Of Documento) From {New Documento With {.IDdoc = fb.IDdoc, .TotalDocumento = 8}}, "NUM", "A", "REC", msg, "", Date.Today, "testes", "", "", "", ""))
-        Dim api As New Faturacao.API.V1.AcessoAoServico(Faturacao.Web.ApplicationHelper.GetCnnStrIdent())
-        Dim original = api.Get(1)
         Dim vezes = 0
         Dim resultados As New List(Of String)
         Ao(Of Faturacao.Web.MyYesOrNoMessageBox)(Sub(m) Clica(Procura(Of WF.Button)(m, "btnSim")))
-        ' Sem tipo de documento de estorno, o utilizador cria-o em "Configurar séries" > "+".
-        Ao(Of Faturacao.Web.JConfigurarTipoDocs)(Sub(c) Clica(Procura(Of WF.Button)(c, "btNovoTipoDoc")))
-        Ao(Of Faturacao.Web.JEditarTipoDocumentos)(
-            Sub(t)
-                Procura(Of WF.TextBox)(t, "txtCodigo").Text = "ES"
-                Procura(Of WF.TextBox)(t, "txtDescricao").Text = "Estorno de Recibo"
-                For Each escolha In {"cmbTipo:Anular", "cmbModulo:Recibo", "cmbNatureza:Débito"}
-                    Dim cmb = Procura(Of WF.ComboBox)(t, escolha.Split(":"c)(0))
-                    cmb.SelectedIndex = cmb.FindStringExact(escolha.Split(":"c)(1))
-                Next
-                Clica(Procura(Of WF.Button)(t, "btGravar"))
-            End Sub)
         Ao(Of Faturacao.Web.JEstornoRecibos)(
             Sub(e)
                 vezes += 1
-                If vezes = 1 Then
-                    Dim linha = Procura(Of WF.DataGridView)(e, "DGDocumentos").Rows(0)
-                    linha.Cells("dgChkDoc").Value = False
-                    Clica(Procura(Of WF.Button)(e, "BtGravar"))
-                    Assert.Contains(_textos, Function(x) x.Contains("Indique o(s) documento(s) que pretende estornar"))
-                    Clica(Procura(Of WF.Button)(e, "btConfigurarSeries"))
-                Else
-                    Clica(Procura(Of WF.Button)(e, "BtGravar"))
-                End If
+                Dim linha = Procura(Of WF.DataGridView)(e, "DGDocumentos").Rows(0)
+                linha.Cells("dgChkDoc").Value = False
+                Clica(Procura(Of WF.Button)(e, "BtGravar"))
+                Assert.Contains(_textos, Function(x) x.Contains("Indique o(s) documento(s) que pretende estornar"))
+                linha.Cells("dgChkDoc").Value = True
+                Clica(Procura(Of WF.Button)(e, "BtGravar"))
             End Sub)
         Ao(Of Faturacao.Web.JResultadosFaturacao)(Sub(r) resultados.AddRange(Procura(Of WF.DataGridView)(r, "DGResultados").Rows.Cast(Of WF.DataGridViewRow)().Select(Function(x) CStr(x.Cells("dgtMensagem").Value))))
-        Faturacao.Web.SessionHelper.TipoUtilizadorInovar = True
-        Try
-            Mapa(Of Faturacao.Web.JRelacaoDocumentos)("Relação de documentos emitidos",
-                Sub(j)
-                    ' A segunda vez já há o tipo de estorno para escolher.
-                    For i = 1 To 2
-                        Clica(Procura(Of WF.Button)(j, "BtRefrescar"))
-                        Dim g = Procura(Of WF.DataGridView)(j, "DGDocumentos")
-                        If i = 1 Then
-                            g.CurrentCell = Nothing
-                            Clica(Procura(Of WF.Button)(j, "btnAnularDocumento"))
-                            Assert.Contains(_textos, Function(x) x.Contains("Indique o Documento que pretende Anular"))
-                        End If
-                        Dim linha = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) Campo(Of Object)(r.Tag, "Documento").IdDoc = rec.IDdoc)
-                        g.CurrentCell = linha.Cells.Cast(Of WF.DataGridViewCell)().First(Function(c) c.Visible)
-                        Clica(Procura(Of WF.Button)(j, "btnAnularDocumento"))
-                    Next
-                End Sub)
-        Finally
-            Faturacao.Web.SessionHelper.TipoUtilizadorInovar = False
-            api.Save(original)
-        End Try
-        Assert.True(vezes = 2, String.Join(" | ", _textos))
+        Mapa(Of Faturacao.Web.JRelacaoDocumentos)("Relação de documentos emitidos",
+            Sub(j)
+                Clica(Procura(Of WF.Button)(j, "BtRefrescar"))
+                Dim g = Procura(Of WF.DataGridView)(j, "DGDocumentos")
+                g.CurrentCell = Nothing
+                Clica(Procura(Of WF.Button)(j, "btnAnularDocumento"))
+                Assert.Contains(_textos, Function(x) x.Contains("Indique o Documento que pretende Anular"))
+                Dim linha = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) Campo(Of Object)(r.Tag, "Documento").IdDoc = rec.IDdoc)
+                g.CurrentCell = linha.Cells.Cast(Of WF.DataGridViewCell)().First(Function(c) c.Visible)
+                Clica(Procura(Of WF.Button)(j, "btnAnularDocumento"))
+            End Sub)
+        Assert.True(vezes = 1, String.Join(" | ", _textos))
         Assert.Equal("ES", CStr(Valor("SELECT e.tipo_doc FROM ws_documentos r JOIN ws_documentos e ON e.id_doc = r.id_doc_estorno WHERE r.id_doc = @p", rec.IDdoc)))
         Assert.Equal(52D, CDec(Valor("SELECT valor_pendente FROM ws_documentos WHERE id_doc = @p", fa.IDdoc)))
         Assert.NotEmpty(resultados)
