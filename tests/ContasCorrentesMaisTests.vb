@@ -309,18 +309,23 @@ Partial Public Class ContasCorrentesTests
     End Sub
 
     ''' <summary>
-    ''' Abre o menu de contas correntes como o anfitrião o abre a um utilizador Inovar (marcado na sessão antes de
-    ''' PopulateForm, que é o que mostra os separadores Multibanco, MB Way e IBAN digital) e seleciona o separador do nome dado.
+    ''' Opens the current-accounts menu through the start for an Inovar user ("FormCC inovar", which shows the
+    ''' Multibanco, MB Way and IBAN digital tabs) and selects the tab of the given name.
     ''' </summary>
     Private Function SeparadorInovarPagamentos(Of T As WF.Control)(nome As String) As T
-        Faturacao.Web.SessionHelper.TipoUtilizadorInovar = True
-        Dim f As New Faturacao.Web.FormCC
-        f.PopulateForm(System.Configuration.ConfigurationManager.AppSettings("EmailEscola"), True, Faturacao.Web.SessionHelper.AnoLetivoInteiro, New List(Of Integer))
+        Dim f = CType(Host.Programa.AbreEntrada(New String() {"FormCC", "inovar"}), WF.Form)
         f.Show()
         Dim menu = Procura(Of Faturacao.Web.MenuContasCorrentes)(f)
         Avisos(Sub() Separador(Procura(Of WF.TabControl)(menu, "TabControl1"), nome))
         Return Procura(Of T)(menu)
     End Function
+
+    <Fact>
+    Public Sub ArranqueInovarMostraOSeparadorMultibanco()
+        ' The school's administrator has no Multibanco tab; "FormCC inovar" opens it for the Inovar user.
+        Assert.DoesNotContain(Procura(Of WF.TabControl)(_menu, "TabControl1").TabPages.Cast(Of WF.TabPage)(), Function(p) p.Name = "TabPage1")
+        Assert.NotNull(SeparadorInovarPagamentos(Of Faturacao.Web.IFTHENPAYoutros)("TabPage1"))
+    End Sub
 
     <Fact>
     Public Sub CC14_EmiteRecibosDosPagamentosMultibanco()

@@ -103,8 +103,8 @@ Public Class DiversosTests
     ''' Mapas do menu geral (aberto pelo arranque): carrega no ícone de impressão do mapa do tipo dado; cada
     ''' janela que se abre vai à ação do seu nome (as outras ficam em _textos).
     ''' </summary>
-    Private Sub AbreMapaMapas(tipo As Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa, acoes As Dictionary(Of String, Action(Of WF.Form)))
-        Dim menu = Host.Programa.AbreEntrada(New String() {"MenuFaturacaoDiversos"})
+    Private Sub AbreMapaMapas(tipo As Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa, acoes As Dictionary(Of String, Action(Of WF.Form)), Optional inovar As Boolean = False)
+        Dim menu = Host.Programa.AbreEntrada(New String() {"MenuFaturacaoDiversos", If(inovar, "inovar", "")})
         _janela = New WF.Form With {.Width = 1280, .Height = 800}
         menu.Dock = WF.DockStyle.Fill
         _janela.Controls.Add(menu)
@@ -312,9 +312,8 @@ Public Class DiversosTests
         Dim criada As Faturacao.DBASE.Models.Agenda.Agenda = Nothing
         If ag.GetAgenda(1, ano) Is Nothing Then criada = ag.SaveAgenda(New Faturacao.DBASE.Models.Agenda.Agenda(0, ano, 1, ""), "testes")
         ' As notas de pagamento só aparecem a utilizadores Inovar (ou escolas de Moçambique).
-        Faturacao.Web.SessionHelper.TipoUtilizadorInovar = True
         Try
-            Dim menu = Host.Programa.AbreEntrada(New String() {"MenuFaturacao", "1"})
+            Dim menu = Host.Programa.AbreEntrada(New String() {"MenuFaturacao", "1", "inovar"})
             _janela = New WF.Form With {.Width = 1280, .Height = 800}
             menu.Dock = WF.DockStyle.Fill
             _janela.Controls.Add(menu)
@@ -344,7 +343,6 @@ Public Class DiversosTests
                 Assert.Contains(ecra, abertos)
             Next
         Finally
-            Faturacao.Web.SessionHelper.TipoUtilizadorInovar = False
             If criada IsNot Nothing Then Escalar("DELETE FROM agendas WHERE id = @p0", criada.ID)
         End Try
     End Sub
@@ -521,7 +519,6 @@ Public Class DiversosTests
         api.Save(r, "testes")
         Dim pasta = LimpaDescargasMapas("Responsaveis.xls")
         ' A correção (duplo clique) só é dada aos utilizadores Inovar, como o anfitrião os marca na sessão.
-        Faturacao.Web.SessionHelper.TipoUtilizadorInovar = True
         Try
             AbreMapaMapas(Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa.ResponsaveisFinanceiros, New Dictionary(Of String, Action(Of WF.Form)) From {
                 {"JGenerico", Sub(j)
@@ -538,12 +535,11 @@ Public Class DiversosTests
                                                    Clica(Campo(j, "BtGravar"))
                                                    CType(Campo(j, "TxtNome"), WF.TextBox).Text = "Responsável M13 corrigido"
                                                    Clica(Campo(j, "BtGravar"))
-                                               End Sub}})
+                                               End Sub}}, inovar:=True)
             Assert.Contains(_textos, Function(t) t.Contains("Indique um nome para o Responsável"))
             Assert.True(File.Exists(Path.Combine(pasta, "Responsaveis.xls")), String.Join(" | ", _textos))
             Assert.Equal("Responsável M13 corrigido", api.Get(r.Id).NomeResponsavel)
         Finally
-            Faturacao.Web.SessionHelper.TipoUtilizadorInovar = False
             Escalar("DELETE FROM responsaveis WHERE nif = @p0", nif)
         End Try
     End Sub

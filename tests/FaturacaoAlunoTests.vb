@@ -110,8 +110,7 @@ Partial Public Class FaturacaoAlunoTests
 
     ''' <summary>Abre o menu do aluno (MenuFaturacao) como o arranque o faz, numa janela.</summary>
     Private Shared Function AbreMenu(Optional inovar As Boolean = False, Optional idAluno As Integer = IdAluno) As WF.Control
-        Faturacao.Web.SessionHelper.TipoUtilizadorInovar = inovar
-        Dim menu = Host.Programa.AbreEntrada(New String() {"MenuFaturacao", idAluno.ToString()})
+        Dim menu = Host.Programa.AbreEntrada(New String() {"MenuFaturacao", idAluno.ToString(), If(inovar, "inovar", "")})
         Dim janela As New WF.Form With {.Width = 1280, .Height = 800}
         Janelas.Add(janela)
         menu.Dock = WF.DockStyle.Fill

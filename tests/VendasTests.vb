@@ -847,9 +847,7 @@ Public Class VendasTests
         ' Duas faturas iguais do mesmo cliente no mesmo dia.
         Dim a = Fatura("232115478", "Carla Martins", 19.9D)
         Dim b = Fatura("232115478", "Carla Martins", 19.9D)
-        Faturacao.Web.SessionHelper.TipoUtilizadorInovar = True
-        Dim janela = CType(Host.Programa.AbreEntrada(New String() {"FormVendas"}), WF.Form)
-        Faturacao.Web.SessionHelper.TipoUtilizadorInovar = False
+        Dim janela = CType(Host.Programa.AbreEntrada(New String() {"FormVendas", "inovar"}), WF.Form)
         janela.Show()
         Dim menu = Procura(Of Faturacao.Web.MenuVendas)(janela)
         Separador(Procura(Of WF.TabControl)(menu, "TabControl1"), "TabPageAuxilios")

@@ -59,14 +59,14 @@ Namespace Host
             Dim tipo = GetType(SessionHelper).Assembly.GetType("Faturacao.Web." & args(0))
             If tipo Is Nothing Then Throw New ArgumentException("Ponto de entrada desconhecido: " & args(0))
             Dim ecra As Object = Activator.CreateInstance(tipo)
+            ' "<entry> inovar" opens it for an Inovar user (tabs and buttons of that profile only); the type goes in the session, as the host puts it.
+            SessionHelper.TipoUtilizadorInovar = args.Contains("inovar")
             Select Case args(0)
                 Case "FormVendas"
                     ecra.PopulateForm(ano, alunos, emailEscola, 1.0)
                 Case "FormCC"
-                    ecra.PopulateForm(emailEscola, False, ano, anos)
+                    ecra.PopulateForm(emailEscola, SessionHelper.TipoUtilizadorInovar, ano, anos)
                 Case "FormConf"
-                    ' "FormConf inovar" abre-o como utilizador Inovar (separadores e botões só desse perfil); o tipo fica na sessão, como o anfitrião o põe.
-                    SessionHelper.TipoUtilizadorInovar = args.Length > 1 AndAlso args(1) = "inovar"
                     ecra.PopulateForm(SessionHelper.TipoUtilizadorInovar, emailEscola, anos, ano, alunos, 1.0)
                 Case "MenuFaturacao"
                     Dim aluno = alunos(CInt(args(1)))
@@ -75,7 +75,7 @@ Namespace Host
                 Case "MenuFaturacaoDiversos"
                     ' O anfitrião entrega os alunos no campo público DcAlunos antes de PopulateForm.
                     ecra.DcAlunos = alunos
-                    ecra.PopulateForm(ano, anos, nifEscola, emailEscola, False, cnnUtilizadores, SessionHelper.PKUtilizador, True, New DadosEmailAlunos, 1.0, New List(Of Faturacao.DTOs.AtividadesExtraAluno))
+                    ecra.PopulateForm(ano, anos, nifEscola, emailEscola, SessionHelper.TipoUtilizadorInovar, cnnUtilizadores, SessionHelper.PKUtilizador, True, New DadosEmailAlunos, 1.0, New List(Of Faturacao.DTOs.AtividadesExtraAluno))
                 Case "MenuUtilizadores"
                     ecra.PopulateForm(cnnUtilizadores)
                 Case Else
@@ -86,7 +86,7 @@ Namespace Host
         <STAThread>
         Public Function Main(args As String()) As Integer
             If args.Length = 0 Then
-                Console.Error.WriteLine("Uso: Faturacao.Host <FormVendas|FormCC|FormConf [inovar]|MenuFaturacao <id aluno>|MenuFaturacaoDiversos|MenuUtilizadores>")
+                Console.Error.WriteLine("Uso: Faturacao.Host <FormVendas|FormCC|FormConf|MenuFaturacao <id aluno>|MenuFaturacaoDiversos|MenuUtilizadores> [inovar]")
                 Return 2
             End If
             CriaContexto()
