@@ -110,8 +110,7 @@ Partial Public Class FaturacaoAlunoTests
 
     ''' <summary>Opens the student menu (MenuFaturacao) in a window, as the start does.</summary>
     Private Shared Function AbreMenu(Optional inovar As Boolean = False, Optional idAluno As Integer = IdAluno) As WF.Control
-        Faturacao.Web.SessionHelper.TipoUtilizadorInovar = inovar
-        Dim menu = Host.Programa.AbreEntrada(New String() {"MenuFaturacao", idAluno.ToString()})
+        Dim menu = Host.Programa.AbreEntrada(New String() {"MenuFaturacao", idAluno.ToString(), If(inovar, "inovar", "")})
         Dim janela As New WF.Form With {.Width = 1280, .Height = 800}
         Janelas.Add(janela)
         menu.Dock = WF.DockStyle.Fill
