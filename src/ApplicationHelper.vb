@@ -431,24 +431,22 @@ Public Class ApplicationHelper
     End Function
 
     ''' <summary>
-    ''' Recalcula o desconto de uma linha: com desconto em valor, calcula a percentagem; com
-    ''' desconto em percentagem, calcula o valor. O valor final é o valor sem desconto menos o
-    ''' desconto (arredondados a 2 casas).
+    ''' Recalculates a line's discount from what the user typed in txtDesconto: an amount gives
+    ''' the percentage (4 places); a percentage is copied as typed. The value is the undiscounted
+    ''' value less that percentage (2 places). The boxes get the forms' own formats ("0.0000",
+    ''' "0.00"), so a second run leaves their text unchanged.
     ''' </summary>
     Public Shared Sub CalculaDescontoAtualizaTextBox(txtValorSemDesconto As TextBox, txtDesconto As TextBox, txtDescontoPercent As TextBox, txtValor As TextBox, descontoEmValor As Boolean)
         Dim semDesconto = LeValor(txtValorSemDesconto)
-        Dim desconto As Decimal
         Dim percentagem As Decimal
         If descontoEmValor Then
-            desconto = Utils.Arredonda(LeValor(txtDesconto), 2)
-            percentagem = If(semDesconto = 0, 0, Utils.Arredonda(desconto / semDesconto * 100, 2))
-            txtDescontoPercent.Text = percentagem.ToString("0.00")
+            percentagem = If(semDesconto = 0, 0, Utils.Arredonda(LeValor(txtDesconto) * 100 / semDesconto, 4))
+            txtDescontoPercent.Text = percentagem.ToString("0.0000")
         Else
-            percentagem = LeValor(txtDescontoPercent)
-            desconto = Utils.Arredonda(semDesconto * percentagem / 100, 2)
-            txtDesconto.Text = desconto.ToString("0.00")
+            percentagem = LeValor(txtDesconto)
+            txtDescontoPercent.Text = txtDesconto.Text
         End If
-        txtValor.Text = Utils.Arredonda(semDesconto - desconto, 2).ToString("0.00")
+        txtValor.Text = Utils.Arredonda(semDesconto - Utils.Arredonda(semDesconto * percentagem / 100, 2), 2).ToString("0.00")
     End Sub
 #End Region
 

@@ -519,9 +519,8 @@ Public Class ConfiguracaoTests
                                     cmb.SelectedIndex = cmb.Items.Cast(Of System.Data.DataRowView)().ToList().FindIndex(Function(i) CStr(i("Valor")) = "Mensalidade " & ref)
                                     Procura(Of WF.CheckBox)(f, "maio").Checked = True
                                     Procura(Of WF.CheckBox)(f, "junho").Checked = True
-                                    ' O primeiro clique só recalcula os valores mostrados; o segundo grava.
+                                    ' Um só clique grava.
                                     Clica(Procura(Of WF.Button)(f, "BtGravar"))
-                                    If Not f.IsDisposed AndAlso f.Visible Then Clica(Procura(Of WF.Button)(f, "BtGravar"))
                                 End Sub}}
         Janelas(acoes, Sub() ClicaCelula(grelha, linha.Index, CInt(Campo(lista, "dgImgLinhas").Index)))
         Return lista

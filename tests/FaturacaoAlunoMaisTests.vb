@@ -14,8 +14,8 @@ Partial Public Class FaturacaoAlunoTests
         Return ag.GetLinhasAgendas(agenda.ID).FindAll(Function(l) l.Descricao = descr)
     End Function
 
-    ''' <summary>Acrescenta uma linha pela janela JCriaLinhaAgenda (botão "+" do separador Faturação).</summary>
-    Private Shared Sub CriaLinha(resp As Respondedor, lg As Object, descr As String)
+    ''' <summary>Acrescenta uma linha pela janela JCriaLinhaAgenda (botão "+" do separador Faturação), com a percentagem de desconto escrita, se dada.</summary>
+    Private Shared Sub CriaLinha(resp As Respondedor, lg As Object, descr As String, Optional percentagem As String = Nothing)
         Dim apiArt As New Faturacao.API.V1.ArtigosServicos(Cnn)
         Dim art = apiArt.Get().Find(Function(a) a.Referencia = "MENSTA")
         If art Is Nothing Then
@@ -25,16 +25,18 @@ Partial Public Class FaturacaoAlunoTests
         resp.Acoes("JCriaLinhaAgenda") = Sub(f)
                                              CallByName(Ctl(f, "selecaoProduto"), "SetProdutoSelecionado", CallType.Method, art.Id)
                                              Ctl(f, "TxtDescricao").Text = descr
-                                             Ctl(f, "TxtValor").Text = "40"
-                                             ' o primeiro clique só acerta os valores com desconto (como o utilizador vê)
-                                             Clica(Ctl(f, "BtGravar"))
+                                             If percentagem IsNot Nothing Then
+                                                 Ctl(f, "TxtDesconto").Text = percentagem
+                                                 Dispara(Ctl(f, "TxtDesconto"), "OnLostFocus", EventArgs.Empty)
+                                             End If
+                                             ' um só clique grava
                                              Clica(Ctl(f, "BtGravar"))
                                          End Sub
         Clica(Ctl(lg, "BtAdicionar"))
         Espera()
     End Sub
 
-    ' C1: "+" > JCriaLinhaAgenda acrescenta a linha à agenda do aluno.
+    ' C1: "+" > JCriaLinhaAgenda acrescenta num só clique a linha à agenda do aluno, com o desconto em percentagem escrito.
     <Fact>
     Public Sub C1_AcrescentaLinhaAAgenda()
         Dim antes = MudaNifAluno(NifValido)
@@ -42,8 +44,11 @@ Partial Public Class FaturacaoAlunoTests
             Dim descr = "Visita de estudo " & Guid.NewGuid().ToString("N").Substring(0, 6)
             Using resp As New Respondedor()
                 Dim lg = Ctl(AbreSeparador(AbreMenu(), 1), "LAgenda1")
-                CriaLinha(resp, lg, descr)
+                CriaLinha(resp, lg, descr, "10")
                 Assert.True(LinhasComDescricao(descr).Count = 1, String.Join(" / ", resp.Registo))
+                Dim ln = LinhasComDescricao(descr).Single()
+                Assert.Equal(10.0, ln.Desconto)
+                Assert.Equal(Math.Round(ln.PrSD * 0.9, 2), ln.Valor, 2)
             End Using
         Finally
             MudaNifAluno(antes)
