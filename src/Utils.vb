@@ -686,6 +686,8 @@ Public Class Utils
     ''' <summary>
     ''' Preenche o combo com os anos letivos (valor: o ano; texto: "2023/2024"), do mais recente
     ''' para o mais antigo.
+    ''' No year is left selected: the callers select theirs next, and that choice fires the
+    ''' change handler even when it is the first year.
     ''' </summary>
     Public Shared Sub PreencheComboAnoLetivo(combo As ComboBox, anos As List(Of Integer), NIFEscola As String)
         Dim itens = If(anos, New List(Of Integer)).Distinct().OrderByDescending(Function(x) x).Select(Function(a) New ItemCombo(a, GetAnoLetivoTexto(a))).ToList()
@@ -693,6 +695,7 @@ Public Class Utils
         combo.DisplayMember = "Texto"
         combo.ValueMember = "Valor"
         combo.DataSource = itens
+        combo.SelectedIndex = -1
     End Sub
 
     ''' <summary>

@@ -652,9 +652,7 @@ Public Class ConfiguracaoMaisTests
         Try
             AlmocoNaAgendaConfiguracao("Almoço de outubro")
             Dim ctrl = FerramentaConfiguracao("TabCtrlListagemProdutosDeAlunos")
-            ' O combo já mostra 2026 ao abrir (sem a listagem): escolhe-se outro ano e de novo 2026.
-            Procura(Of WF.ComboBox)(ctrl, "CmbAnoLetivo").SelectedValue = 2025
-            Procura(Of WF.ComboBox)(ctrl, "CmbAnoLetivo").SelectedValue = 2026
+            ' Abre já com a listagem do ano dado.
             Dim dados = CType(Procura(Of WF.DataGridView)(ctrl, "dgLista").DataSource, DataTable)
             Assert.Contains(dados.Rows.Cast(Of DataRow)(), Function(r) CStr(r("Aluno")) = "Bruno Miguel Costa" AndAlso CStr(r("Produto")) = "Almoço" AndAlso CDbl(r("Valor")) = 3.5)
             Dim ficheiro = Path.Combine(MilaLia.Core.Web.Descargas.Pasta(), "ListagemProdutosAlunos.xls")
