@@ -323,8 +323,20 @@ Public Class Utils
     End Function
 
     ''' <summary>
+    ''' A client whose billing record has no e-mail gets the one the client form (JDadosCliente)
+    ''' keeps in clientecontacto for its code, as that form reads it back.
+    ''' </summary>
+    Private Shared Sub CompletaEmailContacto(cliente As DadosCliente)
+        If cliente Is Nothing OrElse Not String.IsNullOrWhiteSpace(cliente.Email) Then Exit Sub
+        Dim contacto = New Global.Faturacao.DBASE.Services.Cliente.ClienteService().GetClienteContacto(cliente.CodEntidade)
+        If contacto Is Nothing Then Exit Sub
+        cliente.Email = contacto.Email
+        cliente.ListaEmails = SeparaEmails(contacto.Email)
+    End Sub
+
+    ''' <summary>
     ''' E-mails do cliente de cada documento, por IdDoc (lidos da ficha do cliente no programa de
-    ''' faturação; um pedido por cliente).
+    ''' faturação ou, sem e-mail nela, do contacto da ficha JDadosCliente; um pedido por cliente).
     ''' </summary>
     Public Shared Function GetEmailsDocumentosPorNifEnt(documentos As List(Of DocumentoGeral), acesso As AcessoServico) As Dictionary(Of String, List(Of String))
         Dim resultado As New Dictionary(Of String, List(Of String))
@@ -337,6 +349,7 @@ Public Class Utils
             If Not emailsCliente.ContainsKey(chave) Then
                 Dim msg As String = ""
                 Dim cliente = ws.GetClienteNif(chave, msg)
+                CompletaEmailContacto(cliente)
                 emailsCliente(chave) = If(cliente Is Nothing, New List(Of String), SeparaEmails(cliente.Email))
             End If
             resultado(doc.ExternalIDdoc) = emailsCliente(chave).ToList()
@@ -373,6 +386,7 @@ Public Class Utils
                     End If
                     If clientes(chave) IsNot Nothing Then doc.Cliente = clientes(chave)
                 End If
+                CompletaEmailContacto(doc.Cliente)
                 If Not resultado.ContainsKey(chave) Then resultado(chave) = New List(Of Documento)
                 resultado(chave).Add(doc)
             Next

@@ -891,7 +891,11 @@ Public Class VendasTests
 
     <Fact>
     Public Sub RelacaoDeDocumentosEnviaPorEmail()
-        Dim doc = Fatura("213456788", "Bruno Miguel Costa", 44D, 0, "bruno.costa@example.org")
+        ' Cliente como a ficha do cliente (JDadosCliente) o grava: o e-mail fica no contacto do cliente, não na ficha de faturação.
+        Dim msg As String = ""
+        Call New WsFaturacaoClientes(Nothing).GuardarCliente(New DadosCliente With {.CodEntidade = "CLI-EVA", .Nif = "274193655", .NIFFaturacao = "274193655", .Nome = "Eva Lopes"}, msg)
+        Call New Faturacao.DBASE.Services.Cliente.ClienteService().SaveClienteContacto("CLI-EVA", "eva.lopes@example.org", "testes")
+        Dim doc = Fatura("274193655", "Eva Lopes", 44D)
         Dim recebidas As New List(Of String)
         Dim recetor = ContasCorrentesTests.RecetorSmtp(recebidas)
         Dim logs As New List(Of String)
@@ -923,7 +927,7 @@ Public Class VendasTests
         Finally
             recetor.Stop()
         End Try
-        Assert.True(recebidas.Any(Function(m) m.Contains("bruno.costa@example.org")), String.Join(" | ", _textos))
+        Assert.True(recebidas.Any(Function(m) m.Contains("eva.lopes@example.org")), String.Join(" | ", _textos))
         Assert.NotEmpty(logs)
     End Sub
 
