@@ -662,7 +662,7 @@ Public Class ListaMapasCtrl
         pbar.ReportProgress(1)
         Try
             Dim res As String = ""
-            BytesGerados = ServMapas.ImprimeMapaPlanosPorAluno(AnoImp, NifImp, "")
+            BytesGerados = ServMapas.ImprimeMapaPlanosPorAluno(AnoImp, _NIFEscola, NifImp)
         Catch ex As Exception
             _ErroBarraProgresso = ex.Message.ToString() & vbCrLf & vbCrLf & ex.StackTrace.ToString()
         Finally

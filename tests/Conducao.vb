@@ -39,6 +39,23 @@ Friend Module Conducao
         Return s
     End Function
 
+    ''' <summary>O texto escrito nas páginas de um PDF (os seus fluxos descomprimidos), para procurar nomes.</summary>
+    Friend Function TextoDoPdf(caminho As String) As String
+        Dim latin1 = Text.Encoding.GetEncoding(28591)
+        Dim sb As New Text.StringBuilder()
+        For Each m As Text.RegularExpressions.Match In Text.RegularExpressions.Regex.Matches(latin1.GetString(IO.File.ReadAllBytes(caminho)), "stream\r?\n(.*?)endstream", Text.RegularExpressions.RegexOptions.Singleline)
+            Dim dados = latin1.GetBytes(m.Groups(1).Value)
+            Try
+                Using z As New IO.Compression.DeflateStream(New IO.MemoryStream(dados, 2, dados.Length - 2), IO.Compression.CompressionMode.Decompress), r As New IO.StreamReader(z, latin1)
+                    sb.Append(r.ReadToEnd())
+                End Using
+            Catch ex As Exception
+                sb.Append(m.Groups(1).Value)
+            End Try
+        Next
+        Return sb.ToString()
+    End Function
+
     Friend Function Escalar(sql As String, ParamArray valores As Object()) As Object
         Using c As New Npgsql.NpgsqlConnection(Faturacao.Web.ApplicationHelper.GetCnnStrIdent())
             c.Open()

@@ -755,16 +755,29 @@ Partial Public Class FaturacaoAlunoTests
         FicheiroDoMapaMapas("RecebimentosPorMeioDePagamento", "JOpcoesDataPeriodo", "Recebimentos.pdf")
     End Sub
 
-    ' E8: "Planos de pagamento por aluno" abre o JOpcoesClienteAno já com o aluno e gera o PDF dos seus planos.
+    ' E8: "Planos de pagamento por aluno" abre o JOpcoesClienteAno já com o aluno e gera o PDF só com os seus planos
+    ' (o aluno 2, também com o plano, fica de fora).
     <Fact>
     Public Sub E8_PlanosDePagamentoDoAluno()
         Dim ano = Faturacao.Web.SessionHelper.AnoLetivoInteiro
-        Call New Faturacao.DBASE.Services.Agendas.AgendaService().AplicarPlano(PlanoDeTeste().Id, IdAluno, ano, Date.Now, NifValido, False, True, Cnn, "testes", New Faturacao.API.V1.AcessoAoServico(Cnn).Get(1))
-        FicheiroDoMapaMapas("PlanosPagamentosPorAluno", "JOpcoesClienteAno", "PlanoPagamentos.pdf",
-                            Sub(f)
-                                Assert.Equal("Ana Sofia Martins", Ctl(f, "txtCliente").Text)
-                                Ctl(f, "txtAno").Text = ano.ToString()
-                            End Sub)
+        Dim maxAgendas = CLng(Escalar("SELECT coalesce(max(id), 0) FROM agendas"))
+        Dim ag As New Faturacao.DBASE.Services.Agendas.AgendaService()
+        Dim acesso = New Faturacao.API.V1.AcessoAoServico(Cnn).Get(1)
+        ag.AplicarPlano(PlanoDeTeste().Id, IdAluno, ano, Date.Now, NifValido, False, True, Cnn, "testes", acesso)
+        ag.AplicarPlano(PlanoDeTeste().Id, 2, ano, Date.Now, "213456788", False, True, Cnn, "testes", acesso)
+        Try
+            FicheiroDoMapaMapas("PlanosPagamentosPorAluno", "JOpcoesClienteAno", "PlanoPagamentos.pdf",
+                                Sub(f)
+                                    Assert.Equal("Ana Sofia Martins", Ctl(f, "txtCliente").Text)
+                                    Ctl(f, "txtAno").Text = ano.ToString()
+                                End Sub)
+            Dim texto = TextoDoPdf(IO.Path.Combine(MilaLia.Core.Web.Descargas.Pasta(), "PlanoPagamentos.pdf"))
+            Assert.Contains("Ana Sofia Martins", texto)
+            Assert.DoesNotContain("Bruno Miguel Costa", texto)
+        Finally
+            Escalar("DELETE FROM linhasagenda WHERE idplano = @p0 AND idagenda IN (SELECT id FROM agendas WHERE idaluno = 2 AND anoletivo = @p1)", PlanoDeTeste().Id, ano)
+            Escalar("DELETE FROM agendas WHERE id > @p0 AND idaluno = 2", maxAgendas)
+        End Try
     End Sub
 
     ' E9: "Relação de documentos emitidos" > JRelacaoDocumentos lista os documentos do aluno e exporta-os para Excel.

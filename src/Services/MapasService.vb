@@ -604,9 +604,9 @@ Namespace Services
             Dim ServiceAlunos As New AlunosService()
             Dim ListaAlunosPlano As New List(Of DTOs.AlunoPlanoPagamento)
 
-            ' A given Nif is passed in place of NIFEscola, which narrows the map to that client.
+            ' A given Nif narrows the map to that student.
             If Nif <> "" Then
-                ListaAlunosPlano = ServiceAlunos.GetPlanosPorAluno(AnoLetivo, Nif)
+                ListaAlunosPlano = ServiceAlunos.GetPlanosPorAluno(AnoLetivo, Nif, NIFEscola)
             Else
                 ListaAlunosPlano = ServiceAlunos.GetPlanosPorAluno(AnoLetivo, NIFEscola)
             End If
