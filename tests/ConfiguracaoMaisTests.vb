@@ -653,9 +653,7 @@ Public Class ConfiguracaoMaisTests
         Try
             AlmocoNaAgendaConfiguracao("Almoço de outubro")
             Dim ctrl = FerramentaConfiguracao("TabCtrlListagemProdutosDeAlunos")
-            ' The combo already shows 2026 on opening (without the listing): pick another year and then 2026 again.
-            Procura(Of WF.ComboBox)(ctrl, "CmbAnoLetivo").SelectedValue = 2025
-            Procura(Of WF.ComboBox)(ctrl, "CmbAnoLetivo").SelectedValue = 2026
+            ' It opens already listing the given year.
             Dim dados = CType(Procura(Of WF.DataGridView)(ctrl, "dgLista").DataSource, DataTable)
             Assert.Contains(dados.Rows.Cast(Of DataRow)(), Function(r) CStr(r("Aluno")) = "Bruno Miguel Costa" AndAlso CStr(r("Produto")) = "Almoço" AndAlso CDbl(r("Valor")) = 3.5)
             Dim ficheiro = Path.Combine(MilaLia.Core.Web.Descargas.Pasta(), "ListagemProdutosAlunos.xls")

@@ -14,8 +14,8 @@ Partial Public Class FaturacaoAlunoTests
         Return ag.GetLinhasAgendas(agenda.ID).FindAll(Function(l) l.Descricao = descr)
     End Function
 
-    ''' <summary>Adds a line through the JCriaLinhaAgenda window (the Faturação tab's "+" button).</summary>
-    Private Shared Sub CriaLinha(resp As Respondedor, lg As Object, descr As String)
+    ''' <summary>Adds a line through the JCriaLinhaAgenda window (the Faturação tab's "+" button), with the discount percentage typed, if given.</summary>
+    Private Shared Sub CriaLinha(resp As Respondedor, lg As Object, descr As String, Optional percentagem As String = Nothing)
         Dim apiArt As New Faturacao.API.V1.ArtigosServicos(Cnn)
         Dim art = apiArt.Get().Find(Function(a) a.Referencia = "MENSTA")
         If art Is Nothing Then
@@ -25,16 +25,18 @@ Partial Public Class FaturacaoAlunoTests
         resp.Acoes("JCriaLinhaAgenda") = Sub(f)
                                              CallByName(Ctl(f, "selecaoProduto"), "SetProdutoSelecionado", CallType.Method, art.Id)
                                              Ctl(f, "TxtDescricao").Text = descr
-                                             Ctl(f, "TxtValor").Text = "40"
-                                             ' The first click only sets the discounted values (as the user sees them).
-                                             Clica(Ctl(f, "BtGravar"))
+                                             If percentagem IsNot Nothing Then
+                                                 Ctl(f, "TxtDesconto").Text = percentagem
+                                                 Dispara(Ctl(f, "TxtDesconto"), "OnLostFocus", EventArgs.Empty)
+                                             End If
+                                             ' one click saves
                                              Clica(Ctl(f, "BtGravar"))
                                          End Sub
         Clica(Ctl(lg, "BtAdicionar"))
         Espera()
     End Sub
 
-    ' C1: "+" > JCriaLinhaAgenda adds the line to the student's agenda.
+    ' C1: "+" > JCriaLinhaAgenda adds the line to the student's agenda in one click, with the typed percentage discount.
     <Fact>
     Public Sub C1_AcrescentaLinhaAAgenda()
         Dim antes = MudaNifAluno(NifValido)
@@ -42,8 +44,11 @@ Partial Public Class FaturacaoAlunoTests
             Dim descr = "Visita de estudo " & Guid.NewGuid().ToString("N").Substring(0, 6)
             Using resp As New Respondedor()
                 Dim lg = Ctl(AbreSeparador(AbreMenu(), 1), "LAgenda1")
-                CriaLinha(resp, lg, descr)
+                CriaLinha(resp, lg, descr, "10")
                 Assert.True(LinhasComDescricao(descr).Count = 1, String.Join(" / ", resp.Registo))
+                Dim ln = LinhasComDescricao(descr).Single()
+                Assert.Equal(10.0, ln.Desconto)
+                Assert.Equal(Math.Round(ln.PrSD * 0.9, 2), ln.Valor, 2)
             End Using
         Finally
             MudaNifAluno(antes)
