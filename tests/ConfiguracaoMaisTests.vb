@@ -244,25 +244,38 @@ Public Class ConfiguracaoMaisTests
         Try
             RepoeAcesso(
                 Sub()
+                    ' A product made in the program, priced 12.30 with VAT (23 %) included.
+                    Dim lista = Separador("TabProdutos").Controls(0)
+                    Janelas("JEditarProdutoV2",
+                            Sub(f)
+                                Procura(Of WF.TextBox)(f, "TxtReferencia").Text = "K05-VISITA"
+                                Procura(Of WF.TextBox)(f, "TxtDescricao").Text = "Visita de estudo"
+                                Procura(Of WF.TextBox)(f, "TxtPreco").Text = 12.3D.ToString()
+                                Procura(Of WF.ComboBox)(f, "CmbIVA").SelectedValue = "NOR"
+                                Clica(Procura(Of WF.Button)(f, "BtGravar"))
+                            End Sub,
+                            Sub() Clica(Procura(Of WF.Button)(lista, "btAdicionar")))
                     Escalar("UPDATE acessoservico SET dados = jsonb_set(dados::jsonb, '{UsaProdutosExternos}', 'true')::text WHERE id = 1")
                     Faturacao.Web.ApplicationHelper.SetDadosAcesso()
-                    Dim lista = Separador("TabProdutos").Controls(0)
                     Janelas("JSyncProdutos",
                             Sub(f)
                                 Clica(Procura(Of WF.Button)(f, "btObterProdutos"))
-                                Dim grelha = Procura(Of WF.DataGridView)(f, "dg")
-                                Dim linha = grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.Referencia = "EXT-NATACAO")
-                                linha.Cells(CInt(Campo(f, "colSel").Index)).Value = True
+                                For Each linha In Procura(Of WF.DataGridView)(f, "dg").Rows.Cast(Of WF.DataGridViewRow)().Where(Function(r) r.Tag.Referencia = "EXT-NATACAO" OrElse r.Tag.Referencia = "K05-VISITA")
+                                    linha.Cells(CInt(Campo(f, "colSel").Index)).Value = True
+                                Next
                                 Clica(Procura(Of WF.Button)(f, "btnGravar"))
                             End Sub,
                             Sub() Clica(Procura(Of WF.Button)(lista, "btReload")))
                     Assert.Empty(_textos)
                     ' Preço importado sem IVA: 20 com 23% dá 24,60.
+                    ' The program's own product keeps its price.
                     Assert.Equal(24.6D, CDec(Escalar("SELECT (dados::json->>'Preco')::numeric FROM artigos WHERE referencia = 'EXT-NATACAO'")))
+                    Assert.Equal(12.3D, CDec(Escalar("SELECT (dados::json->>'Preco')::numeric FROM artigos WHERE referencia = 'K05-VISITA'")))
                     Assert.True(Procura(Of WF.DataGridView)(lista, "DGProdutos").Rows.Cast(Of WF.DataGridViewRow)().Any(Function(r) r.Tag IsNot Nothing AndAlso r.Tag.Referencia = "EXT-NATACAO"))
                 End Sub)
         Finally
-            Escalar("DELETE FROM artigos WHERE referencia = 'EXT-NATACAO'")
+            Escalar("DELETE FROM artigos WHERE referencia IN ('EXT-NATACAO', 'K05-VISITA')")
+            Escalar("DELETE FROM ws_artigos WHERE artigo = 'K05-VISITA'")
         End Try
     End Sub
 

@@ -1009,30 +1009,39 @@ Public Class VendasTests
                 g.CurrentCell = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) Campo(Of String)(r.Tag, "Nif") = "123456789").Cells.Cast(Of WF.DataGridViewCell)().First(Function(c) c.Visible)
                 Clica(Procura(Of WF.Button)(l, "BtAplicar"))
             End Sub)
+        ' Two lines, prices with VAT included: 2 x 32.50 at 23 % and 3 x 4.25 at 0 %.
+        Dim linhas As New Queue(Of Decimal())({New Decimal() {32.5D, 2, 23}, New Decimal() {4.25D, 3, 0}})
         Ao(Of Faturacao.Web.JDadosLinhaDocumento)(
             Sub(d)
+                Dim l = linhas.Dequeue()
                 Dim produtos = Procura(Of WF.ComboBox)(d, "cmbProdutos")
                 d.Activate()
                 produtos.Focus()
                 produtos.SelectedValue = caderno.Id
                 Procura(Of WF.TextBox)(d, "TxtDescricao").Text = "Caderno"
-                Procura(Of WF.TextBox)(d, "TxtValor").Text = "3.50"
-                Procura(Of WF.ComboBox)(d, "CmbIVA").SelectedValue = 23
+                Procura(Of WF.TextBox)(d, "TxtValor").Text = l(0).ToString()
+                Procura(Of WF.TextBox)(d, "txtQuant").Text = l(1).ToString()
+                Procura(Of WF.ComboBox)(d, "CmbIVA").SelectedValue = CInt(l(2))
                 Clica(Procura(Of WF.Button)(d, "BtGravar"))
             End Sub)
         Ao(Of Faturacao.Web.MyYesOrNoMessageBox)(Sub(m) Clica(Procura(Of WF.Button)(m, "btnSim")))
         Dim resultados As New List(Of String)
         Ao(Of Faturacao.Web.JResultadosFaturacao)(Sub(r) resultados.AddRange(Procura(Of WF.DataGridView)(r, "DGResultados").Rows.Cast(Of WF.DataGridViewRow)().Select(Function(x) CStr(x.Cells("dgTDocumento").Value))))
+        Dim total As Decimal
         Avisos(Sub()
                    Clica(Procura(Of WF.Button)(venda, "btProcurarCliente"))
                    Clica(Procura(Of WF.Button)(venda, "btAdicionarLinha"))
+                   Clica(Procura(Of WF.Button)(venda, "btAdicionarLinha"))
+                   total = CDec(Procura(Of WF.TextBox)(venda, "TxtTotal").Text)
                    Dim series = Procura(Of WF.ComboBox)(venda, "cmbSerie")
                    series.SelectedIndex = series.FindString("A")
                    Clica(Procura(Of WF.Button)(venda, "BtEmitir"))
                End Sub)
         Dim documento = resultados.FirstOrDefault(Function(x) Not String.IsNullOrEmpty(x))
         Assert.True(documento IsNot Nothing, String.Join(" | ", _textos))
-        Assert.True(CLng(Valor("SELECT count(*) FROM ws_documentos d JOIN ws_linhas_documento l ON l.id_doc = d.id_doc WHERE d.nif = @p AND l.descricao = 'Caderno' AND d.data_doc = current_date", "123456789")) > 0)
+        ' The issued document's total is the one the screen showed.
+        Assert.Equal(77.75D, total)
+        Assert.Equal(total, CDec(Valor("SELECT d.total_documento FROM ws_documentos d WHERE d.nif = @p AND EXISTS (SELECT 1 FROM ws_linhas_documento l WHERE l.id_doc = d.id_doc AND l.descricao = 'Caderno') ORDER BY d.data_gravacao DESC LIMIT 1", "123456789")))
     End Sub
 
     ' J2: nos resultados de uma emissão, "Gerar referências" abre as notas de pagamento emitidas (JDocumentosReferMultibanco)

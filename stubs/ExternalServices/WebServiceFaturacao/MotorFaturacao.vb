@@ -154,9 +154,12 @@ Namespace ExternalServices.WebServiceFaturacao
                 c.RefLinhaAgenda = 0
             End Try
             If c.Comentario Then Return c
+            ' A price with VAT included: the line's total is that price (less discount) and the unit price is taken net of VAT.
+            Dim bruto = Arred(Arred(c.Quantidade * c.Preco) * (1D - c.Desconto / 100D))
+            If l.IvaIncluido Then c.Preco = Math.Round(c.Preco * 100D / (100D + c.TaxaIva), 4)
             c.Liquido = Arred(c.Quantidade * c.Preco)
             c.ValorDesconto = Arred(c.Liquido * c.Desconto / 100D)
-            c.ValorIva = Arred((c.Liquido - c.ValorDesconto) * c.TaxaIva / 100D)
+            c.ValorIva = If(l.IvaIncluido, bruto - c.Liquido + c.ValorDesconto, Arred((c.Liquido - c.ValorDesconto) * c.TaxaIva / 100D))
             c.Total = c.Liquido - c.ValorDesconto + c.ValorIva
             Return c
         End Function

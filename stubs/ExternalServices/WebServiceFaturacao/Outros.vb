@@ -172,12 +172,15 @@ Namespace ExternalServices.WebServiceFaturacao
             If ref = "" Then msg = "A referência do artigo é obrigatória." : Return False
             Dim taxa = Membro(art, "TaxaIva")
             If taxa Is Nothing OrElse Not IsNumeric(taxa) Then taxa = Membro(art, "Iva")
+            If taxa Is Nothing OrElse Not IsNumeric(taxa) Then taxa = 0D
+            Dim preco As Decimal = If(IsNumeric(Membro(art, "Preco")), CDec(Membro(art, "Preco")), 0D)
+            ' The program keeps prices without VAT: a price sent with VAT included is stored net.
+            If CBool(If(Membro(art, "IvaIncluido"), False)) Then preco = preco * 100D / (100D + CDec(taxa))
             BdX("INSERT INTO ws_artigos (artigo, descricao, familia, cod_iva, taxa_iva, preco, unidade, motivo_isencao, removido) VALUES (@a, @d, @f, @c, @t, @p, @u, @m, false) " &
               "ON CONFLICT (artigo) DO UPDATE SET descricao = EXCLUDED.descricao, familia = EXCLUDED.familia, cod_iva = EXCLUDED.cod_iva, taxa_iva = EXCLUDED.taxa_iva, " &
               "preco = EXCLUDED.preco, unidade = EXCLUDED.unidade, motivo_isencao = EXCLUDED.motivo_isencao, removido = false",
               Par("a", ref), Par("d", MotorFaturacao.Texto(Membro(art, "Descricao"))), Par("f", MotorFaturacao.Texto(Membro(art, "Familia"))),
-              Par("c", MotorFaturacao.Texto(Membro(art, "CodIva"))), Par("t", If(taxa Is Nothing OrElse Not IsNumeric(taxa), 0D, CDec(taxa))),
-              Par("p", If(IsNumeric(Membro(art, "Preco")), CDec(Membro(art, "Preco")), 0D)),
+              Par("c", MotorFaturacao.Texto(Membro(art, "CodIva"))), Par("t", CDec(taxa)), Par("p", preco),
               Par("u", If(MotorFaturacao.Texto(Membro(art, "Unidade")) = "", "UN", MotorFaturacao.Texto(Membro(art, "Unidade")))),
               Par("m", MotorFaturacao.Texto(Membro(art, "MotivoIsencao"))))
             Return True
