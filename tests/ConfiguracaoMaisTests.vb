@@ -83,7 +83,15 @@ Public Class ConfiguracaoMaisTests
     Public Sub J21_VerificaTipoAUL()
         Dim ctrl = Separador("TabDocumentosSeries").Controls(0)
         Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "btVerificarAUL")))
-        Assert.Contains(_textos, Function(t) t.Contains("auto-liquidação"))
+        Assert.Contains(_textos, Function(t) t.Contains("auto-liquidação para a Fatura/Recibo: REC"))
+        ' With REC not a receipt type in the invoicing program, there is no self-settlement type.
+        Escalar("UPDATE ws_tipos_doc SET liquidacao = false WHERE tipo_doc = 'REC'")
+        Try
+            Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "btVerificarAUL")))
+        Finally
+            Escalar("UPDATE ws_tipos_doc SET liquidacao = true WHERE tipo_doc = 'REC'")
+        End Try
+        Assert.Contains(_textos, Function(t) t.Contains("'REC' não é um recibo"))
     End Sub
 
     <Fact>

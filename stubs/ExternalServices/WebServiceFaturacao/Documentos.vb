@@ -453,12 +453,12 @@ Namespace ExternalServices.WebServiceFaturacao.Documentos
             Return lst
         End Function
 
-        ''' <summary>Tipo de documento de auto-liquidação associado ao tipo indicado (a fatura-recibo).</summary>
+        ''' <summary>Self-settlement (AUL) document type of the invoice/receipt: the type given, when the program has it as a settlement (receipt) type.</summary>
         Public Function DataTipoDocumentoAUL(tipoDoc As String) As APIResponse(Of String)
             Try
-                Dim dt = BdQ("SELECT tipo_doc FROM ws_tipos_doc WHERE tipo_doc = 'FR'")
-                Dim r As String = If(dt.Rows.Count > 0, LeS(dt.Rows(0), "tipo_doc"), Nothing)
-                Return Resposta(r, True, "")
+                Dim dt = BdQ("SELECT tipo_doc FROM ws_tipos_doc WHERE tipo_doc = @t AND liquidacao", Par("t", If(tipoDoc, "")))
+                If dt.Rows.Count = 0 Then Return Resposta(Of String)(Nothing, False, "O tipo de documento '" & tipoDoc & "' não é um recibo no programa de faturação.")
+                Return Resposta(LeS(dt.Rows(0), "tipo_doc"), True, "")
             Catch ex As Exception
                 Return Resposta(Of String)(Nothing, False, ex.Message)
             End Try
