@@ -39,6 +39,20 @@ Friend Module Conducao
         Return s
     End Function
 
+    ''' <summary>The text written on a PDF's pages (its compressed content streams, inflated).</summary>
+    Friend Function TextoDoPdf(ficheiro As String) As String
+        Dim bytes = IO.File.ReadAllBytes(ficheiro)
+        Dim latin = Text.Encoding.GetEncoding(28591)
+        Dim texto As New Text.StringBuilder()
+        For Each m As Text.RegularExpressions.Match In Text.RegularExpressions.Regex.Matches(latin.GetString(bytes), "/FlateDecode>>\s*stream\r?\n")
+            ' Each stream starts with the two bytes of the zlib header.
+            Using z As New IO.Compression.DeflateStream(New IO.MemoryStream(bytes, m.Index + m.Length + 2, bytes.Length - m.Index - m.Length - 2), IO.Compression.CompressionMode.Decompress), r As New IO.StreamReader(z, latin)
+                texto.Append(r.ReadToEnd())
+            End Using
+        Next
+        Return texto.ToString()
+    End Function
+
     Friend Function Escalar(sql As String, ParamArray valores As Object()) As Object
         Using c As New Npgsql.NpgsqlConnection(Faturacao.Web.ApplicationHelper.GetCnnStrIdent())
             c.Open()

@@ -399,6 +399,8 @@ Public Class VendasTests
                     Clica(Procura(Of WF.Button)(o, "BtImprimir"))
                     Assert.Contains(_textos, Function(x) x.Contains("Existem destinatários sem email preenchido"))
                     Procura(Of WF.TextBox)(o, "TxtPara").Text = "ana.martins@example.org"
+                Else
+                    Procura(Of WF.ComboBox)(o, "CmbVias").SelectedValue = 2
                 End If
                 Clica(Procura(Of WF.Button)(o, "BtImprimir"))
             End Sub)
@@ -417,6 +419,9 @@ Public Class VendasTests
         End Try
         Assert.True(File.Exists(pdf) AndAlso File.Exists(recibo), String.Join(" | ", _textos))
         Assert.True(recebidas.Any(Function(m) m.Contains("ana.martins@example.org")), String.Join(" | ", _textos))
+        ' The chosen copy: the invoice as original (the initial choice), the receipt as duplicate.
+        Assert.Contains("(Original)", TextoDoPdf(pdf))
+        Assert.Contains("(Duplicado)", TextoDoPdf(recibo))
     End Sub
 
     <Fact>

@@ -14,7 +14,8 @@ Namespace ExternalServices.WebServiceFaturacao
         Private Sub New()
         End Sub
 
-        Private Shared ReadOnly Vias As String() = {"Original", "Duplicado", "Triplicado", "Quadruplicado"}
+        ' Copy labels by the number the screens send: 1 = Original, 2 = Duplicado, 3 = Triplicado, 0 = 2ª via.
+        Private Shared ReadOnly Vias As String() = {"2ª via", "Original", "Duplicado", "Triplicado", "Quadruplicado"}
 
         Friend Shared Function Documento(idDoc As String, a5 As Boolean, comLogotipo As Boolean, textoIBAN As String, idVia As Integer) As Byte()
             Dim doc = MotorFaturacao.Le(idDoc)
@@ -31,7 +32,7 @@ Namespace ExternalServices.WebServiceFaturacao
             pdf.Texto("NIF " & empresa.Contribuinte)
             pdf.Espaco(10)
 
-            Dim via = If(idVia >= 0 AndAlso idVia < Vias.Length, Vias(idVia), Vias(0))
+            Dim via = If(idVia >= 0 AndAlso idVia < Vias.Length, Vias(idVia), Vias(1))
             pdf.Texto(MotorFaturacao.DescricaoTipo(doc.TipoDocumento) & " " & MotorFaturacao.Descricao(doc), pdf.Titulo)
             pdf.Texto(via & If(CBool(doc.Anulado), " - ANULADO", ""))
             Dim codAT = BdQ("SELECT codigo_at FROM ws_series WHERE tipo_doc = @t AND serie = @s", Par("t", doc.TipoDocumento), Par("s", doc.Serie))
