@@ -75,6 +75,7 @@ Namespace Gizmox.WebGUI.Forms
             If _posicionando OrElse Not IsHandleCreated Then Exit Sub
             _posicionando = True
             Try
+                Dim fundo = 0
                 For Each it As WF.ListViewItem In MyBase.Items
                     Dim item = TryCast(it, ListViewItem)
                     If item Is Nothing Then Continue For
@@ -87,11 +88,12 @@ Namespace Gizmox.WebGUI.Forms
                     Next
                     Dim pi = TryCast(item, ListViewPanelItem)
                     If pi IsNot Nothing AndAlso pi.Panel IsNot Nothing AndAlso pi.Panel.Visible AndAlso Parent IsNot Nothing Then
-                        ' O painel fica no contentor da lista, por cima dela, logo abaixo do item.
+                        ' The panel sits in the list's container, over the list, below its item or below the previous item's panel.
                         Dim b = item.Bounds
                         If pi.Panel.Parent IsNot Parent Then Parent.Controls.Add(pi.Panel)
-                        pi.Panel.Bounds = New Rectangle(Left + b.Left, Top + b.Bottom, Math.Max(ClientSize.Width - b.Left, 10), pi.Panel.Height)
+                        pi.Panel.Bounds = New Rectangle(Left + b.Left, Math.Max(Top + b.Bottom, fundo), Math.Max(ClientSize.Width - b.Left, 10), pi.Panel.Height)
                         pi.Panel.BringToFront()
+                        fundo = pi.Panel.Bottom
                     End If
                 Next
             Finally
