@@ -24,38 +24,6 @@ Public Class ConfiguracaoMaisTests
         End Try
     End Sub
 
-    ''' <summary>
-    ''' SIGE da escola substituído, só durante o teste: um pequeno servidor HTTP em 127.0.0.1 que responde a
-    ''' cada pedido com o JSON que resposta dá para o caminho pedido. Devolve o endereço a usar em SIGE3Url.
-    ''' </summary>
-    Private Shared Function SigeLocal(resposta As Func(Of String, String), ByRef escuta As Net.Sockets.TcpListener) As String
-        Dim servidor As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        servidor.Start()
-        escuta = servidor
-        Dim t As New Threading.Thread(
-            Sub()
-                Try
-                    Do
-                        Using cli = servidor.AcceptTcpClient(), fluxo = cli.GetStream()
-                            Dim leitor As New StreamReader(fluxo, Text.Encoding.ASCII)
-                            Dim caminho = leitor.ReadLine().Split(" "c)(1)
-                            Do While leitor.ReadLine() <> ""
-                            Loop
-                            Dim corpo = Text.Encoding.UTF8.GetBytes(resposta(caminho))
-                            Dim cab = Text.Encoding.ASCII.GetBytes("HTTP/1.1 200 OK" & vbCrLf & "Content-Type: application/json; charset=utf-8" & vbCrLf &
-                                                                   "Content-Length: " & corpo.Length & vbCrLf & "Connection: close" & vbCrLf & vbCrLf)
-                            fluxo.Write(cab, 0, cab.Length)
-                            fluxo.Write(corpo, 0, corpo.Length)
-                        End Using
-                    Loop
-                Catch
-                    ' Servidor parado no fim do teste.
-                End Try
-            End Sub) With {.IsBackground = True}
-        t.Start()
-        Return "http://127.0.0.1:" & CType(servidor.LocalEndpoint, Net.IPEndPoint).Port & "/"
-    End Function
-
     <Fact>
     Public Sub J20_CriaTipoDeDocumento()
         RepoeAcesso(
@@ -290,15 +258,14 @@ Public Class ConfiguracaoMaisTests
     <Fact>
     Public Sub J07_ProdutoDeAlimentacaoPorNivel()
         Dim maximo = CLng(Escalar("SELECT coalesce(max(id), 0) FROM confprodutociclo"))
-        Dim acesso = Escalar("SELECT dados FROM acessoservico WHERE id = 1")
-        Dim sige As Net.Sockets.TcpListener = Nothing
+        Dim tipos As New List(Of String)
         Try
-            Dim url = SigeLocal(Function(c) "{""1"":""Almoço"",""2"":""Lanche""}", sige)
-            Escalar("UPDATE acessoservico SET dados = jsonb_set(dados::jsonb, '{SIGE3Url}', to_jsonb(@p0::text))::text WHERE id = 1", url)
-            Faturacao.Web.ApplicationHelper.SetDadosAcesso()
             Dim lista = Separador("TabProdutos").Controls(0)
             Dim edita As Action(Of WF.Form) =
                 Sub(f)
+                    ' The meal types come from the demo school's SIGE.
+                    Dim tipo = Procura(Of WF.ComboBox)(f, "cmbTipoRefeicaoSige")
+                    tipos.AddRange(tipo.Items.Cast(Of Object)().Select(Function(i) tipo.GetItemText(i)))
                     For Each nome In {"cmbTipoRefeicaoSige", "cmbNivelEnsino", "CmbProdutos"}
                         Dim cb = Procura(Of WF.ComboBox)(f, nome)
                         If cb.SelectedIndex < 0 Then cb.SelectedIndex = 0
@@ -312,13 +279,11 @@ Public Class ConfiguracaoMaisTests
                         {"JListaConfProdutoCiclo", Sub(f) Clica(Procura(Of WF.Button)(f, "btAdicionar"))},
                         {"JEditarProdutoCiclo", edita}},
                     Sub() Clica(Procura(Of WF.Button)(lista, "btProdutoCiclo")))
+            Assert.Equal({"Almoço", "Lanche"}, tipos)
             Assert.True(_textos.Any(Function(t) t.Contains("O valor máximo não é válido")), String.Join(" | ", _textos))
             Assert.Equal(1L, CLng(Escalar("SELECT count(*) FROM confprodutociclo WHERE id > @p0", maximo)))
         Finally
             Escalar("DELETE FROM confprodutociclo WHERE id > @p0", maximo)
-            Escalar("UPDATE acessoservico SET dados = @p0 WHERE id = 1", acesso)
-            Faturacao.Web.ApplicationHelper.SetDadosAcesso()
-            If sige IsNot Nothing Then sige.Stop()
         End Try
     End Sub
 
@@ -530,42 +495,32 @@ Public Class ConfiguracaoMaisTests
     Public Sub J08_ImportaRefeicoesDoSige()
         Dim maxConf = CLng(Escalar("SELECT coalesce(max(id), 0) FROM confprodutociclo"))
         Dim maxLinhas = CLng(Escalar("SELECT coalesce(max(id), 0) FROM linhasagenda"))
-        Dim maxAgendas = CLng(Escalar("SELECT coalesce(max(id), 0) FROM agendas"))
-        Dim sige As Net.Sockets.TcpListener = Nothing
         Try
-            RepoeAcesso(
-                Sub()
-                    ' O SIGE da escola: o Bruno (processo 102, 6.º ano) consumiu 20 almoços (tipo de refeição 1) no mês.
-                    Dim url = SigeLocal(Function(c) "[{""processo"":""102"",""Marcadas"":21,""consumidas"":20,""ComMulta"":false,""IdAgrupamentoRefeicao"":""1""}]", sige)
-                    Escalar("UPDATE acessoservico SET dados = jsonb_set(dados::jsonb, '{SIGE3Url}', to_jsonb(@p0::text))::text WHERE id = 1", url)
-                    Dim idAlmoco = CInt(Escalar("SELECT id FROM artigos WHERE referencia = 'ALMOCO'"))
-                    Call New Global.Faturacao.DBASE.Services.ConfProdutoCicloService().SaveConf(New Global.Faturacao.DBASE.Models.ConfProdutoCiclo(0, 3, idAlmoco, 100, 1, False, 0), "testes")
-                    Dim ag As New Global.Faturacao.DBASE.Services.Agendas.AgendaService()
-                    If ag.GetAgenda(2, 2026) Is Nothing Then ag.SaveAgenda(New Global.Faturacao.DBASE.Models.Agenda.Agenda(0, 2026, 2, "213456788"), "testes")
-                    Dim lista = Separador("TabProdutos").Controls(0)
-                    Janelas("JImportarRefeicoesSIGE",
-                            Sub(f)
-                                Procura(Of WF.ComboBox)(f, "cmbAnoSIGE").SelectedValue = 2026
-                                Procura(Of WF.CheckBox)(f, "chkEntreDatas").Checked = True
-                                Procura(Of WF.MaskedTextBox)(f, "txtDataInicio").Text = "01-12-2026"
-                                Procura(Of WF.MaskedTextBox)(f, "txtDataFim").Text = "01-01-2027"
-                                Clica(Procura(Of WF.Button)(f, "btSincronizar"))
-                                Procura(Of WF.CheckBox)(f, "chkEntreDatas").Checked = False
-                                Procura(Of WF.CheckedListBox)(f, "chkListaMeses").SetItemChecked(9, True)
-                                Clica(Procura(Of WF.Button)(f, "btSincronizar"))
-                                Dim grelha = Procura(Of WF.DataGridView)(f, "DGDados")
-                                grelha.Rows(0).Cells(CInt(Campo(f, "chkSel").Index)).Value = True
-                                Clica(Procura(Of WF.Button)(f, "BtGravar"))
-                            End Sub,
-                            Sub() Clica(Procura(Of WF.Button)(lista, "btSincRefeicoes")))
-                End Sub)
+            ' The demo school's SIGE: in October Bruno (process 102, 6th year) ate 17 of the 22 lunches booked.
+            Dim idAlmoco = CInt(Escalar("SELECT id FROM artigos WHERE referencia = 'ALMOCO'"))
+            Call New Global.Faturacao.DBASE.Services.ConfProdutoCicloService().SaveConf(New Global.Faturacao.DBASE.Models.ConfProdutoCiclo(0, 3, idAlmoco, 100, 1, False, 0), "testes")
+            Dim lista = Separador("TabProdutos").Controls(0)
+            Janelas("JImportarRefeicoesSIGE",
+                    Sub(f)
+                        Procura(Of WF.ComboBox)(f, "cmbAnoSIGE").SelectedValue = 2026
+                        Procura(Of WF.CheckBox)(f, "chkEntreDatas").Checked = True
+                        Procura(Of WF.MaskedTextBox)(f, "txtDataInicio").Text = "01-12-2026"
+                        Procura(Of WF.MaskedTextBox)(f, "txtDataFim").Text = "01-01-2027"
+                        Clica(Procura(Of WF.Button)(f, "btSincronizar"))
+                        Procura(Of WF.CheckBox)(f, "chkEntreDatas").Checked = False
+                        Procura(Of WF.CheckedListBox)(f, "chkListaMeses").SetItemChecked(9, True)
+                        Clica(Procura(Of WF.Button)(f, "btSincronizar"))
+                        For Each linha As WF.DataGridViewRow In Procura(Of WF.DataGridView)(f, "DGDados").Rows
+                            linha.Cells(CInt(Campo(f, "chkSel").Index)).Value = True
+                        Next
+                        Clica(Procura(Of WF.Button)(f, "BtGravar"))
+                    End Sub,
+                    Sub() Clica(Procura(Of WF.Button)(lista, "btSincRefeicoes")))
             Assert.True(_textos.Any(Function(t) t.Contains("O intervalo de datas tem que pertencer ao ano 2026")), String.Join(" | ", _textos))
-            Assert.Equal(70D, CDec(Escalar("SELECT (l.dados::json->>'Valor')::numeric FROM linhasagenda l JOIN agendas a ON a.id = l.idagenda WHERE l.id > @p0 AND a.idaluno = 2 AND l.dados LIKE '%outubro (20 dias)%'", maxLinhas)))
+            Assert.Equal(59.5D, CDec(Escalar("SELECT (l.dados::json->>'Valor')::numeric FROM linhasagenda l JOIN agendas a ON a.id = l.idagenda WHERE l.id > @p0 AND a.idaluno = 2 AND l.dados LIKE '%outubro (17 dias)%'", maxLinhas)))
         Finally
             Escalar("DELETE FROM linhasagenda WHERE id > @p0", maxLinhas)
-            ApagaAgendasNovasConfiguracao(maxAgendas)
             Escalar("DELETE FROM confprodutociclo WHERE id > @p0", maxConf)
-            If sige IsNot Nothing Then sige.Stop()
         End Try
     End Sub
 

@@ -87,3 +87,30 @@ INSERT INTO configmultibanco (classname, ativo, dados) SELECT v.c, false, v.d FR
  ('IFTHENPAYConfigNew', '{"Servicename":"IfThenPay","Classname":"IFTHENPAYConfigNew","JsonModel":"","Ativo":false}'),
  ('EupagoConfig', '{"Servicename":"Eupago","Classname":"EupagoConfig","JsonModel":"","Ativo":false}')) v(c, d)
 WHERE NOT EXISTS (SELECT 1 FROM configmultibanco WHERE classname = v.c);
+
+-- Meal service (SIGE) of the demo school, answered by its stand-in (stubs/ExternalServices/Sige) at sige://localhost/:
+-- meal types, and the meals booked and consumed per student (process number) and day. In the school year's weekdays
+-- every student has lunch (Bruno misses it on Fridays, booked but not consumed) and Carla has a snack on Wednesdays.
+CREATE TABLE IF NOT EXISTS sige_agrupamentos (
+    agrupamento varchar(20),
+    id integer,
+    descricao varchar(100),
+    PRIMARY KEY (agrupamento, id)
+);
+CREATE TABLE IF NOT EXISTS sige_refeicoes (
+    processo varchar(20),
+    data date,
+    id_tipo_refeicao integer,
+    marcada boolean NOT NULL DEFAULT true,
+    consumida boolean NOT NULL DEFAULT true,
+    com_multa boolean NOT NULL DEFAULT false,
+    PRIMARY KEY (processo, data, id_tipo_refeicao)
+);
+INSERT INTO sige_agrupamentos VALUES ('TipoRefeicao', 1, 'Almoço'), ('TipoRefeicao', 2, 'Lanche') ON CONFLICT DO NOTHING;
+INSERT INTO sige_refeicoes (processo, data, id_tipo_refeicao, consumida)
+SELECT a.processo, d::date, a.tipo, NOT (a.processo = '102' AND extract(isodow FROM d) = 5)
+FROM generate_series(date '2026-09-14', date '2027-06-30', interval '1 day') d,
+     (VALUES ('101', 1, 0), ('102', 1, 0), ('103', 1, 0), ('103', 2, 3)) a(processo, tipo, dia)
+WHERE extract(isodow FROM d) <= 5 AND (a.dia = 0 OR extract(isodow FROM d) = a.dia)
+ON CONFLICT DO NOTHING;
+UPDATE acessoservico SET dados = replace(dados, '"SIGE3Url":""', '"SIGE3Url":"sige://localhost/"') WHERE id = 1;
