@@ -28,9 +28,11 @@ Namespace Host
             SessionStateUtility.AddHttpSessionStateToContext(ctx, sessao)
             HttpContext.Current = ctx
             If configuracao IsNot Nothing Then campo.SetValue(Nothing, configuracao)
-            ' The school's web server gives every request the Portuguese culture (dd-MM-yyyy dates, decimal comma).
-            Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(Definicao("Cultura"))
-            Threading.Thread.CurrentThread.CurrentUICulture = Threading.Thread.CurrentThread.CurrentCulture
+            ' The school's web server gives every request (every thread) the Portuguese culture (dd-MM-yyyy dates, decimal comma).
+            System.Globalization.CultureInfo.DefaultThreadCurrentCulture = New System.Globalization.CultureInfo(Definicao("Cultura"))
+            System.Globalization.CultureInfo.DefaultThreadCurrentUICulture = System.Globalization.CultureInfo.DefaultThreadCurrentCulture
+            Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.DefaultThreadCurrentCulture
+            Threading.Thread.CurrentThread.CurrentUICulture = System.Globalization.CultureInfo.DefaultThreadCurrentCulture
             SessionHelper.NIFEscola = Definicao("NIFEscola")
             SessionHelper.PKUtilizador = CInt(Definicao("PKUtilizador"))
             SessionHelper.AnoLetivoInteiro = CInt(Definicao("AnoLetivo"))
