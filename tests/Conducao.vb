@@ -39,7 +39,7 @@ Friend Module Conducao
         Return s
     End Function
 
-    ''' <summary>O texto escrito nas páginas de um PDF (os seus fluxos descomprimidos), para procurar nomes.</summary>
+    ''' <summary>The text written on a PDF's pages (its streams, inflated), to look for names.</summary>
     Friend Function TextoDoPdf(caminho As String) As String
         Dim latin1 = Text.Encoding.GetEncoding(28591)
         Dim sb As New Text.StringBuilder()

@@ -340,7 +340,7 @@ Partial Public Class ContasCorrentesTests
             Dim fa = Fatura(NovoNif(), "Cliente Multibanco", 26D)
             Assert.True(srvMb.GetService().CriaReferencias(New List(Of DocumentosHistorico) From {New DocumentosHistorico With {.Iddoc = fa.IDdoc}}, "testes", Nothing).Success)
             Dim referencia = CStr(Escalar("SELECT referencia FROM ws_referencias_mb WHERE id_doc = @p0", fa.IDdoc))
-            ' O cliente paga num multibanco: o lado do banco escreve o pagamento na tabela da entidade de pagamento.
+            ' The client pays at an ATM: the bank's side writes the payment into the payment entity's table.
             Escalar("INSERT INTO ws_pagamentos_mb (referencia, valor) VALUES (@p0, 26)", referencia)
             Dim mb = SeparadorInovarPagamentos(Of Faturacao.Web.IFTHENPAYoutros)("TabPage1")
             Campo(Of WF.DateTimePicker)(mb, "DpDataCobIni").Value = Date.Today.AddYears(-1)

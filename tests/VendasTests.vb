@@ -181,7 +181,7 @@ Public Class VendasTests
             Sub() Clica(Procura(Of WF.Button)(analise, "btVerLiquidado")))
         Assert.Contains(documentos, Function(d) d.EndsWith("FA A/" & doc.Numero))
         Assert.True(File.Exists(pdf), String.Join(" | ", _textos))
-        ' A folha Excel tem os valores de cada nível, também o recorrente (numa linha de totais gerais).
+        ' The Excel sheet has each level's amounts, the recurrent one too (in a grand-totals row).
         Dim ss As XNamespace = "urn:schemas-microsoft-com:office:spreadsheet"
         Dim linhas = XDocument.Load(xls).Descendants(ss + "Row").Select(Function(r) r.Elements(ss + "Cell").Select(Function(c) c.Value).ToList()).ToList()
         Dim totais = linhas.Single(Function(l) l(1) = "TOTAIS GERAIS")
@@ -614,7 +614,7 @@ Public Class VendasTests
                           WF.Application.DoEvents()
                           Threading.Thread.Sleep(50)
                       Loop
-                      ' A multa não é nota de pagamento: não há documentos para gerar referências.
+                      ' The fine is not a payment note: there are no documents to make references for.
                       Assert.False(Procura(Of WF.Button)(r, "btGerarRefe").Visible)
                   End Sub)
         Finally
@@ -875,7 +875,7 @@ Public Class VendasTests
 
     <Fact>
     Public Sub RelacaoDeDocumentosEnviaPorEmail()
-        ' Cliente como a ficha do cliente (JDadosCliente) o grava: o e-mail fica no contacto do cliente, não na ficha de faturação.
+        ' A client as the client form (JDadosCliente) saves it: the e-mail is in the client's contact, not in the billing record.
         Dim msg As String = ""
         Call New WsFaturacaoClientes(Nothing).GuardarCliente(New DadosCliente With {.CodEntidade = "CLI-EVA", .Nif = "274193655", .NIFFaturacao = "274193655", .Nome = "Eva Lopes"}, msg)
         Call New Faturacao.DBASE.Services.Cliente.ClienteService().SaveClienteContacto("CLI-EVA", "eva.lopes@example.org", "testes")
