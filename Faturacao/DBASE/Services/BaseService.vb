@@ -59,6 +59,8 @@ Namespace DBASE
 
         ''' <summary>Consulta; pares = "nome", valor, "nome2", valor2, ...</summary>
         Public Function Q(cnn As String, sql As String, ParamArray pares() As Object) As DataTable
+            ' A service built before its caller knew the connection (cnn still "") reads it now.
+            If String.IsNullOrEmpty(cnn) Then cnn = CnnStr()
             Dim lista = Parametros(pares)
             If lista.Count = 0 Then Return MilaLia.Core.SQL.Q(cnn, sql, MilaLia.Core.SQL.EmptyParam)
             Dim ps = lista.Select(Function(kv) MilaLia.Core.SQL.Parameter(kv.Key, kv.Value)).ToArray()
@@ -67,6 +69,7 @@ Namespace DBASE
 
         ''' <summary>Execução sem resultado; pares = "nome", valor, ...</summary>
         Public Sub X(cnn As String, sql As String, ParamArray pares() As Object)
+            If String.IsNullOrEmpty(cnn) Then cnn = CnnStr()
             Dim lista = Parametros(pares)
             If lista.Count = 0 Then
                 MilaLia.Core.SQL.X(cnn, sql, MilaLia.Core.SQL.EmptyParam)
