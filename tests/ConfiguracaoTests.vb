@@ -590,8 +590,35 @@ Public Class ConfiguracaoTests
     Public Sub J16_AtualizaPrecosDosPlanos()
         Dim nome = "Plano K " & DateTime.Now.ToString("HHmmssfff")
         Dim ref = "TK" & DateTime.Now.ToString("HHmmssfff")
+        Dim ano = Faturacao.Web.SessionHelper.AnoLetivoInteiro
+        Dim idAgenda = CInt(If(Escalar("SELECT id FROM agendas WHERE idaluno = 1 AND anoletivo = @p0", ano), 0))
+        Dim agenda = Escalar("SELECT dados FROM agendas WHERE id = @p0", idAgenda)
         Try
-            CriaPlanoComLinhas(nome, ref)
+            Dim planos = CriaPlanoComLinhas(nome, ref)
+            ' O lápis de uma linha do plano (JEditarLinhaPlanoV2) dá-lhe 10 % de desconto: 36 em vez de 40.
+            Dim dgPlanos = Procura(Of WF.DataGridView)(planos, "DGPlanos")
+            Dim linhaPlano = dgPlanos.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.Nome = nome)
+            dgPlanos.CurrentCell = linhaPlano.Cells(1)
+            Dim acoes As New Dictionary(Of String, Action(Of WF.Form)) From {
+                {"JLinhasPlano", Sub(f)
+                                     Dim ctl = Procura(Of Faturacao.Web.LinhasPlanoControl)(f)
+                                     Dim dg = Procura(Of WF.DataGridView)(ctl, "DGLinhasPlano")
+                                     dg.CurrentCell = dg.Rows(0).Cells(1)
+                                     ClicaCelula(dg, 0, CInt(Campo(ctl, "dgImgEditar").Index))
+                                 End Sub},
+                {"JEditarLinhaPlanoV2", Sub(f)
+                                            Procura(Of WF.TextBox)(f, "TxtDesconto").Text = 4D.ToString("0.00")
+                                            Procura(Of WF.TextBox)(f, "TxtDescontoPercent").Text = 10D.ToString("0.00")
+                                            ' O primeiro clique só recalcula os valores mostrados; o segundo grava e fecha.
+                                            Clica(Procura(Of WF.Button)(f, "BtGravar"))
+                                            Clica(Procura(Of WF.Button)(f, "BtGravar"))
+                                        End Sub}}
+            Janelas(acoes, Sub() ClicaCelula(dgPlanos, linhaPlano.Index, CInt(Campo(planos, "dgImgLinhas").Index)))
+            Assert.DoesNotContain(_textos, Function(t) t.StartsWith("ERRO"))
+            Dim idPlano = CInt(Escalar("SELECT id FROM planospagamento WHERE nome = @p0", nome))
+            Assert.Equal(76D, CDec(Escalar("SELECT sum((dados::json->>'Valor')::numeric) FROM linhasplano WHERE idplano = @p0", idPlano)))
+            ' O plano está na agenda do aluno 1.
+            Call New Faturacao.DBASE.Services.Agendas.AgendaService().AplicarPlano(idPlano, 1, ano, Date.Today, "", False, False, Faturacao.Web.ApplicationHelper.GetCnnStrIdent(), "testes", New Faturacao.API.V1.AcessoAoServico(Faturacao.Web.ApplicationHelper.GetCnnStrIdent()).Get(1))
             ' O produto passa a custar 45 (editado na janela do produto).
             Dim produtos = Separador("TabProdutos").Controls(0)
             Dim dgProdutos = Procura(Of WF.DataGridView)(produtos, "DGProdutos")
@@ -606,13 +633,19 @@ Public Class ConfiguracaoTests
             Dim lista = Separador("TabPlanos").Controls(0)
             Dim grelha = Procura(Of WF.DataGridView)(lista, "DGPlanos")
             grelha.CurrentCell = grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.Nome = nome).Cells(1)
-            Janelas("JEscolherPlanoAplicarPrecos", Sub(f) Clica(Procura(Of WF.Button)(f, "BtGravar")),
+            Janelas("JEscolherPlanoAplicarPrecos",
+                    Sub(f)
+                        Procura(Of WF.CheckBox)(f, "chkAplicarNasAgendas").Checked = True
+                        Clica(Procura(Of WF.Button)(f, "BtGravar"))
+                    End Sub,
                     Sub() Clica(Procura(Of WF.Button)(lista, "btAtualizarPrecos")))
             Assert.Contains(_textos, Function(t) t.Contains("todos os preços serão atualizados"))
-            Dim idPlano = CInt(Escalar("SELECT id FROM planospagamento WHERE nome = @p0", nome))
-            Assert.Equal(90D, CDec(Escalar("SELECT sum((dados::json->>'Valor')::numeric) FROM linhasplano WHERE idplano = @p0", idPlano)))
+            ' 45 e 45 menos 10 %, no plano e na agenda.
+            Assert.Equal(85.5D, CDec(Escalar("SELECT sum((dados::json->>'Valor')::numeric) FROM linhasplano WHERE idplano = @p0", idPlano)))
+            Assert.Equal(85.5D, CDec(Escalar("SELECT sum((l.dados::json->>'Valor')::numeric) FROM linhasagenda l JOIN agendas a ON a.id = l.idagenda WHERE a.idaluno = 1 AND a.anoletivo = @p1 AND l.idplano = @p0", idPlano, ano)))
         Finally
             ApagaPlanoComLinhas(nome, ref)
+            If agenda IsNot Nothing Then Escalar("UPDATE agendas SET dados = @p0 WHERE id = @p1", agenda, idAgenda)
         End Try
     End Sub
 

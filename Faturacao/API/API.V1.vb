@@ -308,7 +308,7 @@ Namespace API
                     For Each l In plano.LinhasPlano
                         If Not artigos.ContainsKey(l.IdProduto) Then Continue For
                         Dim a = artigos(l.IdProduto)
-                        l.Valor = a.Preco
+                        l.Valor = Math.Round(a.Preco * (1 - l.Desconto / 100), 2)
                         l.PrSD = a.Preco
                         l.Iva = a.Iva
                     Next

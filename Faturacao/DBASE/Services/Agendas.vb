@@ -544,7 +544,8 @@ Namespace DBASE.Services.Agendas
                     l.TxDescontoNC = lp.TxDescontoNC
                     l.ValorNC = lp.ValorNC * parte.Value
                     Dim taxa As Double = 0
-                    taxas.TryGetValue(idProduto, taxa)
+                    ' without a rate of the agenda's discount table the line keeps the plan line's discount
+                    If Not taxas.TryGetValue(idProduto, taxa) Then taxa = lp.Desconto
                     AplicaDesconto(l, taxa)
                     l.CreatedBy = utilizador
                     SaveLinhaAgenda(l, utilizador)
