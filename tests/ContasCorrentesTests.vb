@@ -244,6 +244,9 @@ Partial Public Class ContasCorrentesTests
     Public Sub RegularizaPendentesDoClienteComRecibo()
         Dim nif = NovoNif()
         Dim fa = Fatura(nif, "Cliente CC recibo", 80D)
+        ' Registada como as vendas avulsas (Vendas (Outros)): documento de venda sem agenda.
+        Call New Faturacao.DBASE.Services.Documentos.DocumentosVendaService().SaveDocumento(
+            New Faturacao.DBASE.Models.Documentos.DocumentoDeVenda With {.ExternalIDdoc = fa.IDdoc, .TipoDoc = fa.TipoDocumento, .Serie = fa.Serie, .Numero = fa.Numero.ToString()}, "testes")
         Dim op = EscolheCliente(nif)
         Dim g = Campo(Of WF.DataGridView)(op, "DGPendentes")
         Assert.Equal(1, g.Rows.Count)

@@ -212,9 +212,9 @@ Namespace DBASE.Services.Documentos
             Return Bd.Ler(Of DocumentoDeVenda)(CnnStr, "documentosvenda", "id = ANY(@ids)", "ids", ids.ToArray())
         End Function
 
-        ''' <summary>Todos os documentos guardados.</summary>
+        ''' <summary>All stored documents of agendas (a one-off sale has none).</summary>
         Public Function GetDocumentosAgenda() As List(Of DocumentoDeVenda)
-            Return Bd.Ler(Of DocumentoDeVenda)(CnnStr, "documentosvenda", "")
+            Return Bd.Ler(Of DocumentoDeVenda)(CnnStr, "documentosvenda", "idagenda <> 0")
         End Function
 
         ''' <summary>Os documentos da agenda.</summary>
