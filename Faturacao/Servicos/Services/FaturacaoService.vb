@@ -351,9 +351,12 @@ Namespace Services
         Private Const SqlLinhas As String = "SELECT l.*, d.tipo_doc, d.serie, d.numero, d.cod_entidade, d.nif FROM ws_linhas_documento l " &
                                             "JOIN ws_documentos d ON d.id_doc = l.id_doc "
 
-        ''' <summary>Linhas dos documentos com data entre as datas indicadas, por id do documento.</summary>
+        ''' <summary>Pending current-account documents (those of documentospendentescc, such as imported pendings): their lines are the pending lines.</summary>
+        Private Const PendenteCC As String = "(d.valor_pendente > 0 AND NOT d.anulado AND d.id_doc IN (SELECT iddoc FROM documentospendentescc WHERE NOT anulado))"
+
+        ''' <summary>Lines of the documents dated between the two dates, by document id, but for the pending current-account ones (GetDcIdDocLinhasPendendentes).</summary>
         Public Function GetDcIdDocLinhasDocumento(DataInicio As Date, DataFim As Date, CnnStr As String) As Dictionary(Of String, List(Of LinhaPendentes))
-            Return AgrupaLinhas(BaseDados.Q(CnnStr, SqlLinhas & "WHERE d.data_doc BETWEEN @p0 AND @p1 ORDER BY l.id_doc, l.num_linha", DataInicio.Date, DataFim.Date))
+            Return AgrupaLinhas(BaseDados.Q(CnnStr, SqlLinhas & "WHERE d.data_doc BETWEEN @p0 AND @p1 AND NOT " & PendenteCC & " ORDER BY l.id_doc, l.num_linha", DataInicio.Date, DataFim.Date))
         End Function
 
         ''' <summary>Linhas dos documentos indicados, por id do documento.</summary>
@@ -363,9 +366,9 @@ Namespace Services
             Return AgrupaLinhas(BaseDados.Q(CnnPorDefeito(), SqlLinhas & "WHERE d.id_doc = ANY(@p0) ORDER BY l.id_doc, l.num_linha", ids))
         End Function
 
-        ''' <summary>Linhas dos documentos com valor pendente, por id do documento.</summary>
+        ''' <summary>Lines of the pending current-account documents, of any date, by document id.</summary>
         Public Function GetDcIdDocLinhasPendendentes(CnnStr As String) As Dictionary(Of String, List(Of LinhaPendentes))
-            Return AgrupaLinhas(BaseDados.Q(CnnStr, SqlLinhas & "WHERE d.valor_pendente > 0 AND NOT d.anulado ORDER BY l.id_doc, l.num_linha"))
+            Return AgrupaLinhas(BaseDados.Q(CnnStr, SqlLinhas & "WHERE " & PendenteCC & " ORDER BY l.id_doc, l.num_linha"))
         End Function
 
         ''' <summary>Descrição das linhas (separadas por mudança de linha) de cada documento pendente do cliente (NIF ou código).</summary>
