@@ -244,6 +244,11 @@ Namespace DBASE.Services.Agendas
             If linha Is Nothing Then Exit Sub
             If linha.ID = 0 AndAlso linha.CreatedBy Is Nothing Then linha.CreatedBy = utilizador
             If String.IsNullOrEmpty(linha.LinhaGuid) Then linha.LinhaGuid = ""
+            ' A line with a credit note holds the amount that credit note gives it.
+            If Not String.IsNullOrEmpty(linha.IdDocNC) AndAlso linha.ID > 0 Then
+                Dim v = Bd.Escalar(CnnStr, "SELECT SUM(total_linha) FROM ws_linhas_documento WHERE id_doc = @nc AND ref_linha_agenda = @id", "nc", linha.IdDocNC, "id", linha.ID)
+                If v IsNot Nothing Then linha.ValorNC = CDbl(v)
+            End If
             Bd.Gravar(CnnStr, "linhasagenda", linha,
                       "idagenda", CInt(Val(linha.AgendaID)), "idplano", linha.IdPlano, "idproduto", If(CStr(linha.IdProduto), ""),
                       "idresponsavel", linha.IdResponsavel, "iddoc", If(linha.IDdoc, ""), "iddocnc", If(linha.IdDocNC, ""), "iddocnd", If(linha.IdDocND, ""),
