@@ -158,17 +158,20 @@ Partial Public Class ContasCorrentesTests
         Separador(Procura(Of WF.TabControl)(_menu, "TabControl2"), "TabImportarPendentes")
         Dim ip = Procura(Of Faturacao.Web.ImportarPendentes)(_menu)
         Dim fich = Xlsx("Pendentes.xlsx", {New String() {"Processo", "Nome", "NIF", "IVA", "Valor", "Descrição", "Tipo"},
-                                         New String() {proc, "Aluno importado", "", "0", "18,50", "Saldo anterior", "D"}})
+                                         New String() {proc, "Aluno importado", "", "0", "18,50", "Saldo anterior", "D"},
+                                         New String() {proc, "Aluno importado", "", "0", "11,00", "Crédito " & proc, "C"}})
         Dim dlg = Campo(Of Gizmox.WebGUI.Forms.OpenFileDialog)(ip, "OpenFileDialog1")
         dlg.FileName = fich
         Dim env = GetType(Gizmox.WebGUI.Forms.OpenFileDialog.FicheiroEnviado).GetConstructors(BindingFlags.Instance Or BindingFlags.NonPublic)(0).Invoke(New Object() {fich})
         GetType(Gizmox.WebGUI.Forms.OpenFileDialog).GetField("_File", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(dlg, env)
         Avisos(Sub() ip.GetType().GetMethod("OpenFileDialog1_FileOk", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ip, New Object() {dlg, New ComponentModel.CancelEventArgs()}))
-        Assert.Equal(1, Campo(Of WF.DataGridView)(ip, "DGPendentes").Rows.Count)
+        Assert.Equal(2, Campo(Of WF.DataGridView)(ip, "DGPendentes").Rows.Count)
         Campo(Of WF.CheckBox)(ip, "ChkSelTodos").Checked = True
         Sim(Sub() Clica(Campo(Of WF.Control)(ip, "BtGravar")))
         Assert.True(CLng(Escalar("SELECT count(*) FROM ws_documentos WHERE tipo_doc = 'NL'")) = antes + 1, String.Join(" | ", _textos))
-        Assert.Contains(_textos, Function(x) x.Contains("Foram criados (1) documentos com sucesso"))
+        Assert.Contains(_textos, Function(x) x.Contains("Foram criados (2) documentos com sucesso"))
+        ' O crédito importado fica pendente na conta corrente, como o débito.
+        Assert.Equal(11D, CDec(Escalar("SELECT d.valor_pendente FROM ws_documentos d JOIN ws_linhas_documento l ON l.id_doc = d.id_doc WHERE d.natureza = 'C' AND l.descricao = @p0 ORDER BY d.data_gravacao DESC LIMIT 1", "Crédito " & proc)))
     End Sub
 
     ''' <summary>Consultas: carrega no ícone de impressão do mapa do tipo dado; a janela T que se abre é passada a acao.</summary>

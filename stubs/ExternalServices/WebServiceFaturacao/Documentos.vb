@@ -204,7 +204,9 @@ Namespace ExternalServices.WebServiceFaturacao.Documentos
             End If
             Dim novo = MotorFaturacao.Emite(doc, "", msg)
             If novo Is Nothing Then Throw New ApplicationException(msg)
-            Return novo
+            ' A pending credit (an imported NC, say) stays open in the current account, as a pending debit does.
+            BdX("UPDATE ws_documentos SET valor_pendente = total_documento WHERE id_doc = @id AND natureza = 'C'", Par("id", novo.IDdoc))
+            Return MotorFaturacao.Le(novo.IDdoc)
         End Function
 
         ''' <summary>Documento de tesouraria (adiantamento recebido): fica a crédito do cliente.</summary>
