@@ -945,8 +945,9 @@ Public Class VendasTests
             mae = New Responsavel With {.IdAluno = 3, .NomeResponsavel = "Mãe da Carla", .Nif = "123456789", .Parentesco = "Mãe", .ContribuicaoPerc = 100}
             api.Save(mae, "testes")
         End If
-        ag.SaveLinhaAgenda(New Faturacao.DBASE.Models.Agenda.LinhaAgenda With {.AgendaID = agenda.ID, .IdResponsavel = mae.Id, .Descricao = desc, .NomeProd = desc, .Referencia = "PROP", .Valor = 120, .PrecoUnitario = 120, .Quantidade = 1,
-                                                                              .DataFaturacaoEsperada = Date.Today, .DataAplicavel = Date.Today}, "testes")
+        ' 2 x 50,00 menos 10 %, mais 23 % de IVA: 110,70.
+        ag.SaveLinhaAgenda(New Faturacao.DBASE.Models.Agenda.LinhaAgenda With {.AgendaID = agenda.ID, .IdResponsavel = mae.Id, .Descricao = desc, .NomeProd = desc, .Referencia = "PROP", .Valor = 110.7, .PrecoUnitario = 55.35, .Quantidade = 2,
+                                                                              .Desconto = 10, .Iva = 23, .DataFaturacaoEsperada = Date.Today, .DataAplicavel = Date.Today}, "testes")
         ' O menu é aberto depois de registado o responsável.
         Dim janela = CType(Host.Programa.AbreEntrada(New String() {"FormVendas"}), WF.Form)
         janela.Show()
@@ -961,8 +962,11 @@ Public Class VendasTests
         Dim resultados As New List(Of String)
         Ao(Of Faturacao.Web.JResultadosFaturacao)(Sub(r) resultados.AddRange(Procura(Of WF.DataGridView)(r, "DGResultados").Rows.Cast(Of WF.DataGridViewRow)().Select(Function(x) CStr(x.Cells("dgtMensagem").Value))))
         Ao(Of Faturacao.Web.MyYesOrNoMessageBox)(Sub(m) Clica(Procura(Of WF.Button)(m, "btnSim")))
+        Dim aProcessar As Decimal = 0
         Janelas(Of Faturacao.Web.JDadosFaturar)(
             Sub(j)
+                ' "DOCUMENTOS A PROCESSAR" mostra o valor que vai ser emitido.
+                aProcessar = Decimal.Parse(CStr(Procura(Of WF.DataGridView)(j, "DGResultados").Rows(0).Cells(4).Value).Split(" "c)(0))
                 Dim series = Procura(Of WF.ComboBox)(j, "cmbSerie")
                 j.Activate()
                 series.Focus()
@@ -973,6 +977,8 @@ Public Class VendasTests
         Assert.True(resultados.Count > 0, String.Join(" | ", _textos))
         Dim gravada = ag.GetDicIdAgendaLinhasAgenda(New List(Of Integer) From {agenda.ID})(agenda.ID).First(Function(l) l.Descricao = desc)
         Assert.False(String.IsNullOrEmpty(gravada.IDdoc), String.Join(" | ", resultados.Concat(_textos)))
+        Assert.Equal(110.7D, aProcessar)
+        Assert.Equal(110.7D, CDec(Valor("SELECT total_documento FROM ws_documentos WHERE id_doc = @p", gravada.IDdoc)))
 
         ' Botão "Notas de crédito": nota de crédito de 20 sobre a linha já faturada.
         Procura(Of WF.RadioButton)(proc, "RdProcSim").Checked = True

@@ -122,8 +122,9 @@ Namespace Services
             If (referencia Is Nothing OrElse referencia.ToString() = "") AndAlso prod IsNot Nothing Then referencia = LeTexto(prod, "Referencia")
             l.Referencia = referencia
             Atribui(l, "Quantidade", qtd)
-            Atribui(l, "Valor", Math.Round(unitario, 4))
-            Atribui(l, "PrSD", linha.PrSD)
+            ' Valor is the line's value as issued (what JDadosFaturar sums); PrSD is the unit price it is issued at.
+            Atribui(l, "Valor", linha.Valor)
+            Atribui(l, "PrSD", Math.Round(unitario, 4))
             l.Desconto = desconto
             Atribui(l, "Iva", taxa)
             l.TaxaIva = taxa

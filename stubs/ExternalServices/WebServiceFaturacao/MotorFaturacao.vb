@@ -137,7 +137,8 @@ Namespace ExternalServices.WebServiceFaturacao
             Dim c As New LinhaCalculada
             c.Artigo = If(IsNothing(l.Referencia), "", l.Referencia.ToString())
             c.Descricao = If(l.Descricao, "")
-            c.Preco = CDec(l.Valor)
+            ' PrSD, where given, is the unit price (Valor then being the line's value); otherwise Valor is the price.
+            c.Preco = CDec(If(l.PrSD <> 0, l.PrSD, l.Valor))
             c.Quantidade = CDec(l.Quantidade)
             If c.Quantidade = 0 AndAlso c.Preco <> 0 Then c.Quantidade = 1
             c.Desconto = CDec(l.Desconto)
