@@ -376,6 +376,9 @@ Public Class VendasTests
                 Dim g = Procura(Of WF.DataGridView)(j, "DGDocumentos")
                 Dim linha = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) Campo(Of Object)(r.Tag, "Documento").IdDoc = doc.IDdoc)
                 Clica(Procura(Of WF.Button)(j, "BtExportarDados"))
+                ' A fatura por pagar tem a sua linha uma só vez no Excel.
+                Dim nomeDoc = ">" & CStr(Campo(Of Object)(linha.Tag, "Documento").Documento) & "<"
+                Assert.Equal(1, File.ReadAllText(xls).Split({"<Row>"}, StringSplitOptions.None).Count(Function(r) r.Contains(nomeDoc) AndAlso r.Contains(">Propina<")))
                 linha.Cells("dgChkSelDoc").Value = True
                 Clica(Procura(Of WF.Button)(j, "BtImprimirTodas"))
                 ' Cancel the document chosen in the grid.
@@ -930,8 +933,9 @@ Public Class VendasTests
             mae = New Responsavel With {.IdAluno = 3, .NomeResponsavel = "Mãe da Carla", .Nif = "123456789", .Parentesco = "Mãe", .ContribuicaoPerc = 100}
             api.Save(mae, "testes")
         End If
-        ag.SaveLinhaAgenda(New Faturacao.DBASE.Models.Agenda.LinhaAgenda With {.AgendaID = agenda.ID, .IdResponsavel = mae.Id, .Descricao = desc, .NomeProd = desc, .Referencia = "PROP", .Valor = 120, .PrecoUnitario = 120, .Quantidade = 1,
-                                                                              .DataFaturacaoEsperada = Date.Today, .DataAplicavel = Date.Today}, "testes")
+        ' 2 x 50,00 less 10 %, plus 23 % VAT: 110,70.
+        ag.SaveLinhaAgenda(New Faturacao.DBASE.Models.Agenda.LinhaAgenda With {.AgendaID = agenda.ID, .IdResponsavel = mae.Id, .Descricao = desc, .NomeProd = desc, .Referencia = "PROP", .Valor = 110.7, .PrecoUnitario = 55.35, .Quantidade = 2,
+                                                                              .Desconto = 10, .Iva = 23, .DataFaturacaoEsperada = Date.Today, .DataAplicavel = Date.Today}, "testes")
         ' The menu is opened after the guardian is registered.
         Dim janela = CType(Host.Programa.AbreEntrada(New String() {"FormVendas"}), WF.Form)
         janela.Show()
@@ -946,8 +950,11 @@ Public Class VendasTests
         Dim resultados As New List(Of String)
         Ao(Of Faturacao.Web.JResultadosFaturacao)(Sub(r) resultados.AddRange(Procura(Of WF.DataGridView)(r, "DGResultados").Rows.Cast(Of WF.DataGridViewRow)().Select(Function(x) CStr(x.Cells("dgtMensagem").Value))))
         Ao(Of Faturacao.Web.MyYesOrNoMessageBox)(Sub(m) Clica(Procura(Of WF.Button)(m, "btnSim")))
+        Dim aProcessar As Decimal = 0
         Janelas(Of Faturacao.Web.JDadosFaturar)(
             Sub(j)
+                ' "DOCUMENTOS A PROCESSAR" mostra o valor que vai ser emitido.
+                aProcessar = Decimal.Parse(CStr(Procura(Of WF.DataGridView)(j, "DGResultados").Rows(0).Cells(4).Value).Split(" "c)(0))
                 Dim series = Procura(Of WF.ComboBox)(j, "cmbSerie")
                 j.Activate()
                 series.Focus()
@@ -958,6 +965,8 @@ Public Class VendasTests
         Assert.True(resultados.Count > 0, String.Join(" | ", _textos))
         Dim gravada = ag.GetDicIdAgendaLinhasAgenda(New List(Of Integer) From {agenda.ID})(agenda.ID).First(Function(l) l.Descricao = desc)
         Assert.False(String.IsNullOrEmpty(gravada.IDdoc), String.Join(" | ", resultados.Concat(_textos)))
+        Assert.Equal(110.7D, aProcessar)
+        Assert.Equal(110.7D, CDec(Valor("SELECT total_documento FROM ws_documentos WHERE id_doc = @p", gravada.IDdoc)))
 
         ' "Notas de crédito" button: a credit note of 20 on the already invoiced line.
         Procura(Of WF.RadioButton)(proc, "RdProcSim").Checked = True
