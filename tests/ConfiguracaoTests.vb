@@ -668,7 +668,7 @@ Public Class ConfiguracaoTests
                     End Sub,
                     Sub() Clica(Procura(Of WF.Button)(lista, "btAtualizarPrecos")))
             Assert.Contains(_textos, Function(t) t.Contains("todos os preços serão atualizados"))
-            ' 45 e 45 menos 10 %, no plano e na agenda.
+            ' 45 and 45 less 10 %, in the plan and in the agenda.
             Assert.Equal(85.5D, CDec(Escalar("SELECT sum((dados::json->>'Valor')::numeric) FROM linhasplano WHERE idplano = @p0", idPlano)))
             Assert.Equal(85.5D, CDec(Escalar("SELECT sum((l.dados::json->>'Valor')::numeric) FROM linhasagenda l JOIN agendas a ON a.id = l.idagenda WHERE a.idaluno = 1 AND a.anoletivo = @p1 AND l.idplano = @p0", idPlano, ano)))
         Finally

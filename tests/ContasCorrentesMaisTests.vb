@@ -170,7 +170,7 @@ Partial Public Class ContasCorrentesTests
         Sim(Sub() Clica(Campo(Of WF.Control)(ip, "BtGravar")))
         Assert.True(CLng(Escalar("SELECT count(*) FROM ws_documentos WHERE tipo_doc = 'NL'")) = antes + 1, String.Join(" | ", _textos))
         Assert.Contains(_textos, Function(x) x.Contains("Foram criados (2) documentos com sucesso"))
-        ' O crédito importado fica pendente na conta corrente, como o débito.
+        ' The imported credit stays pending in the current account, as the debit does.
         Assert.Equal(11D, CDec(Escalar("SELECT d.valor_pendente FROM ws_documentos d JOIN ws_linhas_documento l ON l.id_doc = d.id_doc WHERE d.natureza = 'C' AND l.descricao = @p0 ORDER BY d.data_gravacao DESC LIMIT 1", "Crédito " & proc)))
     End Sub
 

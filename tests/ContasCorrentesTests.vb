@@ -334,7 +334,7 @@ Partial Public Class ContasCorrentesTests
     Public Sub RegularizaPendentesDoClienteComRecibo()
         Dim nif = NovoNif()
         Dim fa = Fatura(nif, "Cliente CC recibo", 80D)
-        ' Registada como as vendas avulsas (Vendas (Outros)): documento de venda sem agenda.
+        ' Stored as one-off sales are (Vendas (Outros)): a sales document with no agenda.
         Call New Faturacao.DBASE.Services.Documentos.DocumentosVendaService().SaveDocumento(
             New Faturacao.DBASE.Models.Documentos.DocumentoDeVenda With {.ExternalIDdoc = fa.IDdoc, .TipoDoc = fa.TipoDocumento, .Serie = fa.Serie, .Numero = fa.Numero.ToString()}, "testes")
         Dim op = EscolheCliente(nif)

@@ -327,7 +327,7 @@ Partial Public Class FaturacaoAlunoTests
             Assert.False(String.IsNullOrEmpty(ln.IdDocNC), String.Join(" / ", resp.Registo))
             Assert.Equal(10.0, CDbl(MilaLia.Core.SQL.Q(Cnn, "SELECT total_documento FROM ws_documentos WHERE id_doc = @id AND tipo_doc = 'NC'",
                                                        MilaLia.Core.SQL.Parameter("id", ln.IdDocNC)).Rows(0)(0)))
-            ' a linha fica com o valor creditado, que o grupo da nota de crédito na agenda soma
+            ' the line holds the credited amount, which the agenda's credit-note group adds up
             Assert.Equal(10.0, ln.ValorNC)
             Dim grupo = CType(Ctl(CType(lg, WF.Control), "LVAgenda"), WF.ListView).Items.Cast(Of WF.ListViewItem)().
                 First(Function(it) CType(it.Tag, Faturacao.DBASE.Services.Agendas.LinhaAgendaAgrupada).SaoNotasDeCredito AndAlso

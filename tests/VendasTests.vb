@@ -376,7 +376,7 @@ Public Class VendasTests
                 Dim g = Procura(Of WF.DataGridView)(j, "DGDocumentos")
                 Dim linha = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) Campo(Of Object)(r.Tag, "Documento").IdDoc = doc.IDdoc)
                 Clica(Procura(Of WF.Button)(j, "BtExportarDados"))
-                ' A fatura por pagar tem a sua linha uma só vez no Excel.
+                ' The unpaid invoice has its line once in the Excel file.
                 Dim nomeDoc = ">" & CStr(Campo(Of Object)(linha.Tag, "Documento").Documento) & "<"
                 Assert.Equal(1, File.ReadAllText(xls).Split({"<Row>"}, StringSplitOptions.None).Count(Function(r) r.Contains(nomeDoc) AndAlso r.Contains(">Propina<")))
                 linha.Cells("dgChkSelDoc").Value = True
