@@ -4,6 +4,13 @@ Imports WF = System.Windows.Forms
 
 Friend Module Conducao
 
+    ''' <summary>Raises an event of the control through its On... method (as the user's click would).</summary>
+    Friend Sub Dispara(c As Object, metodo As String, e As EventArgs)
+        Dim m = c.GetType().GetMethods(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).
+            First(Function(x) x.Name = metodo AndAlso x.GetParameters().Length = 1 AndAlso x.GetParameters()(0).ParameterType.IsAssignableFrom(e.GetType()))
+        m.Invoke(c, New Object() {e})
+    End Sub
+
     ''' <summary>First control of type T (with the given name, if any) inside raiz.</summary>
     Friend Function Procura(Of T As WF.Control)(raiz As WF.Control, Optional nome As String = Nothing) As T
         For Each c As WF.Control In raiz.Controls

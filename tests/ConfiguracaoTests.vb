@@ -636,8 +636,8 @@ Public Class ConfiguracaoTests
                                      ClicaCelula(dg, 0, CInt(Campo(ctl, "dgImgEditar").Index))
                                  End Sub},
                 {"JEditarLinhaPlanoV2", Sub(f)
-                                            Procura(Of WF.TextBox)(f, "TxtDesconto").Text = 4D.ToString("0.00")
-                                            Procura(Of WF.TextBox)(f, "TxtDescontoPercent").Text = 10D.ToString("0.00")
+                                            Procura(Of WF.TextBox)(f, "TxtDesconto").Text = "10"
+                                            Dispara(Procura(Of WF.TextBox)(f, "TxtDesconto"), "OnLostFocus", EventArgs.Empty)
                                             ' One click saves and closes.
                                             Clica(Procura(Of WF.Button)(f, "BtGravar"))
                                         End Sub}}

@@ -86,13 +86,6 @@ Partial Public Class FaturacaoAlunoTests
         CType(b, WF.Button).PerformClick()
     End Sub
 
-    ''' <summary>Raises an event of the control through its On... method (as the user's click would).</summary>
-    Private Shared Sub Dispara(c As Object, metodo As String, e As EventArgs)
-        Dim m = c.GetType().GetMethods(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).
-            First(Function(x) x.Name = metodo AndAlso x.GetParameters().Length = 1 AndAlso x.GetParameters()(0).ParameterType.IsAssignableFrom(e.GetType()))
-        m.Invoke(c, New Object() {e})
-    End Sub
-
     Private Shared Sub ClicaIcone(grelha As Object, linha As Integer, coluna As String)
         Dim g = CType(grelha, WF.DataGridView)
         Dim ci = g.Columns(coluna).Index
