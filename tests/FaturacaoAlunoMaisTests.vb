@@ -252,6 +252,14 @@ Partial Public Class FaturacaoAlunoTests
         Espera()
     End Sub
 
+    ''' <summary>Opens student 3's Faturação tab, adds a line with this description and invoices it (FA); returns the tab's LAgenda.</summary>
+    Private Shared Function LinhaFaturada(resp As Respondedor, descr As String) As Object
+        Dim lg = Ctl(AbreSeparador(AbreMenu(idAluno:=3), 1), "LAgenda1")
+        CriaLinha(resp, lg, descr)
+        FaturaLinhasLAgenda(resp, lg)
+        Return lg
+    End Function
+
     ' C6: in the agenda's invoicing results, the line's printer (JOcoesImpressao) downloads the PDF and e-mails it,
     ' and "I" (JOcoesVia) joins the ticked documents into one PDF.
     <Fact>
@@ -316,9 +324,7 @@ Partial Public Class FaturacaoAlunoTests
     Public Sub C9_EmiteNotaDeCreditoDeValorFixo()
         Dim descr = "Prolongamento " & Guid.NewGuid().ToString("N").Substring(0, 6)
         Using resp As New Respondedor()
-            Dim lg = Ctl(AbreSeparador(AbreMenu(idAluno:=3), 1), "LAgenda1")
-            CriaLinha(resp, lg, descr)
-            FaturaLinhasLAgenda(resp, lg)
+            Dim lg = LinhaFaturada(resp, descr)
             NotaCreditoDeValorLAgenda(resp, lg, descr)
             Assert.True(resp.Mostrou("W: Não indicou as linhas que pretende criar notas de crédito"), String.Join(" / ", resp.Registo))
             Assert.True(resp.Mostrou("W: O valor não é válido"), String.Join(" / ", resp.Registo))
@@ -357,9 +363,7 @@ Partial Public Class FaturacaoAlunoTests
         Dim rec As Recibos = Nothing
         Try
             Using resp As New Respondedor()
-                Dim lg = Ctl(AbreSeparador(AbreMenu(idAluno:=3), 1), "LAgenda1")
-                CriaLinha(resp, lg, descr)
-                FaturaLinhasLAgenda(resp, lg)
+                Dim lg = LinhaFaturada(resp, descr)
                 NotaCreditoDeValorLAgenda(resp, lg, descr)
                 Dim ln = LinhasComDescricao(descr, 3).Single()
                 Dim idNc = ln.IdDocNC
@@ -443,9 +447,7 @@ Partial Public Class FaturacaoAlunoTests
                                                 Ctl(f, "txtNomeCli").Text = "Cliente corrigido"
                                                 Clica(Ctl(f, "BtGravar"))
                                             End Sub
-            Dim lg = Ctl(AbreSeparador(AbreMenu(idAluno:=3), 1), "LAgenda1")
-            CriaLinha(resp, lg, descr)
-            FaturaLinhasLAgenda(resp, lg)
+            Dim lg = LinhaFaturada(resp, descr)
             Dim idFa = LinhasComDescricao(descr, 3).Single().IDdoc
             Dim lv = CType(Ctl(CType(lg, WF.Control), "LVAgenda"), WF.ListView)
             lv.Items.Cast(Of WF.ListViewItem)().First(Function(it) TypeOf it.Tag Is Faturacao.DBASE.Services.Agendas.LinhaAgendaAgrupada AndAlso
@@ -463,9 +465,7 @@ Partial Public Class FaturacaoAlunoTests
     Public Sub C13_CorrigeOValorDaLinhaPeloTotalDoDocumento()
         Dim descr = "Teatro " & Guid.NewGuid().ToString("N").Substring(0, 6)
         Using resp As New Respondedor()
-            Dim lg = Ctl(AbreSeparador(AbreMenu(idAluno:=3), 1), "LAgenda1")
-            CriaLinha(resp, lg, descr)
-            FaturaLinhasLAgenda(resp, lg)
+            Dim lg = LinhaFaturada(resp, descr)
             ' The invoiced line's amount no longer matches the document's.
             Dim ln = LinhasComDescricao(descr, 3).Single()
             Dim certo = ln.Valor
@@ -502,9 +502,7 @@ Partial Public Class FaturacaoAlunoTests
         IO.File.Delete(fatura)
         Using resp As New Respondedor()
             resp.Acoes("JOcoesImpressao") = Sub(f) Clica(Ctl(f, "BtImprimir"))
-            Dim lg = Ctl(AbreSeparador(AbreMenu(idAluno:=3), 1), "LAgenda1")
-            CriaLinha(resp, lg, descr)
-            FaturaLinhasLAgenda(resp, lg)
+            Dim lg = LinhaFaturada(resp, descr)
             ClicaBotaoDaLinha(lg, descr, 10)
             Assert.True(IO.File.Exists(fatura), String.Join(" / ", resp.Registo))
         End Using
@@ -516,9 +514,7 @@ Partial Public Class FaturacaoAlunoTests
     Public Sub C8_CopiaParaANotaDeCreditoALinhaDeUmaFatura()
         Dim descr = "Caderno " & Guid.NewGuid().ToString("N").Substring(0, 6)
         Using resp As New Respondedor()
-            Dim lg = Ctl(AbreSeparador(AbreMenu(idAluno:=3), 1), "LAgenda1")
-            CriaLinha(resp, lg, descr)
-            FaturaLinhasLAgenda(resp, lg)
+            Dim lg = LinhaFaturada(resp, descr)
             Dim idFa = LinhasComDescricao(descr, 3).Single().IDdoc
             Dim nif = CStr(MilaLia.Core.SQL.Q(Cnn, "SELECT nif FROM ws_documentos WHERE id_doc = @id AND tipo_doc = 'FA'", MilaLia.Core.SQL.Parameter("id", idFa)).Rows(0)(0))
             resp.Acoes("JEscolherLinhas") = Sub(f)
