@@ -526,6 +526,23 @@ Public Class ConfiguracaoTests
         Return lista
     End Function
 
+    ''' <summary>Opens the pencil of the plan's first line (JLinhasPlano > JEditarLinhaPlanoV2), where edita works; returns the plan's row.</summary>
+    Private Function EditaPrimeiraLinhaDoPlano(lista As WF.Control, nome As String, edita As Action(Of WF.Form)) As WF.DataGridViewRow
+        Dim grelha = Procura(Of WF.DataGridView)(lista, "DGPlanos")
+        Dim linha = grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.Nome = nome)
+        grelha.CurrentCell = linha.Cells(1)
+        Janelas(New Dictionary(Of String, Action(Of WF.Form)) From {
+            {"JLinhasPlano", Sub(f)
+                                 Dim ctl = Procura(Of Faturacao.Web.LinhasPlanoControl)(f)
+                                 Dim dg = Procura(Of WF.DataGridView)(ctl, "DGLinhasPlano")
+                                 dg.CurrentCell = dg.Rows(0).Cells(1)
+                                 ClicaCelula(dg, 0, CInt(Campo(ctl, "dgImgEditar").Index))
+                             End Sub},
+            {"JEditarLinhaPlanoV2", edita}},
+            Sub() ClicaCelula(grelha, linha.Index, CInt(Campo(lista, "dgImgLinhas").Index)))
+        Return linha
+    End Function
+
     Private Shared Sub ApagaPlanoComLinhas(nome As String, ref As String)
         Dim id = Escalar("SELECT id FROM planospagamento WHERE nome = @p0", nome)
         If id IsNot Nothing Then
@@ -556,23 +573,13 @@ Public Class ConfiguracaoTests
         Dim nome = "Plano E " & DateTime.Now.ToString("HHmmssfff")
         Dim ref = "TE" & DateTime.Now.ToString("HHmmssfff")
         Try
-            Dim lista = CriaPlanoComLinhas(nome, ref)
-            Dim grelha = Procura(Of WF.DataGridView)(lista, "DGPlanos")
-            Dim linha = grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.Nome = nome)
-            Janelas(New Dictionary(Of String, Action(Of WF.Form)) From {
-                {"JLinhasPlano", Sub(f)
-                                     Dim linhas = Procura(Of WF.DataGridView)(f, "DGLinhasPlano")
-                                     linhas.CurrentCell = linhas.Rows(0).Cells(1)
-                                     ClicaCelula(linhas, 0, CInt(Campo(Procura(Of Faturacao.Web.LinhasPlanoControl)(f), "dgImgEditar").Index))
-                                 End Sub},
-                {"JEditarLinhaPlanoV2", Sub(f)
-                                            Procura(Of WF.MaskedTextBox)(f, "TxtDataFaturacao").Text = "01-11-2026"
-                                            Procura(Of WF.MaskedTextBox)(f, "TxtAplicavelAte").Text = "30-11-2026"
-                                            ' The first click only recalculates the shown values; the second saves.
-                                            Clica(Procura(Of WF.Button)(f, "BtGravar"))
-                                            If Not f.IsDisposed AndAlso f.Visible Then Clica(Procura(Of WF.Button)(f, "BtGravar"))
-                                        End Sub}},
-                Sub() ClicaCelula(grelha, linha.Index, CInt(Campo(lista, "dgImgLinhas").Index)))
+            Dim linha = EditaPrimeiraLinhaDoPlano(CriaPlanoComLinhas(nome, ref), nome,
+                                                  Sub(f)
+                                                      Procura(Of WF.MaskedTextBox)(f, "TxtDataFaturacao").Text = "01-11-2026"
+                                                      Procura(Of WF.MaskedTextBox)(f, "TxtAplicavelAte").Text = "30-11-2026"
+                                                      ' One click saves.
+                                                      Clica(Procura(Of WF.Button)(f, "BtGravar"))
+                                                  End Sub)
             Dim plano = New Faturacao.API.V1.PlanosDePagamento(Faturacao.Web.ApplicationHelper.GetCnnStrIdent()).GetPorIds({CInt(linha.Tag.Id)}).Single()
             Assert.True(plano.LinhasPlano.Exists(Function(l) l.DataFaturacaoEsperada.Date = New Date(2026, 11, 1)), String.Join(" | ", _textos))
         Finally
@@ -623,25 +630,14 @@ Public Class ConfiguracaoTests
         Dim idAgenda = CInt(If(Escalar("SELECT id FROM agendas WHERE idaluno = 1 AND anoletivo = @p0", ano), 0))
         Dim agenda = Escalar("SELECT dados FROM agendas WHERE id = @p0", idAgenda)
         Try
-            Dim planos = CriaPlanoComLinhas(nome, ref)
             ' The pencil of a plan line (JEditarLinhaPlanoV2) gives it a 10 % discount: 36 instead of 40.
-            Dim dgPlanos = Procura(Of WF.DataGridView)(planos, "DGPlanos")
-            Dim linhaPlano = dgPlanos.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.Nome = nome)
-            dgPlanos.CurrentCell = linhaPlano.Cells(1)
-            Dim acoes As New Dictionary(Of String, Action(Of WF.Form)) From {
-                {"JLinhasPlano", Sub(f)
-                                     Dim ctl = Procura(Of Faturacao.Web.LinhasPlanoControl)(f)
-                                     Dim dg = Procura(Of WF.DataGridView)(ctl, "DGLinhasPlano")
-                                     dg.CurrentCell = dg.Rows(0).Cells(1)
-                                     ClicaCelula(dg, 0, CInt(Campo(ctl, "dgImgEditar").Index))
-                                 End Sub},
-                {"JEditarLinhaPlanoV2", Sub(f)
-                                            Procura(Of WF.TextBox)(f, "TxtDesconto").Text = "10"
-                                            Dispara(Procura(Of WF.TextBox)(f, "TxtDesconto"), "OnLostFocus", EventArgs.Empty)
-                                            ' One click saves and closes.
-                                            Clica(Procura(Of WF.Button)(f, "BtGravar"))
-                                        End Sub}}
-            Janelas(acoes, Sub() ClicaCelula(dgPlanos, linhaPlano.Index, CInt(Campo(planos, "dgImgLinhas").Index)))
+            EditaPrimeiraLinhaDoPlano(CriaPlanoComLinhas(nome, ref), nome,
+                                      Sub(f)
+                                          Procura(Of WF.TextBox)(f, "TxtDesconto").Text = "10"
+                                          Dispara(Procura(Of WF.TextBox)(f, "TxtDesconto"), "OnLostFocus", EventArgs.Empty)
+                                          ' One click saves and closes.
+                                          Clica(Procura(Of WF.Button)(f, "BtGravar"))
+                                      End Sub)
             Assert.DoesNotContain(_textos, Function(t) t.StartsWith("ERRO"))
             Dim idPlano = CInt(Escalar("SELECT id FROM planospagamento WHERE nome = @p0", nome))
             Assert.Equal(76D, CDec(Escalar("SELECT sum((dados::json->>'Valor')::numeric) FROM linhasplano WHERE idplano = @p0", idPlano)))
