@@ -175,10 +175,19 @@ Partial Public Class ContasCorrentesTests
         Return Procura(Of Faturacao.Web.CobrancasBancarias)(_menu)
     End Function
 
+    ''' <summary>When set, NovaCobranca first ticks "Mostrar documentos 1º envio", so the documents must be listed by it.</summary>
+    Private _primeiroEnvio As Boolean
+
     ''' <summary>Creates the collection (JCriarRemBancariaDocs) of the given documents, as the user does, and returns the collection id.</summary>
     Private Function NovaCobranca(cb As Faturacao.Web.CobrancasBancarias, ParamArray docs() As Documento) As Integer
         Janelas(Of Faturacao.Web.JCriarRemBancariaDocs)(
             Sub(j)
+                If _primeiroEnvio Then
+                    Dim chk = Campo(Of WF.CheckBox)(j, "chkFiltrarFRST")
+                    j.Activate()
+                    chk.Focus()
+                    chk.Checked = True
+                End If
                 Dim g = Campo(Of WF.DataGridView)(j, "DGListaDocumentos")
                 Dim usar = Campo(Of WF.DataGridViewColumn)(j, "dgChkUsar").Index
                 For Each doc In docs
@@ -293,7 +302,7 @@ Partial Public Class ContasCorrentesTests
             resps.Add(r)
             Call New WsFaturacaoClientes(Nothing).GuardarCliente(New DadosCliente With {.Nif = nif, .Nome = r.NomeResponsavel}, "")
             Call New Faturacao.API.V2.MandatosCliente(Cnn).Save(New Mandatos With {.NIF = nif, .NomeCliente = r.NomeResponsavel, .IBAN = ibans(i), .BIC = "CGDIPTPL", .IdAluno = 2, .IdResponsavel = r.Id,
-                                                                                 .AutorizacaoAtiva = True, .TipoCobranca = "FRST", .EstadoEnvio = "Aceite", .DataAssinatura = Date.Today.AddMonths(-1)})
+                                                                                 .AutorizacaoAtiva = True, .TipoCobranca = "RCUR", .EstadoEnvio = "FRST", .DataAssinatura = Date.Today.AddMonths(-1)})
         Next
         Call New Faturacao.DBASE.Services.Agendas.AgendaService().AplicarPlano(plano.Id, 2, ano, Date.Now, CStr(Escalar("SELECT NFiscal FROM I_IdentAluno WHERE PK_IdentAluno = 2")),
                                                                              False, True, Cnn, "testes", New Faturacao.API.V1.AcessoAoServico(Cnn).Get(1))
@@ -333,17 +342,23 @@ Partial Public Class ContasCorrentesTests
     <Fact>
     Public Sub RegularizaPendentesDoClienteComRecibo()
         Dim nif = NovoNif()
-        Dim fa = Fatura(nif, "Cliente CC recibo", 80D)
+        Dim fa = Fatura(nif, "Cliente CC recibo", 50D)
         ' Stored as one-off sales are (Vendas (Outros)): a sales document with no agenda.
         Call New Faturacao.DBASE.Services.Documentos.DocumentosVendaService().SaveDocumento(
             New Faturacao.DBASE.Models.Documentos.DocumentoDeVenda With {.ExternalIDdoc = fa.IDdoc, .TipoDoc = fa.TipoDocumento, .Serie = fa.Serie, .Numero = fa.Numero.ToString()}, "testes")
+        ' A pending credit of the client, as Importar pendentes leaves it, is offered as a negative amount.
+        Dim nc = New WsFaturacaoDocumentosV2(Nothing).CriaPendente(New Documento With {.TipoDocumento = "NC", .DataDoc = Date.Today, .Cliente = fa.Cliente,
+            .LinhasDoc = New List(Of LinhasDocumento) From {New LinhasDocumento With {.Descricao = "Crédito", .Valor = 11D, .Quantidade = 1, .Iva = 0}}}, "")
         Dim op = EscolheCliente(nif)
         Dim g = Campo(Of WF.DataGridView)(op, "DGPendentes")
-        Assert.Equal(1, g.Rows.Count)
+        Assert.Equal(2, g.Rows.Count)
         g.Rows(0).Cells(0).Value = True
+        g.Rows(1).Cells(0).Value = True
         Avisos(Sub() Clica(Campo(Of WF.Control)(op, "BtGravar")))
-        Assert.True(0D = CDec(Escalar("SELECT valor_pendente FROM ws_documentos WHERE id_doc = @p0", fa.IDdoc)), String.Join(" | ", _textos))
-        Assert.Equal(1L, CLng(Escalar("SELECT count(*) FROM ws_documentos WHERE nif = @p0 AND tipo_doc = 'REC'", nif)))
+        For Each id In {fa.IDdoc, nc.IDdoc}
+            Assert.True(0D = CDec(Escalar("SELECT valor_pendente FROM ws_documentos WHERE id_doc = @p0", id)), String.Join(" | ", _textos))
+        Next
+        Assert.Equal(39D, CDec(Escalar("SELECT total_documento FROM ws_documentos WHERE nif = @p0 AND tipo_doc = 'REC'", nif)))
     End Sub
 
     <Fact>
@@ -430,8 +445,12 @@ Partial Public Class ContasCorrentesTests
         Try
             Dim fas = FaturasDDDaAgenda(resps, plano)
             Dim aceite = fas(0), rejeitada = fas(1)
-            ' New collection: each invoice goes into the SEPA file with its reference, its amount, the guardian's IBAN and mandate.
+            ' New collection of the documents of mandates not yet collected ("Mostrar documentos 1º envio"): each invoice goes into
+            ' the SEPA file as a first send (FRST) with its reference, its amount, the guardian's IBAN and mandate.
+            _primeiroEnvio = True
             Dim id = NovaCobranca(DebitoDirecto(), aceite, rejeitada)
+            _primeiroEnvio = False
+            Assert.Equal(2L, CLng(Escalar("SELECT count(*) FROM linhasremessa WHERE idremessa = @p0 AND dados LIKE '%""EstadoCobranca"":""FRST""%'", id)))
             Dim sepa = XDocument.Parse(XmlSepa(id))
             For i = 0 To 1
                 Dim m = New Faturacao.API.V2.MandatosCliente(Cnn).GetNIFAtivo(resps(i).Nif)
@@ -441,8 +460,9 @@ Partial Public Class ContasCorrentesTests
                 Assert.Equal({60D, 40D}(i), Decimal.Parse(valor("InstdAmt"), Globalization.CultureInfo.InvariantCulture))
                 Assert.Equal(m.IBAN, valor("IBAN"))
                 Assert.Equal(m.Id.ToString(), valor("MndtId"))
+                Assert.Equal("FRST", tx.Parent.Descendants().First(Function(e) e.Name.LocalName = "SeqTp").Value)
                 ' The mandate moves on to recurring collections.
-                Assert.Equal("RCUR", m.TipoCobranca)
+                Assert.Equal("RCUR", m.EstadoEnvio)
             Next
             ' Bank return: the first accepted, the second rejected (AM04); only the accepted one is offered for a receipt.
             Dim cb = DebitoDirecto()
@@ -467,6 +487,7 @@ Partial Public Class ContasCorrentesTests
             Dim referencia2 = "FA A/" & rejeitada.Numero
             Assert.Contains("""Referencia"":""" & referencia2 & """", CStr(Escalar("SELECT dados FROM linhasremessa WHERE idremessa = @p0", id2)))
             Assert.Contains("<EndToEndId>" & referencia2 & "</EndToEndId>", XmlSepa(CInt(id2)))
+            Assert.Contains("<SeqTp>RCUR</SeqTp>", XmlSepa(CInt(id2)))
             ' The next return accepts it and the receipt settles the invoice.
             cb = DebitoDirecto()
             ImportaRelatorio(cb, RelatorioBanco(CInt(id2), "ACSC", ""))

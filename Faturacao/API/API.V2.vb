@@ -138,11 +138,11 @@ Namespace API.V2
             Return Bd.Ler(Of Mandatos)(CnnStr, "mandatos", "nif = @nif AND ativo", "nif", If(nif, "")).LastOrDefault()
         End Function
 
-        ''' <summary>After the first collection, mandates go from FRST to RCUR.</summary>
+        ''' <summary>After the first collection, mandates' send state (EstadoEnvio) goes from FRST to RCUR.</summary>
         Public Sub MudaEstadoTipoCobranca(ids As List(Of Integer))
             For Each m In Bd.Ler(Of Mandatos)(CnnStr, "mandatos", "id = ANY(@ids)", "ids", ids.Distinct().ToArray())
-                If m.TipoCobranca <> "RCUR" Then
-                    m.TipoCobranca = "RCUR"
+                If m.EstadoEnvio <> "RCUR" Then
+                    m.EstadoEnvio = "RCUR"
                     Save(m)
                 End If
             Next
@@ -318,7 +318,8 @@ Namespace API.V2
                 l.IBAN = m.IBAN
                 l.SwiftBIC = m.BIC
                 l.TotalDocumento = If(d.ValorPendente > 0, d.ValorPendente, d.TotalDocumento)
-                l.EstadoCobranca = "Pendente"
+                ' The mandate's send state: FRST until its first collection, RCUR after it.
+                l.EstadoCobranca = If(m.EstadoEnvio = "RCUR", "RCUR", "FRST")
                 remessa.LinhasRem.Add(l)
             Next
             Return Save(remessa)

@@ -142,7 +142,8 @@ Namespace Services
                 l.NIF = If(String.IsNullOrEmpty(doc.NifResponsavel), nifCliente, doc.NifResponsavel)
                 l.NomeCliente = If(doc.Cliente Is Nothing, "", doc.Cliente.Nome)
                 l.TotalDocumento = Math.Round(If(doc.ValorPendente > 0 AndAlso doc.ValorPendente < doc.TotalDocumento, doc.ValorPendente, doc.TotalDocumento), 2)
-                l.EstadoCobranca = "Pendente"
+                ' The line carries its mandate's send state: FRST until the mandate's first collection, RCUR after it.
+                l.EstadoCobranca = If(m Is Nothing, "", If(LeTexto(m, "EstadoEnvio") = "RCUR", "RCUR", "FRST"))
                 If m IsNot Nothing Then
                     Atribui(l, "Mandato", IdMandato(m))
                     Atribui(l, "IBAN", LeTexto(m, "IBAN").Replace(" ", "").ToUpper())
@@ -255,12 +256,8 @@ Namespace Services
             Elem(doc, grp, "CtrlSum", Valor(linhas.Sum(Function(l) l.TotalDocumento)))
             Elem(doc, Elem(doc, grp, "InitgPty"), "Nm", nomeCredor)
 
-            Dim grupos = linhas.GroupBy(Function(l)
-                                            Dim m As Object = Nothing
-                                            Dim idm = CStr(l.Mandato)
-                                            If mandatos IsNot Nothing AndAlso idm <> "" AndAlso mandatos.Contains(idm) Then m = mandatos(idm)
-                                            Return If(m IsNot Nothing AndAlso LeTexto(m, "TipoCobranca").ToUpper() = "RCUR", "RCUR", "FRST")
-                                        End Function)
+            ' The sequence type follows each line's send state (its mandate's at the time of the collection).
+            Dim grupos = linhas.GroupBy(Function(l) If(l.EstadoCobranca = "RCUR", "RCUR", "FRST"))
             Dim nBloco = 0
             For Each g In grupos
                 nBloco += 1

@@ -203,7 +203,7 @@ Namespace ExternalServices.WebServiceFaturacao.Clientes
         Public Function GetPendentes(ByRef msg As String, dataInicio As Date, dataFim As Date) As List(Of DocumentosPendentes)
             msg = ""
             Try
-                Return ConsultasDocumentos.Pendentes(Nothing, Nothing, dataInicio, dataFim)
+                Return ConsultasDocumentos.Pendentes(Nothing, Nothing, dataInicio, dataFim, True)
             Catch ex As Exception
                 msg = ex.Message
                 Return New List(Of DocumentosPendentes)
@@ -214,7 +214,7 @@ Namespace ExternalServices.WebServiceFaturacao.Clientes
         Public Function GetPendentesCliente(nif As String, codEntidade As String, ByRef msg As String) As List(Of DocumentosPendentes)
             msg = ""
             Try
-                Dim lst = ConsultasDocumentos.Pendentes(Nothing, Nothing, Nothing, Nothing)
+                Dim lst = ConsultasDocumentos.Pendentes(Nothing, Nothing, Nothing, Nothing, True)
                 Return lst.FindAll(Function(x) (String.IsNullOrEmpty(nif) OrElse x.Nif = nif OrElse x.CodEntidade = nif) AndAlso
                                                (String.IsNullOrEmpty(codEntidade) OrElse x.CodEntidade = codEntidade))
             Catch ex As Exception

@@ -163,10 +163,11 @@ Namespace ExternalServices.WebServiceFaturacao
             Return lst
         End Function
 
-        ''' <summary>Pending documents (with an unsettled amount) of the given entities and period.</summary>
-        Friend Shared Function Pendentes(codEntidade As String, nif As String, dataInicio As Date?, dataFim As Date?) As List(Of DocumentosPendentes)
-            Dim sql = "SELECT d.* FROM ws_documentos d WHERE NOT d.anulado AND d.natureza = 'D' AND d.valor_pendente > 0"
-            Dim ps As New List(Of Object)
+        ''' <summary>Pending documents (with an unsettled amount) of the given entities and period. With comCreditos, the pending
+        ''' credits (natureza 'C', an imported NC say) come too, with negative amounts, as the current account settles them.</summary>
+        Friend Shared Function Pendentes(codEntidade As String, nif As String, dataInicio As Date?, dataFim As Date?, Optional comCreditos As Boolean = False) As List(Of DocumentosPendentes)
+            Dim sql = "SELECT d.* FROM ws_documentos d WHERE NOT d.anulado AND (d.natureza = 'D' OR @cred) AND d.valor_pendente > 0"
+            Dim ps As New List(Of Object) From {Par("cred", comCreditos)}
             If Not String.IsNullOrEmpty(codEntidade) Then sql &= " AND d.cod_entidade = @cod" : ps.Add(Par("cod", codEntidade))
             If Not String.IsNullOrEmpty(nif) Then sql &= " AND d.nif = @nif" : ps.Add(Par("nif", nif))
             If dataInicio.HasValue AndAlso dataInicio.Value <> Date.MinValue Then sql &= " AND d.data_doc >= @di" : ps.Add(Par("di", dataInicio.Value.Date))
@@ -176,6 +177,7 @@ Namespace ExternalServices.WebServiceFaturacao
             Dim empresa = Config("NomeEmpresa")
             For Each r As DataRow In dt.Rows
                 Dim p As New DocumentosPendentes()
+                Dim sinal = If(LeS(r, "natureza") = "C", -1D, 1D)
                 p.IdDoc = LeS(r, "id_doc")
                 p.TipoDoc = LeS(r, "tipo_doc")
                 p.Serie = LeS(r, "serie")
@@ -188,9 +190,9 @@ Namespace ExternalServices.WebServiceFaturacao
                 p.NomeCliente = LeS(r, "nome_cliente")
                 p.NomeEmpresa = empresa
                 p.ModoPag = LeS(r, "modo_pag")
-                p.Total = LeD(r, "total_documento")
-                p.Pendente = LeD(r, "valor_pendente")
-                p.ValorAPagar = LeD(r, "valor_pendente")
+                p.Total = sinal * LeD(r, "total_documento")
+                p.Pendente = sinal * LeD(r, "valor_pendente")
+                p.ValorAPagar = sinal * LeD(r, "valor_pendente")
                 p.Incobravel = LeB(r, "incobravel")
                 lst.Add(p)
             Next

@@ -269,8 +269,9 @@ Namespace ExternalServices.WebServiceFaturacao
                 If orig Is Nothing Then msg = "O documento " & d.DescricaoDoc & " não existe." : Return Nothing
                 If CBool(orig.Anulado) Then msg = "O documento " & Descricao(orig) & " está anulado." : Return Nothing
                 Dim valor As Decimal = Arred(CDec(d.TotalDocumento))
-                If valor <= 0 Then Continue For
-                If valor > CDec(orig.ValorPendente) Then
+                ' A pending credit comes with a negative amount: it is settled by its absolute value and lowers the receipt's total.
+                If valor = 0 Then Continue For
+                If Math.Abs(valor) > CDec(orig.ValorPendente) Then
                     msg = "O valor a liquidar do documento " & Descricao(orig) & " (" & NumTexto(valor) & ") é superior ao pendente (" & NumTexto(CDec(orig.ValorPendente)) & ")."
                     Return Nothing
                 End If
@@ -306,7 +307,7 @@ Namespace ExternalServices.WebServiceFaturacao
                 BdX("INSERT INTO ws_linhas_documento (id_doc, num_linha, descricao, quantidade, preco_unitario, total_liquido, total_linha, id_doc_origem) " &
                   "VALUES (@id, @n, @descr, 1, @v, @v, @v, @orig)",
                   Par("id", id), Par("n", n), Par("descr", "Liquidação de " & Descricao(orig)), Par("v", liqPar.Value), Par("orig", liqPar.Key))
-                Liquida(id, liqPar.Key, liqPar.Value)
+                Liquida(id, liqPar.Key, Math.Abs(liqPar.Value))
                 n += 1
             Next
             If excesso > 0 Then
