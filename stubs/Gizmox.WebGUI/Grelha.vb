@@ -72,6 +72,8 @@ Namespace Gizmox.WebGUI.Forms
 
         Protected Overrides Sub OnCellContentClick(e As WF.DataGridViewCellEventArgs)
             MyBase.OnCellContentClick(e)
+            ' As in WebGUI, a ticked check box holds its new value when the click is handled.
+            If IsCurrentCellInEditMode AndAlso TypeOf CurrentCell Is WF.DataGridViewCheckBoxCell Then NotifyCurrentCellDirty(True) : CommitEdit(WF.DataGridViewDataErrorContexts.Commit)
             RaiseEvent CellContentClick(Me, Args(e))
         End Sub
 
