@@ -14,12 +14,14 @@ Partial Public Class FaturacaoAlunoTests
         Return ag.GetLinhasAgendas(agenda.ID).FindAll(Function(l) l.Descricao = descr)
     End Function
 
-    ''' <summary>Adds a line through the JCriaLinhaAgenda window (the Faturação tab's "+" button), with the discount percentage typed, if given.</summary>
-    Private Shared Sub CriaLinha(resp As Respondedor, lg As Object, descr As String, Optional percentagem As String = Nothing)
+    ''' <summary>Adds a line through the JCriaLinhaAgenda window (the Faturação tab's "+" button), with the discount percentage typed, if given,
+    ''' "Emitir NC" ticked at the rate taxaNC, if given, and a product of 100,00 with the VAT rate iva.</summary>
+    Private Shared Sub CriaLinha(resp As Respondedor, lg As Object, descr As String, Optional percentagem As String = Nothing, Optional taxaNC As String = Nothing, Optional iva As Integer = 0)
         Dim apiArt As New Faturacao.API.V1.ArtigosServicos(Cnn)
-        Dim art = apiArt.Get().Find(Function(a) a.Referencia = "MENSTA")
+        Dim ref = "MENSTA" & If(iva = 0, "", CStr(iva))
+        Dim art = apiArt.Get().Find(Function(a) a.Referencia = ref)
         If art Is Nothing Then
-            art = New Artigos(0, "MENSTA", "Mensalidade (testes)", 100, 0, "ISE", "UN", True, "", "", False, "M07", 1, "")
+            art = New Artigos(0, ref, "Mensalidade (testes)", 100, iva, If(iva = 0, "ISE", "NOR"), "UN", True, "", "", False, If(iva = 0, "M07", ""), 1, "")
             apiArt.Save(art)
         End If
         resp.Acoes("JCriaLinhaAgenda") = Sub(f)
@@ -29,6 +31,12 @@ Partial Public Class FaturacaoAlunoTests
                                                  Ctl(f, "TxtDesconto").Text = percentagem
                                                  Dispara(Ctl(f, "TxtDesconto"), "OnLostFocus", EventArgs.Empty)
                                              End If
+                                             If taxaNC IsNot Nothing Then
+                                                 CType(Ctl(f, "chkEmitirNC"), WF.CheckBox).Checked = True
+                                                 Ctl(f, "txtDescontoNC").Text = taxaNC
+                                                 Dispara(Ctl(f, "txtDescontoNC"), "OnLostFocus", EventArgs.Empty)
+                                                 Ctl(f, "txtDataPrevNC").Text = Date.Today.ToString("dd-MM-yyyy")
+                                             End If
                                              ' one click saves
                                              Clica(Ctl(f, "BtGravar"))
                                          End Sub
@@ -36,7 +44,8 @@ Partial Public Class FaturacaoAlunoTests
         Espera()
     End Sub
 
-    ' C1: "+" > JCriaLinhaAgenda adds the line to the student's agenda in one click, with the typed percentage discount.
+    ' C1: "+" > JCriaLinhaAgenda adds the line to the student's agenda in one click, with the typed percentage discount
+    ' and the credit note planned at 50 % of the price (50,00).
     <Fact>
     Public Sub C1_AcrescentaLinhaAAgenda()
         Dim antes = MudaNifAluno(NifValido)
@@ -44,10 +53,11 @@ Partial Public Class FaturacaoAlunoTests
             Dim descr = "Visita de estudo " & Guid.NewGuid().ToString("N").Substring(0, 6)
             Using resp As New Respondedor()
                 Dim lg = Ctl(AbreSeparador(AbreMenu(), 1), "LAgenda1")
-                CriaLinha(resp, lg, descr, "10")
+                CriaLinha(resp, lg, descr, "10", "50")
                 Assert.True(LinhasComDescricao(descr).Count = 1, String.Join(" / ", resp.Registo))
                 Dim ln = LinhasComDescricao(descr).Single()
                 Assert.Equal(10.0, ln.Desconto)
+                Assert.True(ln.NC AndAlso ln.ValorNC = 50 AndAlso ln.TxDescontoNC = 50 AndAlso ln.DataPrevNC = Date.Today)
                 Assert.Equal(Math.Round(ln.PrSD * 0.9, 2), ln.Valor, 2)
             End Using
         Finally
@@ -233,7 +243,7 @@ Partial Public Class FaturacaoAlunoTests
     End Sub
 
     ''' <summary>Issues (FA or FR) the agenda's uninvoiced lines with the "F" button (JDadosFaturar), as in C5.</summary>
-    Private Shared Sub FaturaLinhasLAgenda(resp As Respondedor, lg As Object, Optional tipoDoc As String = "FA")
+    Private Shared Sub FaturaLinhasLAgenda(resp As Respondedor, lg As Object, Optional tipoDoc As String = "FA", Optional notasCredito As List(Of String) = Nothing)
         SeriesComunicadas()
         resp.Acoes("JDadosFaturar") = Sub(f)
                                           f.Activate()
@@ -245,6 +255,10 @@ Partial Public Class FaturacaoAlunoTests
                                           cmb.SelectedIndex = 0
                                           Dim modo = CType(Ctl(f, "cmbModoPag"), WF.ComboBox)
                                           If modo.Items.Count > 0 Then modo.SelectedIndex = 0
+                                          For Each r As WF.DataGridViewRow In If(notasCredito Is Nothing, {}, CType(Ctl(f, "DGNotasCredito"), WF.DataGridView).Rows.Cast(Of WF.DataGridViewRow).ToArray())
+                                              notasCredito.Add(CStr(r.Cells(4).Value))
+                                              r.Cells("dgChkEmitirNC").Value = True
+                                          Next
                                           Clica(Ctl(f, "BtFaturar"))
                                       End Sub
         Clica(Ctl(lg, "BtSelecionar"))
@@ -509,12 +523,15 @@ Partial Public Class FaturacaoAlunoTests
     End Sub
 
     ' C8: the credit note's line copy (JEscolherLinhas) offers the agenda line already invoiced in an invoice (FA), and the
-    ' credit note created refers to that invoice.
+    ' credit note created refers to that invoice and lands on that line, not on the invoice's other line.
     <Fact>
     Public Sub C8_CopiaParaANotaDeCreditoALinhaDeUmaFatura()
         Dim descr = "Caderno " & Guid.NewGuid().ToString("N").Substring(0, 6)
         Using resp As New Respondedor()
-            Dim lg = LinhaFaturada(resp, descr)
+            Dim lg = Ctl(AbreSeparador(AbreMenu(idAluno:=3), 1), "LAgenda1")
+            CriaLinha(resp, lg, descr & " (1)")
+            CriaLinha(resp, lg, descr)
+            FaturaLinhasLAgenda(resp, lg)
             Dim idFa = LinhasComDescricao(descr, 3).Single().IDdoc
             Dim nif = CStr(MilaLia.Core.SQL.Q(Cnn, "SELECT nif FROM ws_documentos WHERE id_doc = @id AND tipo_doc = 'FA'", MilaLia.Core.SQL.Parameter("id", idFa)).Rows(0)(0))
             resp.Acoes("JEscolherLinhas") = Sub(f)
@@ -532,6 +549,26 @@ Partial Public Class FaturacaoAlunoTests
             Espera()
             Assert.True(1 = CInt(MilaLia.Core.SQL.Q(Cnn, "SELECT count(*) FROM ws_linhas_documento l JOIN ws_documentos d ON d.id_doc = l.id_doc WHERE d.tipo_doc = 'NC' AND l.id_doc_origem = @id",
                                                      MilaLia.Core.SQL.Parameter("id", idFa)).Rows(0)(0)), String.Join(" / ", resp.Registo))
+            Assert.NotEqual("", LinhasComDescricao(descr, 3).Single().IdDocNC)
+            Assert.Equal("", LinhasComDescricao(descr & " (1)", 3).Single().IdDocNC)
+        End Using
+    End Sub
+
+    ' C16: a line planned with a credit note (23 % VAT, "Emitir NC" 50 %) is invoiced; the next Faturar's confirmation
+    ' (JDadosFaturar) shows the credit note as it will be issued, with VAT, and issues it.
+    <Fact>
+    Public Sub C16_ConfirmacaoMostraANotaDeCreditoAEmitir()
+        Dim descr = "Visita " & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim ncs As New List(Of String)
+        Using resp As New Respondedor()
+            Dim lg = Ctl(AbreSeparador(AbreMenu(idAluno:=3), 1), "LAgenda1")
+            CriaLinha(resp, lg, descr, taxaNC:="50", iva:=23)
+            FaturaLinhasLAgenda(resp, lg)
+            CriaLinha(resp, lg, descr & " (2)", iva:=23)
+            FaturaLinhasLAgenda(resp, lg, notasCredito:=ncs)
+            Assert.Contains("50,00 €", ncs)
+            Assert.True(50 = CDbl(MilaLia.Core.SQL.Q(Cnn, "SELECT total_documento FROM ws_documentos WHERE id_doc = @id AND tipo_doc = 'NC'",
+                                                     MilaLia.Core.SQL.Parameter("id", LinhasComDescricao(descr, 3).Single().IdDocNC)).Rows(0)(0)), String.Join(" / ", resp.Registo))
         End Using
     End Sub
 

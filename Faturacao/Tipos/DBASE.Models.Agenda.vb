@@ -71,8 +71,6 @@ Namespace DBASE.Models.Agenda
         Public Property PrecoUnitario As Double
         Public Property Quantidade As Double = 1
         Public Property QuantVariavel As Boolean
-        Public Property Isento As Boolean
-        Public Property ValorAplicado As Double
         ''' <summary>Document (invoice) that invoiced the line; empty if not invoiced yet.</summary>
         Public Property IDdoc As String = ""
         Public Property DescricaoDocumento As String = ""
@@ -85,6 +83,8 @@ Namespace DBASE.Models.Agenda
         Public Property ValorNC As Double
         Public Property TxDescontoNC As Double
         ' Debit note
+        ''' <summary>The line is for a debit note (set where a note's own line is made).</summary>
+        Public Property ND As Boolean
         Public Property IdDocND As String = ""
         Public Property DescrND As String = ""
         Public Property IdDocProForma As String = ""
@@ -105,8 +105,8 @@ Namespace DBASE.Models.Agenda
 
         Public Sub New(ID As Integer, AgendaID As Integer, IdResponsavel As Integer, IdProduto As Integer, NomeProd As String, Descricao As String,
                        Referencia As String, Iva As Integer, DataFaturacaoEsperada As Date, Valor As Double, IdPlano As Integer, DataAplicavel As Date,
-                       Desconto As Double, IDdoc As String, PrSD As Double, Quantidade As Double, Isento As Boolean, ValorAplicado As Double,
-                       DescricaoDocumento As String, DataPrevNC As Date, NC As Boolean, IdDocNC As String, DescrNC As String, ValorNC As Double,
+                       Desconto As Double, IDdoc As String, PrSD As Double, Quantidade As Double, NC As Boolean, ValorNC As Double,
+                       DescricaoDocumento As String, DataPrevNC As Date, ND As Boolean, IdDocNC As String, DescrNC As String, TxDescontoNC As Double,
                        PlanoRemovido As Boolean, IdDocND As String, DescrND As String, IdDocProForma As String, LinhaGuid As String,
                        CreatedBy As String, Obs As String, PrecoUnitario As Double, QuantVariavel As Boolean)
             Me.ID = ID
@@ -125,14 +125,14 @@ Namespace DBASE.Models.Agenda
             Me.IDdoc = IDdoc
             Me.PrSD = PrSD
             Me.Quantidade = Quantidade
-            Me.Isento = Isento
-            Me.ValorAplicado = ValorAplicado
             Me.DescricaoDocumento = DescricaoDocumento
             Me.DataPrevNC = DataPrevNC
             Me.NC = NC
+            Me.ND = ND
             Me.IdDocNC = IdDocNC
             Me.DescrNC = DescrNC
             Me.ValorNC = ValorNC
+            Me.TxDescontoNC = TxDescontoNC
             Me.PlanoRemovido = PlanoRemovido
             Me.IdDocND = IdDocND
             Me.DescrND = DescrND

@@ -188,9 +188,11 @@ Namespace DBASE.Services.Agendas
 
         Private Function LerLinhas(filtro As String, ParamArray pares() As Object) As List(Of LinhaAgenda)
             Dim lista = Bd.Ler(Of LinhaAgenda)(CnnStr, "linhasagenda", filtro, pares)
-            ' The agenda id comes back as a number (the property is Object).
+            ' The agenda id comes back as a number (the property is Object); IdLinha, the line's identity that
+            ' the credit-note screens match on, is its own id.
             For Each l In lista
                 l.AgendaID = CInt(Val(l.AgendaID))
+                l.IdLinha = l.ID
             Next
             Return lista.OrderBy(Function(l) l.DataFaturacaoEsperada).ThenBy(Function(l) l.ID).ToList()
         End Function

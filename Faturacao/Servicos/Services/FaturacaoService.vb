@@ -278,7 +278,9 @@ Namespace Services
                     l.Referencia = linha.Referencia
                     Atribui(l, "Quantidade", 1)
                     Dim taxa As Double = linha.Iva
-                    Atribui(l, "Valor", Math.Round(linha.ValorNC / (1 + taxa / 100), 4))
+                    ' As for the documents, Valor is the amount issued (what JDadosFaturar sums) and PrSD the price before VAT.
+                    Atribui(l, "Valor", linha.ValorNC)
+                    Atribui(l, "PrSD", Math.Round(linha.ValorNC / (1 + taxa / 100), 4))
                     Atribui(l, "Iva", taxa)
                     l.TaxaIva = taxa
                     l.IDDoc = linha.IDdoc
