@@ -15,11 +15,12 @@ Partial Public Class FaturacaoAlunoTests
     End Function
 
     ''' <summary>Adds a line through the JCriaLinhaAgenda window (the Faturação tab's "+" button), with the discount percentage typed, if given.</summary>
-    Private Shared Sub CriaLinha(resp As Respondedor, lg As Object, descr As String, Optional percentagem As String = Nothing)
+    Private Shared Sub CriaLinha(resp As Respondedor, lg As Object, descr As String, Optional percentagem As String = Nothing, Optional novo As Artigos = Nothing)
         Dim apiArt As New Faturacao.API.V1.ArtigosServicos(Cnn)
-        Dim art = apiArt.Get().Find(Function(a) a.Referencia = "MENSTA")
+        If novo Is Nothing Then novo = New Artigos(0, "MENSTA", "Mensalidade (testes)", 100, 0, "ISE", "UN", True, "", "", False, "M07", 1, "")
+        Dim art = apiArt.Get().Find(Function(a) a.Referencia = novo.Referencia)
         If art Is Nothing Then
-            art = New Artigos(0, "MENSTA", "Mensalidade (testes)", 100, 0, "ISE", "UN", True, "", "", False, "M07", 1, "")
+            art = novo
             apiArt.Save(art)
         End If
         resp.Acoes("JCriaLinhaAgenda") = Sub(f)
@@ -162,6 +163,21 @@ Partial Public Class FaturacaoAlunoTests
             Assert.NotEqual("", ln.IDdoc)
             Assert.Equal(1, CInt(MilaLia.Core.SQL.Q(Cnn, "SELECT COUNT(*) FROM ws_documentos WHERE id_doc = @id AND tipo_doc = 'FR'",
                                                   MilaLia.Core.SQL.Parameter("id", ln.IDdoc)).Rows(0)(0)))
+        End Using
+    End Sub
+
+    ' C5 (discount and VAT): 17,90 less 10 % with 23 % VAT is 16,11 on the agenda, and the invoice is issued for 16,11.
+    <Fact>
+    Public Sub C5_FaturaOValorDaLinhaComDescontoEIva()
+        Dim descr = "Visita " & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Using resp As New Respondedor()
+            Dim lg = Ctl(AbreSeparador(AbreMenu(idAluno:=3), 1), "LAgenda1")
+            CriaLinha(resp, lg, descr, "10", New Artigos(0, "VISITA", "Visita (testes)", 17.9, 23, "NOR", "UN", True, "", "", False, "", 1, ""))
+            FaturaLinhasLAgenda(resp, lg)
+            Dim ln = LinhasComDescricao(descr, 3).Single()
+            Assert.Equal(16.11, ln.Valor)
+            Assert.Equal(16.11D, CDec(MilaLia.Core.SQL.Q(Cnn, "SELECT total_documento FROM ws_documentos WHERE id_doc = @id",
+                                                       MilaLia.Core.SQL.Parameter("id", ln.IDdoc)).Rows(0)(0)))
         End Using
     End Sub
 

@@ -53,9 +53,10 @@ Public Class ServicosNegocioTests
         Dim docs = New FaturacaoService().GeraListaDocumentosAgendaIndividual(10, 2026, aluno, "FA", Date.Today, Date.Today, Nothing, Responsaveis(),
                                                                               New List(Of LinhaAgenda) From {Linha(3, 2, "Refeições", 50, 10, 6)}, False, Cnn, False)
         Dim l = CType(CType(docs(0).LinhasDoc, IList)(0), LinhasDocumento)
-        ' the line's value is the agenda's; the unit price (PrSD) gives the same with quantity, discount and VAT
+        ' the line's value is the agenda's; the unit price (PrSD, VAT included) gives the same with quantity and discount
         Assert.Equal(50D, l.Valor)
-        Dim total = Math.Round(l.PrSD * CDbl(l.Quantidade) * (1 - l.Desconto / 100) * (1 + CDbl(l.Iva) / 100), 2)
+        Assert.True(l.IvaIncluido)
+        Dim total = Math.Round(l.PrSD * CDbl(l.Quantidade) * (1 - l.Desconto / 100), 2)
         Assert.Equal(50.0, total)
     End Sub
 

@@ -106,7 +106,7 @@ Namespace Services
         End Function
 
         ''' <summary>Document line from the agenda line: the line total equals the agenda amount
-        ''' (with discount and VAT), with the unit price before VAT and discount.</summary>
+        ''' (with discount and VAT), with the unit price before discount and VAT included.</summary>
         Friend Shared Function LinhaDocumento(linha As LinhaAgenda, dcProdutos As IDictionary, isAngola As Boolean) As LinhasDocumento
             Dim qtd As Double = If(linha.Quantidade > 0, linha.Quantidade, 1)
             Dim desconto As Double = linha.Desconto
@@ -115,16 +115,18 @@ Namespace Services
             Dim prod As Object = Nothing
             If dcProdutos IsNot Nothing AndAlso linha.IdArtigo > 0 AndAlso dcProdutos.Contains(linha.IdArtigo) Then prod = dcProdutos(linha.IdArtigo)
             If taxa = 0 AndAlso prod IsNot Nothing Then taxa = CDbl(LeDecimal(prod, "Iva"))
-            Dim unitario As Double = linha.Valor / qtd / (1 - desconto / 100) / (1 + taxa / 100)
+            Dim unitario As Double = linha.Valor / qtd / (1 - desconto / 100)
             Dim l = Novo(Of LinhasDocumento)()
             l.Descricao = If(String.IsNullOrEmpty(linha.DescricaoDocumento), linha.Descricao, linha.DescricaoDocumento)
             Dim referencia As Object = linha.Referencia
             If (referencia Is Nothing OrElse referencia.ToString() = "") AndAlso prod IsNot Nothing Then referencia = LeTexto(prod, "Referencia")
             l.Referencia = referencia
             Atribui(l, "Quantidade", qtd)
-            ' Valor is the line's value as issued (what JDadosFaturar sums); PrSD is the unit price it is issued at.
+            ' Valor is the line's value as issued (what JDadosFaturar sums); PrSD is the unit price it is issued at,
+            ' VAT included as the agenda's, so that VAT is what is left of the line's value.
             Atribui(l, "Valor", linha.Valor)
             Atribui(l, "PrSD", Math.Round(unitario, 4))
+            l.IvaIncluido = True
             l.Desconto = desconto
             Atribui(l, "Iva", taxa)
             l.TaxaIva = taxa
