@@ -44,6 +44,14 @@ Public Class ConfiguracaoMaisTests
                 ' The same code again: the check's warning.
                 Janelas("JEditarTipoDocumentos", preenche, Sub() Clica(Procura(Of WF.Button)(ctrl, "btNovoTipoDoc")))
                 Assert.Contains(_textos, Function(t) t.Contains("Já existe um tipo de documento com este código KFT"))
+                ' Editing a type (FA): the dialog opens with its type selected, so it saves.
+                Dim g = Procura(Of WF.DataGridView)(ctrl, "DGTipoDocs")
+                Dim linha = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.CodTipoDoc = "FA").Index
+                Janelas("JEditarTipoDocumentos", Sub(f)
+                                                     Procura(Of WF.TextBox)(f, "txtDescricao").Text = "Fatura editada"
+                                                     Clica(Procura(Of WF.Button)(f, "btGravar"))
+                                                 End Sub, Sub() ClicaCelula(g, linha, g.Columns("dgImgEditarTipo").Index))
+                Assert.Contains("Fatura editada", CStr(Escalar("SELECT dados FROM acessoservico WHERE id = 1")))
             End Sub)
     End Sub
 

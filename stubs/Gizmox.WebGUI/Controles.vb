@@ -376,7 +376,8 @@ Namespace Gizmox.WebGUI.Forms
 
         ''' <summary>
         ''' Value of the selected item. As in .NET (DataView.Find converts the key to the column type), the
-        ''' value 2018 selects the item whose value is "2018". Mono's WinForms only compares with Equals.
+        ''' value 2018 selects the item whose value is "2018", and an enum value the item holding its number.
+        ''' Mono's WinForms only compares with Equals.
         ''' </summary>
         Public Shadows Property SelectedValue As Object
             Get
@@ -386,13 +387,24 @@ Namespace Gizmox.WebGUI.Forms
                 MyBase.SelectedValue = value
                 If MyBase.SelectedIndex >= 0 OrElse value Is Nothing OrElse String.IsNullOrEmpty(ValueMember) Then Exit Property
                 For i = 0 To Items.Count - 1
-                    If String.Equals(Convert.ToString(FilterItemOnProperty(Items(i), ValueMember)), Convert.ToString(value)) Then
+                    Dim chave = FilterItemOnProperty(Items(i), ValueMember)
+                    If chave IsNot Nothing AndAlso chave.Equals(ComoTipoDe(value, chave)) Then
                         MyBase.SelectedIndex = i
                         Exit For
                     End If
                 Next
             End Set
         End Property
+
+        ''' <summary>The value converted to the type of the item's value (Nothing when it does not convert).</summary>
+        Private Shared Function ComoTipoDe(valor As Object, chave As Object) As Object
+            Try
+                If TypeOf chave Is [Enum] Then Return [Enum].ToObject(chave.GetType(), valor)
+                Return Convert.ChangeType(valor, chave.GetType())
+            Catch
+                Return Nothing
+            End Try
+        End Function
     End Class
 
     Partial Public Class CheckedListBox
