@@ -732,24 +732,25 @@ Public Class Utils
 
 #Region "Validadores das caixas de texto"
     ''' <summary>
-    ''' Positive decimal number (comma or point as decimal separator), e.g. 12,50.
+    ''' Positive decimal number with the decimal mark of the program's culture (pt-PT: comma), as the
+    ''' screens read it, e.g. 12,50.
     ''' </summary>
     Public Shared Function PositiveDecimal() As TextBoxValidation
-        Return New TextBoxValidation("PositiveDecimal", "^\d+([.,]\d+)?$", "Indique um valor numérico positivo.")
+        Return New TextBoxValidation("PositiveDecimal", "^\d+(" & MarcaDecimal() & "\d+)?$", "Indique um valor numérico positivo.")
     End Function
 
     ''' <summary>
     ''' Positive or negative decimal number, e.g. -12,50.
     ''' </summary>
     Public Shared Function PositiveNegativeDecimal() As TextBoxValidation
-        Return New TextBoxValidation("PositiveNegativeDecimal", "^-?\d+([.,]\d+)?$", "Indique um valor numérico.")
+        Return New TextBoxValidation("PositiveNegativeDecimal", "^-?\d+(" & MarcaDecimal() & "\d+)?$", "Indique um valor numérico.")
     End Function
 
     ''' <summary>
     ''' Positive or negative decimal number, allowing an empty box.
     ''' </summary>
     Public Shared Function PositiveAndNegativeDecimal_V2() As TextBoxValidation
-        Return New TextBoxValidation("PositiveAndNegativeDecimal_V2", "^(-?\d+([.,]\d+)?)?$", "Indique um valor numérico.")
+        Return New TextBoxValidation("PositiveAndNegativeDecimal_V2", "^(-?\d+(" & MarcaDecimal() & "\d+)?)?$", "Indique um valor numérico.")
     End Function
 
     ''' <summary>
@@ -757,6 +758,11 @@ Public Class Utils
     ''' </summary>
     Public Shared Function PositiveIntegerComVazios() As TextBoxValidation
         Return New TextBoxValidation("PositiveIntegerComVazios", "^\d*$", "Indique um número inteiro positivo.")
+    End Function
+
+    ''' <summary>The decimal mark of the program's culture, as a regular expression.</summary>
+    Private Shared Function MarcaDecimal() As String
+        Return Regex.Escape(CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
     End Function
 #End Region
 

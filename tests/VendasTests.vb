@@ -953,7 +953,7 @@ Public Class VendasTests
         Dim aProcessar As Decimal = 0
         Janelas(Of Faturacao.Web.JDadosFaturar)(
             Sub(j)
-                ' "DOCUMENTOS A PROCESSAR" mostra o valor que vai ser emitido.
+                ' "DOCUMENTOS A PROCESSAR" shows the amount that will be issued.
                 aProcessar = Decimal.Parse(CStr(Procura(Of WF.DataGridView)(j, "DGResultados").Rows(0).Cells(4).Value).Split(" "c)(0))
                 Dim series = Procura(Of WF.ComboBox)(j, "cmbSerie")
                 j.Activate()
