@@ -473,8 +473,8 @@ Public Class ConfiguracaoMaisTests
                 paineis(item.Tag.Servicename) = item.Panel
             Next
             Dim ifthen = paineis("IfThenPay")
-            ' Each panel lies below the previous one: Eupago's does not cover IfThenPay's fields.
-            Assert.False(paineis("Eupago").Bounds.IntersectsWith(ifthen.Bounds))
+            ' Each panel lies below the previous one: Eupago's does not cover IfThenPay's fields, nor IZIpay's Eupago's.
+            Assert.False(paineis("Eupago").Bounds.IntersectsWith(ifthen.Bounds) OrElse paineis("IZIpay").Bounds.IntersectsWith(paineis("Eupago").Bounds))
             Procura(Of WF.CheckBox)(ifthen, "chkAtivo").Checked = True
             Procura(Of WF.CheckBox)(paineis("Eupago"), "chkAtivo").Checked = True
             Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "btnGravar")))

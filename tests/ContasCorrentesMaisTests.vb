@@ -260,6 +260,10 @@ Partial Public Class ContasCorrentesTests
         Dim msg As String = ""
         Dim rec = New WsFaturacaoDocumentosV2(New Faturacao.API.V1.AcessoAoServico(Cnn).Get(1)).CriaRecibo(New List(Of Documento) From {fa}, "NUM", "A", "REC", msg, "", Date.Today, "testes", "", "", "", "")
         Assert.True(rec IsNot Nothing, msg)
+        ' A credit note that reduces another invoice is no payment: the statement lists only the receipt's 35,00.
+        Dim nc As New Documento With {.TipoDocumento = "NC", .Serie = "A", .DataDoc = Date.Today, .Cliente = fa.Cliente,
+                                      .LinhasDoc = New List(Of LinhasDocumento) From {New LinhasDocumento With {.Descricao = "Propina", .Valor = 5D, .Quantidade = 1, .IDDoc = Fatura(nif, "Responsável declaração " & nif, 20D).IDdoc}}}
+        Assert.True(New WsFaturacaoDocumentosV3(Nothing).CriaDocumento(nc, "", "testes").Success)
         File.Delete(Descarga("DeclaracaoRendimentos.pdf"))
         AbreMapa(Of Faturacao.Web.JOpcoesDeclaracaoRend)(Faturacao.ExternalServices.WebServiceFaturacao.Mapas.MapasBase.TipoMapa.DeclaracaoRendimentosAnual,
             Sub(j)
@@ -270,7 +274,8 @@ Partial Public Class ContasCorrentesTests
                 g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) CType(r.Tag, DadosCliente).Nif = nif).Cells(sel).Value = True
                 Clica(Campo(Of WF.Control)(j, "BtAplicar"))
             End Sub)
-        Assert.True(File.Exists(Descarga("DeclaracaoRendimentos.pdf")), String.Join(" | ", _textos))
+        Dim texto = TextoDoPdf(Descarga("DeclaracaoRendimentos.pdf"))
+        Assert.True(texto.Contains("35,00") AndAlso Not texto.Contains("40,00"), texto)
     End Sub
 
     <Fact>

@@ -181,11 +181,14 @@ Public Class VendasTests
             Sub() Clica(Procura(Of WF.Button)(analise, "btVerLiquidado")))
         Assert.Contains(documentos, Function(d) d.EndsWith("FA A/" & doc.Numero))
         Assert.True(File.Exists(pdf), String.Join(" | ", _textos))
-        ' The Excel sheet has each level's amounts, the recurrent one too (in a grand-totals row).
+        ' The Excel sheet has each level's amounts, the recurrent one too (in a grand-totals row). No demo student is in
+        ' pre-school: Carla (3.º ano) is in the 1st cycle.
         Dim ss As XNamespace = "urn:schemas-microsoft-com:office:spreadsheet"
         Dim linhas = XDocument.Load(xls).Descendants(ss + "Row").Select(Function(r) r.Elements(ss + "Cell").Select(Function(c) c.Value).ToList()).ToList()
         Dim totais = linhas.Single(Function(l) l(1) = "TOTAIS GERAIS")
-        Assert.Equal(0D, Decimal.Parse(totais(linhas(0).IndexOf("Recorrente"))))
+        For Each nivel In {"Recorrente", "Infantis"}
+            Assert.Equal(0D, Decimal.Parse(totais(linhas(0).IndexOf(nivel))))
+        Next
         Assert.True(Decimal.Parse(totais(linhas(0).IndexOf("Total Geral"))) >= 36.5D)
     End Sub
 
@@ -1045,11 +1048,11 @@ Public Class VendasTests
     ' and creates the Multibanco reference of the chosen ones, through the configured payment entity.
     <Fact>
     Public Sub ResultadosGeramReferenciasMultibancoDasNotasDePagamento()
-        ' The school configures a payment entity that creates references on the spot (IZIpay; removed at the end).
-        Dim antes = Escalar("SELECT dados FROM configmultibanco WHERE classname = 'IZIpayConfig'")
+        ' The school configures a payment entity that creates references on the spot (Eupago, with its panel's fields; restored at the end).
+        Dim antes = Escalar("SELECT dados FROM configmultibanco WHERE classname = 'EupagoConfig'")
         Dim srvMb As New Faturacao.DBASE.Services.Multibanco.ConfigMultibancoService()
-        Dim cfg As New Faturacao.DBASE.Models.Multibanco.ConfigMultibanco With {.Servicename = "IZIpay", .Ativo = True}
-        cfg.SerializeModel(New Faturacao.ExternalServices.Multibanco.IZIpayConfig With {.ClientId = "escola", .ClientSecret = "segredo", .Entidade = "21800", .SubEntidade = "100"})
+        Dim cfg As New Faturacao.DBASE.Models.Multibanco.ConfigMultibanco With {.Servicename = "Eupago", .Ativo = True}
+        cfg.SerializeModel(New Faturacao.DBASE.Models.Multibanco.EupagoConfig With {.APIKey = "chave", .ClientId = "escola", .ClientSecret = "segredo", .Entidade = "11249"})
         Dim idCfg = srvMb.SaveConfiguracao(cfg, "testes")
         Dim msg As String = ""
         Call New WsFaturacaoClientes(Nothing).GuardarCliente(New DadosCliente With {.Nif = "123456789", .Nome = "Mãe da Carla"}, msg)

@@ -56,7 +56,7 @@ INSERT INTO I_IdentAluno (PK_IdentAluno, NOME, NFiscal, NumeroProcesso, EMAIL, R
  (3, 'Carla Martins', '232115478', 103, 'carla.martins@example.org', 'Rua das Flores 10', 1, '', '', 'F', '2017-11-05', 'Rui Martins', 'Sofia Martins', '3', '3.º ano', 'A')
 ON CONFLICT DO NOTHING;
 INSERT INTO D_Escola (NomeEscola, NIF) SELECT 'Escola de Demonstração', '500000000' WHERE NOT EXISTS (SELECT 1 FROM D_Escola);
-INSERT INTO D_NomeAnoEscolar SELECT * FROM (VALUES ('Terceiro ano', 1, '3.º ano', 'Terceiro ano'), ('Quinto ano', 2, '5.º ano', 'Quinto ano'), ('Sexto ano', 2, '6.º ano', 'Sexto ano')) v
+INSERT INTO D_NomeAnoEscolar SELECT * FROM (VALUES ('Terceiro ano', 2, '3.º ano', 'Terceiro ano'), ('Quinto ano', 3, '5.º ano', 'Quinto ano'), ('Sexto ano', 3, '6.º ano', 'Sexto ano')) v
 WHERE NOT EXISTS (SELECT 1 FROM D_NomeAnoEscolar);
 INSERT INTO u_parentesco VALUES (1, 'Irmão'), (2, 'Irmã'), (3, 'Pai'), (4, 'Mãe') ON CONFLICT DO NOTHING;
 INSERT INTO I_FamiliaAluno SELECT * FROM (VALUES (1, 3, 2, NULL::timestamp), (3, 1, 1, NULL::timestamp)) v
@@ -87,7 +87,8 @@ SELECT setval(pg_get_serial_sequence('agendas', 'id'), (SELECT MAX(id) FROM agen
 -- Reference payment services the school has contracted (still inactive, not configured)
 INSERT INTO configmultibanco (classname, ativo, dados) SELECT v.c, false, v.d FROM (VALUES
  ('IFTHENPAYConfigNew', '{"Servicename":"IfThenPay","Classname":"IFTHENPAYConfigNew","JsonModel":"","Ativo":false}'),
- ('EupagoConfig', '{"Servicename":"Eupago","Classname":"EupagoConfig","JsonModel":"","Ativo":false}')) v(c, d)
+ ('EupagoConfig', '{"Servicename":"Eupago","Classname":"EupagoConfig","JsonModel":"","Ativo":false}'),
+ ('IZIpayConfig', '{"Servicename":"IZIpay","Classname":"IZIpayConfig","JsonModel":"","Ativo":false}')) v(c, d)
 WHERE NOT EXISTS (SELECT 1 FROM configmultibanco WHERE classname = v.c);
 
 -- Meal service (SIGE) of the demo school, answered by its stand-in (stubs/ExternalServices/Sige) at sige://localhost/:

@@ -38,7 +38,9 @@ Namespace ExternalServices.Multibanco
             _config = config
             _entidade = MotorFaturacao.Texto(Membro(config, "Entidade")).Trim()
             _subEntidade = MotorFaturacao.Texto(If(Membro(config, "Subentidade"), Membro(config, "SubEntidade"))).Trim()
-            _gateway = If(TypeOf config Is IZIpayConfig, "IZIPAY", "IFTHENPAY")
+            ' Eupago has no subentity (it gives the references within its own entity): they are computed with subentity 0.
+            If TypeOf config Is DBASE.Models.Multibanco.EupagoConfig Then _subEntidade = "0"
+            _gateway = If(TypeOf config Is IZIpayConfig, "IZIPAY", If(TypeOf config Is DBASE.Models.Multibanco.EupagoConfig, "EUPAGO", "IFTHENPAY"))
         End Sub
 
         ''' <summary>Settings in use (the type tells the payment entity).</summary>

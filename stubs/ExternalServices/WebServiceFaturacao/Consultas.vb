@@ -363,13 +363,13 @@ Namespace ExternalServices.WebServiceFaturacao
             Return lst
         End Function
 
-        ''' <summary>Amounts received (settled by receipt) per entity in the period.</summary>
+        ''' <summary>Amounts received (settled by a receipt or an invoice-receipt, not by a credit note) per entity in the period.</summary>
         Friend Shared Function DeclaracaoRendimentos(filtro As Object) As DeclaracaoRendimentos
             Dim f = FiltroLido.De(filtro)
             Dim sql = "SELECT o.nif, o.nome_cliente, ld.descricao, ld.total_linha, o.total_documento, l.valor_recebido " &
                       "FROM ws_liquidacoes l JOIN ws_documentos r ON r.id_doc = l.id_recibo JOIN ws_documentos o ON o.id_doc = l.id_doc " &
                       "JOIN ws_linhas_documento ld ON ld.id_doc = o.id_doc AND NOT ld.linha_comentario " &
-                      "WHERE NOT l.anulada AND NOT r.anulado"
+                      "WHERE NOT l.anulada AND NOT r.anulado AND (l.id_recibo = l.id_doc OR r.tipo_doc IN (SELECT tipo_doc FROM ws_tipos_doc WHERE liquidacao))"
             Dim ps As New List(Of Object)
             If f.Entidades IsNot Nothing Then sql &= " AND (o.cod_entidade = ANY(@ents) OR o.nif = ANY(@ents))" : ps.Add(Par("ents", f.Entidades.ToArray()))
             If f.DataInicio.HasValue Then sql &= " AND r.data_doc >= @di" : ps.Add(Par("di", f.DataInicio.Value.Date))
