@@ -269,6 +269,12 @@ Namespace Gizmox.WebGUI.Forms
 
         Protected Overrides Sub OnPaint(e As WF.PaintEventArgs)
             MyBase.OnPaint(e)
+            ' Mono draws no line taller than the label; the browser lets the text overflow (13 px labels of 8.25 pt text).
+            If Not AutoSize AndAlso Text <> "" AndAlso WF.TextRenderer.MeasureText(Text, Font).Height > ClientSize.Height Then
+                Dim a = CInt(TextAlign), f = WF.TextFormatFlags.NoClipping
+                If (a And &H444) <> 0 Then f = f Or WF.TextFormatFlags.Right Else If (a And &H222) <> 0 Then f = f Or WF.TextFormatFlags.HorizontalCenter
+                WF.TextRenderer.DrawText(e.Graphics, Text, Font, ClientRectangle, If(Enabled, ForeColor, SystemColors.GrayText), f)
+            End If
             Bordas.Desenha(e.Graphics, ClientRectangle, BorderColor, BorderWidth, MyBase.BorderStyle)
         End Sub
     End Class

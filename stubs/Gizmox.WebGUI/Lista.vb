@@ -89,9 +89,16 @@ Namespace Gizmox.WebGUI.Forms
                     Dim pi = TryCast(item, ListViewPanelItem)
                     If pi IsNot Nothing AndAlso pi.Panel IsNot Nothing AndAlso pi.Panel.Visible AndAlso Parent IsNot Nothing Then
                         ' The panel sits in the list's container, over the list, below its item or below the previous item's panel.
-                        Dim b = item.Bounds
+                        ' When a previous panel covers the item's row, the item's text is shown above its panel.
+                        Dim b = item.Bounds, y = Math.Max(Top + b.Top, fundo)
+                        If y > Top + b.Top Then
+                            If pi.Titulo Is Nothing Then pi.Titulo = New WF.Label With {.Text = item.Text, .BackColor = BackColor}
+                            If pi.Titulo.Parent IsNot Parent Then Parent.Controls.Add(pi.Titulo)
+                            pi.Titulo.Bounds = New Rectangle(Left + b.Left, y, Math.Max(ClientSize.Width - b.Left, 10), b.Height)
+                            pi.Titulo.BringToFront()
+                        End If
                         If pi.Panel.Parent IsNot Parent Then Parent.Controls.Add(pi.Panel)
-                        pi.Panel.Bounds = New Rectangle(Left + b.Left, Math.Max(Top + b.Bottom, fundo), Math.Max(ClientSize.Width - b.Left, 10), pi.Panel.Height)
+                        pi.Panel.Bounds = New Rectangle(Left + b.Left, y + b.Height, Math.Max(ClientSize.Width - b.Left, 10), pi.Panel.Height)
                         pi.Panel.BringToFront()
                         fundo = pi.Panel.Bottom
                     End If
@@ -345,6 +352,8 @@ Namespace Gizmox.WebGUI.Forms
         End Sub
 
         Public ReadOnly Property Panel As WF.Control
+        ''' <summary>The item's text above its panel, when a previous panel covers the item's row.</summary>
+        Friend Titulo As WF.Label
 
         Friend Overrides Sub Acolhe()
             MyBase.Acolhe()
@@ -354,6 +363,7 @@ Namespace Gizmox.WebGUI.Forms
         Friend Overrides Sub Liberta()
             MyBase.Liberta()
             If Panel IsNot Nothing AndAlso Panel.Parent IsNot Nothing Then Panel.Parent.Controls.Remove(Panel)
+            If Titulo IsNot Nothing AndAlso Titulo.Parent IsNot Nothing Then Titulo.Parent.Controls.Remove(Titulo)
         End Sub
     End Class
 
