@@ -736,21 +736,21 @@ Public Class Utils
     ''' screens read it, e.g. 12,50.
     ''' </summary>
     Public Shared Function PositiveDecimal() As TextBoxValidation
-        Return New TextBoxValidation("PositiveDecimal", "^\d+(" & MarcaDecimal() & "\d+)?$", "Indique um valor numérico positivo.")
+        Return New TextBoxValidation("PositiveDecimal", "^" & NumeroDecimal() & "$", "Indique um valor numérico positivo.")
     End Function
 
     ''' <summary>
     ''' Positive or negative decimal number, e.g. -12,50.
     ''' </summary>
     Public Shared Function PositiveNegativeDecimal() As TextBoxValidation
-        Return New TextBoxValidation("PositiveNegativeDecimal", "^-?\d+(" & MarcaDecimal() & "\d+)?$", "Indique um valor numérico.")
+        Return New TextBoxValidation("PositiveNegativeDecimal", "^-?" & NumeroDecimal() & "$", "Indique um valor numérico.")
     End Function
 
     ''' <summary>
     ''' Positive or negative decimal number, allowing an empty box.
     ''' </summary>
     Public Shared Function PositiveAndNegativeDecimal_V2() As TextBoxValidation
-        Return New TextBoxValidation("PositiveAndNegativeDecimal_V2", "^(-?\d+(" & MarcaDecimal() & "\d+)?)?$", "Indique um valor numérico.")
+        Return New TextBoxValidation("PositiveAndNegativeDecimal_V2", "^(-?" & NumeroDecimal() & ")?$", "Indique um valor numérico.")
     End Function
 
     ''' <summary>
@@ -760,9 +760,10 @@ Public Class Utils
         Return New TextBoxValidation("PositiveIntegerComVazios", "^\d*$", "Indique um número inteiro positivo.")
     End Function
 
-    ''' <summary>The decimal mark of the program's culture, as a regular expression.</summary>
-    Private Shared Function MarcaDecimal() As String
-        Return Regex.Escape(CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
+    ''' <summary>A number with the decimal mark of the program's culture, as a regular expression; the screens'
+    ''' own zero texts ("0.00", "0.0000") read as zero in any culture.</summary>
+    Private Shared Function NumeroDecimal() As String
+        Return "(\d+(" & Regex.Escape(CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator) & "\d+)?|0\.0+)"
     End Function
 #End Region
 

@@ -146,15 +146,19 @@ Public Class ConfiguracaoTests
             ' The same reference again: the check's warning.
             CriaProduto(ref, "Outra", "1")
             Assert.Contains(_textos, Function(t) t.Contains("Já Existe um produto com a Referência " & ref))
-            ' A price typed with a dot is not a number in pt-PT: the box says so on leaving it.
-            Dim aviso = ""
+            ' A price typed with a dot is not a number in pt-PT: the box says so on leaving it (the screens' own "0.00" stays valid).
+            Dim aviso = "", zero = ""
             Janelas("JEditarProdutoV2", Sub(f)
                                             Dim preco = Procura(Of WF.TextBox)(f, "TxtPreco")
+                                            preco.Text = "0.00"
+                                            Dispara(preco, "OnValidating", New ComponentModel.CancelEventArgs())
+                                            zero = Campo(Of WF.ErrorProvider)(preco, "_erro").GetError(preco)
                                             preco.Text = "12.30"
                                             Dispara(preco, "OnValidating", New ComponentModel.CancelEventArgs())
                                             aviso = Campo(Of WF.ErrorProvider)(preco, "_erro").GetError(preco)
                                         End Sub, Sub() Clica(Procura(Of WF.Button)(lista, "btAdicionar")))
             Assert.Equal("Indique um valor numérico positivo.", aviso)
+            Assert.Equal("", zero)
         Finally
             ApagaProduto(ref)
         End Try
