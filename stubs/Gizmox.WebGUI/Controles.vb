@@ -80,6 +80,27 @@ Namespace Gizmox.WebGUI.Forms
             MyBase.OnPaint(e)
             Bordas.Desenha(e.Graphics, ClientRectangle, BorderColor, BorderWidth, ParaWinForms(_borderStyle))
         End Sub
+
+        Protected Overrides Sub OnLoad(e As EventArgs)
+            AjustaAcostados(Me)
+            MyBase.OnLoad(e)
+        End Sub
+
+        ''' <summary>
+        ''' A control docked to the left or right that is (nearly) as wide as its container takes, as in the browser, the
+        ''' room the container's other docked controls leave; WinForms would give it the whole width and leave them none.
+        ''' </summary>
+        Friend Shared Sub AjustaAcostados(c As WF.Control)
+            Dim filhos = c.Controls.Cast(Of WF.Control)().ToList()
+            For Each f In filhos
+                If (f.Dock = WF.DockStyle.Left OrElse f.Dock = WF.DockStyle.Right) AndAlso f.Width > 0.9 * c.Width AndAlso
+                   filhos.Any(Function(o) o IsNot f AndAlso (o.Dock = WF.DockStyle.Top OrElse o.Dock = WF.DockStyle.Bottom)) Then
+                    f.Dock = WF.DockStyle.Fill
+                    c.Controls.SetChildIndex(f, 0)
+                End If
+                AjustaAcostados(f)
+            Next
+        End Sub
     End Class
 
     Public Class FormClosingEventArgs
@@ -102,6 +123,11 @@ Namespace Gizmox.WebGUI.Forms
     ''' <summary>Composite control.</summary>
     Partial Public Class UserControl
         Inherits WF.UserControl
+
+        Protected Overrides Sub OnLoad(e As EventArgs)
+            Form.AjustaAcostados(Me)
+            MyBase.OnLoad(e)
+        End Sub
 
         Protected Overrides Sub OnPaint(e As WF.PaintEventArgs)
             MyBase.OnPaint(e)
