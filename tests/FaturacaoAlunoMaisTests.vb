@@ -538,7 +538,8 @@ Partial Public Class FaturacaoAlunoTests
     End Sub
 
     ' C8: the credit note's line copy (JEscolherLinhas) offers the agenda line already invoiced in an invoice (FA), and the
-    ' credit note created refers to that invoice and lands on that line, not on the invoice's other line.
+    ' credit note created refers to that invoice and lands on that line, not on the invoice's other line; copying that line
+    ' again is refused, naming the credit note that used it.
     <Fact>
     Public Sub C8_CopiaParaANotaDeCreditoALinhaDeUmaFatura()
         Dim descr = "Caderno " & Guid.NewGuid().ToString("N").Substring(0, 6)
@@ -566,6 +567,9 @@ Partial Public Class FaturacaoAlunoTests
                                                      MilaLia.Core.SQL.Parameter("id", idFa)).Rows(0)(0)), String.Join(" / ", resp.Registo))
             Assert.NotEqual("", LinhasComDescricao(descr, 3).Single().IdDocNC)
             Assert.Equal("", LinhasComDescricao(descr & " (1)", 3).Single().IdDocNC)
+            Clica(Ctl(lg, "BtNotaCredito"))
+            Espera()
+            Assert.True(resp.Mostrou("já foi utilizado no documento NC A/"), String.Join(" / ", resp.Registo))
         End Using
     End Sub
 

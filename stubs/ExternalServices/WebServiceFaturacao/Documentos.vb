@@ -571,12 +571,12 @@ Namespace ExternalServices.WebServiceFaturacao.Documentos
             End Try
         End Function
 
-        ''' <summary>Lines of the given documents already credited by credit notes.</summary>
+        ''' <summary>Lines of the given documents already credited by credit notes, each named by its credit note (TipoDoc, Serie, NumDoc).</summary>
         Public Function GetLinhasForamTranformadas(ids As List(Of String)) As APIResponse(Of List(Of LinhaPendentes))
             Try
                 Dim lst As New List(Of LinhaPendentes)
                 If ids Is Nothing OrElse ids.Count = 0 Then Return Resposta(lst, True, "")
-                Dim dt = BdQ("SELECT l.*, o.tipo_doc, o.serie, o.numero, o.cod_entidade, o.nif FROM ws_linhas_documento l " &
+                Dim dt = BdQ("SELECT l.*, nc.tipo_doc, nc.serie, nc.numero, o.cod_entidade, o.nif FROM ws_linhas_documento l " &
                            "JOIN ws_documentos nc ON nc.id_doc = l.id_doc AND NOT nc.anulado AND nc.natureza = 'C' " &
                            "JOIN ws_documentos o ON o.id_doc = l.id_doc_origem WHERE l.id_doc_origem = ANY(@ids)", Par("ids", ids.ToArray()))
                 For Each r As DataRow In dt.Rows
