@@ -605,7 +605,22 @@ Namespace DBASE.Services.Agendas
                 AplicaDesconto(nova, taxas(idProduto))
             End If
             If nova.CreatedBy Is Nothing OrElse CStr(nova.CreatedBy) = "" Then nova.CreatedBy = CStr(If(utilizador, ""))
-            SaveLinhaAgenda(nova, CStr(If(utilizador, "")))
+            ' A line without a guardian goes, as a plan line does, to the guardians who pay the product, each with his share.
+            Dim pagantes = If(nova.IdResponsavel > 0, New List(Of Responsavel),
+                              New API.V1.ResponsaveisFinanceiros(CnnStr).GetResponsaveisAluno(agenda.IdAluno).FindAll(Function(r) Not r.Inativo))
+            If pagantes.Exists(Function(r) r.IdsProdutos IsNot Nothing AndAlso r.IdsProdutos.Contains(idProduto)) Then pagantes = pagantes.FindAll(Function(r) r.IdsProdutos IsNot Nothing AndAlso r.IdsProdutos.Contains(idProduto))
+            Dim soma = pagantes.Sum(Function(r) CDbl(r.ContribuicaoPerc))
+            For Each r In pagantes
+                Dim parte = Bd.Copia(nova)
+                Dim perc = If(soma > 0, CDbl(r.ContribuicaoPerc) / soma, 1.0 / pagantes.Count)
+                parte.IdResponsavel = r.Id
+                parte.PrSD = nova.PrSD * perc
+                parte.ValorNC = nova.ValorNC * perc
+                parte.Valor = Math.Round(nova.Valor * perc, 2)
+                If parte.Quantidade <> 0 Then parte.PrecoUnitario = Math.Round(parte.Valor / parte.Quantidade, 4)
+                SaveLinhaAgenda(parte, CStr(If(utilizador, "")))
+            Next
+            If pagantes.Count = 0 Then SaveLinhaAgenda(nova, CStr(If(utilizador, "")))
             Return True
         End Function
 
