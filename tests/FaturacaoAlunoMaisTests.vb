@@ -45,10 +45,12 @@ Partial Public Class FaturacaoAlunoTests
     End Sub
 
     ' C1: "+" > JCriaLinhaAgenda adds the line to the student's agenda in one click, with the typed percentage discount
-    ' and the credit note planned at 50 % of the price (50,00).
+    ' and the credit note planned at 50 % of the price (50,00), for the guardian who pays it.
     <Fact>
     Public Sub C1_AcrescentaLinhaAAgenda()
         Dim antes = MudaNifAluno(NifValido)
+        SemResponsaveis()
+        Dim pai = NovoResponsavel("Pai C1", "123456789", 100)
         Try
             Dim descr = "Visita de estudo " & Guid.NewGuid().ToString("N").Substring(0, 6)
             Using resp As New Respondedor()
@@ -59,8 +61,10 @@ Partial Public Class FaturacaoAlunoTests
                 Assert.Equal(10.0, ln.Desconto)
                 Assert.True(ln.NC AndAlso ln.ValorNC = 50 AndAlso ln.TxDescontoNC = 50 AndAlso ln.DataPrevNC = Date.Today)
                 Assert.Equal(Math.Round(ln.PrSD * 0.9, 2), ln.Valor, 2)
+                Assert.Equal(pai.Id, ln.IdResponsavel)
             End Using
         Finally
+            SemResponsaveis()
             MudaNifAluno(antes)
         End Try
     End Sub
