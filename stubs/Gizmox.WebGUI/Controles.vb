@@ -89,6 +89,7 @@ Namespace Gizmox.WebGUI.Forms
         ''' <summary>
         ''' A control docked to the left or right that is (nearly) as wide as its container takes, as in the browser, the
         ''' room the container's other docked controls leave; WinForms would give it the whole width and leave them none.
+        ''' So does a filling control added after other docked ones (WinForms would lay them over it).
         ''' </summary>
         Friend Shared Sub AjustaAcostados(c As WF.Control)
             Dim filhos = c.Controls.Cast(Of WF.Control)().ToList()
@@ -96,6 +97,9 @@ Namespace Gizmox.WebGUI.Forms
                 If (f.Dock = WF.DockStyle.Left OrElse f.Dock = WF.DockStyle.Right) AndAlso f.Width > 0.9 * c.Width AndAlso
                    filhos.Any(Function(o) o IsNot f AndAlso (o.Dock = WF.DockStyle.Top OrElse o.Dock = WF.DockStyle.Bottom)) Then
                     f.Dock = WF.DockStyle.Fill
+                    c.Controls.SetChildIndex(f, 0)
+                ElseIf f.Dock = WF.DockStyle.Fill AndAlso f.GetType().Assembly IsNot GetType(WF.Control).Assembly AndAlso
+                       filhos.Take(filhos.IndexOf(f)).Any(Function(o) o.Dock <> WF.DockStyle.None AndAlso o.Dock <> WF.DockStyle.Fill) Then
                     c.Controls.SetChildIndex(f, 0)
                 End If
                 AjustaAcostados(f)
