@@ -17,6 +17,16 @@ Namespace Gizmox.WebGUI.Forms
 
         Private _borderStyle As BorderStyle = BorderStyle.None
 
+        ''' <summary>Size of the form's area, as WebGUI gives it: the window's caption and borders lie outside it.</summary>
+        Public Shadows Property Size As Size
+            Get
+                Return ClientSize
+            End Get
+            Set(value As Size)
+                ClientSize = value
+            End Set
+        End Property
+
         ''' <summary>Border drawn around the form's area (WebGUI only).</summary>
         Public Property BorderStyle As BorderStyle
             Get
