@@ -21,6 +21,16 @@ Namespace Gizmox.WebGUI.Forms
         ''' <summary>Browser paging (no effect on the desktop).</summary>
         Public Property UseInternalPaging As Boolean
 
+        ''' <summary>Scroll bars. As the browser's grid, one with the vertical bar also scrolls sideways when its columns overflow.</summary>
+        Public Shadows Property ScrollBars As ScrollBars
+            Get
+                Return CType(CInt(MyBase.ScrollBars), ScrollBars)
+            End Get
+            Set(value As ScrollBars)
+                MyBase.ScrollBars = If(value = ScrollBars.Vertical, WF.ScrollBars.Both, CType(CInt(value), WF.ScrollBars))
+            End Set
+        End Property
+
         Protected Overrides Function CreateRowsInstance() As WF.DataGridViewRowCollection
             Return New DataGridViewRowCollection(Me)
         End Function
