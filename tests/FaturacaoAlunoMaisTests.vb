@@ -543,7 +543,7 @@ Partial Public Class FaturacaoAlunoTests
 
     ' C8: the credit note's line copy (JEscolherLinhas) offers the agenda line already invoiced in an invoice (FA), and the
     ' credit note created refers to that invoice and lands on that line, not on the invoice's other line; copying that line
-    ' again is refused, naming the credit note that used it.
+    ' again is refused, naming the invoice and the credit note that used it.
     <Fact>
     Public Sub C8_CopiaParaANotaDeCreditoALinhaDeUmaFatura()
         Dim descr = "Caderno " & Guid.NewGuid().ToString("N").Substring(0, 6)
@@ -573,7 +573,7 @@ Partial Public Class FaturacaoAlunoTests
             Assert.Equal("", LinhasComDescricao(descr & " (1)", 3).Single().IdDocNC)
             Clica(Ctl(lg, "BtNotaCredito"))
             Espera()
-            Assert.True(resp.Mostrou("já foi utilizado no documento NC A/"), String.Join(" / ", resp.Registo))
+            Assert.True(resp.Mostrou(descr & " do documento FA A/") AndAlso resp.Mostrou("já foi utilizado no documento NC A/"), String.Join(" / ", resp.Registo))
         End Using
     End Sub
 

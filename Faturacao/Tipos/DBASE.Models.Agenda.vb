@@ -146,7 +146,8 @@ Namespace DBASE.Models.Agenda
 
         ''' <summary>
         ''' Copy of the line. With ManterIds = False the copy is a new line: no ID, no document
-        ''' (invoice, credit/debit note, pro forma) and a new LinhaGuid.
+        ''' (invoice, credit/debit note, pro forma) and a new LinhaGuid; it keeps the document's
+        ''' description (DescricaoDocumento), which JEscolherLinhas names in its warning.
         ''' </summary>
         Public Function Clone(ManterIds As Boolean) As LinhaAgenda
             Dim Copia = DirectCast(Me.MemberwiseClone(), LinhaAgenda)
@@ -154,7 +155,6 @@ Namespace DBASE.Models.Agenda
                 Copia.ID = 0
                 Copia.IdLinha = 0
                 Copia.IDdoc = ""
-                Copia.DescricaoDocumento = ""
                 Copia.IdDocNC = ""
                 Copia.IdDocND = ""
                 Copia.IdDocProForma = ""
