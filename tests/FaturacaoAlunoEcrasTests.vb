@@ -31,6 +31,9 @@ Partial Public Class FaturacaoAlunoTests
             Espera()
             Dim idDoc = LinhasComDescricao(descr, Aluno3).Single().IDdoc
             Assert.True(idDoc <> "", String.Join(" / ", resp.Registo))
+            ' The reloaded list shows only its own groups: the invoiced line's open group is gone.
+            Dim lv = CType(Ctl(CType(lg, WF.Control), "LVAgenda"), WF.ListView)
+            Assert.All(lv.Parent.Controls.OfType(Of Faturacao.Web.GrupoLinhaAgenda)(), Sub(g) Assert.Contains(lv.Items.OfType(Of Gizmox.WebGUI.Forms.ListViewPanelItem)(), Function(i) i.Panel Is g))
             resp.Acoes("JObservacoesInternas") = Sub(f)
                                                      Ctl(f, "txtObservacao").Text = obs
                                                      Clica(Ctl(f, "BtGravar"))

@@ -87,21 +87,31 @@ Namespace Gizmox.WebGUI.Forms
                         Coloca(sc.Control, r)
                     Next
                     Dim pi = TryCast(item, ListViewPanelItem)
-                    If pi IsNot Nothing AndAlso pi.Panel IsNot Nothing AndAlso pi.Panel.Visible AndAlso Parent IsNot Nothing Then
-                        ' The panel sits in the list's container, over the list, below its item or below the previous item's panel.
-                        ' When a previous panel covers the item's row, the item's text is shown above its panel.
-                        Dim b = item.Bounds, y = Math.Max(Top + b.Top, fundo)
-                        If y > Top + b.Top Then
-                            If pi.Titulo Is Nothing Then pi.Titulo = New WF.Label With {.Text = item.Text, .BackColor = BackColor}
-                            If pi.Titulo.Parent IsNot Parent Then Parent.Controls.Add(pi.Titulo)
-                            pi.Titulo.Bounds = New Rectangle(Left + b.Left, y, Math.Max(ClientSize.Width - b.Left, 10), b.Height)
-                            pi.Titulo.BringToFront()
+                    If pi Is Nothing OrElse pi.Panel Is Nothing OrElse Parent Is Nothing Then Continue For
+                    ' The panel sits in the list's container, over the list, below its item or below the previous item's panel.
+                    ' When a previous panel covers the item's row, open or closed, the item's text is shown below that panel,
+                    ' and a click on it is a click on the item.
+                    Dim b = item.Bounds, y = Math.Max(Top + b.Top, fundo)
+                    If y > Top + b.Top Then
+                        If pi.Titulo Is Nothing Then
+                            pi.Titulo = New WF.Label With {.Text = item.Text, .BackColor = BackColor}
+                            AddHandler pi.Titulo.Click, Sub()
+                                                            SelectedItem = pi
+                                                            OnClick(EventArgs.Empty)
+                                                        End Sub
                         End If
-                        If pi.Panel.Parent IsNot Parent Then Parent.Controls.Add(pi.Panel)
-                        pi.Panel.Bounds = New Rectangle(Left + b.Left, y + b.Height, Math.Max(ClientSize.Width - b.Left, 10), pi.Panel.Height)
-                        pi.Panel.BringToFront()
-                        fundo = pi.Panel.Bottom
+                        If pi.Titulo.Parent IsNot Parent Then Parent.Controls.Add(pi.Titulo)
+                        pi.Titulo.Bounds = New Rectangle(Left + b.Left, y, Math.Max(ClientSize.Width - b.Left, 10), b.Height)
+                        pi.Titulo.BringToFront()
+                        fundo = y + b.Height
+                    ElseIf pi.Titulo IsNot Nothing Then
+                        Parent.Controls.Remove(pi.Titulo)
                     End If
+                    If Not pi.Panel.Visible Then Continue For
+                    If pi.Panel.Parent IsNot Parent Then Parent.Controls.Add(pi.Panel)
+                    pi.Panel.Bounds = New Rectangle(Left + b.Left, y + b.Height, Math.Max(ClientSize.Width - b.Left, 10), pi.Panel.Height)
+                    pi.Panel.BringToFront()
+                    fundo = pi.Panel.Bottom
                 Next
             Finally
                 _posicionando = False
@@ -180,10 +190,17 @@ Namespace Gizmox.WebGUI.Forms
             End Sub
 
             Public Sub Clear()
-                For Each it As WF.ListViewItem In Base
-                    Dim g = TryCast(it, ListViewItem)
-                    If g IsNot Nothing Then g.Liberta()
-                Next
+                ' No placing while the controls leave: a panel leaving the container fires VisibleChanged,
+                ' which would put it back over the list while its item is still there.
+                _lista._posicionando = True
+                Try
+                    For Each it As WF.ListViewItem In Base
+                        Dim g = TryCast(it, ListViewItem)
+                        If g IsNot Nothing Then g.Liberta()
+                    Next
+                Finally
+                    _lista._posicionando = False
+                End Try
                 Base.Clear()
             End Sub
 
