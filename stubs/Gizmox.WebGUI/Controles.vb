@@ -27,6 +27,26 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
+        ''' <summary>Width of the form's area (see Size).</summary>
+        Public Shadows Property Width As Integer
+            Get
+                Return ClientSize.Width
+            End Get
+            Set(value As Integer)
+                ClientSize = New Size(value, ClientSize.Height)
+            End Set
+        End Property
+
+        ''' <summary>Height of the form's area (see Size).</summary>
+        Public Shadows Property Height As Integer
+            Get
+                Return ClientSize.Height
+            End Get
+            Set(value As Integer)
+                ClientSize = New Size(ClientSize.Width, value)
+            End Set
+        End Property
+
         ''' <summary>Border drawn around the form's area (WebGUI only).</summary>
         Public Property BorderStyle As BorderStyle
             Get
