@@ -102,11 +102,11 @@ Public Class VendasTests
     End Function
 
     ''' <summary>Issues an invoice dated today in the invoicing program for the given NIF.</summary>
-    Private Shared Function Fatura(nif As String, nome As String, valor As Decimal, Optional dias As Integer = 0, Optional email As String = "") As Documento
+    Private Shared Function Fatura(nif As String, nome As String, valor As Decimal, Optional dias As Integer = 0, Optional email As String = "", Optional descricao As String = "Propina") As Documento
         Dim msg As String = ""
         Dim cli = New WsFaturacaoClientes(Nothing).GuardarCliente(New DadosCliente With {.Nif = nif, .Nome = nome, .Email = email}, msg)
         Dim d As New Documento With {.TipoDocumento = "FA", .Serie = "A", .DataDoc = Date.Today, .DataVencimento = Date.Today.AddDays(-dias), .Cliente = cli,
-            .LinhasDoc = New List(Of LinhasDocumento) From {New LinhasDocumento With {.Descricao = "Propina", .Referencia = "PROP", .Valor = valor, .Quantidade = 1, .Iva = 0}}}
+            .LinhasDoc = New List(Of LinhasDocumento) From {New LinhasDocumento With {.Descricao = descricao, .Referencia = "PROP", .Valor = valor, .Quantidade = 1, .Iva = 0}}}
         Dim r = New WsFaturacaoDocumentosV3(Nothing).CriaDocumento(d, "", "testes")
         Assert.True(r.Success, r.Message)
         Return r.Dados
@@ -158,6 +158,10 @@ Public Class VendasTests
         Dim doc = Fatura("232115478", "Carla Martins", 36.5D)
         Dim msg As String = ""
         Assert.NotNull(New WsFaturacaoDocumentosV3(Nothing).CriaRecibo(New List(Of Documento) From {New Documento With {.IDdoc = doc.IDdoc, .TotalDocumento = 36.5}}, "NUM", "A", "RE", msg, "", Date.Today, "testes", "", "", "", ""))
+        ' A credit note that settles another invoice is no revenue: that invoice gets no row.
+        Dim nc As New Documento With {.TipoDocumento = "NC", .Serie = "A", .DataDoc = Date.Today, .Cliente = doc.Cliente,
+                                      .LinhasDoc = New List(Of LinhasDocumento) From {New LinhasDocumento With {.Descricao = "Visita", .Valor = 5D, .Quantidade = 1, .IDDoc = Fatura("232115478", "Carla Martins", 5D, descricao:="Visita").IDdoc}}}
+        Assert.True(New WsFaturacaoDocumentosV3(Nothing).CriaDocumento(nc, "", "testes").Success)
         Dim analise = Procura(Of Faturacao.Web.AnaliseVendasLiquidacao)(Consulta("TabEstatistica"))
         Procura(Of WF.DateTimePicker)(analise, "DpDataInicio").Value = Date.Today
         Procura(Of WF.DateTimePicker)(analise, "DpDataFim").Value = Date.Today
@@ -186,6 +190,7 @@ Public Class VendasTests
         Dim ss As XNamespace = "urn:schemas-microsoft-com:office:spreadsheet"
         Dim linhas = XDocument.Load(xls).Descendants(ss + "Row").Select(Function(r) r.Elements(ss + "Cell").Select(Function(c) c.Value).ToList()).ToList()
         Dim totais = linhas.Single(Function(l) l(1) = "TOTAIS GERAIS")
+        Assert.DoesNotContain(linhas, Function(l) l(1) = "Visita")
         For Each nivel In {"Recorrente", "Infantis"}
             Assert.Equal(0D, Decimal.Parse(totais(linhas(0).IndexOf(nivel))))
         Next
