@@ -914,7 +914,7 @@ Public Class JEditarResponsaveis
         If CmbParentesco.SelectedItem Is Nothing Then
             CmbParentesco.SelectedValue = "Mãe"
         End If
-        If String.IsNullOrEmpty(DadosCli.Parentesco) Then
+        If DadosCli IsNot Nothing AndAlso String.IsNullOrEmpty(DadosCli.Parentesco) Then
             DadosCli.Parentesco = CmbParentesco.SelectedValue
         End If
         If DadosCli IsNot Nothing Then

@@ -333,6 +333,28 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
+    ' B11: a guardian typed with the NIF of an existing client: "Criar novo" in JDadosConfirmacaoCliente goes on with a new guardian.
+    <Fact>
+    Public Sub B11_NifDeClienteExistenteCriaNovoResponsavel()
+        Dim antes = MudaNifAluno(NifValido)
+        Try
+            Dim viu = False
+            Using resp As New Respondedor()
+                resp.Acoes("JDadosConfirmacaoCliente") = Sub(f)
+                                                             viu = True
+                                                             Clica(Ctl(f, "btCriarNovo"))
+                                                         End Sub
+                resp.Acoes("JEditarResponsaveis") = Sub(f) Ctl(f, "TxtNIFCodigo").Text = NifValido
+                Dim lr = AbreFinanceiro()
+                Clica(Ctl(lr, "btAdicionar"))
+                Espera()
+                Assert.True(viu AndAlso Not resp.Mostrou("ERRO"), String.Join(" / ", resp.Registo))
+            End Using
+        Finally
+            MudaNifAluno(antes)
+        End Try
+    End Sub
+
     ' B5: in JEditarResponsaveis, "Produtos" > JProdutosResponsavel picks the products the guardian pays; they are saved with it.
     <Fact>
     Public Sub B5_EscolheOsProdutosDoResponsavel()
