@@ -117,14 +117,14 @@ Namespace Gizmox.WebGUI.Forms
         End Sub
 
         ''' <summary>
-        ''' A control docked to the left or right that is (nearly) as wide as its container takes, as in the browser, the
+        ''' A control docked to the left or right and wider than half its container takes, as in the browser, the
         ''' room the container's other docked controls leave; WinForms would give it the whole width and leave them none.
         ''' So does a filling control added after other docked ones (WinForms would lay them over it).
         ''' </summary>
         Friend Shared Sub AjustaAcostados(c As WF.Control)
             Dim filhos = c.Controls.Cast(Of WF.Control)().ToList()
             For Each f In filhos
-                If (f.Dock = WF.DockStyle.Left OrElse f.Dock = WF.DockStyle.Right) AndAlso f.Width > 0.9 * c.Width AndAlso
+                If (f.Dock = WF.DockStyle.Left OrElse f.Dock = WF.DockStyle.Right) AndAlso f.Width * 2 > c.Width AndAlso
                    filhos.Any(Function(o) o IsNot f AndAlso (o.Dock = WF.DockStyle.Top OrElse o.Dock = WF.DockStyle.Bottom)) Then
                     f.Dock = WF.DockStyle.Fill
                     c.Controls.SetChildIndex(f, 0)
