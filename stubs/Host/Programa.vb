@@ -95,7 +95,7 @@ Namespace Host
             Dim ecra = AbreEntrada(args)
             Dim janela = TryCast(ecra, System.Windows.Forms.Form)
             If janela Is Nothing Then
-                janela = New Form With {.Text = args(0), .Width = 1280, .Height = 800}
+                janela = New Form With {.Text = args(0), .StartPosition = System.Windows.Forms.FormStartPosition.Manual, .Bounds = System.Windows.Forms.Screen.PrimaryScreen.WorkingArea}
                 ecra.Dock = System.Windows.Forms.DockStyle.Fill
                 janela.Controls.Add(ecra)
             End If
