@@ -127,14 +127,19 @@ Namespace Gizmox.WebGUI.Forms
                 If (f.Dock = WF.DockStyle.Left OrElse f.Dock = WF.DockStyle.Right) AndAlso f.Width * 2 > c.Width AndAlso
                    filhos.Any(Function(o) o IsNot f AndAlso (o.Dock = WF.DockStyle.Top OrElse o.Dock = WF.DockStyle.Bottom)) Then
                     f.Dock = WF.DockStyle.Fill
-                    c.Controls.SetChildIndex(f, 0)
+                    c.Controls.SetChildIndex(f, PrimeiroAcostado(c))
                 ElseIf f.Dock = WF.DockStyle.Fill AndAlso f.GetType().Assembly IsNot GetType(WF.Control).Assembly AndAlso
                        filhos.Take(filhos.IndexOf(f)).Any(Function(o) o.Dock <> WF.DockStyle.None AndAlso o.Dock <> WF.DockStyle.Fill) Then
-                    c.Controls.SetChildIndex(f, 0)
+                    c.Controls.SetChildIndex(f, PrimeiroAcostado(c))
                 End If
                 AjustaAcostados(f)
             Next
         End Sub
+
+        ''' <summary>Place in front of the docked controls but behind the free ones laid over them (a button over a grid stays visible).</summary>
+        Private Shared Function PrimeiroAcostado(c As WF.Control) As Integer
+            Return c.Controls.GetChildIndex(c.Controls.Cast(Of WF.Control)().First(Function(o) o.Dock <> WF.DockStyle.None))
+        End Function
     End Class
 
     Public Class FormClosingEventArgs
