@@ -510,19 +510,7 @@ Namespace DBASE.Services.Agendas
                 Dim idProduto As Integer = lp.IdProduto
                 Dim dataFat As Date = lp.DataFaturacaoEsperada.Date
 
-                ' Guardians who pay this product (all of them, if none has it set).
-                Dim pagantes = responsaveis.FindAll(Function(r) r.IdsProdutos IsNot Nothing AndAlso r.IdsProdutos.Contains(idProduto))
-                If pagantes.Count = 0 Then pagantes = responsaveis
-                Dim partes As New List(Of KeyValuePair(Of Integer, Double))
-                If pagantes.Count = 0 Then
-                    partes.Add(New KeyValuePair(Of Integer, Double)(0, 1))
-                Else
-                    Dim soma = pagantes.Sum(Function(r) CDbl(r.ContribuicaoPerc))
-                    For Each r In pagantes
-                        Dim perc = If(soma > 0, CDbl(r.ContribuicaoPerc) / soma, 1.0 / pagantes.Count)
-                        partes.Add(New KeyValuePair(Of Integer, Double)(r.Id, perc))
-                    Next
-                End If
+                Dim partes = PartesDosPagantes(responsaveis, idProduto)
 
                 For Each parte In partes
                     Dim idResp = parte.Key
@@ -606,22 +594,40 @@ Namespace DBASE.Services.Agendas
             End If
             If nova.CreatedBy Is Nothing OrElse CStr(nova.CreatedBy) = "" Then nova.CreatedBy = CStr(If(utilizador, ""))
             ' A line without a guardian goes, as a plan line does, to the guardians who pay the product, each with his share.
-            Dim pagantes = If(nova.IdResponsavel > 0, New List(Of Responsavel),
-                              New API.V1.ResponsaveisFinanceiros(CnnStr).GetResponsaveisAluno(agenda.IdAluno).FindAll(Function(r) Not r.Inativo))
-            If pagantes.Exists(Function(r) r.IdsProdutos IsNot Nothing AndAlso r.IdsProdutos.Contains(idProduto)) Then pagantes = pagantes.FindAll(Function(r) r.IdsProdutos IsNot Nothing AndAlso r.IdsProdutos.Contains(idProduto))
-            Dim soma = pagantes.Sum(Function(r) CDbl(r.ContribuicaoPerc))
-            For Each r In pagantes
+            Dim partes = If(nova.IdResponsavel > 0, Nothing, PartesDosPagantes(
+                            New API.V1.ResponsaveisFinanceiros(CnnStr).GetResponsaveisAluno(agenda.IdAluno).FindAll(Function(r) Not r.Inativo), idProduto))
+            If partes Is Nothing OrElse partes(0).Key = 0 Then
+                SaveLinhaAgenda(nova, CStr(If(utilizador, "")))
+                Return True
+            End If
+            For Each p In partes
                 Dim parte = Bd.Copia(nova)
-                Dim perc = If(soma > 0, CDbl(r.ContribuicaoPerc) / soma, 1.0 / pagantes.Count)
-                parte.IdResponsavel = r.Id
-                parte.PrSD = nova.PrSD * perc
-                parte.ValorNC = nova.ValorNC * perc
-                parte.Valor = Math.Round(nova.Valor * perc, 2)
+                parte.IdResponsavel = p.Key
+                parte.PrSD = nova.PrSD * p.Value
+                parte.ValorNC = nova.ValorNC * p.Value
+                parte.Valor = Math.Round(nova.Valor * p.Value, 2)
                 If parte.Quantidade <> 0 Then parte.PrecoUnitario = Math.Round(parte.Valor / parte.Quantidade, 4)
                 SaveLinhaAgenda(parte, CStr(If(utilizador, "")))
             Next
-            If pagantes.Count = 0 Then SaveLinhaAgenda(nova, CStr(If(utilizador, "")))
             Return True
+        End Function
+
+        ''' <summary>Guardians who pay the product (all of them, if none has it set), each with his share of the amount;
+        ''' with no guardian, the whole amount with none (id 0).</summary>
+        Private Shared Function PartesDosPagantes(responsaveis As List(Of Responsavel), idProduto As Integer) As List(Of KeyValuePair(Of Integer, Double))
+            Dim pagantes = responsaveis.FindAll(Function(r) r.IdsProdutos IsNot Nothing AndAlso r.IdsProdutos.Contains(idProduto))
+            If pagantes.Count = 0 Then pagantes = responsaveis
+            Dim partes As New List(Of KeyValuePair(Of Integer, Double))
+            If pagantes.Count = 0 Then
+                partes.Add(New KeyValuePair(Of Integer, Double)(0, 1))
+            Else
+                Dim soma = pagantes.Sum(Function(r) CDbl(r.ContribuicaoPerc))
+                For Each r In pagantes
+                    Dim perc = If(soma > 0, CDbl(r.ContribuicaoPerc) / soma, 1.0 / pagantes.Count)
+                    partes.Add(New KeyValuePair(Of Integer, Double)(r.Id, perc))
+                Next
+            End If
+            Return partes
         End Function
 
 #End Region

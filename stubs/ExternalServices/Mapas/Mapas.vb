@@ -613,7 +613,7 @@ Namespace ExternalServices.WebServiceFaturacao.Mapas
                 Dim dt = BdQ("SELECT ld.artigo, ld.descricao, o.nif, o.valor_pendente, o.total_documento, ld.total_linha, l.valor_recebido " &
                            "FROM ws_liquidacoes l JOIN ws_documentos r ON r.id_doc = l.id_recibo JOIN ws_documentos o ON o.id_doc = l.id_doc " &
                            "JOIN ws_linhas_documento ld ON ld.id_doc = o.id_doc AND NOT ld.linha_comentario " &
-                           "WHERE NOT l.anulada AND NOT r.anulado AND r.data_doc >= @di AND r.data_doc < @df AND (l.id_recibo = l.id_doc OR r.tipo_doc IN (SELECT tipo_doc FROM ws_tipos_doc WHERE liquidacao))",
+                           "WHERE NOT l.anulada AND NOT r.anulado AND r.data_doc >= @di AND r.data_doc < @df AND " & ConsultasDocumentos.Recebido,
                            Par("di", di), Par("df", di.AddMonths(1)))
                 For Each r As DataRow In dt.Rows
                     Dim peso = If(LeD(r, "total_documento") = 0, 0D, LeD(r, "total_linha") / LeD(r, "total_documento"))

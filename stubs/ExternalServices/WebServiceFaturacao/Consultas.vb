@@ -111,6 +111,9 @@ Namespace ExternalServices.WebServiceFaturacao
     ''' <summary>Queries of the external invoicing program.</summary>
     Friend NotInheritable Class ConsultasDocumentos
 
+        ''' <summary>A settlement (l) by a document (r) that is money received: a receipt or an invoice-receipt, not a credit note.</summary>
+        Friend Const Recebido As String = "(l.id_recibo = l.id_doc OR r.tipo_doc IN (SELECT tipo_doc FROM ws_tipos_doc WHERE liquidacao))"
+
         Private Sub New()
         End Sub
 
@@ -371,7 +374,7 @@ Namespace ExternalServices.WebServiceFaturacao
             Dim sql = "SELECT o.nif, o.nome_cliente, ld.descricao, ld.total_linha, o.total_documento, l.valor_recebido " &
                       "FROM ws_liquidacoes l JOIN ws_documentos r ON r.id_doc = l.id_recibo JOIN ws_documentos o ON o.id_doc = l.id_doc " &
                       "JOIN ws_linhas_documento ld ON ld.id_doc = o.id_doc AND NOT ld.linha_comentario " &
-                      "WHERE NOT l.anulada AND NOT r.anulado AND (l.id_recibo = l.id_doc OR r.tipo_doc IN (SELECT tipo_doc FROM ws_tipos_doc WHERE liquidacao))"
+                      "WHERE NOT l.anulada AND NOT r.anulado AND " & Recebido
             Dim ps As New List(Of Object)
             If f.Entidades IsNot Nothing Then sql &= " AND (o.cod_entidade = ANY(@ents) OR o.nif = ANY(@ents))" : ps.Add(Par("ents", f.Entidades.ToArray()))
             If f.DataInicio.HasValue Then sql &= " AND r.data_doc >= @di" : ps.Add(Par("di", f.DataInicio.Value.Date))
