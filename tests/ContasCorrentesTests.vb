@@ -362,6 +362,23 @@ Partial Public Class ContasCorrentesTests
     End Sub
 
     <Fact>
+    Public Sub ReciboDeAdiantamentoSoComCreditoNaoEEmitido()
+        Dim nif = NovoNif()
+        Dim cli = New WsFaturacaoClientes(Nothing).GuardarCliente(New DadosCliente With {.Nif = nif, .Nome = "Cliente CC adiantamento"}, "")
+        Dim nc = New WsFaturacaoDocumentosV2(Nothing).CriaPendente(New Documento With {.TipoDocumento = "NC", .DataDoc = Date.Today, .Cliente = cli,
+            .LinhasDoc = New List(Of LinhasDocumento) From {New LinhasDocumento With {.Descricao = "Crédito", .Valor = 11D, .Quantidade = 1, .Iva = 0}}}, "")
+        Dim op = EscolheCliente(nif)
+        Campo(Of WF.DataGridView)(op, "DGPendentes").Rows(0).Cells(0).Value = True
+        Dim tipo = Campo(Of WF.ComboBox)(op, "cmbTipoDoc")
+        tipo.Focus()
+        tipo.SelectedValue = "RA"
+        Avisos(Sub() Clica(Campo(Of WF.Control)(op, "BtGravar")))
+        Assert.Equal(0L, CLng(Escalar("SELECT count(*) FROM ws_documentos WHERE nif = @p0 AND tipo_doc = 'RA'", nif)))
+        Assert.Equal(11D, CDec(Escalar("SELECT valor_pendente FROM ws_documentos WHERE id_doc = @p0", nc.IDdoc)))
+        Assert.Contains(_textos, Function(t) t.Contains("O total do recibo não pode ser inferior a zero"))
+    End Sub
+
+    <Fact>
     Public Sub RegularizarSemLinhasMarcadasAvisa()
         Dim nif = NovoNif()
         Fatura(nif, "Cliente CC sem linhas", 10D)

@@ -283,6 +283,8 @@ Namespace ExternalServices.WebServiceFaturacao
             Dim excesso As Decimal = Arred(docs.Max(Function(x) CDec(x.ValorExcesso)))
             If excesso < 0 Then excesso = 0
             Dim total = aLiquidar.Sum(Function(x) x.Value) + excesso
+            ' A receipt needs a total of zero or more; a CTSIMP credit note (not a settlement type) pays the client back with less.
+            If total < 0 AndAlso ELiquidacao(tipoDoc) Then msg = "O total do recibo não pode ser inferior a zero." : Return Nothing
             Dim dData As Date = If(dataDoc = Date.MinValue, Date.Today, dataDoc.Date)
 
             GaranteTipo(tipoDoc)
