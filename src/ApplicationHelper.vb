@@ -421,13 +421,9 @@ Public Class ApplicationHelper
 
 #Region "Descontos"
     Private Shared Function LeValor(txt As TextBox) As Decimal
-        If txt Is Nothing Then Return 0
-        Dim texto = If(txt.Text, "").Trim().Replace("€", "").Replace(" ", "")
-        If texto = "" Then Return 0
-        Dim valor As Decimal
-        If Decimal.TryParse(texto, System.Globalization.NumberStyles.Number, System.Globalization.CultureInfo.CurrentCulture, valor) Then Return valor
-        If Decimal.TryParse(texto.Replace(",", "."), System.Globalization.NumberStyles.Number, System.Globalization.CultureInfo.InvariantCulture, valor) Then Return valor
-        Return 0
+        ' Read as the line screens read these boxes when saving: a number in the program's culture, otherwise 0.
+        If txt Is Nothing OrElse Not IsNumeric(txt.Text) Then Return 0
+        Return CDec(txt.Text)
     End Function
 
     ''' <summary>

@@ -16,7 +16,7 @@ Partial Public Class FaturacaoAlunoTests
 
     ''' <summary>Adds a line through the JCriaLinhaAgenda window (the Faturação tab's "+" button), with the discount percentage typed, if given,
     ''' "Emitir NC" ticked at the rate taxaNC, if given, and the product novo (by default a product of 100,00 exempt of VAT).</summary>
-    Private Shared Sub CriaLinha(resp As Respondedor, lg As Object, descr As String, Optional percentagem As String = Nothing, Optional taxaNC As String = Nothing, Optional novo As Artigos = Nothing)
+    Private Shared Sub CriaLinha(resp As Respondedor, lg As Object, descr As String, Optional percentagem As String = Nothing, Optional taxaNC As String = Nothing, Optional novo As Artigos = Nothing, Optional valorSemDesconto As String = Nothing)
         Dim apiArt As New Faturacao.API.V1.ArtigosServicos(Cnn)
         If novo Is Nothing Then novo = New Artigos(0, "MENSTA", "Mensalidade (testes)", 100, 0, "ISE", "UN", True, "", "", False, "M07", 1, "")
         Dim art = apiArt.Get().Find(Function(a) a.Referencia = novo.Referencia)
@@ -27,6 +27,7 @@ Partial Public Class FaturacaoAlunoTests
         resp.Acoes("JCriaLinhaAgenda") = Sub(f)
                                              CallByName(Ctl(f, "selecaoProduto"), "SetProdutoSelecionado", CallType.Method, art.Id)
                                              Ctl(f, "TxtDescricao").Text = descr
+                                             If valorSemDesconto IsNot Nothing Then Ctl(f, "TxtValorSemDesconto").Text = valorSemDesconto
                                              If percentagem IsNot Nothing Then
                                                  Ctl(f, "TxtDesconto").Text = percentagem
                                                  Dispara(Ctl(f, "TxtDesconto"), "OnLostFocus", EventArgs.Empty)
@@ -65,6 +66,25 @@ Partial Public Class FaturacaoAlunoTests
             End Using
         Finally
             SemResponsaveis()
+            MudaNifAluno(antes)
+        End Try
+    End Sub
+
+    ' C1 (amount typed with a dot): "12.30" is not a number in the program's culture (pt-PT), so the screen saves the price
+    ' without discount as 0; the value shown and saved (TxtValor) is worked out from that same reading, not 12,30 less 10 %.
+    <Fact>
+    Public Sub C1_ValorComPontoGravaValoresCoerentes()
+        Dim antes = MudaNifAluno(NifValido)
+        Try
+            Dim descr = "Visita de estudo " & Guid.NewGuid().ToString("N").Substring(0, 6)
+            Using resp As New Respondedor()
+                Dim lg = Ctl(AbreSeparador(AbreMenu(), 1), "LAgenda1")
+                CriaLinha(resp, lg, descr, "10", valorSemDesconto:="12.30")
+                Assert.True(LinhasComDescricao(descr).Count = 1, String.Join(" / ", resp.Registo))
+                Dim ln = LinhasComDescricao(descr).Single()
+                Assert.Equal(Math.Round(ln.PrSD * (1 - ln.Desconto / 100), 2), ln.Valor, 2)
+            End Using
+        Finally
             MudaNifAluno(antes)
         End Try
     End Sub
