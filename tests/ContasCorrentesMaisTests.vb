@@ -345,7 +345,14 @@ Partial Public Class ContasCorrentesTests
         Dim original = CStr(Escalar("SELECT coalesce(json_agg(json_build_array(id, ativo, dados)), '[]')::text FROM configmultibanco"))
         srvMb.SaveConfiguracao(cfg, "testes")
         Try
-            Dim fa = Fatura(NovoNif(), "Cliente Multibanco", 26D)
+            ' A payment note (NP) for an activity, paid by Multibanco.
+            Dim msg As String = ""
+            Dim nif = NovoNif()
+            Dim cli = New WsFaturacaoClientes(Nothing).GuardarCliente(New DadosCliente With {.Nif = nif, .Nome = "Cliente Multibanco"}, msg)
+            Dim np = New WsFaturacaoDocumentosV3(New Faturacao.API.V1.AcessoAoServico(Cnn).Get(1)).CriaDocumento(New Documento With {.TipoDocumento = "NP", .Serie = "A", .DataDoc = Date.Today, .Cliente = cli,
+                .LinhasDoc = New List(Of LinhasDocumento) From {New LinhasDocumento With {.Descricao = "Visita MB", .Referencia = "MB" & nif, .Valor = 26D, .Quantidade = 1, .Iva = 0}}}, "", "testes")
+            Assert.True(np.Success, np.Message)
+            Dim fa = np.Dados
             Assert.True(srvMb.GetService().CriaReferencias(New List(Of DocumentosHistorico) From {New DocumentosHistorico With {.Iddoc = fa.IDdoc}}, "testes", Nothing).Success)
             Dim referencia = CStr(Escalar("SELECT referencia FROM ws_referencias_mb WHERE id_doc = @p0", fa.IDdoc))
             ' The client pays at an ATM: the bank's side writes the payment into the payment entity's table.
@@ -362,6 +369,11 @@ Partial Public Class ContasCorrentesTests
             linha.Cells(Campo(Of WF.DataGridViewColumn)(mb, "dgcChecked").Index).Value = True
             Janelas(Of Faturacao.Web.JReciboPagamentoMB)(Sub(j) Clica(Campo(Of WF.Control)(j, "BtGravar")), Sub() Clica(Campo(Of WF.Control)(mb, "Button1")))
             Assert.True(0D = CDec(Escalar("SELECT valor_pendente FROM ws_documentos WHERE id_doc = @p0", fa.IDdoc)), String.Join(" | ", _textos))
+            ' The invoice-receipt that settles the note is money received: the client has an income statement and the receipts statistics count it.
+            Dim mapas As New Faturacao.Web.Services.MapasService()
+            Assert.NotNull(mapas.GeraMapaDeclaracaoRendimentosAnual(Date.Today, Date.Today, New List(Of String) From {cli.CodEntidade}))
+            Dim estat = mapas.GetEstatisticaReceitas(New Dictionary(Of Integer, Faturacao.Web.DadosAluno), Date.Today.Year, Date.Today.Month, Faturacao.Web.SessionHelper.NIFEscola, New HashSet(Of String) From {"MB" & nif})
+            Assert.Equal(26D, estat.Where(Function(l) l.Descricao = "TOTAIS GERAIS").Sum(Function(l) l.TotalGeral))
         Finally
             ' The school's payment service settings are left as they were.
             Escalar("DELETE FROM configmultibanco WHERE id NOT IN (SELECT (x.value->>0)::int FROM json_array_elements(@p0::json) x)", original)

@@ -111,8 +111,11 @@ Namespace ExternalServices.WebServiceFaturacao
     ''' <summary>Queries of the external invoicing program.</summary>
     Friend NotInheritable Class ConsultasDocumentos
 
-        ''' <summary>A settlement (l) by a document (r) that is money received: a receipt or an invoice-receipt, not a credit note.</summary>
-        Friend Const Recebido As String = "(l.id_recibo = l.id_doc OR r.tipo_doc IN (SELECT tipo_doc FROM ws_tipos_doc WHERE liquidacao))"
+        ''' <summary>
+        ''' A settlement (l) by a document (r) that is money received: a receipt (a settlement type) or an invoice-receipt, of
+        ''' itself or of another document (a debit type that settles), not a credit note.
+        ''' </summary>
+        Friend Const Recebido As String = "r.tipo_doc IN (SELECT tipo_doc FROM ws_tipos_doc WHERE liquidacao OR natureza = 'D')"
 
         Private Sub New()
         End Sub
