@@ -345,12 +345,12 @@ Partial Public Class ContasCorrentesTests
         Dim original = CStr(Escalar("SELECT coalesce(json_agg(json_build_array(id, ativo, dados)), '[]')::text FROM configmultibanco"))
         srvMb.SaveConfiguracao(cfg, "testes")
         Try
-            ' A payment note (NP) for an activity, paid by Multibanco.
+            ' A payment note (NP) for a product, paid by Multibanco.
             Dim msg As String = ""
             Dim nif = NovoNif()
             Dim cli = New WsFaturacaoClientes(Nothing).GuardarCliente(New DadosCliente With {.Nif = nif, .Nome = "Cliente Multibanco"}, msg)
             Dim np = New WsFaturacaoDocumentosV3(New Faturacao.API.V1.AcessoAoServico(Cnn).Get(1)).CriaDocumento(New Documento With {.TipoDocumento = "NP", .Serie = "A", .DataDoc = Date.Today, .Cliente = cli,
-                .LinhasDoc = New List(Of LinhasDocumento) From {New LinhasDocumento With {.Descricao = "Visita MB", .Referencia = "MB" & nif, .Valor = 26D, .Quantidade = 1, .Iva = 0}}}, "", "testes")
+                .LinhasDoc = New List(Of LinhasDocumento) From {New LinhasDocumento With {.Descricao = "MB " & nif, .Referencia = "EXT-TRANSP", .Valor = 26D, .Quantidade = 1, .Iva = 0}}}, "", "testes")
             Assert.True(np.Success, np.Message)
             Dim fa = np.Dados
             Assert.True(srvMb.GetService().CriaReferencias(New List(Of DocumentosHistorico) From {New DocumentosHistorico With {.Iddoc = fa.IDdoc}}, "testes", Nothing).Success)
@@ -369,11 +369,35 @@ Partial Public Class ContasCorrentesTests
             linha.Cells(Campo(Of WF.DataGridViewColumn)(mb, "dgcChecked").Index).Value = True
             Janelas(Of Faturacao.Web.JReciboPagamentoMB)(Sub(j) Clica(Campo(Of WF.Control)(j, "BtGravar")), Sub() Clica(Campo(Of WF.Control)(mb, "Button1")))
             Assert.True(0D = CDec(Escalar("SELECT valor_pendente FROM ws_documentos WHERE id_doc = @p0", fa.IDdoc)), String.Join(" | ", _textos))
-            ' The invoice-receipt that settles the note is money received: the client has an income statement and the receipts statistics count it.
-            Dim mapas As New Faturacao.Web.Services.MapasService()
-            Assert.NotNull(mapas.GeraMapaDeclaracaoRendimentosAnual(Date.Today, Date.Today, New List(Of String) From {cli.CodEntidade}))
-            Dim estat = mapas.GetEstatisticaReceitas(New Dictionary(Of Integer, Faturacao.Web.DadosAluno), Date.Today.Year, Date.Today.Month, Faturacao.Web.SessionHelper.NIFEscola, New HashSet(Of String) From {"MB" & nif})
-            Assert.Equal(26D, estat.Where(Function(l) l.Descricao = "TOTAIS GERAIS").Sum(Function(l) l.TotalGeral))
+            ' The invoice-receipt that settles the note is money received: the client has an income statement, and the
+            ' receipts statistics of the Análise screen (sales > Consultas), for the products of the documents it lists, count it.
+            Assert.NotNull(New Faturacao.Web.Services.MapasService().GeraMapaDeclaracaoRendimentosAnual(Date.Today, Date.Today, New List(Of String) From {cli.CodEntidade}))
+            Dim vendas = CType(Host.Programa.AbreEntrada(New String() {"FormVendas"}), WF.Form)
+            vendas.Show()
+            Try
+                Dim menu = Procura(Of Faturacao.Web.MenuVendas)(vendas)
+                Separador(Procura(Of WF.TabControl)(menu, "TabControl1"), "TabConsulta")
+                Separador(Procura(Of WF.TabControl)(menu, "TabControl2"), "TabEstatistica")
+                Dim analise = Procura(Of Faturacao.Web.AnaliseVendasLiquidacao)(menu)
+                Procura(Of WF.DateTimePicker)(analise, "DpDataInicio").Value = Date.Today
+                Procura(Of WF.DateTimePicker)(analise, "DpDataFim").Value = Date.Today
+                Avisos(Sub() Clica(Procura(Of WF.Button)(analise, "BtAtualizarPesquisa")))
+                File.Delete(Descarga("EstatReceitas.pdf"))
+                Janelas(Of Faturacao.Web.JOpcoesEstatisticasVendasLiquid)(
+                    Sub(o)
+                        Dim mapa = Procura(Of WF.ComboBox)(o, "cmbMapa")
+                        mapa.SelectedIndex = mapa.FindStringExact("Estatística de receitas (PDF)")
+                        Clica(Procura(Of WF.Button)(o, "BtImprimir"))
+                    End Sub, Sub() Clica(Procura(Of WF.Button)(analise, "BtExcel")))
+            Finally
+                vendas.Close()
+            End Try
+            Assert.True(File.Exists(Descarga("EstatReceitas.pdf")), String.Join(" | ", _textos))
+            Dim texto = TextoDoPdf(Descarga("EstatReceitas.pdf"))
+            Assert.True(texto.Contains("(MB " & nif & ")"), texto)
+            ' The note's row: 26,00 under Outros (the client is no student) and in the total.
+            Dim valores = Text.RegularExpressions.Regex.Matches(texto.Substring(texto.IndexOf("(MB " & nif & ")")), "\(([^)]*)\) Tj").Cast(Of Text.RegularExpressions.Match)().Skip(1).Take(8).Select(Function(m) m.Groups(1).Value)
+            Assert.Equal({"0,00", "0,00", "0,00", "0,00", "0,00", "26,00", "26,00", "0,00"}, valores)
         Finally
             ' The school's payment service settings are left as they were.
             Escalar("DELETE FROM configmultibanco WHERE id NOT IN (SELECT (x.value->>0)::int FROM json_array_elements(@p0::json) x)", original)

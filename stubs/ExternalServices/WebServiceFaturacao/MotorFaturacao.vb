@@ -292,23 +292,34 @@ Namespace ExternalServices.WebServiceFaturacao
             If numero = 0 Then Return Nothing
             Dim id As String = Guid.NewGuid().ToString()
             Dim cli = primeiro.Cliente
+            ' An invoice-receipt takes its type's side (debit); receipts, treasury movements and credit notes are credits.
+            Dim nat = If(EPagoNoAto(tipoDoc), Natureza(tipoDoc), "C")
             BdX("INSERT INTO ws_documentos (id_doc, tipo_doc, serie, numero, data_doc, data_vencimento, cod_entidade, nif, nome_cliente, morada, cod_postal, localidade, " &
               "nif_faturacao, email, modo_pag, conta_banc, id_banco, num_cheque, banco_cheque, obs, total_mercadoria, total_documento, valor_pendente, natureza, " &
               "ref_id_agenda, utilizador, hash) VALUES (@id, @tipo, @serie, @numero, @data, @data, @cod, @nif, @nome, @morada, @cp, @loc, @niff, @email, @modo, @conta, " &
-              "@banco, @cheque, @bcheque, @obs, @total, @total, 0, 'C', @agenda, @util, @hash)",
+              "@banco, @cheque, @bcheque, @obs, @total, @total, 0, @nat, @agenda, @util, @hash)",
               Par("id", id), Par("tipo", tipoDoc), Par("serie", serie), Par("numero", numero), Par("data", dData), Par("cod", If(cli.CodEntidade, "")),
               Par("nif", If(cli.Nif, "")), Par("nome", If(cli.Nome, "")), Par("morada", If(cli.Morada, "")), Par("cp", If(cli.CodPostal, "")),
               Par("loc", If(cli.Localidade, "")), Par("niff", If(cli.NIFFaturacao, "")), Par("email", If(cli.Email, "")), Par("modo", If(modoPag, "")),
               Par("conta", If(contaBanc, "")), Par("banco", If(idBanco, "")), Par("cheque", If(numCheque, "")), Par("bcheque", If(bancoCheque, "")),
-              Par("obs", If(obs, "")), Par("total", total), Par("agenda", Inteiro(docs(0).RefIdAgenda)), Par("util", If(utilizador, "")),
+              Par("obs", If(obs, "")), Par("total", total), Par("nat", nat), Par("agenda", Inteiro(docs(0).RefIdAgenda)), Par("util", If(utilizador, "")),
               Par("hash", Assinatura(tipoDoc, serie, numero, dData, total)))
 
             Dim n = 1
             For Each liqPar In aLiquidar
                 Dim orig = Le(liqPar.Key)
-                BdX("INSERT INTO ws_linhas_documento (id_doc, num_linha, descricao, quantidade, preco_unitario, total_liquido, total_linha, id_doc_origem) " &
-                  "VALUES (@id, @n, @descr, 1, @v, @v, @v, @orig)",
-                  Par("id", id), Par("n", n), Par("descr", "Liquidação de " & Descricao(orig)), Par("v", liqPar.Value), Par("orig", liqPar.Key))
+                ' An invoice-receipt is the fiscal document of a document it settles whole: it takes that document's lines.
+                If nat = "D" AndAlso CDec(orig.ValorPendente) = CDec(orig.TotalDocumento) AndAlso liqPar.Value = CDec(orig.TotalDocumento) Then
+                    BdX("INSERT INTO ws_linhas_documento (id_doc, num_linha, artigo, descricao, quantidade, preco_unitario, desconto, cod_iva, taxa_iva, total_liquido, valor_desconto, " &
+                      "valor_iva, total_linha, linha_comentario, id_doc_origem, id_linha_origem) SELECT @id, @n - 1 + row_number() OVER (ORDER BY num_linha), artigo, descricao, quantidade, " &
+                      "preco_unitario, desconto, cod_iva, taxa_iva, total_liquido, valor_desconto, valor_iva, total_linha, linha_comentario, id_doc, id_linha FROM ws_linhas_documento WHERE id_doc = @orig",
+                      Par("id", id), Par("n", n), Par("orig", liqPar.Key))
+                    n += orig.LinhasDoc.Count - 1
+                Else
+                    BdX("INSERT INTO ws_linhas_documento (id_doc, num_linha, descricao, quantidade, preco_unitario, total_liquido, total_linha, id_doc_origem) " &
+                      "VALUES (@id, @n, @descr, 1, @v, @v, @v, @orig)",
+                      Par("id", id), Par("n", n), Par("descr", "Liquidação de " & Descricao(orig)), Par("v", liqPar.Value), Par("orig", liqPar.Key))
+                End If
                 Liquida(id, liqPar.Key, Math.Abs(liqPar.Value))
                 n += 1
             Next
@@ -316,6 +327,9 @@ Namespace ExternalServices.WebServiceFaturacao
                 BdX("INSERT INTO ws_linhas_documento (id_doc, num_linha, descricao, quantidade, preco_unitario, total_liquido, total_linha) VALUES (@id, @n, @descr, 1, @v, @v, @v)",
                   Par("id", id), Par("n", n), Par("descr", "Adiantamento"), Par("v", excesso))
             End If
+            ' The invoice-receipt's goods, discount and VAT totals follow its lines.
+            If nat = "D" Then BdX("UPDATE ws_documentos SET total_mercadoria = s.m, total_desconto = s.d, total_iva = s.i FROM (SELECT sum(total_liquido) AS m, sum(valor_desconto) AS d, " &
+              "sum(valor_iva) AS i FROM ws_linhas_documento WHERE id_doc = @id) s WHERE id_doc = @id", Par("id", id))
             Return Le(id)
         End Function
 
