@@ -398,6 +398,10 @@ Partial Public Class ContasCorrentesTests
             ' The note's row: 26,00 under Outros (the client is no student) and in the total.
             Dim valores = Text.RegularExpressions.Regex.Matches(texto.Substring(texto.IndexOf("(MB " & nif & ")")), "\(([^)]*)\) Tj").Cast(Of Text.RegularExpressions.Match)().Skip(1).Take(8).Select(Function(m) m.Groups(1).Value)
             Assert.Equal({"0,00", "0,00", "0,00", "0,00", "0,00", "26,00", "26,00", "0,00"}, valores)
+            ' The VAT map counts the sale once, in the invoice-receipt: a payment note is not a tax document.
+            Dim iva = New Faturacao.ExternalServices.WebServiceFaturacao.Mapas.WsFaturacaoMapasV2(Nothing).GetListaMapaIva(Date.Today, Date.Today)
+            Assert.Contains(iva, Function(m) m.TipoDoc = "FR")
+            Assert.DoesNotContain(iva, Function(m) m.TipoDoc = "NP")
         Finally
             ' The school's payment service settings are left as they were.
             Escalar("DELETE FROM configmultibanco WHERE id NOT IN (SELECT (x.value->>0)::int FROM json_array_elements(@p0::json) x)", original)

@@ -574,13 +574,13 @@ Namespace ExternalServices.WebServiceFaturacao.Mapas
             Return GetListaMapasVendasDisponiveis()
         End Function
 
-        ''' <summary>Bases and VAT of the period's non-annulled sales documents, by document type and rate.</summary>
+        ''' <summary>Bases and VAT of the period's non-annulled sales documents, by document type and rate (a payment note is not one: the invoice-receipt that settles it is).</summary>
         Public Function GetListaMapaIva(dataInicio As Date, dataFim As Date) As List(Of MapaIva)
             Dim dt = BdQ("SELECT d.tipo_doc, t.descricao AS desc_tipo, d.natureza, l.cod_iva, l.taxa_iva, sum(l.total_liquido - l.valor_desconto) AS base, sum(l.valor_desconto) AS descontos, " &
                        "sum(l.valor_iva) AS iva, sum(CASE WHEN d.total_documento = 0 THEN 0 ELSE l.valor_iva * (d.total_documento - d.valor_pendente) / d.total_documento END) AS iva_caixa, " &
                        "bool_or(d.tipo_doc IN ('FAD','RA')) AS adiant FROM ws_documentos d JOIN ws_linhas_documento l ON l.id_doc = d.id_doc AND NOT l.linha_comentario " &
                        "LEFT JOIN ws_tipos_doc t ON t.tipo_doc = d.tipo_doc WHERE NOT d.anulado AND d.data_doc BETWEEN @di AND @df " &
-                       "AND NOT coalesce(t.liquidacao, false) GROUP BY d.tipo_doc, t.descricao, d.natureza, l.cod_iva, l.taxa_iva ORDER BY d.tipo_doc, l.taxa_iva",
+                       "AND NOT coalesce(t.liquidacao, false) AND NOT d.nota_pagamento GROUP BY d.tipo_doc, t.descricao, d.natureza, l.cod_iva, l.taxa_iva ORDER BY d.tipo_doc, l.taxa_iva",
                        Par("di", dataInicio.Date), Par("df", dataFim.Date))
             Dim lst As New List(Of MapaIva)
             For Each r As DataRow In dt.Rows

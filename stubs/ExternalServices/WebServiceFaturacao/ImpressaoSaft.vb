@@ -108,7 +108,7 @@ Namespace ExternalServices.WebServiceFaturacao
             Dim inv = CultureInfo.InvariantCulture
             Dim docs = BdQ("SELECT * FROM ws_documentos WHERE data_doc BETWEEN @di AND @df ORDER BY tipo_doc, serie, numero",
                          Par("di", dataInicio.Date), Par("df", dataFim.Date))
-            Dim vendas = docs.Rows.Cast(Of DataRow).Where(Function(r) Not MotorFaturacao.ELiquidacao(LeS(r, "tipo_doc"))).ToList()
+            Dim vendas = docs.Rows.Cast(Of DataRow).Where(Function(r) Not MotorFaturacao.ELiquidacao(LeS(r, "tipo_doc")) AndAlso Not LeB(r, "nota_pagamento")).ToList()
             Dim pagamentos = docs.Rows.Cast(Of DataRow).Where(Function(r) MotorFaturacao.ELiquidacao(LeS(r, "tipo_doc"))).ToList()
 
             Dim ms As New MemoryStream()
