@@ -369,35 +369,8 @@ Partial Public Class ContasCorrentesTests
             linha.Cells(Campo(Of WF.DataGridViewColumn)(mb, "dgcChecked").Index).Value = True
             Janelas(Of Faturacao.Web.JReciboPagamentoMB)(Sub(j) Clica(Campo(Of WF.Control)(j, "BtGravar")), Sub() Clica(Campo(Of WF.Control)(mb, "Button1")))
             Assert.True(0D = CDec(Escalar("SELECT valor_pendente FROM ws_documentos WHERE id_doc = @p0", fa.IDdoc)), String.Join(" | ", _textos))
-            ' The invoice-receipt that settles the note is money received: the client has an income statement, and the
-            ' receipts statistics of the Análise screen (sales > Consultas), for the products of the documents it lists, count it.
+            ' The invoice-receipt that settles the note is money received: the client has an income statement.
             Assert.NotNull(New Faturacao.Web.Services.MapasService().GeraMapaDeclaracaoRendimentosAnual(Date.Today, Date.Today, New List(Of String) From {cli.CodEntidade}))
-            Dim vendas = CType(Host.Programa.AbreEntrada(New String() {"FormVendas"}), WF.Form)
-            vendas.Show()
-            Try
-                Dim menu = Procura(Of Faturacao.Web.MenuVendas)(vendas)
-                Separador(Procura(Of WF.TabControl)(menu, "TabControl1"), "TabConsulta")
-                Separador(Procura(Of WF.TabControl)(menu, "TabControl2"), "TabEstatistica")
-                Dim analise = Procura(Of Faturacao.Web.AnaliseVendasLiquidacao)(menu)
-                Procura(Of WF.DateTimePicker)(analise, "DpDataInicio").Value = Date.Today
-                Procura(Of WF.DateTimePicker)(analise, "DpDataFim").Value = Date.Today
-                Avisos(Sub() Clica(Procura(Of WF.Button)(analise, "BtAtualizarPesquisa")))
-                File.Delete(Descarga("EstatReceitas.pdf"))
-                Janelas(Of Faturacao.Web.JOpcoesEstatisticasVendasLiquid)(
-                    Sub(o)
-                        Dim mapa = Procura(Of WF.ComboBox)(o, "cmbMapa")
-                        mapa.SelectedIndex = mapa.FindStringExact("Estatística de receitas (PDF)")
-                        Clica(Procura(Of WF.Button)(o, "BtImprimir"))
-                    End Sub, Sub() Clica(Procura(Of WF.Button)(analise, "BtExcel")))
-            Finally
-                vendas.Close()
-            End Try
-            Assert.True(File.Exists(Descarga("EstatReceitas.pdf")), String.Join(" | ", _textos))
-            Dim texto = TextoDoPdf(Descarga("EstatReceitas.pdf"))
-            Assert.True(texto.Contains("(MB " & nif & ")"), texto)
-            ' The note's row: 26,00 under Outros (the client is no student) and in the total.
-            Dim valores = Text.RegularExpressions.Regex.Matches(texto.Substring(texto.IndexOf("(MB " & nif & ")")), "\(([^)]*)\) Tj").Cast(Of Text.RegularExpressions.Match)().Skip(1).Take(8).Select(Function(m) m.Groups(1).Value)
-            Assert.Equal({"0,00", "0,00", "0,00", "0,00", "0,00", "26,00", "26,00", "0,00"}, valores)
             ' The VAT map counts the sale once, in the invoice-receipt: a payment note is not a tax document.
             Dim iva = New Faturacao.ExternalServices.WebServiceFaturacao.Mapas.WsFaturacaoMapasV2(Nothing).GetListaMapaIva(Date.Today, Date.Today)
             Assert.Contains(iva, Function(m) m.TipoDoc = "FR")

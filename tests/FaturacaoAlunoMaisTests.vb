@@ -63,28 +63,14 @@ Partial Public Class FaturacaoAlunoTests
                 Assert.True(ln.NC AndAlso ln.ValorNC = 50 AndAlso ln.TxDescontoNC = 50 AndAlso ln.DataPrevNC = Date.Today)
                 Assert.Equal(Math.Round(ln.PrSD * 0.9, 2), ln.Valor, 2)
                 Assert.Equal(pai.Id, ln.IdResponsavel)
+                ' An amount typed with a dot: "12.30" is not a number in the program's culture (pt-PT), so the screen saves the
+                ' price without discount as 0; the value shown and saved (TxtValor) is worked out from that same reading.
+                CriaLinha(resp, lg, descr & " ponto", "10", valorSemDesconto:="12.30")
+                Dim lp = LinhasComDescricao(descr & " ponto").Single()
+                Assert.Equal(Math.Round(lp.PrSD * (1 - lp.Desconto / 100), 2), lp.Valor, 2)
             End Using
         Finally
             SemResponsaveis()
-            MudaNifAluno(antes)
-        End Try
-    End Sub
-
-    ' C1 (amount typed with a dot): "12.30" is not a number in the program's culture (pt-PT), so the screen saves the price
-    ' without discount as 0; the value shown and saved (TxtValor) is worked out from that same reading, not 12,30 less 10 %.
-    <Fact>
-    Public Sub C1_ValorComPontoGravaValoresCoerentes()
-        Dim antes = MudaNifAluno(NifValido)
-        Try
-            Dim descr = "Visita de estudo " & Guid.NewGuid().ToString("N").Substring(0, 6)
-            Using resp As New Respondedor()
-                Dim lg = Ctl(AbreSeparador(AbreMenu(), 1), "LAgenda1")
-                CriaLinha(resp, lg, descr, "10", valorSemDesconto:="12.30")
-                Assert.True(LinhasComDescricao(descr).Count = 1, String.Join(" / ", resp.Registo))
-                Dim ln = LinhasComDescricao(descr).Single()
-                Assert.Equal(Math.Round(ln.PrSD * (1 - ln.Desconto / 100), 2), ln.Valor, 2)
-            End Using
-        Finally
             MudaNifAluno(antes)
         End Try
     End Sub

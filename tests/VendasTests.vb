@@ -162,6 +162,11 @@ Public Class VendasTests
         Dim nc As New Documento With {.TipoDocumento = "NC", .Serie = "A", .DataDoc = Date.Today, .Cliente = doc.Cliente,
                                       .LinhasDoc = New List(Of LinhasDocumento) From {New LinhasDocumento With {.Descricao = "Visita", .Valor = 5D, .Quantidade = 1, .IDDoc = Fatura("232115478", "Carla Martins", 5D, descricao:="Visita").IDdoc}}}
         Assert.True(New WsFaturacaoDocumentosV3(Nothing).CriaDocumento(nc, "", "testes").Success)
+        ' A payment note settled by an invoice-receipt, as the Multibanco payments screen issues it, is revenue of its product.
+        Dim produtoNp = "NP" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim np = New WsFaturacaoDocumentosV3(Nothing).CriaDocumento(New Documento With {.TipoDocumento = "NP", .NotaPagamento = True, .Serie = "A", .DataDoc = Date.Today, .Cliente = doc.Cliente,
+            .LinhasDoc = New List(Of LinhasDocumento) From {New LinhasDocumento With {.Descricao = produtoNp, .Referencia = produtoNp, .Valor = 26D, .Quantidade = 1, .Iva = 0}}}, "", "testes")
+        Assert.NotNull(New WsFaturacaoDocumentosV3(Nothing).CriaRecibo(New List(Of Documento) From {New Documento With {.IDdoc = np.Dados.IDdoc, .TotalDocumento = 26}}, "MB", "A", "FR", msg, "", Date.Today, "testes", "", "", "", ""))
         Dim analise = Procura(Of Faturacao.Web.AnaliseVendasLiquidacao)(Consulta("TabEstatistica"))
         Procura(Of WF.DateTimePicker)(analise, "DpDataInicio").Value = Date.Today
         Procura(Of WF.DateTimePicker)(analise, "DpDataFim").Value = Date.Today
@@ -195,6 +200,7 @@ Public Class VendasTests
             Assert.Equal(0D, Decimal.Parse(totais(linhas(0).IndexOf(nivel))))
         Next
         Assert.True(Decimal.Parse(totais(linhas(0).IndexOf("Total Geral"))) >= 36.5D)
+        Assert.Equal(26D, Decimal.Parse(linhas.Single(Function(l) l(1) = produtoNp)(linhas(0).IndexOf("Total Geral"))))
     End Sub
 
     ''' <summary>Clicks the print icon of the map with the given description and handles the options window T.</summary>
