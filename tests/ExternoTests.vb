@@ -72,8 +72,11 @@ Public Class ExternoTests
         Dim msg As String = "", nome As String = ""
         Dim pdf = ws.ImprimirDocumentos(f1, False, True, "", "", 0, 1, msg)
         Assert.Equal("%PDF", Text.Encoding.ASCII.GetString(pdf, 0, 4))
+        ' A receipt in cash is declared with the payment mechanism of cash (NU).
+        Assert.NotNull(ws.CriaRecibo(New List(Of Documento) From {New Documento With {.IDdoc = f1.IDdoc, .TotalDocumento = 20}}, "NUM", serie, "RE", msg, "", Date.Today, "testes", "", "", "", ""))
         Dim xml = Text.Encoding.UTF8.GetString(ws.CriarSAFT(Date.Today, Date.Today, 0, msg, nome, True))
         Assert.Contains("<InvoiceNo>FA " & serie & "/1</InvoiceNo>", xml)
+        Assert.Matches("<PaymentRefNo>RE " & serie & "/1</PaymentRefNo>(?:(?!</Payment>)[\s\S])*<PaymentMechanism>NU</PaymentMechanism>", xml)
         Assert.True(ws.DocumentoExportadoSAFT(f1.IDdoc).Dados)
     End Sub
 

@@ -548,7 +548,8 @@ Public Class VendasTests
         Ao(Of Faturacao.Web.JOcoesVia)(Sub(v) Clica(Procura(Of WF.Button)(v, "BtConfirmar")))
         Dim doc = GeraMulta(Sub(r) Clica(Procura(Of WF.Button)(r, "BtImprimirTodos")), True)
         Assert.True(File.Exists(pdf), String.Join(" | ", _textos))
-        Assert.Equal(1L, CLng(Valor("SELECT count(*) FROM ws_linhas_documento WHERE id_doc_origem = @p AND descricao LIKE 'Multa%'", doc.IDdoc)))
+        ' One fine of the configured 5,00 (the grid's text read back as the amount).
+        Assert.Equal(5D, CDec(Valor("SELECT sum(preco_unitario) FROM ws_linhas_documento WHERE id_doc_origem = @p AND descricao LIKE 'Multa%'", doc.IDdoc)))
     End Sub
 
     <Fact>
@@ -600,7 +601,10 @@ Public Class VendasTests
             Avisos(Sub() Clica(Procura(Of WF.Button)(uc, "btnGerar")))
             Assert.Contains(_textos, Function(x) x.Contains("Não foi selecionado nenhum documentos para gerar multa."))
         End If
-        Procura(Of WF.DataGridView)(uc, "dg").Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) Campo(Of String)(r.Tag, "IdDoc") = doc.IDdoc).Cells("colSel").Value = True
+        Dim linha = Procura(Of WF.DataGridView)(uc, "dg").Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) Campo(Of String)(r.Tag, "IdDoc") = doc.IDdoc)
+        ' Amounts written as the program writes them.
+        Assert.Equal("80,00 €", linha.Cells("colValorDivida").Value)
+        linha.Cells("colSel").Value = True
         Janelas(Of Faturacao.Web.JResultadosFaturacao)(
             Sub(r)
                 Dim g = Procura(Of WF.DataGridView)(r, "DGResultados")

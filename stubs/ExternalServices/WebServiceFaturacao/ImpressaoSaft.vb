@@ -261,7 +261,9 @@ Namespace ExternalServices.WebServiceFaturacao
                         w.WriteElementString("SourcePayment", Ns, "P")
                         w.WriteEndElement()
                         w.WriteStartElement("PaymentMethod", Ns)
-                        w.WriteElementString("PaymentMechanism", Ns, "OU")
+                        ' The receipt's payment mode: cash, cheque, Multibanco, transfer or direct debit; any other mode is "other".
+                        Dim mecanismo = New Dictionary(Of String, String) From {{"NUM", "NU"}, {"CHQ", "CH"}, {"MB", "MB"}, {"TRF", "TB"}, {"DD", "TB"}}
+                        w.WriteElementString("PaymentMechanism", Ns, If(mecanismo.ContainsKey(LeS(r, "modo_pag")), mecanismo(LeS(r, "modo_pag")), "OU"))
                         w.WriteElementString("PaymentAmount", Ns, NumTexto(LeD(r, "total_documento")))
                         w.WriteElementString("PaymentDate", Ns, LeDt(r, "data_doc").ToString("yyyy-MM-dd"))
                         w.WriteEndElement()

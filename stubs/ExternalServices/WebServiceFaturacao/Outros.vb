@@ -96,8 +96,8 @@ Namespace ExternalServices
                     If e.PorMontante Then valorMulta = e.Montante Else perc = CInt(e.Taxa) : valorMulta = Arred(CDec(p.Pendente) * e.Taxa / 100D)
                 End If
                 Dim m As New DocumentoComMulta With {.IdDoc = p.IdDoc, .Doc = p.Documento, .DataDoc = p.DataDoc, .DiasAtraso = dias, .Nif = p.Nif, .Nome = p.NomeCliente,
-                    .PerMulta = perc, .TipoMulta = If(e Is Nothing, "", If(e.PorMontante, "Montante", "Taxa")), .ValorEmDivida = NumTexto(CDec(p.Pendente)),
-                    .ValorMulta = NumTexto(valorMulta), .ValorTotalDivida = NumTexto(CDec(p.Pendente) + valorMulta), .TemMultaPendente = multasPendentes.Contains(p.IdDoc)}
+                    .PerMulta = perc, .TipoMulta = If(e Is Nothing, "", If(e.PorMontante, "Montante", "Taxa")), .ValorEmDivida = CDec(p.Pendente).ToString("0.00"),
+                    .ValorMulta = valorMulta.ToString("0.00"), .ValorTotalDivida = (CDec(p.Pendente) + valorMulta).ToString("0.00"), .TemMultaPendente = multasPendentes.Contains(p.IdDoc)}
                 Dim cli = BdQ("SELECT num_processo, id_aluno FROM ws_clientes WHERE cod_entidade = @c", Par("c", p.CodEntidade))
                 If cli.Rows.Count > 0 Then m.NumProcesso = LeI(cli.Rows(0), "num_processo") : m.IdAluno = LeI(cli.Rows(0), "id_aluno")
                 For Each l In MotorFaturacao.LeLinhas(p.IdDoc).Where(Function(x) Not x.LinhaComentario)
@@ -121,7 +121,7 @@ Namespace ExternalServices
                 Dim orig = MotorFaturacao.Le(m.IdDoc)
                 ConsultasDocumentos.Preenche(r, "Nif", m.Nif)
                 ConsultasDocumentos.Preenche(r, "Entidade", m.Nome)
-                Dim valor As Decimal = 0D : Decimal.TryParse(m.ValorMulta, Globalization.NumberStyles.Number, Globalization.CultureInfo.InvariantCulture, valor)
+                Dim valor As Decimal = 0D : Decimal.TryParse(m.ValorMulta, Globalization.NumberStyles.Number, Globalization.CultureInfo.CurrentCulture, valor)
                 If orig Is Nothing OrElse valor <= 0 Then
                     ConsultasDocumentos.Preenche(r, "Sucesso", False)
                     ConsultasDocumentos.Preenche(r, "Mensagem", "Sem multa a aplicar ao documento " & m.Doc)
