@@ -618,6 +618,35 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
+    ' D2: after Refrescar, each line of the Conta corrente tab shows the balance after it (the one before, plus its debit, less
+    ' its credit) and the receipt is named by its type (student 3: invoice, its credit note and the invoice's receipt, as in C10).
+    <Fact>
+    Public Sub D2_ContaCorrenteMostraOSaldoAposCadaLinha()
+        Dim descr = "Natação " & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Using resp As New Respondedor()
+            Dim lg = LinhaFaturada(resp, descr)
+            NotaCreditoDeValorLAgenda(resp, lg, descr)
+            Dim ln = LinhasComDescricao(descr, 3).Single()
+            Dim recibo = ReciboDaFaturaLAgenda(ln.IDdoc)
+            Call New Faturacao.DBASE.Services.Documentos.DocumentosLiquidacaoService().GravaReciboLinhas(recibo, ln.AgendaID, False, New Faturacao.API.V1.AcessoAoServico(Cnn).Get(1), "testes")
+            Dim menu = AbreSeparador(AbreMenu(idAluno:=3), 2)
+            Clica(Ctl(menu, "BtRefrescar"))
+            Dim docs As New List(Of String)
+            For Each ano As WF.ListViewItem In CType(Ctl(menu, "LVLinhasCCAnoLetivo"), WF.ListView).Items
+                For Each cliente As WF.ListViewItem In CType(Ctl(CallByName(ano, "Panel", CallType.Get), "LVLinhasCC"), WF.ListView).Items
+                    Dim saldo = 0D
+                    For Each l As WF.ListViewItem In CType(Ctl(CallByName(cliente, "Panel", CallType.Get), "LVLinhas"), WF.ListView).Items
+                        Dim valor = Function(i As Integer) Decimal.Parse(l.SubItems(i).Text.Split(" "c)(0))
+                        saldo += valor(2) - valor(3)
+                        Assert.True(saldo = valor(4), l.SubItems(1).Text & ": " & l.SubItems(4).Text & " <> " & saldo.ToString("F"))
+                        docs.Add(l.SubItems(1).Text)
+                    Next
+                Next
+            Next
+            Assert.Contains("REC A/" & recibo.Numero, docs)
+        End Using
+    End Sub
+
     ' E12 (Inovar user): Consultas > "Responsáveis financeiros" lists the guardians; a double click opens
     ' JCorrigirDadosResponsaveis, which refuses the malformed postcode and saves the fix.
     <Fact>

@@ -95,10 +95,9 @@ Namespace DBASE.Services.Documentos
                 acrescenta(d.ExternalIDRecibo, d.TipoDoc, d.Serie, d.NumDoc, d.DataDoc, d.Valor, True, d.NIF, d.NomeCliente, d.CodEntidade)
             Next
             lista = lista.OrderBy(Function(c) CDate(c.DataDoc)).ToList()
-            Dim saldo As Decimal = 0
+            ' Each line's own amount: the current-account group (GrupoContaCorrente) adds the lines up into the running balance.
             For Each c In lista
-                saldo += c.Debito - c.Credito
-                c.Saldo = saldo
+                c.Saldo = c.Debito - c.Credito
             Next
             Return lista
         End Function

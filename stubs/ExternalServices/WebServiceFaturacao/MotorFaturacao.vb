@@ -382,6 +382,7 @@ Namespace ExternalServices.WebServiceFaturacao
             doc.IDdoc = LeS(r, "id_doc")
             doc.TipoDocumento = LeS(r, "tipo_doc")
             doc.TipoDocExterno = LeS(r, "tipo_doc")
+            doc.TipoDoc = LeS(r, "tipo_doc")
             doc.Serie = LeS(r, "serie")
             doc.Numero = LeI(r, "numero")
             doc.DataDoc = LeDt(r, "data_doc")
