@@ -375,6 +375,9 @@ Partial Public Class ContasCorrentesTests
             Dim iva = New Faturacao.ExternalServices.WebServiceFaturacao.Mapas.WsFaturacaoMapasV2(Nothing).GetListaMapaIva(Date.Today, Date.Today)
             Assert.Contains(iva, Function(m) m.TipoDoc = "FR")
             Assert.DoesNotContain(iva, Function(m) m.TipoDoc = "NP")
+            ' The statement credits the invoice-receipt with what it paid: nothing is owed.
+            Dim extrato = New Faturacao.Services.FaturacaoService().GetContaCorrenteGeral(Cnn, nif, Date.Today, Date.Today, False, True).Single()
+            Assert.Equal(0D, CDec(extrato.LinhaCabecalho.Saldo))
         Finally
             ' The school's payment service settings are left as they were.
             Escalar("DELETE FROM configmultibanco WHERE id NOT IN (SELECT (x.value->>0)::int FROM json_array_elements(@p0::json) x)", original)

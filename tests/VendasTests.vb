@@ -166,7 +166,8 @@ Public Class VendasTests
         Dim produtoNp = "NP" & Guid.NewGuid().ToString("N").Substring(0, 6)
         Dim np = New WsFaturacaoDocumentosV3(Nothing).CriaDocumento(New Documento With {.TipoDocumento = "NP", .NotaPagamento = True, .Serie = "A", .DataDoc = Date.Today, .Cliente = doc.Cliente,
             .LinhasDoc = New List(Of LinhasDocumento) From {New LinhasDocumento With {.Descricao = produtoNp, .Referencia = produtoNp, .Valor = 26D, .Quantidade = 1, .Iva = 0}}}, "", "testes")
-        Assert.NotNull(New WsFaturacaoDocumentosV3(Nothing).CriaRecibo(New List(Of Documento) From {New Documento With {.IDdoc = np.Dados.IDdoc, .TotalDocumento = 26}}, "MB", "A", "FR", msg, "", Date.Today, "testes", "", "", "", ""))
+        Dim fr = New WsFaturacaoDocumentosV3(Nothing).CriaRecibo(New List(Of Documento) From {New Documento With {.IDdoc = np.Dados.IDdoc, .TotalDocumento = 26}}, "MB", "A", "FR", msg, "", Date.Today, "testes", "", "", "", "")
+        Assert.NotNull(fr)
         Dim analise = Procura(Of Faturacao.Web.AnaliseVendasLiquidacao)(Consulta("TabEstatistica"))
         Procura(Of WF.DateTimePicker)(analise, "DpDataInicio").Value = Date.Today
         Procura(Of WF.DateTimePicker)(analise, "DpDataFim").Value = Date.Today
@@ -183,12 +184,14 @@ Public Class VendasTests
             End Sub)
         Janelas(Of Faturacao.Web.JGrelhaAnaliseVendasLiquidacao)(
             Sub(j)
-                documentos.AddRange(Procura(Of WF.DataGridView)(j, "DGDocumentos").Rows.Cast(Of WF.DataGridViewRow)().Select(Function(r) CStr(r.Cells("dgtDocumento").Value)))
+                documentos.AddRange(Procura(Of WF.DataGridView)(j, "DGDocumentos").Rows.Cast(Of WF.DataGridViewRow)().Select(Function(r) CStr(r.Cells("dgtDocumento").Value) & " " & CStr(r.Cells("dgtDataLiqui").Value)))
                 Clica(Procura(Of WF.Button)(j, "BtExcel"))
                 Clica(Procura(Of WF.Button)(j, "BtExcel"))
             End Sub,
             Sub() Clica(Procura(Of WF.Button)(analise, "btVerLiquidado")))
-        Assert.Contains(documentos, Function(d) d.EndsWith("FA A/" & doc.Numero))
+        Assert.Contains(documentos, Function(d) d.EndsWith("FA A/" & doc.Numero & " " & Date.Today.ToString("dd-MM-yyyy")))
+        ' The invoice-receipt that paid the payment note was paid on its date.
+        Assert.Contains(documentos, Function(d) d.EndsWith("FR A/" & fr.Numero & " " & Date.Today.ToString("dd-MM-yyyy")))
         Assert.True(File.Exists(pdf), String.Join(" | ", _textos))
         ' The Excel sheet has each level's amounts, the recurrent one too (in a grand-totals row). No demo student is in
         ' pre-school: Carla (3.º ano) is in the 1st cycle.

@@ -44,7 +44,9 @@ Namespace Services
             Dim filtro As New FiltroDocumentos With {.DataInicio = DataInicio.Date, .DataFim = DataFim.Date}
             If Not String.IsNullOrWhiteSpace(Nif) Then filtro.LstEntidades = New List(Of String) From {Nif}
             If SoContaCorrente Then
-                filtro.LstTiposDoc = (From r As DataRow In BaseDados.Q(CnnStr, "SELECT tipo_doc FROM ws_tipos_doc WHERE conta_corrente").Rows Select Val(r, "tipo_doc", "")).ToList()
+                ' With the types of documents that pay others (invoice-receipts), which the statement shows as credits.
+                filtro.LstTiposDoc = (From r As DataRow In BaseDados.Q(CnnStr, "SELECT tipo_doc FROM ws_tipos_doc WHERE conta_corrente OR tipo_doc IN " &
+                    "(SELECT r.tipo_doc FROM ws_liquidacoes l JOIN ws_documentos r ON r.id_doc = l.id_recibo WHERE l.id_doc <> l.id_recibo)").Rows Select Val(r, "tipo_doc", "")).ToList()
             End If
             Dim lista = ConsultasDocumentos.ContaCorrente(filtro)
             If IncluiDetalheLinhas Then

@@ -133,7 +133,9 @@ Namespace ExternalServices.WebServiceFaturacao
             Return sb.ToString()
         End Function
 
-        Private Const SqlDataLiq As String = "(SELECT max(r.data_doc) FROM ws_liquidacoes l JOIN ws_documentos r ON r.id_doc = l.id_recibo WHERE l.id_doc = d.id_doc AND NOT l.anulada AND NOT r.anulado) AS data_liq, " &
+        ' An invoice-receipt that pays other documents (and not itself) was paid on its own date.
+        Private Const SqlDataLiq As String = "coalesce((SELECT max(r.data_doc) FROM ws_liquidacoes l JOIN ws_documentos r ON r.id_doc = l.id_recibo WHERE l.id_doc = d.id_doc AND NOT l.anulada AND NOT r.anulado), " &
+                                            "CASE WHEN d.tipo_doc IN (SELECT tipo_doc FROM ws_tipos_doc WHERE natureza = 'D') AND EXISTS (SELECT 1 FROM ws_liquidacoes l WHERE l.id_recibo = d.id_doc AND NOT l.anulada) THEN d.data_doc END) AS data_liq, " &
                                             "(SELECT m.referencia FROM ws_referencias_mb m WHERE m.id_doc = d.id_doc AND NOT m.cancelada ORDER BY m.id DESC LIMIT 1) AS referencia_mb_atual "
 
         Friend Shared Function Historico(filtro As Object) As List(Of DocumentosHistorico)
@@ -322,8 +324,10 @@ Namespace ExternalServices.WebServiceFaturacao
         Friend Shared Function ContaCorrente(filtro As Object) As List(Of MilaLia.Reporting.ContaCorrenteEstruturada)
             Dim f = FiltroLido.De(filtro)
             Dim ps As New List(Of Object)
-            Dim dt = BdQ("SELECT d.* FROM ws_documentos d" & Condicao(f, ps) & " AND NOT d.anulado " &
-                        "AND coalesce((SELECT t.conta_corrente FROM ws_tipos_doc t WHERE t.tipo_doc = d.tipo_doc), true) ORDER BY d.nif, d.data_doc, d.data_gravacao", ps.ToArray())
+            ' A document of a type out of the current account (an invoice-receipt) that pays other documents is in it as a credit of what it paid.
+            Dim dt = BdQ("SELECT * FROM (SELECT d.*, coalesce((SELECT t.conta_corrente FROM ws_tipos_doc t WHERE t.tipo_doc = d.tipo_doc), true) AS cc, " &
+                        "(SELECT sum(l.valor_recebido) FROM ws_liquidacoes l WHERE l.id_recibo = d.id_doc AND l.id_doc <> d.id_doc AND NOT l.anulada) AS pago FROM ws_documentos d" &
+                        Condicao(f, ps) & " AND NOT d.anulado) d WHERE d.cc OR d.pago > 0 ORDER BY d.nif, d.data_doc, d.data_gravacao", ps.ToArray())
             Dim lst As New List(Of MilaLia.Reporting.ContaCorrenteEstruturada)
             For Each grupo In dt.Rows.Cast(Of DataRow).GroupBy(Function(r) LeS(r, "cod_entidade"))
                 Dim cc As Object = New MilaLia.Reporting.ContaCorrenteEstruturada()
@@ -342,8 +346,9 @@ Namespace ExternalServices.WebServiceFaturacao
                 Dim primeiro = grupo.First()
                 For Each r In grupo
                     Dim l = Activator.CreateInstance(tipoLinha)
-                    Dim valor = LeD(r, "total_documento")
-                    Dim eCredito = LeS(r, "natureza").Trim() = "C"
+                    Dim pagaOutros = Not LeB(r, "cc")
+                    Dim valor = If(pagaOutros, LeD(r, "pago"), LeD(r, "total_documento"))
+                    Dim eCredito = pagaOutros OrElse LeS(r, "natureza").Trim() = "C"
                     If eCredito Then credito += valor Else debito += valor
                     Preenche(l, "IdDoc", LeS(r, "id_doc"))
                     Preenche(l, "TipoDoc", LeS(r, "tipo_doc"))
