@@ -693,9 +693,9 @@ Public Class ConfiguracaoMaisTests
 
     <Fact>
     Public Sub Ferramentas_CorrigeDatasDosDocumentos()
-        ' Invoice-receipt issued today in the invoicing program, with the local copy (documentosvenda) dated 40 days ago.
-        Escalar("INSERT INTO ws_documentos (id_doc, tipo_doc, serie, numero, data_doc, data_vencimento, cod_entidade, nome_cliente) VALUES ('K-COR-1', 'FR', 'KC', 1, current_date, current_date, '102', 'Bruno Miguel Costa')")
-        Dim local As New Global.Faturacao.DBASE.Models.Documentos.DocumentoDeVenda With {.ExternalIDdoc = "K-COR-1", .TipoDoc = "FR", .Serie = "KC", .Numero = "1", .CodEntidade = "102",
+        ' Invoice issued today in the invoicing program, with the local copy (documentosvenda) dated 40 days ago.
+        Escalar("INSERT INTO ws_documentos (id_doc, tipo_doc, serie, numero, data_doc, data_vencimento, cod_entidade, nome_cliente) VALUES ('K-COR-1', 'FA', 'KC', 1, current_date, current_date, '102', 'Bruno Miguel Costa')")
+        Dim local As New Global.Faturacao.DBASE.Models.Documentos.DocumentoDeVenda With {.ExternalIDdoc = "K-COR-1", .TipoDoc = "FA", .Serie = "KC", .Numero = "1", .CodEntidade = "102",
             .NomeEntidade = "Bruno Miguel Costa", .DataDocumento = Date.Today.AddDays(-40), .DataVencimento = Date.Today.AddDays(-40)}
         Call New Global.Faturacao.DBASE.Services.Documentos.DocumentosVendaService().SaveDocumento(local, "testes")
         Try

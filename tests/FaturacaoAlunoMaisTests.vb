@@ -472,6 +472,52 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
+    ' C11 (Eupago active): "D" > JGestaoDocumentos > "Referências" gives the student's pending invoice its Multibanco reference;
+    ' paid at an ATM, FormCC (Inovar) > Multibanco > "Carregar pagamentos" > "Emitir recibos" settles it.
+    <Fact>
+    Public Sub C11_GeraReferenciaMultibancoDaFaturaPendente()
+        Dim antes = MilaLia.Core.SQL.Q(Cnn, "SELECT id, dados FROM configmultibanco WHERE classname = 'EupagoConfig'").Rows(0)
+        Dim cfg As New Faturacao.DBASE.Models.Multibanco.ConfigMultibanco With {.Servicename = "Eupago", .Ativo = True}
+        cfg.SerializeModel(New Faturacao.DBASE.Models.Multibanco.EupagoConfig With {.APIKey = "chave", .ClientId = "escola", .ClientSecret = "segredo", .Entidade = "11249"})
+        Call New Faturacao.DBASE.Services.Multibanco.ConfigMultibancoService().SaveConfiguracao(cfg, "testes")
+        Dim descr = "Visita R5F " & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Try
+            Using resp As New Respondedor()
+                Dim lg = LinhaFaturada(resp, descr)
+                Dim idFa = LinhasComDescricao(descr, 3).Single().IDdoc
+                resp.Acoes("JDocumentosReferMultibanco") = Sub(f)
+                                                               Dim g = CType(Ctl(f, "DGDocumentos"), WF.DataGridView)
+                                                               g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) CType(r.Tag, DocumentosHistorico).Iddoc = idFa).Cells("dgChkSel").Value = True
+                                                               Clica(Ctl(f, "btCriar"))
+                                                           End Sub
+                resp.Acoes("JGestaoDocumentos") = Sub(f) Clica(Ctl(f, "btGerarRefe"))
+                Clica(Ctl(lg, "BtDocumentos"))
+                Espera()
+                Dim referencia = TryCast(MilaLia.Core.SQL.Q(Cnn, "SELECT max(referencia) FROM ws_referencias_mb WHERE id_doc = @id AND NOT cancelada", MilaLia.Core.SQL.Parameter("id", idFa)).Rows(0)(0), String)
+                Assert.True(referencia IsNot Nothing, String.Join(" / ", resp.Registo))
+                ' The client pays at an ATM; the school loads the payment and issues its receipt.
+                MilaLia.Core.SQL.X(Cnn, "INSERT INTO ws_pagamentos_mb (referencia, valor) VALUES (@r, 100)", MilaLia.Core.SQL.Parameter("r", referencia))
+                Dim cc = CType(Host.Programa.AbreEntrada(New String() {"FormCC", "inovar"}), WF.Form)
+                Janelas.Add(cc)
+                cc.Show()
+                Dim tabs = CType(Ctl(cc, "TabControl1"), WF.TabControl)
+                tabs.SelectedTab = tabs.TabPages("TabPage1")
+                Espera()
+                Dim mb = CType(Ctl(cc, "ifThenPayLista"), WF.Control)
+                CType(Ctl(mb, "DpDataCobIni"), WF.DateTimePicker).Value = Date.Today
+                Clica(Ctl(mb, "BtImportarRelatorio"))
+                Dim dg = CType(Ctl(mb, "DG"), WF.DataGridView)
+                dg.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) CType(r.Tag, Faturacao.Services.DadosMB).Referencia = referencia).Cells("dgcChecked").Value = True
+                resp.Acoes("JReciboPagamentoMB") = Sub(f) Clica(Ctl(f, "BtGravar"))
+                Clica(Ctl(mb, "Button1"))
+                Espera()
+                Assert.True(0D = CDec(MilaLia.Core.SQL.Q(Cnn, "SELECT valor_pendente FROM ws_documentos WHERE id_doc = @id", MilaLia.Core.SQL.Parameter("id", idFa)).Rows(0)(0)), String.Join(" / ", resp.Registo))
+            End Using
+        Finally
+            MilaLia.Core.SQL.X(Cnn, "UPDATE configmultibanco SET ativo = false, dados = @d WHERE id = @id", MilaLia.Core.SQL.Parameter("d", antes("dados")), MilaLia.Core.SQL.Parameter("id", antes("id")))
+        End Try
+    End Sub
+
     ' C12: "DD" > JDadosDocumento fixes the record of the document of the invoiced line chosen in the agenda, after
     ' refusing the mistyped date.
     <Fact>

@@ -21,6 +21,8 @@ Namespace ExternalServices
         Factura = 1
         Facturas = 1
         Faturas = 1
+        ' Venda: the sales document that stays pending (JGestaoDocumentos gives it its Multibanco reference; JCorrigeDadosDocumentos)
+        Venda = 1
 
         ' Invoice-receipts / cash sales
         FaturaRecibo = 2
@@ -30,7 +32,6 @@ Namespace ExternalServices
         FaturasRecibos = 2
         ' F: cash sale ("Documento de Venda a Dinheiro"), which takes the chosen payment mode as FR does (JDadosFaturar)
         F = 2
-        Venda = 2
         NotaVenda = 2
         DocumentoVenda = 2
         FaturaRecibo_Credito = 3
