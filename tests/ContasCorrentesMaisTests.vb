@@ -453,10 +453,19 @@ Partial Public Class ContasCorrentesTests
         Assert.Equal(2, g.Rows.Count)
         Dim linha = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) CType(r.Tag, Faturacao.Services.DadosMB).IDDocumento = fa.IDdoc)
         linha.Cells(Campo(Of WF.DataGridViewColumn)(ib, "dgcChecked").Index).Value = True
+        Dim iva = Function() New Faturacao.ExternalServices.WebServiceFaturacao.Mapas.WsFaturacaoMapasV2(Nothing).GetListaMapaIva(Date.Today, Date.Today).Sum(Function(m) m.Incidencia + m.ValorIva)
+        Dim vendas = iva()
         Janelas(Of Faturacao.Web.JReciboPagamentoMB)(Sub(j) Clica(Campo(Of WF.Control)(j, "BtGravar")), Sub() Clica(Campo(Of WF.Control)(ib, "btCriarRecibos")))
         Assert.True(0D = CDec(Escalar("SELECT valor_pendente FROM ws_documentos WHERE id_doc = @p0", fa.IDdoc)), String.Join(" | ", _textos))
         Assert.True(File.Exists(Descarga("MontanteRestante.xlsx")), String.Join(" | ", _textos))
         Assert.Equal(1, g.Rows.Count)
+        ' The invoice-receipt (FR) that pays the invoice is a payment, as a receipt is: the VAT map keeps the invoice's sale
+        ' once, and the SAF-T has the FR among the payments, not the sales.
+        Assert.Equal(vendas, iva())
+        Dim fr = CStr(Escalar("SELECT r.tipo_doc || ' ' || r.serie || '/' || r.numero FROM ws_liquidacoes l JOIN ws_documentos r ON r.id_doc = l.id_recibo WHERE l.id_doc = @p0", fa.IDdoc))
+        Dim xml = Text.Encoding.UTF8.GetString(New WsFaturacaoDocumentosV3(Nothing).CriarSAFT(Date.Today, Date.Today, 0, "", "", True))
+        Assert.DoesNotContain("<InvoiceNo>" & fr & "</InvoiceNo>", xml)
+        Assert.Contains("<PaymentRefNo>" & fr & "</PaymentRefNo>", xml)
     End Sub
 
 End Class

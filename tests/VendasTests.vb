@@ -167,6 +167,8 @@ Public Class VendasTests
         Dim np = New WsFaturacaoDocumentosV3(Nothing).CriaDocumento(New Documento With {.TipoDocumento = "NP", .NotaPagamento = True, .Serie = "A", .DataDoc = Date.Today, .Cliente = doc.Cliente,
             .LinhasDoc = New List(Of LinhasDocumento) From {New LinhasDocumento With {.Descricao = produtoNp, .Referencia = produtoNp, .Valor = 26D, .Quantidade = 1, .Iva = 0}}}, "", "testes")
         Assert.NotNull(New WsFaturacaoDocumentosV3(Nothing).CriaRecibo(New List(Of Documento) From {New Documento With {.IDdoc = np.Dados.IDdoc, .TotalDocumento = 26}}, "MB", "A", "FR", msg, "", Date.Today, "testes", "", "", "", ""))
+        ' An invoice-receipt that pays an invoice is a payment, not a sale of the analysis.
+        Dim pagamento = New WsFaturacaoDocumentosV3(Nothing).CriaRecibo(New List(Of Documento) From {New Documento With {.IDdoc = Fatura("232115478", "Carla Martins", 9D).IDdoc, .TotalDocumento = 9}}, "MB", "A", "FR", msg, "", Date.Today, "testes", "", "", "", "")
         Dim analise = Procura(Of Faturacao.Web.AnaliseVendasLiquidacao)(Consulta("TabEstatistica"))
         Procura(Of WF.DateTimePicker)(analise, "DpDataInicio").Value = Date.Today
         Procura(Of WF.DateTimePicker)(analise, "DpDataFim").Value = Date.Today
@@ -189,6 +191,7 @@ Public Class VendasTests
             End Sub,
             Sub() Clica(Procura(Of WF.Button)(analise, "btVerLiquidado")))
         Assert.Contains(documentos, Function(d) d.EndsWith("FA A/" & doc.Numero))
+        Assert.DoesNotContain(documentos, Function(d) d.EndsWith("FR A/" & pagamento.Numero))
         Assert.True(File.Exists(pdf), String.Join(" | ", _textos))
         ' The Excel sheet has each level's amounts, the recurrent one too (in a grand-totals row). No demo student is in
         ' pre-school: Carla (3.º ano) is in the 1st cycle.
@@ -487,8 +490,12 @@ Public Class VendasTests
                 Clica(Procura(Of WF.Button)(j, "btnAnularDocumento"))
             End Sub)
         Assert.True(vezes = 1, String.Join(" | ", _textos))
-        Assert.Equal("ES", CStr(Valor("SELECT e.tipo_doc FROM ws_documentos r JOIN ws_documentos e ON e.id_doc = r.id_doc_estorno WHERE r.id_doc = @p", rec.IDdoc)))
+        Dim es = CStr(Valor("SELECT e.tipo_doc || ' ' || e.serie || '/' || e.numero FROM ws_documentos r JOIN ws_documentos e ON e.id_doc = r.id_doc_estorno WHERE r.id_doc = @p", rec.IDdoc))
+        Assert.StartsWith("ES ", es)
         Assert.Equal(52D, CDec(Valor("SELECT valor_pendente FROM ws_documentos WHERE id_doc = @p", fa.IDdoc)))
+        ' The reversal is no sale: it is neither in the VAT map nor among the SAF-T's sales.
+        Assert.DoesNotContain(New Faturacao.ExternalServices.WebServiceFaturacao.Mapas.WsFaturacaoMapasV2(Nothing).GetListaMapaIva(Date.Today, Date.Today), Function(m) m.TipoDoc = "ES")
+        Assert.DoesNotContain("<InvoiceNo>" & es & "</InvoiceNo>", Text.Encoding.UTF8.GetString(ws.CriarSAFT(Date.Today, Date.Today, 0, msg, "", True)))
         Assert.NotEmpty(resultados)
     End Sub
 

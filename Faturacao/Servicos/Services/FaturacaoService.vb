@@ -359,9 +359,13 @@ Namespace Services
         ''' <summary>Pending current-account documents (those of documentospendentescc, such as imported pendings): their lines are the pending lines.</summary>
         Private Const PendenteCC As String = "(d.valor_pendente > 0 AND NOT d.anulado AND d.id_doc IN (SELECT iddoc FROM documentospendentescc WHERE NOT anulado))"
 
-        ''' <summary>Lines of the documents dated between the two dates, by document id, but for the pending current-account ones (GetDcIdDocLinhasPendendentes).</summary>
+        ''' <summary>
+        ''' Lines of the documents dated between the two dates, by document id, but for the pending current-account ones
+        ''' (GetDcIdDocLinhasPendendentes) and for payments (an invoice-receipt that pays other documents sells nothing).
+        ''' </summary>
         Public Function GetDcIdDocLinhasDocumento(DataInicio As Date, DataFim As Date, CnnStr As String) As Dictionary(Of String, List(Of LinhaPendentes))
-            Return AgrupaLinhas(BaseDados.Q(CnnStr, SqlLinhas & "WHERE d.data_doc BETWEEN @p0 AND @p1 AND NOT " & PendenteCC & " ORDER BY l.id_doc, l.num_linha", DataInicio.Date, DataFim.Date))
+            Return AgrupaLinhas(BaseDados.Q(CnnStr, SqlLinhas & "LEFT JOIN ws_tipos_doc t ON t.tipo_doc = d.tipo_doc WHERE d.data_doc BETWEEN @p0 AND @p1 AND NOT " & PendenteCC &
+                                            " AND NOT " & ConsultasDocumentos.Pagamento & " ORDER BY l.id_doc, l.num_linha", DataInicio.Date, DataFim.Date))
         End Function
 
         ''' <summary>Lines of the given documents, by document id.</summary>

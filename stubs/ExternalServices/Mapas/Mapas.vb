@@ -580,7 +580,7 @@ Namespace ExternalServices.WebServiceFaturacao.Mapas
                        "sum(l.valor_iva) AS iva, sum(CASE WHEN d.total_documento = 0 THEN 0 ELSE l.valor_iva * (d.total_documento - d.valor_pendente) / d.total_documento END) AS iva_caixa, " &
                        "bool_or(d.tipo_doc IN ('FAD','RA')) AS adiant FROM ws_documentos d JOIN ws_linhas_documento l ON l.id_doc = d.id_doc AND NOT l.linha_comentario " &
                        "LEFT JOIN ws_tipos_doc t ON t.tipo_doc = d.tipo_doc WHERE NOT d.anulado AND d.data_doc BETWEEN @di AND @df " &
-                       "AND NOT coalesce(t.liquidacao, false) AND NOT d.nota_pagamento GROUP BY d.tipo_doc, t.descricao, d.natureza, l.cod_iva, l.taxa_iva ORDER BY d.tipo_doc, l.taxa_iva",
+                       "AND " & ConsultasDocumentos.Venda & " GROUP BY d.tipo_doc, t.descricao, d.natureza, l.cod_iva, l.taxa_iva ORDER BY d.tipo_doc, l.taxa_iva",
                        Par("di", dataInicio.Date), Par("df", dataFim.Date))
             Dim lst As New List(Of MapaIva)
             For Each r As DataRow In dt.Rows
@@ -645,7 +645,7 @@ Namespace ExternalServices.WebServiceFaturacao.Mapas
             Dim ps As New List(Of Object) From {Par("di", dataInicio.Date), Par("df", dataFim.Date)}
             If Not incluirAnulados Then sql &= " AND NOT d.anulado"
             If Not String.IsNullOrEmpty(nif) Then sql &= " AND (d.nif = @nif OR d.cod_entidade = @nif)" : ps.Add(Par("nif", nif))
-            If soContaCorrente Then sql &= " AND coalesce(t.conta_corrente, true)" Else sql &= " AND NOT coalesce(t.liquidacao, false)"
+            If soContaCorrente Then sql &= " AND coalesce(t.conta_corrente, true)" Else sql &= " AND " & ConsultasDocumentos.Venda
             Dim nome = GetNomeEmpresaFaturacao()
             Return BdQ(sql & " ORDER BY d.data_doc, d.tipo_doc, d.serie, d.numero", ps.ToArray()).Rows.Cast(Of DataRow).Select(Function(r) New LinhaDocEmitido With {
                 .NomeEscola = nome, .Titulo = titulo, .DataImpresso = "Impresso em " & Date.Today.ToString("dd-MM-yyyy"),
@@ -719,7 +719,7 @@ Namespace ExternalServices.WebServiceFaturacao.Mapas
                       "sum(l.valor_desconto) AS descontos, sum(CASE WHEN d.natureza = 'C' THEN -l.valor_iva ELSE l.valor_iva END) AS iva " &
                       "FROM ws_documentos d JOIN ws_linhas_documento l ON l.id_doc = d.id_doc AND NOT l.linha_comentario " &
                       "LEFT JOIN ws_artigos a ON a.artigo = l.artigo LEFT JOIN ws_tipos_doc t ON t.tipo_doc = d.tipo_doc " &
-                      "WHERE d.data_doc BETWEEN @di AND @df AND NOT coalesce(t.liquidacao, false)"
+                      "WHERE d.data_doc BETWEEN @di AND @df AND " & ConsultasDocumentos.Venda
             Dim ps As New List(Of Object) From {Par("di", dataInicio.Date), Par("df", dataFim.Date)}
             If Not incluirAnulados Then sql &= " AND NOT d.anulado"
             If tiposDoc IsNot Nothing AndAlso tiposDoc.Count > 0 Then sql &= " AND d.tipo_doc = ANY(@tipos)" : ps.Add(Par("tipos", tiposDoc.ToArray()))

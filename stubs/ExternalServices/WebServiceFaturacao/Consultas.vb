@@ -117,6 +117,19 @@ Namespace ExternalServices.WebServiceFaturacao
         ''' </summary>
         Friend Const Recebido As String = "r.tipo_doc IN (SELECT tipo_doc FROM ws_tipos_doc WHERE liquidacao OR natureza = 'D')"
 
+        ''' <summary>
+        ''' A document (d, of type t) that is a payment, as a receipt is: one of a debit type (an invoice-receipt) that settles
+        ''' other documents than payment notes (an invoice-receipt that settles a payment note is the sale, the note not being one).
+        ''' </summary>
+        Friend Const Pagamento As String = "(t.natureza = 'D' AND EXISTS (SELECT 1 FROM ws_liquidacoes q JOIN ws_documentos o ON o.id_doc = q.id_doc " &
+                                           "WHERE q.id_recibo = d.id_doc AND q.id_doc <> d.id_doc AND NOT o.nota_pagamento))"
+
+        ''' <summary>
+        ''' A document (d, of type t) that is a sale: not a settlement (receipt), a payment note, a receipt's reversal or a payment.
+        ''' </summary>
+        Friend Const Venda As String = "(NOT coalesce(t.liquidacao, false) AND NOT d.nota_pagamento AND NOT EXISTS (SELECT 1 FROM ws_documentos e " &
+                                       "WHERE e.id_doc_estorno = d.id_doc) AND NOT " & Pagamento & ")"
+
         Private Sub New()
         End Sub
 

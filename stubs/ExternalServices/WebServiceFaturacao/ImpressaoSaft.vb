@@ -106,10 +106,11 @@ Namespace ExternalServices.WebServiceFaturacao
         Friend Shared Function Cria(dataInicio As Date, dataFim As Date, tipo As Integer, recibos As Boolean, ByRef nomeFicheiro As String) As Byte()
             Dim empresa = DadosEmpresa.Atual()
             Dim inv = CultureInfo.InvariantCulture
-            Dim docs = BdQ("SELECT * FROM ws_documentos WHERE data_doc BETWEEN @di AND @df ORDER BY tipo_doc, serie, numero",
+            Dim docs = BdQ("SELECT d.*, " & ConsultasDocumentos.Venda & " AS venda, " & ConsultasDocumentos.Pagamento & " AS pagamento FROM ws_documentos d " &
+                         "LEFT JOIN ws_tipos_doc t ON t.tipo_doc = d.tipo_doc WHERE d.data_doc BETWEEN @di AND @df ORDER BY d.tipo_doc, d.serie, d.numero",
                          Par("di", dataInicio.Date), Par("df", dataFim.Date))
-            Dim vendas = docs.Rows.Cast(Of DataRow).Where(Function(r) Not MotorFaturacao.ELiquidacao(LeS(r, "tipo_doc")) AndAlso Not LeB(r, "nota_pagamento")).ToList()
-            Dim pagamentos = docs.Rows.Cast(Of DataRow).Where(Function(r) MotorFaturacao.ELiquidacao(LeS(r, "tipo_doc"))).ToList()
+            Dim vendas = docs.Rows.Cast(Of DataRow).Where(Function(r) LeB(r, "venda")).ToList()
+            Dim pagamentos = docs.Rows.Cast(Of DataRow).Where(Function(r) MotorFaturacao.ELiquidacao(LeS(r, "tipo_doc")) OrElse LeB(r, "pagamento")).ToList()
 
             Dim ms As New MemoryStream()
             Dim cfg As New XmlWriterSettings With {.Encoding = New UTF8Encoding(False), .Indent = True}

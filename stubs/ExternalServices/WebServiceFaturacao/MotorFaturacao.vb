@@ -292,8 +292,9 @@ Namespace ExternalServices.WebServiceFaturacao
             If numero = 0 Then Return Nothing
             Dim id As String = Guid.NewGuid().ToString()
             Dim cli = primeiro.Cliente
-            ' An invoice-receipt takes its type's side (debit); receipts, treasury movements and credit notes are credits.
-            Dim nat = If(EPagoNoAto(tipoDoc), Natureza(tipoDoc), "C")
+            ' An invoice-receipt of payment notes takes its type's side (debit): it is their sale. One that pays other documents is a
+            ' payment, a credit as receipts, treasury movements and credit notes are.
+            Dim nat = If(EPagoNoAto(tipoDoc) AndAlso aLiquidar.All(Function(x) CBool(Le(x.Key).NotaPagamento)), Natureza(tipoDoc), "C")
             BdX("INSERT INTO ws_documentos (id_doc, tipo_doc, serie, numero, data_doc, data_vencimento, cod_entidade, nif, nome_cliente, morada, cod_postal, localidade, " &
               "nif_faturacao, email, modo_pag, conta_banc, id_banco, num_cheque, banco_cheque, obs, total_mercadoria, total_documento, valor_pendente, natureza, " &
               "ref_id_agenda, utilizador, hash) VALUES (@id, @tipo, @serie, @numero, @data, @data, @cod, @nif, @nome, @morada, @cp, @loc, @niff, @email, @modo, @conta, " &
@@ -308,7 +309,7 @@ Namespace ExternalServices.WebServiceFaturacao
             Dim n = 1
             For Each liqPar In aLiquidar
                 Dim orig = Le(liqPar.Key)
-                ' An invoice-receipt is the fiscal document of a document it settles whole: it takes that document's lines.
+                ' An invoice-receipt is the fiscal document of a payment note it settles whole: it takes that note's lines.
                 If nat = "D" AndAlso CDec(orig.ValorPendente) = CDec(orig.TotalDocumento) AndAlso liqPar.Value = CDec(orig.TotalDocumento) Then
                     BdX("INSERT INTO ws_linhas_documento (id_doc, num_linha, artigo, descricao, quantidade, preco_unitario, desconto, cod_iva, taxa_iva, total_liquido, valor_desconto, " &
                       "valor_iva, total_linha, linha_comentario, id_doc_origem, id_linha_origem) SELECT @id, @n - 1 + row_number() OVER (ORDER BY num_linha), artigo, descricao, quantidade, " &
