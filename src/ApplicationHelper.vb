@@ -378,16 +378,16 @@ Public Class ApplicationHelper
     End Function
 
     ''' <summary>
-    ''' Payment methods that fit the document type's side: a credit document (side "C", e.g. a
-    ''' credit note) only accepts methods that are not cheques (Tipo 1). Types not configured accept
-    ''' all.
+    ''' Payment methods that fit the document type's side: a credit document (side "C") that is not
+    ''' a receipt or payment (e.g. a credit note paying the client back) does not accept cheques
+    ''' (Tipo 1); receipts and other types, and types not configured, accept all.
     ''' </summary>
     Public Shared Function FiltraModosPorNatureza(lista As List(Of ModosPagamento), codTipoDoc As String, acesso As AcessoServico) As List(Of ModosPagamento)
         If lista Is Nothing Then Return New List(Of ModosPagamento)
         If acesso Is Nothing OrElse acesso.TipoDocs Is Nothing Then Return lista.ToList()
         Dim conf = acesso.TipoDocs.Find(Function(x) x.CodTipoDoc = codTipoDoc)
         If conf Is Nothing OrElse String.IsNullOrWhiteSpace(conf.Natureza) Then Return lista.ToList()
-        If conf.Natureza.Trim().ToUpper() = "C" Then
+        If conf.Natureza.Trim().ToUpper() = "C" AndAlso Not conf.IsBanco(codTipoDoc) Then
             Return lista.FindAll(Function(m) m.Tipo <> 1)
         End If
         Return lista.ToList()

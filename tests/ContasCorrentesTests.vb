@@ -354,7 +354,10 @@ Partial Public Class ContasCorrentesTests
         Assert.Equal(2, g.Rows.Count)
         g.Rows(0).Cells(0).Value = True
         g.Rows(1).Cells(0).Value = True
+        ' Receipts are paid by cheque too.
+        Campo(Of WF.ComboBox)(op, "CmbModoPag").SelectedValue = "CHQ"
         Avisos(Sub() Clica(Campo(Of WF.Control)(op, "BtGravar")))
+        Assert.Equal("CHQ", CStr(Escalar("SELECT modo_pag FROM ws_documentos WHERE nif = @p0 AND tipo_doc = 'REC'", nif)))
         For Each id In {fa.IDdoc, nc.IDdoc}
             Assert.True(0D = CDec(Escalar("SELECT valor_pendente FROM ws_documentos WHERE id_doc = @p0", id)), String.Join(" | ", _textos))
         Next

@@ -558,14 +558,14 @@ Public Class VendasTests
         Ao(Of Faturacao.Web.JOcoesVia)(Sub(v) Clica(Procura(Of WF.Button)(v, "BtConfirmar")))
         Dim doc = GeraMulta(Sub(r) Clica(Procura(Of WF.Button)(r, "BtImprimirTodos")), True)
         Assert.True(File.Exists(pdf), String.Join(" | ", _textos))
-        ' One fine of the configured 5,00 (the grid's text read back as the amount).
-        Assert.Equal(5D, CDec(Valor("SELECT sum(preco_unitario) FROM ws_linhas_documento WHERE id_doc_origem = @p AND descricao LIKE 'Multa%'", doc.IDdoc)))
+        ' One fine of the configured 10 % of 80,00 (the grid's text read back as the amount).
+        Assert.Equal(8D, CDec(Valor("SELECT sum(preco_unitario) FROM ws_linhas_documento WHERE id_doc_origem = @p AND descricao LIKE 'Multa%'", doc.IDdoc)))
     End Sub
 
     <Fact>
     Public Sub MultasExportaOsDocumentosEscolhidosParaExcel()
         Dim srv As New Faturacao.Services.MultasServices(Faturacao.Web.ApplicationHelper.GetCnnStrIdent())
-        If Not srv.ExisteConfig() Then srv.SaveMulta(New Multa With {.DiaDe = 1, .DiaAte = 0, .ByMontante = True, .Montante = 5})
+        If Not srv.ExisteConfig() Then srv.SaveMulta(New Multa With {.DiaDe = 1, .DiaAte = 0, .Taxa = 10})
         Dim doc = Fatura("245831720", "Ana Sofia Martins", 64D, 45)
         Dim janela = CType(Host.Programa.AbreEntrada(New String() {"FormVendas"}), WF.Form)
         janela.Show()
@@ -595,7 +595,7 @@ Public Class VendasTests
     ''' <summary>Makes the fine of an overdue invoice through the Multas tab and handles the results window with acao.</summary>
     Private Function GeraMulta(acao As Action(Of Faturacao.Web.JResultadosFaturacao), Optional verificaSelecao As Boolean = False) As Documento
         Dim srv As New Faturacao.Services.MultasServices(Faturacao.Web.ApplicationHelper.GetCnnStrIdent())
-        If Not srv.ExisteConfig() Then srv.SaveMulta(New Multa With {.DiaDe = 1, .DiaAte = 0, .ByMontante = True, .Montante = 5})
+        If Not srv.ExisteConfig() Then srv.SaveMulta(New Multa With {.DiaDe = 1, .DiaAte = 0, .Taxa = 10})
         Dim doc = Fatura("245831720", "Ana Sofia Martins", 80D, 40)
         ' With fines configured the tab shows to the administrator.
         Dim janela = CType(Host.Programa.AbreEntrada(New String() {"FormVendas"}), WF.Form)
@@ -614,6 +614,7 @@ Public Class VendasTests
         Dim linha = Procura(Of WF.DataGridView)(uc, "dg").Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) Campo(Of String)(r.Tag, "IdDoc") = doc.IDdoc)
         ' Amounts written as the program writes them.
         Assert.Equal("80,00 €", linha.Cells("colValorDivida").Value)
+        Assert.Equal("10,00 %", linha.Cells("colPerMulta").Value)
         linha.Cells("colSel").Value = True
         Janelas(Of Faturacao.Web.JResultadosFaturacao)(
             Sub(r)

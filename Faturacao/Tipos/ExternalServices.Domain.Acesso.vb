@@ -437,7 +437,7 @@ Namespace ExternalServices.Domain
         Public Property CodMov As String = ""
         Public Property Desc As String = ""
         Public Property ContaBanc As String = ""
-        ''' <summary>Type of the method (0 cash/other, 1 bank, 2 Multibanco, ...).</summary>
+        ''' <summary>Type of the method (0 cash, 1 cheque, 2 transfer, 3 Multibanco, 4 direct debit, 5 MB Way); 1 shows the cheque fields.</summary>
         Public Property Tipo As Integer
 
         Public Sub New()

@@ -20,7 +20,8 @@ Namespace ExternalServices
         Public Property IdAluno As Integer
         Public Property AnoCurricular As String
         Public Property Turma As String
-        Public Property PerMulta As Integer
+        ''' <summary>Rate of a percentage fine as a fraction (0.10 for 10 %); TipoMulta is then "%".</summary>
+        Public Property PerMulta As Decimal
         Public Property TipoMulta As String
         Public Property ValorEmDivida As String
         Public Property ValorMulta As String
@@ -91,12 +92,12 @@ Namespace ExternalServices
                 If dias <= 0 Then Continue For
                 Dim e = esc.FirstOrDefault(Function(x) dias >= x.DiaDe AndAlso (x.DiaAte = 0 OrElse dias <= x.DiaAte))
                 Dim valorMulta As Decimal = 0
-                Dim perc As Integer = 0
+                Dim perc As Decimal = 0
                 If e IsNot Nothing Then
-                    If e.PorMontante Then valorMulta = e.Montante Else perc = CInt(e.Taxa) : valorMulta = Arred(CDec(p.Pendente) * e.Taxa / 100D)
+                    If e.PorMontante Then valorMulta = e.Montante Else perc = e.Taxa / 100D : valorMulta = Arred(CDec(p.Pendente) * e.Taxa / 100D)
                 End If
                 Dim m As New DocumentoComMulta With {.IdDoc = p.IdDoc, .Doc = p.Documento, .DataDoc = p.DataDoc, .DiasAtraso = dias, .Nif = p.Nif, .Nome = p.NomeCliente,
-                    .PerMulta = perc, .TipoMulta = If(e Is Nothing, "", If(e.PorMontante, "Montante", "Taxa")), .ValorEmDivida = CDec(p.Pendente).ToString("0.00"),
+                    .PerMulta = perc, .TipoMulta = If(e Is Nothing, "", If(e.PorMontante, "Montante", "%")), .ValorEmDivida = CDec(p.Pendente).ToString("0.00"),
                     .ValorMulta = valorMulta.ToString("0.00"), .ValorTotalDivida = (CDec(p.Pendente) + valorMulta).ToString("0.00"), .TemMultaPendente = multasPendentes.Contains(p.IdDoc)}
                 Dim cli = BdQ("SELECT num_processo, id_aluno FROM ws_clientes WHERE cod_entidade = @c", Par("c", p.CodEntidade))
                 If cli.Rows.Count > 0 Then m.NumProcesso = LeI(cli.Rows(0), "num_processo") : m.IdAluno = LeI(cli.Rows(0), "id_aluno")
