@@ -345,7 +345,7 @@ Partial Public Class ContasCorrentesTests
         Dim fa = Fatura(nif, "Cliente CC recibo", 50D)
         ' Stored as one-off sales are (Vendas (Outros)): a sales document with no agenda.
         Call New Faturacao.DBASE.Services.Documentos.DocumentosVendaService().SaveDocumento(
-            New Faturacao.DBASE.Models.Documentos.DocumentoDeVenda With {.ExternalIDdoc = fa.IDdoc, .TipoDoc = fa.TipoDocumento, .Serie = fa.Serie, .Numero = fa.Numero.ToString()}, "testes")
+            New Faturacao.DBASE.Models.Documentos.DocumentoDeVenda With {.ExternalIDdoc = fa.IDdoc, .TipoDoc = fa.TipoDocumento, .Serie = fa.Serie, .Numero = fa.Numero.ToString(), .DataDocumento = fa.DataDoc}, "testes")
         ' A pending credit of the client, as Importar pendentes leaves it, is offered as a negative amount.
         Dim nc = New WsFaturacaoDocumentosV2(Nothing).CriaPendente(New Documento With {.TipoDocumento = "NC", .DataDoc = Date.Today, .Cliente = fa.Cliente,
             .LinhasDoc = New List(Of LinhasDocumento) From {New LinhasDocumento With {.Descricao = "Crédito", .Valor = 11D, .Quantidade = 1, .Iva = 0}}}, "")
