@@ -485,8 +485,6 @@ Public Class ConfiguracaoTests
         Dim pasta = MilaLia.Core.Web.Descargas.Pasta()
         Dim antes = Directory.GetFiles(pasta).ToDictionary(Function(f) f, Function(f) File.GetLastWriteTimeUtc(f))
         Procura(Of WF.CheckBox)(ctrl, "ChkAno").Checked = True
-        Dim tipo = Procura(Of WF.ComboBox)(ctrl, "CmbTipo")
-        If tipo.SelectedIndex < 0 Then tipo.SelectedIndex = 0
         Avisos(Sub() Clica(Procura(Of WF.Button)(ctrl, "btExportarSaft")))
         Dim novos = Directory.GetFiles(pasta).Where(Function(f) Not antes.ContainsKey(f) OrElse antes(f) <> File.GetLastWriteTimeUtc(f)).ToList()
         Assert.True(novos.Count = 1, String.Join(" | ", _textos))

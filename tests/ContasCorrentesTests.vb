@@ -362,6 +362,19 @@ Partial Public Class ContasCorrentesTests
     End Sub
 
     <Fact>
+    Public Sub ValorAPagarEditaComCliqueNaCelulaDoLapis()
+        Dim nif = NovoNif()
+        Fatura(nif, "Cliente CC lápis", 30D)
+        Dim g = Campo(Of WF.DataGridView)(EscolheCliente(nif), "DGPendentes")
+        ' A mouse click near the corner of the edit icon's cell, not on the icon itself.
+        Dim r = g.GetCellDisplayRectangle(g.Columns("dgImgEditar").Index, 0, False)
+        Dim abriu = False
+        Janelas(Of Faturacao.Web.JEditarValor)(Sub(j) abriu = True,
+                                                Sub() Dispara(g, "OnMouseClick", New WF.MouseEventArgs(WF.MouseButtons.Left, 1, r.Left + 3, r.Top + 3, 0)))
+        Assert.True(abriu)
+    End Sub
+
+    <Fact>
     Public Sub ReciboDeAdiantamentoSoComCreditoNaoEEmitido()
         Dim nif = NovoNif()
         Dim cli = New WsFaturacaoClientes(Nothing).GuardarCliente(New DadosCliente With {.Nif = nif, .Nome = "Cliente CC adiantamento"}, "")

@@ -217,6 +217,11 @@ Namespace Gizmox.WebGUI.Forms
                 If r IsNot Nothing Then Return r.Image
                 Return MyBase.GetFormattedValue(value, rowIndex, cellStyle, valueTypeConverter, formattedValueTypeConverter, context)
             End Function
+
+            ''' <summary>As in the browser, a click anywhere in the cell is a click on its image (WinForms counts only the image's own bounds).</summary>
+            Protected Overrides Function GetContentBounds(graphics As Graphics, cellStyle As WF.DataGridViewCellStyle, rowIndex As Integer) As Rectangle
+                Return New Rectangle(Point.Empty, Me.Size)
+            End Function
         End Class
 
         Public Property Image As ResourceHandle
