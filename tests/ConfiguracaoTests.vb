@@ -492,6 +492,18 @@ Public Class ConfiguracaoTests
     End Sub
 
     <Fact>
+    Public Sub J22_MesEscolhidoComASetaMudaAsDatas()
+        Dim ctrl = Separador("TabComunicacaoAT").Controls(0)
+        Dim cmb = Procura(Of WF.ComboBox)(ctrl, "CmbMes")
+        Dim mes = Date.Today.Month Mod 12 + 1
+        ' A press on the combo's arrow opens the list; then the month is picked in it.
+        Dispara(cmb, "OnMouseDown", New WF.MouseEventArgs(WF.MouseButtons.Left, 1, cmb.Width - 5, cmb.Height \ 2, 0))
+        cmb.SelectedValue = mes
+        cmb.DroppedDown = False
+        Assert.Equal(New Date(Date.Today.Year, mes, 1), Procura(Of WF.DateTimePicker)(ctrl, "DpInicio").Value.Date)
+    End Sub
+
+    <Fact>
     Public Sub J29_ConfiguracoesGerais()
         Dim original = Escalar("SELECT dados FROM configuracoes_gerais WHERE id = 1")
         Dim acesso = Escalar("SELECT dados FROM acessoservico WHERE id = 1")

@@ -445,6 +445,12 @@ Namespace Gizmox.WebGUI.Forms
         ''' <summary>Box border (WebGUI only; no effect on WinForms drawing).</summary>
         Public Property BorderStyle As BorderStyle = BorderStyle.Fixed3D
 
+        ''' <summary>As in the browser, pressing the box or its arrow gives it the focus (Mono does not after a dialog closes).</summary>
+        Protected Overrides Sub OnMouseDown(e As WF.MouseEventArgs)
+            Focus()
+            MyBase.OnMouseDown(e)
+        End Sub
+
         ''' <summary>
         ''' Value of the selected item. As in .NET (DataView.Find converts the key to the column type), the
         ''' value 2018 selects the item whose value is "2018", and an enum value the item holding its number.
