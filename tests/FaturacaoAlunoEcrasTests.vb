@@ -34,6 +34,11 @@ Partial Public Class FaturacaoAlunoTests
             ' The reloaded list shows only its own groups: the invoiced line's open group is gone.
             Dim lv = CType(Ctl(CType(lg, WF.Control), "LVAgenda"), WF.ListView)
             Assert.All(lv.Parent.Controls.OfType(Of Faturacao.Web.GrupoLinhaAgenda)(), Sub(g) Assert.Contains(lv.Items.OfType(Of Gizmox.WebGUI.Forms.ListViewPanelItem)(), Function(i) i.Panel Is g))
+            ' A pending invoice too: its row must not take the paid FR's green.
+            CriaLinha(resp, lg, descr & " FA")
+            FaturaLinhasLAgenda(resp, lg)
+            Dim idFa = LinhasComDescricao(descr & " FA", Aluno3).Single().IDdoc
+            Dim corFa As Drawing.Color
             resp.Acoes("JObservacoesInternas") = Sub(f)
                                                      Ctl(f, "txtObservacao").Text = obs
                                                      Clica(Ctl(f, "BtGravar"))
@@ -41,6 +46,7 @@ Partial Public Class FaturacaoAlunoTests
             resp.Acoes("JGestaoDocumentos") = Sub(f)
                                                   Dim g = CType(Ctl(f, "DGDocumentos"), WF.DataGridView)
                                                   Dim linha = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.ExternalIDdoc = idDoc)
+                                                  corFa = g.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.ExternalIDdoc = idFa).Cells(0).InheritedStyle.BackColor
                                                   Dim ci = g.Columns("colObsInt").Index
                                                   Dispara(g, "OnCellClick", New WF.DataGridViewCellEventArgs(ci, linha.Index))
                                                   Espera()
@@ -50,6 +56,7 @@ Partial Public Class FaturacaoAlunoTests
             Assert.True(obs = CStr(MilaLia.Core.SQL.Q(Cnn, "SELECT observacao FROM ws_observacoes WHERE id_doc = @id",
                                                       MilaLia.Core.SQL.Parameter("id", idDoc)).Rows.Cast(Of System.Data.DataRow)().Select(Function(r) r(0)).FirstOrDefault()),
                         String.Join(" / ", resp.Registo))
+            Assert.NotEqual(Drawing.Color.FromArgb(51, 204, 51), corFa)
         End Using
     End Sub
 

@@ -327,6 +327,8 @@ Namespace Gizmox.WebGUI.Forms
 
         Public Overrides Function Clone() As Object
             Dim r = DirectCast(MyBase.Clone(), WF.DataGridViewRow)
+            ' Mono hands every clone the template's style object; .NET gives each its own copy.
+            r.DefaultCellStyle = New WF.DataGridViewCellStyle(r.DefaultCellStyle)
             If TypeOf r Is DataGridViewRow Then Return r
             ' The WinForms clone did not keep the type, so copy into a WebGUI row.
             Dim n As New DataGridViewRow() With {.Height = r.Height, .MinimumHeight = r.MinimumHeight, .Resizable = r.Resizable, .ReadOnly = r.ReadOnly, .DefaultCellStyle = r.DefaultCellStyle, .Tag = r.Tag}
