@@ -291,7 +291,15 @@ Public Class VendasTests
 
     <Fact>
     Public Sub DocumentosDeVendaEmitidosEAnaliseDeLiquidacoes()
-        Fatura("245831720", "Ana Sofia Martins", 10D)
+        Dim fa = Fatura("245831720", "Ana Sofia Martins", 10D)
+        ' A reversed receipt and a payment note paid by an invoice-receipt: the reversal is no sale, the note's sale is the invoice-receipt.
+        Dim ws As New WsFaturacaoDocumentosV3(Nothing)
+        Dim msg As String = ""
+        Dim rec = ws.CriaRecibo(New List(Of Documento) From {New Documento With {.IDdoc = fa.IDdoc, .TotalDocumento = 10}}, "NUM", "A", "REC", msg, "", Date.Today, "testes", "", "", "", "")
+        Dim es = ws.EstornarRecibo(New Documento With {.IDdoc = rec.IDdoc, .TipoDocumento = "ES", .Serie = "A"}).Dados
+        Dim np = ws.CriaDocumento(New Documento With {.TipoDocumento = "NP", .NotaPagamento = True, .Serie = "A", .DataDoc = Date.Today, .Cliente = fa.Cliente,
+            .LinhasDoc = New List(Of LinhasDocumento) From {New LinhasDocumento With {.Descricao = "Passeio", .Valor = 14.2D, .Quantidade = 1, .Iva = 0}}}, "", "testes").Dados
+        Dim fr = ws.CriaRecibo(New List(Of Documento) From {New Documento With {.IDdoc = np.IDdoc, .TotalDocumento = 14.2D}}, "MB", "A", "FR", msg, "", Date.Today, "testes", "", "", "", "")
         Dim pdf = Novo("DocsVendaEmitidos_" & Date.Today.Year & "_.pdf")
         Mapa(Of Faturacao.Web.JOpcoesDocsEmitidos)("Documentos de venda emitidos", Sub(j) Clica(Procura(Of WF.Button)(j, "BtImprimir")))
         Assert.True(File.Exists(pdf), String.Join(" | ", _textos))
@@ -301,6 +309,11 @@ Public Class VendasTests
         Dim liq = Novo("AnaliseLiquidacoesVendas_" & Date.Today.Year & "_.pdf")
         Mapa(Of Faturacao.Web.JOpcoesDocsEmitidosAno)("Análise de liquidações das vendas", Sub(j) Clica(Procura(Of WF.Button)(j, "BtImprimir")))
         Assert.True(File.Exists(liq), String.Join(" | ", _textos))
+        Dim texto = TextoDoPdf(liq)
+        Assert.DoesNotContain("(ES A/" & es.Numero & ")", texto)
+        Assert.DoesNotContain("(NP A/" & np.Numero & ")", texto)
+        ' The invoice-receipt's row: its sixth cell after the number (Data liq) is its date.
+        Assert.Matches("\(FR A/" & fr.Numero & "\) Tj(\s[^(]*\([^)]*\) Tj){5}\s[^(]*\(" & Date.Today.ToString("dd-MM-yyyy") & "\) Tj", texto)
     End Sub
 
     <Fact>
@@ -498,7 +511,10 @@ Public Class VendasTests
         Assert.Equal(52D, CDec(Valor("SELECT valor_pendente FROM ws_documentos WHERE id_doc = @p", fa.IDdoc)))
         ' The reversal is no sale: it is neither in the VAT map nor among the SAF-T's sales.
         Assert.DoesNotContain(New Faturacao.ExternalServices.WebServiceFaturacao.Mapas.WsFaturacaoMapasV2(Nothing).GetListaMapaIva(Date.Today, Date.Today), Function(m) m.TipoDoc = "ES")
-        Assert.DoesNotContain("<InvoiceNo>" & es & "</InvoiceNo>", Text.Encoding.UTF8.GetString(ws.CriarSAFT(Date.Today, Date.Today, 0, msg, "", True)))
+        Dim saft = Text.Encoding.UTF8.GetString(ws.CriarSAFT(Date.Today, Date.Today, 0, msg, "", True))
+        Assert.DoesNotContain("<InvoiceNo>" & es & "</InvoiceNo>", saft)
+        ' The reversed receipt is declared as cancelled.
+        Assert.StartsWith("<PaymentStatus>A<", saft.Substring(saft.IndexOf("<PaymentStatus>", saft.IndexOf("<PaymentRefNo>REC A/" & rec.Numero & "<"))))
         Assert.NotEmpty(resultados)
     End Sub
 

@@ -679,8 +679,8 @@ Namespace ExternalServices.WebServiceFaturacao.Mapas
 
         ''' <summary>For each sales document of the year: amount settled, amount unsettled and date of the last settlement.</summary>
         Public Function ImprimirAnaliseLiquidacoesVendas(ano As Integer, nif As String) As Byte()
-            Dim sql = "SELECT d.*, (SELECT max(r.data_doc) FROM ws_liquidacoes l JOIN ws_documentos r ON r.id_doc = l.id_recibo WHERE l.id_doc = d.id_doc AND NOT l.anulada AND NOT r.anulado) AS data_liq " &
-                      "FROM ws_documentos d WHERE NOT d.anulado AND d.natureza = 'D' AND extract(year FROM d.data_doc) = @ano"
+            Dim sql = "SELECT d.*, " & ConsultasDocumentos.DataLiq & " FROM ws_documentos d LEFT JOIN ws_tipos_doc t ON t.tipo_doc = d.tipo_doc " &
+                      "WHERE NOT d.anulado AND d.natureza = 'D' AND " & ConsultasDocumentos.Venda & " AND extract(year FROM d.data_doc) = @ano"
             Dim ps As New List(Of Object) From {Par("ano", ano)}
             If Not String.IsNullOrEmpty(nif) Then sql &= " AND (d.nif = @nif OR d.cod_entidade = @nif)" : ps.Add(Par("nif", nif))
             Dim nome = GetNomeEmpresaFaturacao()

@@ -147,8 +147,9 @@ Namespace ExternalServices.WebServiceFaturacao
         End Function
 
         ' An invoice-receipt that pays other documents (and not itself) was paid on its own date.
-        Private Const SqlDataLiq As String = "coalesce((SELECT max(r.data_doc) FROM ws_liquidacoes l JOIN ws_documentos r ON r.id_doc = l.id_recibo WHERE l.id_doc = d.id_doc AND NOT l.anulada AND NOT r.anulado), " &
-                                            "CASE WHEN d.tipo_doc IN (SELECT tipo_doc FROM ws_tipos_doc WHERE natureza = 'D') AND EXISTS (SELECT 1 FROM ws_liquidacoes l WHERE l.id_recibo = d.id_doc AND NOT l.anulada) THEN d.data_doc END) AS data_liq, " &
+        Friend Const DataLiq As String = "coalesce((SELECT max(r.data_doc) FROM ws_liquidacoes l JOIN ws_documentos r ON r.id_doc = l.id_recibo WHERE l.id_doc = d.id_doc AND NOT l.anulada AND NOT r.anulado), " &
+                                         "CASE WHEN d.tipo_doc IN (SELECT tipo_doc FROM ws_tipos_doc WHERE natureza = 'D') AND EXISTS (SELECT 1 FROM ws_liquidacoes l WHERE l.id_recibo = d.id_doc AND NOT l.anulada) THEN d.data_doc END) AS data_liq"
+        Private Const SqlDataLiq As String = DataLiq & ", " &
                                             "(SELECT m.referencia FROM ws_referencias_mb m WHERE m.id_doc = d.id_doc AND NOT m.cancelada ORDER BY m.id DESC LIMIT 1) AS referencia_mb_atual "
 
         Friend Shared Function Historico(filtro As Object) As List(Of DocumentosHistorico)

@@ -248,7 +248,8 @@ Namespace ExternalServices.WebServiceFaturacao
                     w.WriteStartElement("Payments", Ns)
                     w.WriteElementString("NumberOfEntries", Ns, pagamentos.Count.ToString())
                     w.WriteElementString("TotalDebit", Ns, "0.00")
-                    w.WriteElementString("TotalCredit", Ns, NumTexto(pagamentos.Where(Function(r) Not LeB(r, "anulado")).Sum(Function(r) LeD(r, "total_documento"))))
+                    ' A receipt reversed by an ES is declared as cancelled, as an annulled one.
+                    w.WriteElementString("TotalCredit", Ns, NumTexto(pagamentos.Where(Function(r) Not LeB(r, "anulado") AndAlso Not LeB(r, "estornado")).Sum(Function(r) LeD(r, "total_documento"))))
                     For Each r In pagamentos
                         w.WriteStartElement("Payment", Ns)
                         w.WriteElementString("PaymentRefNo", Ns, LeS(r, "tipo_doc") & " " & LeS(r, "serie") & "/" & LeI(r, "numero"))
@@ -256,7 +257,7 @@ Namespace ExternalServices.WebServiceFaturacao
                         w.WriteElementString("TransactionDate", Ns, LeDt(r, "data_doc").ToString("yyyy-MM-dd"))
                         w.WriteElementString("PaymentType", Ns, "RG")
                         w.WriteStartElement("DocumentStatus", Ns)
-                        w.WriteElementString("PaymentStatus", Ns, If(LeB(r, "anulado"), "A", "N"))
+                        w.WriteElementString("PaymentStatus", Ns, If(LeB(r, "anulado") OrElse LeB(r, "estornado"), "A", "N"))
                         w.WriteElementString("PaymentStatusDate", Ns, LeDt(r, "data_atualizacao").ToString("yyyy-MM-ddTHH:mm:ss"))
                         w.WriteElementString("SourceID", Ns, If(LeS(r, "utilizador") = "", "Sistema", LeS(r, "utilizador")))
                         w.WriteElementString("SourcePayment", Ns, "P")
