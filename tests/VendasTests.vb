@@ -631,6 +631,13 @@ Public Class VendasTests
         ' Amounts written as the program writes them.
         Assert.Equal("80,00 €", linha.Cells("colValorDivida").Value)
         Assert.Equal("10,00 %", linha.Cells("colPerMulta").Value)
+        ' The header box, pressed after the progress dialog of Refrescar, ticks every row.
+        Dim todos = Procura(Of WF.CheckBox)(uc, "chkSelTodos")
+        Dispara(todos, "OnMouseDown", New WF.MouseEventArgs(WF.MouseButtons.Left, 1, 5, 5, 0))
+        todos.Checked = True
+        Assert.True(CBool(linha.Cells("colSel").Value))
+        Dispara(todos, "OnMouseDown", New WF.MouseEventArgs(WF.MouseButtons.Left, 1, 5, 5, 0))
+        todos.Checked = False
         linha.Cells("colSel").Value = True
         Janelas(Of Faturacao.Web.JResultadosFaturacao)(
             Sub(r)

@@ -346,6 +346,12 @@ Namespace Gizmox.WebGUI.Forms
 
     Partial Public Class CheckBox
         Inherits WF.CheckBox
+
+        ''' <summary>As in the browser, pressing the box gives it the focus (Mono does not after a dialog closes).</summary>
+        Protected Overrides Sub OnMouseDown(e As WF.MouseEventArgs)
+            Focus()
+            MyBase.OnMouseDown(e)
+        End Sub
     End Class
 
     Partial Public Class RadioButton
