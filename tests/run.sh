@@ -17,7 +17,7 @@ while kill -0 $pid 2>/dev/null; do
   sleep 5
   if [ "$(grep -cE '^ +(Passed|Failed|Skipped) Faturacao\.Tests\.' "$saida")" -ge "$total" ]; then
     sleep 60
-    kill -0 $pid 2>/dev/null && parado=1 && pkill -f "testhost.net48.exe.*--parentprocessid $(pgrep -f "vstest.console.dll.*$PWD/tests/" | head -1)( |$)"
+    kill -0 $pid 2>/dev/null && parado=1 && pkill -9 -f "testhost.net48.exe.*--parentprocessid $(pgrep -f "vstest.console.dll.*$PWD/tests/" | head -1)( |$)"
     break
   fi
 done
