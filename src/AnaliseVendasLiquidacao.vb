@@ -229,12 +229,11 @@ Public Class AnaliseVendasLiquidacao
             lstNew = lstNew.FindAll(Function(x) x.Serie = Serie)
         End If
 
-        ' The keys keep the case in which the references were chosen, but each document's
-        ' Referencia is upper-cased before lookup. A chosen reference matches only if it is
-        ' already upper case. An empty choice applies no product filter.
+        ' The chosen references are upper-cased, as is each document's Referencia before
+        ' lookup, so matching ignores case. An empty choice applies no product filter.
         Dim DcRefs As Dictionary(Of String, String) = (From itm In LstReferenciasProdutosEscolhidos
-                                                       Distinct
-                                                       Select itm = itm).ToDictionary(Function(x) x, Function(y) y)
+                                                       Select itm = itm.ToUpper()
+                                                       Distinct).ToDictionary(Function(x) x, Function(y) y)
         If DcRefs.Count > 0 Then
             lstNew = lstNew.FindAll(Function(x) DcRefs.ContainsKey(x.Referencia.ToUpper()))
         End If
@@ -333,6 +332,7 @@ Public Class AnaliseVendasLiquidacao
         ' fields start at default values, so the first click always loads.
         If _DataInicial = DpDataInicio.Value.Date AndAlso _DataFinal = DpDataFim.Value.Date AndAlso _FiltroLiquidacao = chkProcDataLiq.Checked AndAlso _CAE = CStr(cmbCAE.SelectedValue) Then
             'Nenhum dos itens filtro mudou, por conseguinte não será necessário efetuar o download dos dados do servidor
+            PreencheLista()
             Exit Sub
         End If
         CallProgressBarCarregarDados()
