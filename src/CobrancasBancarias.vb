@@ -129,7 +129,7 @@ Public Class CobrancasBancarias
         For Each Cobranca As RemessaBancaria In Lista
             AddRow(Cobranca)
         Next
-        TxtTotalRemessas.Text = ListaRemessas.Sum(Function(x) x.ValorTotal).ToString("F")
+        TxtTotalRemessas.Text = Lista.Sum(Function(x) x.ValorTotal).ToString("F")
         AjustaLV()
     End Sub
 
