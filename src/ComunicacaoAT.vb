@@ -47,6 +47,7 @@ Public Class ComunicacaoAT
 
         ' Nothing is downloaded if the service returns no bytes or no file name.
         If (byteSaft Is Nothing) Or (nomeFicheiro = "") Then
+            If msgErro <> "" Then MessageBox.Show(msgErro)
             Exit Sub
         End If
 
