@@ -114,7 +114,7 @@ Public Class ConsultaDeLogs
   End Sub
   Private Sub CallProgressBarCarregarDados()
 
-    _DataInicial = DpDataInicio.Value
+    _DataInicial = DpDataInicio.Value.Date
     With DpDataFim.Value
       ' Pushing the end date to 23:59:59 makes the range include the whole last day; the picker's
       ' own time of day is ignored.
@@ -152,6 +152,8 @@ Public Class ConsultaDeLogs
 
 
     If _ErroBarraProgresso <> "" Then
+      _DataInicial = Nothing
+      LstDados = New List(Of LogGeral)
       Dim _errosatualizacoes As JAvisos
       _errosatualizacoes = New JAvisos
       _errosatualizacoes.PopulateForm(New List(Of String) From {_ErroBarraProgresso})
