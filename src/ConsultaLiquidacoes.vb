@@ -224,6 +224,7 @@ Partial Public Class ConsultaLiquidacoes
     ''' </summary>
     Private Sub ExecutarEnvioEmails()
         ErroBarraProgresso = ""
+        DadosLog = New List(Of GenericLog(Of EnvioDeEmail))
         Dim Erros As New List(Of String)
         Try
             Dim Serv As New DocumentosService
@@ -506,11 +507,8 @@ Partial Public Class ConsultaLiquidacoes
                 End If
             Next
 
-            If Hash.Count > 0 Then
-                ' When no receipt qualifies, Hash stays empty and this filter is skipped, so the
-                ' list is left as it was after the date and client filters.
-                FiltroMostrar = FiltroMostrar.FindAll(Function(x) Hash.Contains(x.ExternalIDRecibo))
-            End If
+            ' When no receipt qualifies, Hash stays empty and the list shown is empty.
+            FiltroMostrar = FiltroMostrar.FindAll(Function(x) Hash.Contains(x.ExternalIDRecibo))
         End If
         PreencheDG(FiltroMostrar)
     End Sub
