@@ -266,6 +266,7 @@ Public Class ConsultaNotasCredito
     ''' </summary>
     Private Sub ExecutarEnvioEmails()
         ErroBarraProgresso = ""
+        DadosLog = New List(Of Logs.Models.GenericLog(Of Logs.Models.EnvioDeEmail))
 
         Dim LogErros As New List(Of String)
 
@@ -365,9 +366,7 @@ Public Class ConsultaNotasCredito
                 End If
             Next
 
-            If docsNaoEnviados.Count > 0 Then
-                List = List.FindAll(Function(x) docsNaoEnviados.Contains(x.ExternalIDdoc))
-            End If
+            List = List.FindAll(Function(x) docsNaoEnviados.Contains(x.ExternalIDdoc))
 
         End If
 
