@@ -241,6 +241,7 @@ Public Class ConsultaNotasDebito
             End If
         Catch ex As Exception
             ErroBarraProgresso = ex.ToString
+            DadosLog = New List(Of Logs.Models.GenericLog(Of Logs.Models.EnvioDeEmail))
         Finally
             ' This runs in Finally so the completion callback fires even when the service call
             ' throws.
@@ -350,10 +351,8 @@ Public Class ConsultaNotasDebito
                 End If
             Next
 
-            ' When no document qualifies, the list is left as it is rather than emptied.
-            If Hash.Count > 0 Then
-                Lista = Lista.FindAll(Function(x) Hash.Contains(x.ExternalIDdoc))
-            End If
+            ' When no document qualifies, the list is emptied.
+            Lista = Lista.FindAll(Function(x) Hash.Contains(x.ExternalIDdoc))
         End If
 
         PreencheDG(Lista)
@@ -801,8 +800,8 @@ Public Class ConsultaNotasDebito
         Dim cg As ExternalServices.Domain.ConfiguracoesGerais = cgSrvc.GetConfiguracoesGerais
 
         ' This applies only to non-Inovar users when PermitirAnularFASoNoMes is on. It compares
-        ' just the month number of the document date with today's month.
-        If Not SessionHelper.TipoUtilizadorInovar AndAlso (cg.PermitirAnularFASoNoMes And doc.DataDocumento.Value.Month <> Date.Now.Month) Then
+        ' the month and year of the document date with today's month and year.
+        If Not SessionHelper.TipoUtilizadorInovar AndAlso (cg.PermitirAnularFASoNoMes And (doc.DataDocumento.Value.Month <> Date.Now.Month OrElse doc.DataDocumento.Value.Year <> Date.Now.Year)) Then
             MyMsg.W("Não é possivel Anular o Documento. Está fora do mês em que foi faturado")
             Exit Sub
         End If
