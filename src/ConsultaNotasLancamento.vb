@@ -536,7 +536,7 @@ Public Class ConsultaNotasLancamento
         x.DataDocumento.Value.Date <= _DataFimDoc.Date)
 
         ListaFiltrada = ListaFiltrada.FindAll(Function(x) x.CodEntidade.StartsWith(filtro) _
-                                                 Or x.CodEntidade.StartsWith(filtro) _
+                                                 Or x.NIFEntidade.StartsWith(filtro) _
                                                  Or x.NomeEntidade.ToUpper.Contains(filtro))
 
         ' An entry counts as not sent when it has no send record, has zero sends, or has at least
