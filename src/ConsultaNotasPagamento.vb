@@ -210,6 +210,7 @@ Public Class ConsultaNotasPagamento
 
     Private Sub ExecutarEnvioEmails()
         Me.ErroBarraProgresso = ""
+        Me.DadosLog = New List(Of Faturacao.Logs.Models.GenericLog(Of Faturacao.Logs.Models.EnvioDeEmail))
         Dim lstErros As New List(Of String)
         Try
             Dim docServ As New DocumentosService
@@ -495,9 +496,7 @@ Public Class ConsultaNotasPagamento
                 End If
             Next
 
-            If idsDocNaoEnviados.Count > 0 Then
-                Lista = Lista.FindAll(Function(x) idsDocNaoEnviados.Contains(x.IDReferencia))
-            End If
+            Lista = Lista.FindAll(Function(x) idsDocNaoEnviados.Contains(x.IDReferencia))
         End If
 
         PreencheDG(Lista)
