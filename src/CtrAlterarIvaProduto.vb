@@ -107,7 +107,12 @@ Public Class CtrAlterarIvaProduto
             Dim qt As Integer = 0
             For Each Produto In LstProdutosSelecionados
                 ' These fields are set on the same objects held in LstProdutos, so a product the
-                ' service rejects still shows the new values when the grid is refilled.
+                ' service rejects gets its previous values back before the loop stops.
+                Dim CodIvaAnterior = Produto.CodIva
+                Dim MotivoIsencaoAnterior = Produto.MotivoIsencao
+                Dim TaxaIvaAnterior = Produto.TaxaIva
+                Dim IvaTextoAnterior = Produto.IvaTexto
+                Dim IvaAnterior = Produto.Iva
                 Produto.CodIva = _CodIva
                 Produto.MotivoIsencao = TaxaIva.CodigoMotivoIsencao
                 Produto.TaxaIva = TaxaIva.Taxa
@@ -120,7 +125,13 @@ Public Class CtrAlterarIvaProduto
                 ' keep the new code.
                 Dim resultado = wsProduto.GuardarProduto(Produto)
                 If Not resultado.Success Then
+                    Produto.CodIva = CodIvaAnterior
+                    Produto.MotivoIsencao = MotivoIsencaoAnterior
+                    Produto.TaxaIva = TaxaIvaAnterior
+                    Produto.IvaTexto = IvaTextoAnterior
+                    Produto.Iva = IvaAnterior
                     foiInterrompido = True
+                    _ErroBarraProgresso = "O produto " & Produto.Descricao & " não foi atualizado. A atualização foi interrompida."
                     pbar.ReportProgress(TotalRegs)
                     Exit For
                 End If
