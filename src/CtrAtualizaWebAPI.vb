@@ -97,6 +97,7 @@ Public Class CtrAtualizaWebAPI
         ' A rejected file leaves txtFicheiro empty, which blocks sending.
         If Not OpenFileDialog1.File.OriginalFileName.EndsWith(".zip", StringComparison.OrdinalIgnoreCase) Then
             MyMsg.W("O ficheiro deve ser no formato zip")
+            txtFicheiro.Text = ""
             Exit Sub
         End If
 
