@@ -71,7 +71,7 @@ Public Class CtrConsultaBD
         Dim itmGeral As New DataGridViewTextBoxColumn
         Dim DataGridViewCellStyleCodigoItem As New DataGridViewCellStyle
 
-        Me.dgtGeral.AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
+        itmGeral.AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
         DataGridViewCellStyleCodigoItem.Alignment = DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyleCodigoItem.FormatProvider = New System.Globalization.CultureInfo("pt-PT")
         itmGeral.DefaultCellStyle = DataGridViewCellStyleCodigoItem
