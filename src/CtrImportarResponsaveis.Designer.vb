@@ -222,7 +222,7 @@ Partial Class CtrImportarResponsaveis
         '
         Me.Panel1.Controls.Add(Me.btFicheiro)
         Me.Panel1.Controls.Add(Me.txtFicheiro)
-        Me.Panel1.Dock = Gizmox.WebGUI.Forms.DockStyle.Bottom
+        Me.Panel1.Dock = Gizmox.WebGUI.Forms.DockStyle.Top
         Me.Panel1.Location = New System.Drawing.Point(0, 0)
         Me.Panel1.Name = "Panel1"
         Me.Panel1.Size = New System.Drawing.Size(619, 41)
@@ -231,7 +231,7 @@ Partial Class CtrImportarResponsaveis
         'Panel2
         '
         Me.Panel2.Controls.Add(Me.btCriarResp)
-        Me.Panel2.Dock = Gizmox.WebGUI.Forms.DockStyle.Right
+        Me.Panel2.Dock = Gizmox.WebGUI.Forms.DockStyle.Bottom
         Me.Panel2.Location = New System.Drawing.Point(0, 357)
         Me.Panel2.Name = "Panel2"
         Me.Panel2.Size = New System.Drawing.Size(619, 41)
