@@ -249,6 +249,13 @@ Public Class CtrImportarResponsaveis
         Dim wsFtc As New Faturacao.ExternalServices.WebServiceFaturacao.Clientes.WsFaturacaoClientes(_dadosAcesso)
         Dim msgErro As String = ""
         Dim lstClientes As List(Of DadosCliente) = wsFtc.GetListaClientes(msgErro)
+        If msgErro <> "" Then
+
+            MyMsg.W(msgErro)
+            PreencheGrid()
+            Return
+
+        End If
 
         'Criar dicionario de clientes
         Dim dClientes As New Dictionary(Of String, DadosCliente)
