@@ -99,6 +99,11 @@ Public Class CtrlCorrigeDocumentos
     Private Sub Concluiu()
         PopulateForm()
 
+        If Not String.IsNullOrEmpty(_ErroBarraProgresso) Then
+            MyMsg.W(_ErroBarraProgresso)
+            Exit Sub
+        End If
+
         MyMsg.W("Concluido")
     End Sub
 #End Region
