@@ -71,6 +71,11 @@ Public Class CtrlCorrigeRecibos
     Private Sub Concluiu()
         PopulateForm()
 
+        If Not String.IsNullOrEmpty(_ErroBarraProgresso) Then
+            MyMsg.W(_ErroBarraProgresso)
+            Exit Sub
+        End If
+
         RaiseEvent GravouDados()
     End Sub
 
