@@ -247,7 +247,12 @@ Public Class CtrlDocsPagosMBway
 
         For Each periodo As PeriodoDatas In lista
             Dim dadosFiltro As New DadosFiltro(New List(Of String), periodo.DataInicio, periodo.DataFim, True, lstCodTipoDocHistorico, Nothing, DadosFiltro.DataPesquisa.DataDocumento)
+            msgErro = ""
             Dim todosDocumentos = serviceFaturacao.GetDocumentosHistorico(msgErro, dadosFiltro)
+            If msgErro <> "" OrElse todosDocumentos Is Nothing Then
+                _erroBarraProgresso &= If(_erroBarraProgresso = "", "", vbCrLf) & periodo.DataInicio.ToString("MM-yyyy") & ": " & If(msgErro <> "", msgErro, "Erro ao carregar documentos.")
+            End If
+            If todosDocumentos IsNot Nothing Then
             For Each doc In todosDocumentos
                 ' Only documents paid by mobile wallet reach the list. Every other payment mode is
                 ' dropped here.
@@ -262,6 +267,7 @@ Public Class CtrlDocsPagosMBway
                     hashCaches.Add(keyDoc)
                 End If
             Next
+            End If
 
             cont += 1
             _pBar.ReportProgress(cont, "", "Processados " & cont & " de " & lista.Count)
