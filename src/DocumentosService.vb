@@ -583,6 +583,7 @@ Public Class DocumentosService
 
         'Impedir aparecer popup de verificação de empresa ativa
         ApplicationHelper.EstaAGerarDocumentoAgenda = True
+        Try
 
         Dim sFaturacao As New FaturacaoService
         Try
@@ -759,9 +760,11 @@ Public Class DocumentosService
         ' Emitir notas de credito
         ListaResultados.AddRange(CriarNotasCredito(ListaDocs, ListaAgendas, DadosAcesso, Utilizador))
 
+        Finally
         ' The flag is cleared only after the credit notes are created, so the popup stays
         ' suppressed for them as well.
         ApplicationHelper.EstaAGerarDocumentoAgenda = False
+        End Try
 
         If Not PBar Is Nothing Then PBar.ReportProgress(NumGerados, "", "")
         Return ListaResultados
@@ -829,9 +832,9 @@ Public Class DocumentosService
 
                 If RegDoc Is Nothing Then
                     ListaResultadosNC.Add(New ResultadosFaturacao("", "", False, ApiRes.Message, reg.Cliente.Nome, reg.Cliente.Nif, "", "", "", 0, "", reg.Cliente.Nif, reg.TipoDocExterno, False))
-                    ' A credit note the service refuses ends the method. Later credit notes are
+                    ' A credit note the service refuses ends the loop. Later credit notes are
                     ' not created.
-                    Return ListaResultadosNC
+                    Exit For
                 End If
 
                 Dim RegDocV As New DocumentoDeVenda(0, RegDoc.IDdoc, RegDoc.Cliente.CodEntidade, RegDoc.Cliente.Nome, RegDoc.Cliente.Nif, RegDoc.TipoDocumento, RegDoc.TipoDocExterno, RegDoc.Serie, RegDoc.Numero, RegDoc.DataDoc, RegDoc.DataVencimento, RegDoc.TotalDocumento, RegDoc.Anulado, reg.CAE, reg.DocGuid, reg.ModoPag, RegDoc.CondicoesPag, RegDoc.DataGravacao, RegDoc.DataAtualizacao, Agenda.ID, reg.CDU_ANO, reg.CDU_TURMA, reg.NotaPagamento)
@@ -859,8 +862,9 @@ Public Class DocumentosService
                 PagamentosCriar.AddRange(DocsRep.Select(Function(x) x.IDDoc).ToList())
 
             Catch ex As Exception
-
+                ListaResultadosNC.Add(New ResultadosFaturacao("", "", False, "Erro encontrado: " & ex.Message, reg.Cliente.Nome, reg.Cliente.Nif, "", "", "", 0, "", reg.Cliente.CodEntidade, reg.TipoDocExterno, False))
             End Try
+        Next
             If PagamentosCriar.Count > 0 Then
                 PagamentosCriar = PagamentosCriar.Distinct().ToList()
                 Dim sNotasPagamento As New Global.Faturacao.Services.NotasPagamentoService()
@@ -877,7 +881,6 @@ Public Class DocumentosService
                 Next
 
             End If
-        Next
 
         Return ListaResultadosNC
     End Function
