@@ -104,8 +104,8 @@ Public Class EmailService
         End If
 
         Dim loginUtilizado = Get_Login(loginSMTP)
-        ' Checks the caller's loginSMTP, not the resolved loginUtilizado.
-        Dim fromEmail = GetFromAddress(loginSMTP, emailDe)
+        ' Checks the resolved loginUtilizado, so the configured login applies when loginSMTP is empty.
+        Dim fromEmail = GetFromAddress(loginUtilizado, emailDe)
 
         sendEm.SetSMTP(Get_SMTP(smtp))
         sendEm.SetCredentials(Get_Login(loginSMTP), Get_Pass(passwSMTP))
