@@ -289,7 +289,7 @@ Public Class ExportacaoAT : Inherits UserControlBase
 
             Dim rsp As APIResponse(Of List(Of SeriesDocs)) = WsFact3.ComunicarSeries(New List(Of Domain.DocSerie) From {Ds}, user, pass)
             If rsp.Message <> "" OrElse Not rsp.Success Then
-                Erros = rsp.Message
+                Erros = If(rsp.Message <> "", rsp.Message, "Erro ao comunicar a série " & ser.Serie)
                 Exit For
             End If
         Next
