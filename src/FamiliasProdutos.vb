@@ -55,7 +55,7 @@ Public Class FamiliasProdutos
         For Each f As ExternalServices.Domain.SubFamilias In subs
             dgSubFamilias.Rows.Add(f.SubFamilia, f.Descricao)
             dgSubFamilias.LastRow.Tag = f
-            dgSubFamilias.LastRow.Cells(Me.colApagar.Index).ToolTipText = "Remover sub família do produto"
+            dgSubFamilias.LastRow.Cells(Me.colApagarSub.Index).ToolTipText = "Remover sub família do produto"
             dgSubFamilias.LastRow.Cells(Me.dgcEditarSubFamilia.Index).ToolTipText = "Editar sub família do produto"
         Next
     End Sub
@@ -84,8 +84,8 @@ Public Class FamiliasProdutos
     End Sub
 
     Private Sub btnbAddSubFamilia_Click(sender As Object, e As EventArgs) Handles btnbAddSubFamilia.Click
-        If dgFamilias.CurrentRow.Index < 0 Then Exit Sub
-        Dim fam As Familias = dgFamilias.Rows(dgFamilias.CurrentRow.Index).Tag
+        Dim fam As Familias = Nothing
+        If dgFamilias.CurrentRow IsNot Nothing AndAlso dgFamilias.CurrentRow.Index >= 0 Then fam = dgFamilias.Rows(dgFamilias.CurrentRow.Index).Tag
         If fam Is Nothing Then
             MyMsg.W("Para criar uma nova sub família de produto é obrigatório selecinar uma familia.")
             Exit Sub
@@ -121,7 +121,7 @@ Public Class FamiliasProdutos
         If fam Is Nothing Then Exit Sub
         ' Kept for the ApagaSubFamilias callback, which takes no arguments.
         subf = fam
-        If e.ColumnIndex = colApagar.Index Then
+        If e.ColumnIndex = colApagarSub.Index Then
             MyMsg.YN("Tem a certeza que deseja apagar a sub família de produto?", AddressOf ApagaSubFamilias)
 
         ElseIf e.ColumnIndex = dgcEditarSubFamilia.Index Then
@@ -158,6 +158,7 @@ Public Class FamiliasProdutos
 
     Private Sub ApagaFamilias()
         service.ApagarFamilia(familia)
+        dgSubFamilias.Rows.Clear()
         PopulateGridFamilias()
     End Sub
 
