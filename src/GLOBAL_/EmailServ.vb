@@ -56,7 +56,7 @@ Public Class EmailServ
 
                     Dim footer As String = ""
 
-                    Dim message As New MailMessage
+                    Using message As New MailMessage
                     With message
                         ' In VB, Nothing compares equal to "", so a missing sender also falls back
                         ' to the no-reply address.
@@ -78,6 +78,7 @@ Public Class EmailServ
                         SetMessageId(message, smtp)
                         smtp.Send(message)
                     End With
+                    End Using
                 End With
             End Using
         Catch ex As Exception
