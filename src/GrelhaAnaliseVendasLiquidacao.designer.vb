@@ -111,7 +111,7 @@ Partial Class GrelhaAnaliseVendasLiquidacao
         Me.Panel1.Controls.Add(Me.BtExcel)
         Me.Panel1.Controls.Add(Me.Label9)
         Me.Panel1.Controls.Add(Me.TxtTotalFaturado)
-        Me.Panel1.Dock = Gizmox.WebGUI.Forms.DockStyle.Right
+        Me.Panel1.Dock = Gizmox.WebGUI.Forms.DockStyle.Bottom
         Me.Panel1.Location = New System.Drawing.Point(0, 239)
         Me.Panel1.Name = "Panel1"
         Me.Panel1.Size = New System.Drawing.Size(970, 28)
