@@ -146,7 +146,7 @@ Partial Public Class GrelhaAnaliseVendasLiquidacao
                     TotA += Info.TotalDoc
                 End If
                 If Info.NC Then
-                    TotNC += Info.Valor
+                    TotNC += Info.TotalDoc
                 End If
                 TotLiq += Info.Liquidado
                 Tot_aLiq += Info.PorLiquidar
