@@ -413,8 +413,8 @@ Public Class GrupoLinhaAgenda
             End If
 
             ' This toggles rather than sets, so calling it twice restores the previous marks.
-            ' Invoiced lines are left alone.
-            If LnAg.DescricaoDocumento = "" Then
+            ' Lines that cannot be marked are left alone.
+            If LnAg.DescricaoDocumento = "" And String.IsNullOrEmpty(LnAg.LinhaGuid) And Not LinhaPrincipal.SaoNotasDeCredito Then
                 chk.Checked = Not chk.Checked
             End If
         Next
