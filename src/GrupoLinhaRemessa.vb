@@ -169,10 +169,10 @@ Public Class GrupoLinhaRemessa : Inherits MilaLia.Core.Web.UserControlBase
             If linhaRemessa Is Nothing Then Exit Sub
             LinhaRemessaEscolhida = linhaRemessa
             ' These guards repeat the rules used when the grid was filled. Only code "0000" lines
-            ' without any dictionary entry and without a read-only cell reach receipt creation.
+            ' without any receipt in the dictionary and without a read-only cell reach receipt creation.
             If linhaRemessa.CodigoReversao <> "0000" Then Exit Sub                                   'Se já tem erro não faz nada
-            ' Any entry for the document stops here, even one whose receipt list is empty.
-            If DcIdsDocsRecibos.ContainsKey(linhaRemessa.IDDocOrig) Then Exit Sub  'Se já tem recibos emitidos Não cria recibo
+            ' An entry for the document stops here only when its receipt list is not empty.
+            If DcIdsDocsRecibos.ContainsKey(linhaRemessa.IDDocOrig) AndAlso DcIdsDocsRecibos(linhaRemessa.IDDocOrig).Count > 0 Then Exit Sub  'Se já tem recibos emitidos Não cria recibo
             If Rw.Cells(dgImgRec.Index).ReadOnly Then Exit Sub
             'Get Documento
             '----------------------------------------------------
