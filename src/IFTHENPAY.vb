@@ -111,7 +111,7 @@ Public Class IFTHENPAY
     Private Sub DG_CellClick(ByVal sender As Object, ByVal e As Gizmox.WebGUI.Forms.DataGridViewCellEventArgs) Handles DG.CellClick
         If e.ColumnIndex = dgcChecked.Index Then
             CalculaTotal()
-        ElseIf e.ColumnIndex = dgcEditar.Index Then
+        ElseIf e.ColumnIndex = dgcEditar.Index AndAlso e.RowIndex >= 0 Then
             Dim row = DG.Rows(e.RowIndex)
             Dim dadosItem = TryCast(row.Tag, DadosMB)
             ' A row whose NIF is not in DicNifTurma opens no editor.
