@@ -119,7 +119,7 @@ Public Class IFTHENPAYoutros
     Private Sub DG_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DG.CellClick
         If e.ColumnIndex = dgcChecked.Index Then
             CalculaTotal()
-        ElseIf e.ColumnIndex = dgcEditar.Index Then
+        ElseIf e.ColumnIndex = dgcEditar.Index AndAlso e.RowIndex >= 0 Then
             Dim row As DataGridViewRow = DG.Rows(e.RowIndex)
             Dim Dados As DadosMB = TryCast(row.Tag, DadosMB)
             ' A NIF missing from DicNifTurma makes the click do nothing.
@@ -131,6 +131,11 @@ Public Class IFTHENPAYoutros
                 jFatura.ShowDialog()
             End If
         End If
+    End Sub
+
+    Private Sub DG_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DG.CellContentClick
+        ' The tick holds its new value only once its content click is handled.
+        If e.ColumnIndex = dgcChecked.Index Then CalculaTotal()
     End Sub
 
     Private Sub cbxSelectAll_CheckedChanged(sender As Object, e As EventArgs) Handles cbxSelectAll.CheckedChanged
