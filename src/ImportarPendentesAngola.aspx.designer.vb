@@ -149,7 +149,7 @@ Partial Public Class ImportarPendentesAngola
         Me.Panel1.Controls.Add(Me.BtGravar)
         Me.Panel1.Controls.Add(Me.Label9)
         Me.Panel1.Controls.Add(Me.TxtTotal)
-        Me.Panel1.Dock = Gizmox.WebGUI.Forms.DockStyle.Right
+        Me.Panel1.Dock = Gizmox.WebGUI.Forms.DockStyle.Bottom
         Me.Panel1.Location = New System.Drawing.Point(5, 285)
         Me.Panel1.Name = "Panel1"
         Me.Panel1.Size = New System.Drawing.Size(790, 89)
