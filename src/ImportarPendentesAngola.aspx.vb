@@ -233,6 +233,8 @@ Public Class ImportarPendentesAngola
         destinationTable.Columns.Add(ColunaIdentificacao, GetType(String))
         destinationTable.Columns.Add("2017", GetType(String))
         destinationTable.Columns.Add("2018", GetType(String))
+        destinationTable.Columns.Add("Sucesso", GetType(String))
+        destinationTable.Columns.Add("TipoMovimento", GetType(String))
 
 
         destinationTable.AcceptChanges()
@@ -247,7 +249,7 @@ Public Class ImportarPendentesAngola
                 TipoDoc = "C"
             End If
 
-            destinationTable.Rows.Add(registo.NumeroProcesso, registo.NomeEntidade, registo.Nif, registo.Valor, registo.DescricaoProd)
+            destinationTable.Rows.Add(registo.NumeroProcesso, registo.NomeEntidade, registo.Nif, registo.Valor, registo.DescricaoProd, Res, TipoDoc)
         Next
         destinationTable.AcceptChanges()
 
