@@ -168,6 +168,7 @@ Public Class JAplicarPlanosProdutosAgendaAlunos
             AcrescentaAlunosAgenda()
             '------------------------------
             DcDados = New Dictionary(Of Integer, DadosLista)
+            PreencheSel()
         End If
 
         DGAlunos.Rows.Clear()
@@ -253,9 +254,9 @@ Public Class JAplicarPlanosProdutosAgendaAlunos
                 If lstIdAlunoIrmaos.Count = 0 OrElse NumIrmaosSelecionado <> lstIdAlunoIrmaos.Count Then
                     Continue For
                 End If
-                ' Situacao may have a date appended, so under a sibling count only rows whose text
-                ' is exactly "X" are listed.
-                If Dados.Situacao <> "X" Then
+                ' Situacao may have a date appended, so under a sibling count the student's
+                ' situation abbreviation must be exactly "X".
+                If Not _DcIdAlunoDadosAnoLetivo.ContainsKey(Dados.Agenda.IdAluno) OrElse _DcIdAlunoDadosAnoLetivo(Dados.Agenda.IdAluno).SituacaoAbr <> "X" Then
                     Continue For
                 End If
 
