@@ -296,7 +296,7 @@ Public Class JAplicarProdutosDescontosAlunos
 
             Dim numeroProcessos = lstFiltrados.Select(Function(x) x.NumProcesso.ToString()).Distinct().ToList()
 
-            lstDados = DcDados.Where(Function(x) x.Value.NumProcesso.IsIn(numeroProcessos.ToArray())).ToList().Select(Function(x) x.Value).ToList()
+            lstDados = lstDados.Where(Function(x) x.NumProcesso.IsIn(numeroProcessos.ToArray())).ToList()
         End If
 
         Dim numero = 0
@@ -316,7 +316,7 @@ Public Class JAplicarProdutosDescontosAlunos
                 Dim lstIrmaos = _dicAlunosIrmaos(dadosAlunoIm.Agenda.IdAluno)
                 If (lstIrmaos.Count = 0 OrElse numIrmaos <> lstIrmaos.Count) Then Continue For
 
-                If (dadosAlunoIm.Situacao <> "X") Then Continue For
+                If (Not (dadosAlunoIm.Situacao & " ").StartsWith("X ")) Then Continue For
             End If
 
             numero = DGAlunos.Rows.Add(New Object() {dadosAlunoIm.NumProcesso, dadosAlunoIm.Nif, dadosAlunoIm.Nome, dadosAlunoIm.Situacao})
@@ -621,6 +621,9 @@ Public Class JAplicarProdutosDescontosAlunos
             Next
 
         End If
+        Dim itemClicado = ckLstAnos.Items(objArgs.Index).ToString
+        lstAnos.Remove(itemClicado)
+        If objArgs.NewValue = Gizmox.WebGUI.Forms.CheckState.Checked Then lstAnos.Add(itemClicado)
         PreencheTurmas()
     End Sub
 
@@ -633,6 +636,9 @@ Public Class JAplicarProdutosDescontosAlunos
             Next
 
         End If
+        Dim itemClicado = ckLstTurmas.Items(objArgs.Index).ToString
+        lstTurmas.Remove(itemClicado)
+        If objArgs.NewValue = Gizmox.WebGUI.Forms.CheckState.Checked Then lstTurmas.Add(itemClicado)
         Preenche(Nothing)
     End Sub
 
@@ -651,6 +657,9 @@ Public Class JAplicarProdutosDescontosAlunos
             Next
 
         End If
+        Dim itemClicado = ckLstSituacao.Items(objArgs.Index).ToString
+        lstSituacao.Remove(itemClicado)
+        If objArgs.NewValue = Gizmox.WebGUI.Forms.CheckState.Checked Then lstSituacao.Add(itemClicado)
         Preenche(Nothing)
     End Sub
 
