@@ -342,6 +342,7 @@ Public Class JAvisosFaturacao
     Private _pBar As TaskBarEx.FrmProgressBar
     Private Sub ImprimirTodos(ByVal l As List(Of ExternalServices.Domain.AlunoLinhasAgenda), ByVal mensagem As String, ByVal outrasNotas As String, ByVal pbar As TaskBarEx.FrmProgressBar)
         _erroBarraProgresso = ""
+        _pdf = Nothing
         ' Two steps: 1 before the work starts, and 2 in Finally, so the bar always completes even
         ' when the call throws.
         Dim total As Integer = 2
