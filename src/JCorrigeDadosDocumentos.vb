@@ -194,11 +194,15 @@ Partial Public Class JCorrigeDadosDocumentos
 
     Private Sub EnviaEmail(Doc As Byte(), EmailDe As String, EmailPara As String, Assunto As String, Mensagem As System.String)
         Me.Cursor = Cursors.WaitCursor
-        Dim s As New EmailService(_dadosEmail)
-        Dim result = Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, "Documento.pdf", _dadosAcesso, _dadosEmail)
-        Me.Cursor = Cursors.Default
-        ' An empty result means the e-mail was sent.
-        If result = "" Then MyMsg.W("Email Enviado") Else MyMsg.W("Erro ao enviar E-Mail: " & EmailPara)
+        Try
+            Dim s As New EmailService(_dadosEmail)
+            Dim result = Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, "Documento.pdf", _dadosAcesso, _dadosEmail)
+            Me.Cursor = Cursors.Default
+            ' An empty result means the e-mail was sent.
+            If result = "" Then MyMsg.W("Email Enviado") Else MyMsg.W("Erro ao enviar E-Mail: " & EmailPara)
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
     End Sub
 
 #End Region
@@ -294,16 +298,22 @@ Partial Public Class JCorrigeDadosDocumentos
             ' Only the first sale document type from the access data is queried, so other types
             ' never get a history match.
             Dim filtro = New DadosFiltro(New List(Of String), periodoDatas.DataInicio, periodoDatas.DataFim, True, {primeiroTipoDoc}.ToList, Nothing, DadosFiltro.DataPesquisa.DataDocumento)
+            erroDocs = ""
             Dim docs = ws.GetDocumentosHistorico(erroDocs, filtro)
-            For Each doc In docs
-                ' Key is Iddoc plus Anulado, so a document returned by more than one period is
-                ' kept once, but its annulled and non-annulled records are both kept.
-                Dim identificador_Com_Anulado As String = doc.Iddoc & "_" & doc.Anulado
-                If CacheIDDocTemp.Contains(identificador_Com_Anulado) = False Then
-                    lstH.Add(doc)
-                    CacheIDDocTemp.Add(identificador_Com_Anulado)
-                End If
-            Next
+            If erroDocs <> "" Then
+                _erroBarraProgresso &= erroDocs & vbCrLf
+            End If
+            If docs IsNot Nothing Then
+                For Each doc In docs
+                    ' Key is Iddoc plus Anulado, so a document returned by more than one period is
+                    ' kept once, but its annulled and non-annulled records are both kept.
+                    Dim identificador_Com_Anulado As String = doc.Iddoc & "_" & doc.Anulado
+                    If CacheIDDocTemp.Contains(identificador_Com_Anulado) = False Then
+                        lstH.Add(doc)
+                        CacheIDDocTemp.Add(identificador_Com_Anulado)
+                    End If
+                Next
+            End If
 
             contadorTasks += 1
             _pBar.ReportProgress(contadorTasks, "", "Processados " & contadorTasks & " de " & listaDatas.Count)
