@@ -270,7 +270,7 @@ Public Class JCorrigirDadosResponsaveis
 
                     ' An empty postal code is accepted.
                     If MTxtCodPostal.Text <> "" AndAlso Not CodigoPostalValido(MTxtCodPostal.Text) Then
-                        Dim psEstrutura = If(MTxtCodPostal.Mask.Length = 0, "0000", "0000-000")
+                        Dim psEstrutura = If(MTxtCodPostal.Mask.Length <= 4, "0000", "0000-000")
                         MyMsg.W("O Codigo Postal é inválido. Tem que respeitar o formato " + psEstrutura)
                         Exit Sub
                     End If
