@@ -106,7 +106,7 @@ Public Class JCriaLinhaAgenda
             anoAplicavel = ano + 1
         End If
 
-        If mesCorrigido >= 1 AndAlso mesCorrigido < 9 Then
+        If mesCorrigido >= 1 AndAlso mesCorrigido < 9 AndAlso mes < 9 Then
             anoAplicavel = ano + 1
         End If
 
