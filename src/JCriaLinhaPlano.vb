@@ -25,6 +25,8 @@ Public Class JCriaLinhaPlano
 
     Dim lMeses As New List(Of String)
 
+    Private GravouLinhas As Boolean = False
+
 
 
     Public Sub PopulateForm(ByVal Plano As PlanoPagamento, ByVal LinhasPlano As List(Of LinhasPlano))
@@ -196,7 +198,7 @@ Public Class JCriaLinhaPlano
         End If
 
         'Acertar ano no caso de o mês corrigido ser entre janeiro e agosto
-        If mesCorrigido >= 1 AndAlso mesCorrigido < 9 Then
+        If mesCorrigido >= 1 AndAlso mesCorrigido < 9 AndAlso MesNum < 9 Then
             AnoDataFat = Ano + 1
         End If
 
@@ -424,6 +426,7 @@ Public Class JCriaLinhaPlano
 
         ' The list raised is the one given to PopulateForm, with the new lines appended. Handlers
         ' run after the form is closed and disposed.
+        GravouLinhas = True
         Me.Close()
         Me.Dispose()
         RaiseEvent GravouDados(LinhasPlano)
@@ -446,7 +449,7 @@ Public Class JCriaLinhaPlano
     End Sub
 
     ''' <summary>
-    ''' Writes a log entry before saving, and is reached only after the user accepts dates outside
+    ''' Writes a log entry once the save completes, and is reached only after the user accepts dates outside
     ''' the school year.
     ''' </summary>
     Private Sub GravarComValidacaoDataProduto()
@@ -456,9 +459,11 @@ Public Class JCriaLinhaPlano
         Dim _log As New Logs.LogsService
 
         Dim Detalhe As String = "Gravou produto(s) com data de faturação que não pertence ao ano letivo " & Me.Plano.AnoLetivo & " do Plano"
-        _log.GravaLogGravarProdutoComDataForaAnoLetivoAgenda(idUtilizador.ToString, "JCriarLinhaPlano ()=> GravarComValidacaoDataProduto", Me.Plano.Id, Me.Plano.[GetType].Name, Detalhe, nomeUtilizador)
-
         Gravar()
+
+        If GravouLinhas Then
+            _log.GravaLogGravarProdutoComDataForaAnoLetivoAgenda(idUtilizador.ToString, "JCriarLinhaPlano ()=> GravarComValidacaoDataProduto", Me.Plano.Id, Me.Plano.[GetType].Name, Detalhe, nomeUtilizador)
+        End If
     End Sub
 
     ''' <summary>
