@@ -691,7 +691,7 @@ Public Class JCriarFaturasAdiantamentoAgenda
             ' _linhasDoc in step.
             If Me._linhasDoc.Remove(linha) Then
                 Me.DGProdutos.Rows.Remove(row)
-                TxtTotal.Text = Me._linhasDoc.Sum(Function(x) x.Valor * x.Quantidade).ToString("0.00")
+                TxtTotal.Text = Me._linhasDoc.Sum(Function(x) x.Valor * x.Quantidade).ToString("0.00") & " " & ApplicationHelper.GetMoeda(SessionHelper.NIFEscola)
             End If
         End If
 
@@ -786,7 +786,7 @@ Public Class JCriarFaturasAdiantamentoAgenda
         ' When an exception comes before any result is added, a placeholder keeps the results
         ' dialog from being empty.
         If (Me._listaResultados.Count = 0) Then
-            Me._listaResultados.Add(New ResultadosFaturacao("", "", True, "Não há resultados", "", "", "", "", "", 0, "", "", "", False))
+            Me._listaResultados.Add(New ResultadosFaturacao("", "", False, "Não há resultados", "", "", "", "", "", 0, "", "", "", False))
         End If
 
         Dim resultado = New JResultadosFaturacao()
