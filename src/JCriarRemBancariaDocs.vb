@@ -322,6 +322,9 @@ Public Class JCriarRemBancariaDocs
         DGListaDocumentos.Visible = False
         For I As Int32 = 0 To DGListaDocumentos.Rows.Count - 1
             Dim rew As DataGridViewRow = DGListaDocumentos.Rows(I)
+            If Estado AndAlso rew.Cells(dgChkUsar.Index).ReadOnly Then
+                Continue For
+            End If
             rew.Cells(dgChkUsar.Index).Value = Estado
         Next
         DGListaDocumentos.Visible = True
