@@ -37,6 +37,8 @@ Public Class JDadosCAE
         dirtyWarning.SetWarningsToEnableTo(False)
 
         _cae = cae
+        txtCodigo.Text = cae.Codigo
+        txtDescricao.Text = cae.Nome
 
         cnnIdent = ApplicationHelper.GetCnnStrIdent()
         Dim srvAcessoServico = New AcessoAoServico(cnnIdent)
