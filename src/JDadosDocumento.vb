@@ -127,7 +127,6 @@ Public Class JDadosDocumento
 
         '' agenda
         _LinhaAg.IDdoc = txtIDDoc.Text
-        _LinhaAg.DescricaoDocumento = _Documento.GetDescricaoDoc()
         ''documento
         _Documento.ExternalIDdoc = txtIDDoc.Text
         _Documento.CodEntidade = txtCodEnt.Text
@@ -145,6 +144,7 @@ Public Class JDadosDocumento
         _Documento.TipoDoc = txtTipoDoc.Text
         _Documento.IdAgenda = txtIdAgenda.Text
         _Documento.ModifiedOnExternal = txtDataAtualizacao.Text
+        _LinhaAg.DescricaoDocumento = _Documento.GetDescricaoDoc()
 
         Dim f As New DocumentosVendaService
         ' The document is saved under the current user's name.
