@@ -155,9 +155,11 @@ Public Class JDadosLinhaDocumento
 
         LinhaDoc.Quantidade = dblQuant
 
-        ' The exemption reason is set only at rate 0; otherwise CodigoIva keeps its earlier value.
+        ' The exemption reason is set only at rate 0; otherwise CodigoIva is cleared.
         If LinhaDoc.Iva = 0 Then
             LinhaDoc.CodigoIva = produto.MotivoIsencao
+        Else
+            LinhaDoc.CodigoIva = ""
         End If
 
         ' Raised before Close and Dispose so the handler gets the line while the form still
