@@ -449,7 +449,7 @@ Public Class JDocsDescontarCobrancasBanc
         Dim total As Double = 0
 
         For Each linha As DataGridViewRow In DGDocumentos.Rows
-            If CBool(linha.Cells(dgChkSelDoc.Index).Value) Then total += CDbl(linha.Cells(dgtTotal.Index).Value)
+            If CBool(linha.Cells(dgChkSelDoc.Index).Value) Then total += CDbl(CType(linha.Tag, DocumentosHistorico).ValorTotal)
         Next
         Dim Moeda = ApplicationHelper.GetMoeda(SessionHelper.NIFEscola)
         txtTotalSel.Text = total.ToString("0.00") & " " & Moeda
@@ -463,8 +463,9 @@ Public Class JDocsDescontarCobrancasBanc
     Private Sub btUsarValores_Click(sender As Object, e As EventArgs) Handles btUsarValores.Click
         Dim valorTaSel As Double = 0
 
-        If IsNumeric(txtTotalSel.Text) Then
-            valorTaSel = Math.Abs(CDbl(txtTotalSel.Text))
+        Dim textoSel As String = txtTotalSel.Text.Split(" "c)(0)
+        If IsNumeric(textoSel) Then
+            valorTaSel = Math.Abs(CDbl(textoSel))
         End If
 
         ' The negative check is made on this value passed through Utils.Arredonda with 2.
