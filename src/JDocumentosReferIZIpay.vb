@@ -280,7 +280,7 @@ Public Class JDocumentosReferIZIpay
 
         ' The search text is upper-cased, but ReferenciaMB is compared as it is. An empty search
         ' box matches every document.
-        lst = lst.FindAll(Function(x) x.NomeEnt.ToUpper.Contains(box) OrElse x.Entidade.ToUpper.Contains(box) OrElse x.ReferenciaMB.Contains(box) OrElse x.GetNomeDoc().ToUpper().Contains(box))
+        lst = lst.FindAll(Function(x) x.NomeEnt.ToUpper.Contains(box) OrElse x.Entidade.ToUpper.Contains(box) OrElse If(x.ReferenciaMB, "").Contains(box) OrElse x.GetNomeDoc().ToUpper().Contains(box))
         Preenche(lst)
     End Sub
 
