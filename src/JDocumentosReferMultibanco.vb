@@ -225,7 +225,7 @@ Public Class JDocumentosReferMultibanco
         End If
         ' The search text is upper-cased but ReferenciaMB is compared as is. An empty search text
         ' matches every document, because Contains("") is true.
-        lst = lst.FindAll(Function(x) (x.NomeEnt.ToUpper.Contains(texto) OrElse x.Entidade.ToUpper.Contains(texto) OrElse x.ReferenciaMB.Contains(texto)) OrElse x.GetNomeDoc.ToUpper.Contains(texto))
+        lst = lst.FindAll(Function(x) (x.NomeEnt.ToUpper.Contains(texto) OrElse x.Entidade.ToUpper.Contains(texto) OrElse If(x.ReferenciaMB, "").Contains(texto)) OrElse x.GetNomeDoc.ToUpper.Contains(texto))
         Preenche(lst)
     End Sub
 
@@ -282,6 +282,10 @@ Public Class JDocumentosReferMultibanco
             For Each dataPeriodo In datas
                 Dim filtro As New DadosFiltro(Nothing, dataPeriodo.DataInicio, dataPeriodo.DataFim, True, tiposDoc.ToList, Nothing)
                 Dim aux = ServFat.GetDocumentosHistorico(erro, filtro)
+                If erro <> "" Then
+                    _erroBarraProgresso &= erro & vbCrLf
+                    erro = ""
+                End If
                 For Each info In aux
                     ' The key is the id plus the annulled flag. A document returned by two periods
                     ' is added once, while annulled and non-annulled records with the same id are
@@ -323,6 +327,10 @@ Public Class JDocumentosReferMultibanco
         For Each aux In listaSplitted
             Dim filtro As New DadosFiltro(aux)
             Dim auxLista = ServFat.GetDocumentosHistorico(erro, filtro)
+            If erro <> "" Then
+                _erroBarraProgresso &= erro & vbCrLf
+                erro = ""
+            End If
 
             For Each info In auxLista
                 Dim key = info.Iddoc & "_" & info.Anulado
