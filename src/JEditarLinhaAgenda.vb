@@ -440,8 +440,10 @@ Public Class JEditarLinhaAgenda
             PnlNC.Visible = True
 
 
-            TxtValorSemDesconto.Text = LinhaAgenda.PrSD.ToString("0.00")
-            TxtValor.Text = LinhaAgenda.PrSD.ToString("0.00")
+            If LinhaAgenda.PrSD > 0 Then
+                TxtValorSemDesconto.Text = LinhaAgenda.PrSD.ToString("0.00")
+            End If
+            TxtValor.Text = TxtValorSemDesconto.Text
             CalculaDescontoNotaCredito()
             TxtValor.Enabled = False
         Else
