@@ -54,7 +54,7 @@ Public Class JEditarLinhaAgendaQuantidade
 
         TxtDataFaturacao.Text = Date.Now.ToString("dd-MM-yyyy")
 
-        If (LinhaAgenda.DataFaturacaoEsperada.ToString("dd-MM-yyyy") <> "") Then
+        If (LinhaAgenda.DataFaturacaoEsperada <> Date.MinValue) Then
             TxtDataFaturacao.Text = LinhaAgenda.DataFaturacaoEsperada.ToString("dd-MM-yyyy")
         End If
 
@@ -291,9 +291,7 @@ Public Class JEditarLinhaAgendaQuantidade
                 DescontoPerc = Utils.Arredonda((PrecoFinal * 100) / PrecoUnit, 4)
             End If
             TxtDescontoPercent.Text = DescontoPerc.ToString("0.0000")
-            Dim Dto As Decimal = Utils.Arredonda(PrecoUnit * (DescontoPerc / 100), 2)
-            Dim Res As Decimal = Utils.Arredonda(PrecoUnit - Dto, 2)
-            TxtValorFinal.Text = Res.ToString("0.00")
+            CalculaValorFinal()
         Else
             ' Percentages are capped at 100, so the final value cannot go below zero.
             If PrecoFinal > 100 Then
