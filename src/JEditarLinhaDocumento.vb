@@ -38,8 +38,8 @@ Public Class JEditarLinhaDocumento
 
         DcProdutos = objArtigos.GetDcArtigos(False)
 
-        CheckProdutosComboBox()
         Me.LinhaAgenda = LinhaAgenda
+        CheckProdutosComboBox()
         'Combos
         PreencheComboDescontos()
         PreencheComboProdutos()
