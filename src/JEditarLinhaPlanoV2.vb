@@ -27,6 +27,7 @@ Partial Public Class JEditarLinhaPlanoV2
 
     Public Sub PopulateForm(Plano As PlanoPagamento, LinhaPlano As LinhasPlano)
         CnnIdent = ConfigurationManager.ConnectionStrings("IdentificacaoCnnStr").ConnectionString
+        ApiPlanos = New Faturacao.API.V1.PlanosDePagamento(CnnIdent)
 
         TxtValor.Validator = Utils.PositiveDecimal
         TxtDesconto.Validator = Utils.PositiveDecimal
@@ -446,8 +447,10 @@ Partial Public Class JEditarLinhaPlanoV2
             TxtDescontoPercent.Text = CDbl(0).ToString
             GrpBoxDesconto.Visible = False
             PnlNC.Visible = True
-            TxtValorSemDesconto.Text = LinhaPlano.PrSD.ToString("0.00")
-            TxtValor.Text = LinhaPlano.PrSD.ToString("0.00")
+            Dim ValorBase As Double = LinhaPlano.PrSD
+            If LinhaPlano.PrSD <= 0 AndAlso IsNumeric(TxtValorSemDesconto.Text) Then ValorBase = CDbl(TxtValorSemDesconto.Text)
+            TxtValorSemDesconto.Text = ValorBase.ToString("0.00")
+            TxtValor.Text = ValorBase.ToString("0.00")
             CalculaDescontoNotaCredito()
             TxtValor.Enabled = False
         Else
