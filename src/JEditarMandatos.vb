@@ -168,8 +168,7 @@ Public Class JEditarMandatos
 
         If Me.DadosCredor Is Nothing Then
             Dim Msg2 = New MyYesOrNoMessageBox
-            ' Confirming calls Guardar directly, so this path skips the remittance-history check
-            ' below.
+            ' Confirming calls ContinuarGravacao, which also runs the remittance-history check.
             AddHandler Msg2.BotaoSimClicked, AddressOf ContinuarGravacao
             Msg2._ConteudoMensagem = "Os dados relativos ao Credor são inválidos. Deve Preencher esta informação para que este mandato seja válido. Deseja proceder com a gravação?"
             Msg2.ShowDialog()
@@ -331,6 +330,14 @@ Public Class JEditarMandatos
     End Sub
 
     Private Sub ContinuarGravacao()
+        If Me.Mand.Id > 0 Then
+            Dim APIHistCobr As New API.V2.RemessasBanco(ApplicationHelper.GetCnnStrIdent)
+            Dim UltimaCobr = APIHistCobr.GetInformacaoMandatoUltimaCobranca(Mand.GetMandatoStr)
+            If UltimaCobr IsNot Nothing Then
+                MyMsg.YN("Esta nº de mandato já tem referências em débito direto. Se continuar será criado um novo mandato. Deseja continuar?", AddressOf CriarNovoMand)
+                Return
+            End If
+        End If
         Guardar(False)
     End Sub
 
