@@ -49,17 +49,22 @@ Public Class JEditarModoPagamento
 
         'se já existir um modo com o mesmo nome, só mudamos a descrição
         Dim sUltimaAlteracao As String = ""
-        Dim wsDocs As New WsFaturacaoDocumentosV2(DadosAcesso)
-        Dim lstMovsExistentes = wsDocs.GetModosPagamento(sUltimaAlteracao, True)
-        ' The typed code is matched exactly, without trimming, against the codes the service
-        ' returns.
-        Dim dadosExistentes = lstMovsExistentes.Find(Function(x) x.CodMov = txtCodMovimento.Text)
-        If dadosExistentes IsNot Nothing Then
-            ' On a match, saving is left to the confirmation dialog's callback.
-            MyMsg.YN("Já existe um modo de pagamento com este nome. Se continuar, apenas a descrição será alterada. Pretende continuar?", AddressOf Grava)
-        Else
-            Grava()
-        End If
+        Try
+            Dim wsDocs As New WsFaturacaoDocumentosV2(DadosAcesso)
+            Dim lstMovsExistentes = wsDocs.GetModosPagamento(sUltimaAlteracao, True)
+            ' The typed code is matched exactly, without trimming, against the codes the service
+            ' returns.
+            Dim dadosExistentes = lstMovsExistentes.Find(Function(x) x.CodMov = txtCodMovimento.Text)
+            If dadosExistentes IsNot Nothing Then
+                ' On a match, saving is left to the confirmation dialog's callback.
+                MyMsg.YN("Já existe um modo de pagamento com este nome. Se continuar, apenas a descrição será alterada. Pretende continuar?", AddressOf Grava)
+            Else
+                Grava()
+            End If
+        Catch ex As Exception
+            MyMsg.W(ex.Message)
+            Exit Sub
+        End Try
     End Sub
 
     ''' <summary>
