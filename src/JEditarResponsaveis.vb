@@ -594,6 +594,10 @@ Public Class JEditarResponsaveis
             End If
 
 
+            If IdResponsavel = 0 Then
+                Resp.Id = IdResponsavel
+            End If
+
             ' This must run before Save, because it compares Resp with the stored record from
             ' ApiResponsaveis.Get. After saving, the two would match and no agenda change would
             ' ever be reported.
