@@ -109,7 +109,9 @@ Public Class JErrosTotalLinhaAgendaDocumento
 
         End If
 
-        PreencheGrid(_lstDocLinhasAgendas)
+        If _lstDocLinhasAgendas IsNot Nothing Then
+            PreencheGrid(_lstDocLinhasAgendas)
+        End If
 
         ' Raised after every load, including the reload that follows a successful save.
         RaiseEvent GravouDados()
