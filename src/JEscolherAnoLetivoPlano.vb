@@ -53,6 +53,8 @@ Public Class JEscolherAnoLetivoPlano
         ' the plan with that Id is ticked.
         If Me.IdPlanoEscolhido = 0 Then
             chkSelTodos.Checked = True
+        Else
+            chkSelTodos.Checked = False
         End If
 
         Me.DGPlanos.Rows.Clear()
