@@ -242,6 +242,10 @@ Public Class JEscolherFaturasNC
 
                 For Each Lst In LstSLit
                     LtEstadosDocs.AddRange(Srv.GetDocsAnuladosOuTerminados(Lst, Msg))
+                    If Msg <> "" Then
+                        linhas.Clear()
+                        Throw New Exception(Msg)
+                    End If
                 Next
 
             End If
@@ -374,8 +378,8 @@ Public Class JEscolherFaturasNC
             Dim RespLins As APIResponse(Of List(Of LinhaPendentes)) = Srv2.GetLinhasForamTranformadas(LstIdsDoc)
 
             ' Verificar se linhas a transformar foram por alguma razão transformadas manualmente 
-            If RespLins.Dados Is Nothing Then
-                Return NewDic
+            If RespLins Is Nothing OrElse RespLins.Dados Is Nothing Then
+                Return Nothing
             End If
 
             For Each LP In RespLins.Dados
@@ -403,6 +407,10 @@ Public Class JEscolherFaturasNC
 
         Dim LstID = Linhas.FindAll(Function(x) Not String.IsNullOrEmpty(x.IDDoc)).Select(Function(x) x.IDDoc).Distinct.ToList
         Dim DicIdDocNewLinhas As Dictionary(Of String, List(Of LinhaPendentes)) = GetDcLinhasTranformadas(LstID)
+        If DicIdDocNewLinhas Is Nothing Then
+            MyMsg.W("Não foi possível verificar se as linhas já foram utilizadas noutro documento")
+            Exit Sub
+        End If
 
         Dim LstAvisos As New List(Of String)
 
