@@ -25,10 +25,9 @@ Public Class JEscolherLinhas
         Dim acesso As New API.V1.AcessoAoServico(ApplicationHelper.GetCnnStrIdent)
         DadosAcesso = acesso.Get(1)
 
-        LinhasComFaturas = ServAgenda.GetLinhasAgendas(Agenda.ID)
-
         Me.Agenda = Agenda
         If Agenda Is Nothing Then Exit Sub
+        LinhasComFaturas = ServAgenda.GetLinhasAgendas(Agenda.ID)
         AlteraNomesControlos()
         CarregaDados()
         PreencheComboClientes()
@@ -58,6 +57,7 @@ Public Class JEscolherLinhas
                 ' Ids go to the service in pieces split by GetSplittedList at 1000.
                 For Each LstIdDividido In Utils.GetSplittedList(LstIdsDoc, 1000)
                     Res.AddRange(ServDocs.GetDocsAnuladosOuTerminados(LstIdDividido, ErroValidar))
+                    If String.IsNullOrEmpty(ErroValidar) = False Then Exit For
                 Next
             End If
         Else
@@ -66,6 +66,12 @@ Public Class JEscolherLinhas
             ' instead.
             Dim Serv As New WsFaturacaoDocumentosV2(DadosAcesso)
             Res = Serv.GetDocsAnuladosOuTerminados(ErroValidar)
+        End If
+
+        If String.IsNullOrEmpty(ErroValidar) = False Then
+            MyMsg.W(ErroValidar)
+            LinhasComFaturas = New List(Of LinhaAgenda)
+            Exit Sub
         End If
 
         DcIdDocsEstado = New Dictionary(Of String, EstadoDocumento)
@@ -157,7 +163,7 @@ Public Class JEscolherLinhas
         ' Lines whose document did not survive the filter are dropped. Preenche later reorders the
         ' rest by date.
         LinhasComFaturas = LinhasComFaturas.
-                    FindAll(Function(x) DcIdDocHistorico.ContainsKey(x.IDdoc)).
+                    FindAll(Function(x) String.IsNullOrEmpty(x.IDdoc) = False AndAlso DcIdDocHistorico.ContainsKey(x.IDdoc)).
                     OrderBy(Function(x) x.DescricaoDocumento).
                     ToList
 
