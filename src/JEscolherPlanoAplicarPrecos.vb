@@ -29,7 +29,7 @@ Public Class JEscolherPlanoAplicarPrecos
 
         ' An id of 0 means no plan was chosen, so every row starts ticked and "select all" is
         ' shown ticked to match.
-        If _idPlanoEscolhido = 0 Then chkSelTodos.Checked = True
+        chkSelTodos.Checked = (_idPlanoEscolhido = 0)
 
         DGPlanos.Rows.Clear()
         For Each pl In _lstPlanos
