@@ -12,7 +12,7 @@ Public Class JEscolherPlanos
     Dim _lstIdsPlanosSelecionados As New List(Of Integer)
 
     Public Sub PopulateForm(anoLetivo As Integer, lstIdsPlanosSelecionados As List(Of Integer))
-        _lstIdsPlanosSelecionados = lstIdsPlanosSelecionados
+        _lstIdsPlanosSelecionados = New List(Of Integer)(lstIdsPlanosSelecionados)
 
         dirtyWarning.SetWarningsToEnableTo(False)
         dirtyWarning.SetOriginalWarningControlTemplate()
@@ -31,14 +31,21 @@ Public Class JEscolherPlanos
         DGPlanos.Rows.Clear()
 
         For Each plano In lista
-            ' Ticks come only from the ids given to PopulateForm; ticks made in the grid are not
-            ' stored here, so every refill resets them.
+            ' Ticks come from the kept ids; GuardaSel stores the grid ticks there before a refill.
             Dim TemSel As Boolean = _lstIdsPlanosSelecionados.Contains(plano.Id)
 
             ' Values follow the column order: name, then the Usar tick.
             Dim i As Integer = DGPlanos.Rows.Add(plano.Nome, TemSel)
             Dim row As DataGridViewRow = DGPlanos.Rows(i)
             row.Tag = plano
+        Next
+    End Sub
+
+    Private Sub GuardaSel()
+        For Each row As DataGridViewRow In DGPlanos.Rows
+            Dim obj As PlanoPagamento = TryCast(row.Tag, PlanoPagamento)
+            _lstIdsPlanosSelecionados.RemoveAll(Function(id) id = obj.Id)
+            If CBool(row.Cells(dgChkUsar.Index).Value) Then _lstIdsPlanosSelecionados.Add(obj.Id)
         Next
     End Sub
 
@@ -73,6 +80,8 @@ Public Class JEscolherPlanos
     Private Sub BtOk_Click(sender As Object, e As EventArgs) Handles BtOk.Click
         ' The selection is read before Close and Dispose tear down the grid; the event then
         ' receives this already built list.
+        GuardaSel()
+        PreencheGrid(_lstPlanos)
         Dim lstRequisicoesSelecionadas As List(Of PlanoPagamento) = GetSel()
 
         Me.Close()
@@ -90,6 +99,7 @@ Public Class JEscolherPlanos
         ' Both sides are upper-cased for a case-insensitive match, and empty text matches every
         ' plan. FindAll keeps the name order from PopulateForm.
         Dim LstRequisicoesFiltrada As List(Of PlanoPagamento) = _lstPlanos.FindAll(Function(x) x.Nome.ToUpper.Contains(textoProcurar))
+        GuardaSel()
         PreencheGrid(LstRequisicoesFiltrada)
     End Sub
 End Class
