@@ -28,7 +28,7 @@ Public Class JEscolherProdutos
     ''' upper case.
     ''' </summary>
     Public Sub PopulateForm(ByVal lstRefsProdutos As List(Of String), ByVal permiteSoEscolherUm As Boolean)
-        _lstRefsProdutos = lstRefsProdutos
+        _lstRefsProdutos = New List(Of String)(lstRefsProdutos)
         ' Warnings stay off while the form is filled in code, so the initial fill does not count
         ' as a user edit.
         dirtyWarning.SetWarningsToEnableTo(False)
@@ -85,16 +85,30 @@ Public Class JEscolherProdutos
     End Sub
 
     Private Sub PreencheGrid(lista As List(Of Artigos))
-        ' Ticks come from the list passed in, so a rebuild drops ticks made since opening.
+        ' Ticks made on the current rows are stored in the list before the rebuild.
+        GuardaMarcacoes()
         DGProdutos.Rows.Clear()
         For Each art In lista
             Dim ell = _lstRefsProdutos.Contains(art.Referencia.ToUpper())
             ' A code with no known description is shown as the raw code.
-            Dim fam = If(_dcFam.ContainsKey(art.Familia), _dcFam(art.Familia), art.Familia)
-            Dim sf = If(_dcSubFam.ContainsKey(art.SubFamilia), _dcSubFam(art.SubFamilia), art.SubFamilia)
+            Dim fam = If(art.Familia IsNot Nothing AndAlso _dcFam.ContainsKey(art.Familia), _dcFam(art.Familia), art.Familia)
+            Dim sf = If(art.SubFamilia IsNot Nothing AndAlso _dcSubFam.ContainsKey(art.SubFamilia), _dcSubFam(art.SubFamilia), art.SubFamilia)
             Dim i = DGProdutos.Rows.Add(art.Referencia.ToUpper(), art.Descricao, fam, sf, ell)
             Dim row = DGProdutos.Rows(i)
             row.Tag = art
+        Next
+    End Sub
+
+    Private Sub GuardaMarcacoes()
+        For Each row As DataGridViewRow In DGProdutos.Rows
+            Dim art = TryCast(row.Tag, Artigos)
+            If art Is Nothing Then Continue For
+            Dim ref = art.Referencia.ToUpper()
+            If CBool(row.Cells(dgChkUsar.Index).Value) Then
+                If Not _lstRefsProdutos.Contains(ref) Then _lstRefsProdutos.Add(ref)
+            Else
+                _lstRefsProdutos.RemoveAll(Function(x) x = ref)
+            End If
         Next
     End Sub
 
@@ -109,12 +123,8 @@ Public Class JEscolherProdutos
                 lstToReturn.Add(art)
             End If
         Else
-            For Each row As DataGridViewRow In DGProdutos.Rows
-                If CBool(row.Cells(dgChkUsar.Index).Value) Then
-                    Dim art = TryCast(row.Tag, Artigos)
-                    lstToReturn.Add(art)
-                End If
-            Next
+            GuardaMarcacoes()
+            lstToReturn = _lstProdutos.FindAll(Function(x) _lstRefsProdutos.Contains(x.Referencia.ToUpper()))
         End If
 
         Return lstToReturn
