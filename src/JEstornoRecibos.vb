@@ -173,7 +173,7 @@ Public Class JEstornoRecibos
                 ' service is not called for it.
                 Dim _ListaDocsHist = wsfaturacao.GetDocumentosHistorico(ErroMsg, New DadosFiltro({itemRecibo.IDdoc}.ToList))
                 If _ListaDocsHist Is Nothing OrElse _ListaDocsHist.Count = 0 Then
-                    ListaResultados.Add(New ResultadosFaturacao("", "", False, "Recibo não encontrado", "", "", itemRecibo.TipoDocumento & " " & itemRecibo.Serie & "/" & itemRecibo.Numero, itemRecibo.IDdoc, itemRecibo.TipoDocumento, itemRecibo.Numero, itemRecibo.Serie, "", itemRecibo.TipoDocumento, False))
+                    ListaResultados.Add(New ResultadosFaturacao("", "", False, If(String.IsNullOrEmpty(ErroMsg), "Recibo não encontrado", ErroMsg), "", "", itemRecibo.TipoDocumento & " " & itemRecibo.Serie & "/" & itemRecibo.Numero, itemRecibo.IDdoc, itemRecibo.TipoDocumento, itemRecibo.Numero, itemRecibo.Serie, "", itemRecibo.TipoDocumento, False))
                     Continue For
                 End If
 
