@@ -214,9 +214,6 @@ Partial Public Class JExtratoContaCorrente
             Exit Sub
         End If
 
-        BufferDataInicio = DpDataInicio.Value.Date
-        BufferDataFim = DpDataFim.Value.Date
-
         CallProgressBarImprimirExtratoCC()
     End Sub
 
@@ -287,10 +284,8 @@ Partial Public Class JExtratoContaCorrente
 
         ListaNifsSel = _ListaDocumentosSel.Select(Function(x) x.LinhaCabecalho.NifCliente).Distinct.ToList
         _NIFEscola = SessionHelper.NIFEscola
-        BufferDataInicio = DpDataInicio.Value.Date
-        BufferDataFim = DpDataFim.Value.Date
 
-        ' The NIFs, dates and selection are copied into fields before Run, and the work delegate
+        ' The NIFs and selection are copied into fields before Run, and the work delegate
         ' reads only those fields.
         Dim ProgressBar As New TaskBarEx.FrmProgressBar(Guid.NewGuid.ToString, "A processar")
         ProgressBar.Run(Sub() ProcessaDadosEmailExtratoContaCorrente(ProgressBar), AddressOf ConcluiProcessoEmailExtratoContaCorrente)
@@ -449,6 +444,7 @@ Partial Public Class JExtratoContaCorrente
     End Sub
     Private Sub TaskImprimirExtratoContaCorrente(pbar As TaskBarEx.FrmProgressBar)
         ErrosBarraProgresso = ""
+        BytesGerados = Nothing
         Dim Max = 3
         pbar.SetMinMaxProgressBar(0, Max)
         pbar.ReportProgress(0)
