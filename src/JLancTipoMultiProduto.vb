@@ -55,10 +55,11 @@ Public Class JLancTipoMultiProduto
 
     Private Sub BtOk_Click(sender As Object, e As EventArgs) Handles BtOk.Click
         Dim lst As List(Of LinhasAgendaTipoMultiProduto) = GetLinhasGrid()
+        Dim idTipo As Integer = CInt(cmbDescricao.SelectedValue)
         Me.Close()
         Me.Dispose()
         If EscolheuDados IsNot Nothing Then
-            EscolheuDados.Invoke(lst, CInt(cmbDescricao.SelectedValue))
+            EscolheuDados.Invoke(lst, idTipo)
         End If
     End Sub
 
