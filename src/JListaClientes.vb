@@ -38,7 +38,11 @@ Public Partial Class JListaClientes
             Dim Erro As String = ""
             Dim ListaClientes = WsClientes.GetListaClientes(Erro)
 
-            If IsNIF_NumProcessoCodigoCliente(SessionHelper.NIFEscola) Then
+            If Not String.IsNullOrEmpty(Erro) Then MyMsg.W(Erro)
+
+            If ListaClientes Is Nothing Then
+                DcClientes = New Dictionary(Of String, DadosCliente)(StringComparer.OrdinalIgnoreCase)
+            ElseIf IsNIF_NumProcessoCodigoCliente(SessionHelper.NIFEscola) Then
                 ' As entidades começa pelo numero do processo e nao deve estar vazio
                 ListaClientes.RemoveAll(Function(x) String.IsNullOrEmpty(x.CodEntidade))
                 ' ToDictionary throws on a duplicate key, so two entities whose codes differ only
@@ -80,7 +84,12 @@ Public Partial Class JListaClientes
             Dim WsClientes As New ExternalServices.WebServiceFaturacao.Clientes.WsFaturacaoClientes(DadosAcesso)
             Dim Erro As String = ""
             Dim ListaClientes = WsClientes.GetListaClientes(Erro)
-            DcClientes = ListaClientes.ToDictionary(Function(x) x.Nif, Function(y) y, StringComparer.OrdinalIgnoreCase)
+            If IsNIF_NumProcessoCodigoCliente(SessionHelper.NIFEscola) Then
+                ListaClientes.RemoveAll(Function(x) String.IsNullOrEmpty(x.CodEntidade))
+                DcClientes = ListaClientes.ToDictionary(Function(x) x.CodEntidade, Function(y) y, StringComparer.OrdinalIgnoreCase)
+            Else
+                DcClientes = ListaClientes.ToDictionary(Function(x) x.Nif, Function(y) y, StringComparer.OrdinalIgnoreCase)
+            End If
         Else
             Dim objClientesServic As New ClientesService
             DcClientes = objClientesServic.GetDcNIFSClientes(GetCnnStrIdent, SessionHelper.NIFEscola)
@@ -88,7 +97,9 @@ Public Partial Class JListaClientes
 
         ' ListaNifs is matched exactly, and the rebuilt dictionary uses the default comparer
         ' instead of the case-insensitive one.
-        DcClientes = DcClientes.Where(Function(x) ListaNifs.Contains(x.Key)).ToDictionary(Function(x) x.Key, Function(y) y.Value)
+        DcClientes = DcClientes.Where(Function(x) ListaNifs.Contains(x.Value.Nif)).ToDictionary(Function(x) x.Key, Function(y) y.Value)
+
+        AlteraNomesControlos()
 
         Preenche(DcClientes)
 
@@ -196,9 +207,14 @@ Public Partial Class JListaClientes
         Dim WsClientes As New ExternalServices.WebServiceFaturacao.Clientes.WsFaturacaoClientes(DadosAcesso)
         Dim Erro As String = ""
         Dim ListaClientes = WsClientes.GetListaClientes(Erro)
-        ' Keys are NIFs with no custom comparer, so a repeated NIF in the service list throws
-        ' here.
-        DcClientes = ListaClientes.ToDictionary(Function(x) x.Nif, Function(y) y)
+        ' In NIF mode keys are NIFs with no custom comparer, so a repeated NIF in the service list
+        ' throws here.
+        If IsNIF_NumProcessoCodigoCliente(SessionHelper.NIFEscola) Then
+            ListaClientes.RemoveAll(Function(x) String.IsNullOrEmpty(x.CodEntidade))
+            DcClientes = ListaClientes.ToDictionary(Function(x) x.CodEntidade, Function(y) y, StringComparer.OrdinalIgnoreCase)
+        Else
+            DcClientes = ListaClientes.ToDictionary(Function(x) x.Nif, Function(y) y)
+        End If
 
         ' The search box is set to the new client's NIF so the refreshed list shows that client.
         txtCliente.Text = DadosCli.Nif
@@ -232,6 +248,10 @@ Public Partial Class JListaClientes
     End Sub
 
     Private Sub AlterouCliente(ByVal Msg As String, ByVal Erros As Boolean, ByVal DadosCli As DadosCliente)
+        If Erros Then
+            If Msg <> "" Then MyMsg.W(Msg)
+            Exit Sub
+        End If
 
         Dim Texto As String = txtCliente.Text.ToUpper
         ' This filters the cached dictionary again without reloading it, and matches the name by
