@@ -134,7 +134,7 @@ Public Class JListaNotasCredito
         If TypeOf dgv.Columns(e.ColumnIndex) Is DataGridViewImageColumn AndAlso e.RowIndex >= 0 Then
             Dim Linha = DGNotasCredito.CurrentRow
             Dim Nc = TryCast(Linha.Tag, DocumentoDeVenda)
-            If e.ColumnIndex = dgImgImprimir.Index Then
+            If e.ColumnIndex = dgImgImprimir.Index AndAlso Nc.ExternalIDdoc <> "" Then
                 ImprimirNc(Nc)
             End If
         End If
@@ -174,9 +174,13 @@ Public Class JListaNotasCredito
 
     Private Sub EnviaEmail(Doc() As Byte, EmailDe As String, EmailPara As String, Assunto As String, Mensagem As String)
         Me.Cursor = Cursors.WaitCursor
-        dim EmailSrv = New EmailService(dadosEmail)
-        Dim StrErro = Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, "Documento.pdf", DadosAcesso, dadosEmail)
-        Me.Cursor = Cursors.Default
+        Dim StrErro As String
+        Try
+            dim EmailSrv = New EmailService(dadosEmail)
+            StrErro = Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, "Documento.pdf", DadosAcesso, dadosEmail)
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
         If StrErro = "" Then
             MyMsg.W("Email Enviado")
         Else
@@ -185,6 +189,7 @@ Public Class JListaNotasCredito
     End Sub
 
     Private Sub BtRefrescar_Click(sender As Object, e As EventArgs) Handles BtRefrescar.Click
+        If Agenda Is Nothing OrElse DadosAcesso Is Nothing Then Exit Sub
         Preenche()
     End Sub
 End Class
