@@ -41,6 +41,14 @@ Public Class JListarRecibosDetalhes
         Dim ws As New Faturacao.ExternalServices.WebServiceFaturacao.Documentos.WsFaturacaoDocumentosV2(DadosAcesso)
         Dim ErrosGetValores As String = ""
         _ListaDocumentos = ws.GetLinhasLiquidacoes(ErrosGetValores)
+        If Not String.IsNullOrEmpty(ErrosGetValores) Then
+            MyMsg.W(ErrosGetValores)
+            _ListaDocumentos = New List(Of ExternalServices.Domain.LinhasLiquidacao)
+            Exit Sub
+        End If
+        If _ListaDocumentos Is Nothing Then
+            _ListaDocumentos = New List(Of ExternalServices.Domain.LinhasLiquidacao)
+        End If
 
         ' An empty id list means no filter, so every settlement line is shown.
         If _ListaIdsDocFiltrar.Count > 0 Then
