@@ -99,7 +99,7 @@ Partial Public Class JMapaPendentes
             txtCliente.Text = dcIdAluno.First.Value.Nif
         End If
 
-        _dcIdAluno = dcIdAluno
+        _dcIdAluno = If(dcIdAluno, New Dictionary(Of Integer, DadosAluno))
         _dcNifClientesFiltrar = DcNifClientesFiltrar
 
         Dim axxx As New Faturacao.API.V1.AcessoAoServico(CnnIdent)
@@ -529,6 +529,7 @@ Partial Public Class JMapaPendentes
                 _listaPendentes = servicoPEndentes.GetPendentesCliente(txtCliente.Text.Trim(), "", ErroDur)
             End If
 
+            If ErroDur <> "" Then _erroBarraProgresso &= ErroDur & vbNewLine
             _pBar.ReportProgress(Total - 1, , "A finalizar carregamento")
         Else
             ' The range is fetched one period at a time. The same IdDoc may come back in more than
@@ -543,6 +544,10 @@ Partial Public Class JMapaPendentes
 
             For Each periodo In ListaPeriodos
                 Dim listaDocs = servicoPEndentes.GetPendentes(ErroDur, periodo.DataInicio, periodo.DataFim)
+                If ErroDur <> "" Then
+                    _erroBarraProgresso &= ErroDur & vbNewLine
+                    ErroDur = ""
+                End If
                 If listaDocs Is Nothing Then listaDocs = New List(Of DocumentosPendentes)
                 For Each DocPen In listaDocs
                     Dim numProc As String = ""
@@ -808,6 +813,11 @@ Partial Public Class JMapaPendentes
         Try
             Dim EmailDe As String = _EmailEscola
             Dim contador As Integer = 0
+            For Each NifSel In _listaDocumentoPendentesSel.Select(Function(x) x.Nif).Distinct()
+                If Not _hashEmails.ContainsKey(NifSel) Then
+                    _listaResultados.Add("Entidade: " & NifSel & " - Não foi possivel determinar o e-mail de envio")
+                End If
+            Next
             For Each Nif In _hashEmails.Keys
                 Dim listaDocEmail = _hashEmails(Nif)
 
