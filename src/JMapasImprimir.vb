@@ -98,6 +98,7 @@ Public Class JMapasImprimir
     End Sub
 
     Private Sub DGDocumentos_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGDocumentos.CellClick
+        If e.RowIndex < 0 Then Exit Sub
         Dim Row = DGDocumentos.CurrentRow
         If Row Is Nothing Then Exit Sub
 
