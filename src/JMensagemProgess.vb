@@ -32,10 +32,9 @@ Public Class JMensagemProgess : Inherits MilaLia.Core.Web.FormBase
 
     Private Sub btCancelar_Click(sender As Object, e As EventArgs) Handles btCancelar.Click
 
-        ' Looked up again by name. With no task found, the form stays open.
+        ' Looked up again by name. With no task found, the form just closes.
         _Tarefa = GetCurentProgress(_NomeTarefa)
-        If _Tarefa Is Nothing Then Exit Sub
-        _Tarefa.Task.CancelTask()
+        If _Tarefa IsNot Nothing Then _Tarefa.Task.CancelTask()
         Me.Close()
         Me.Dispose()
     End Sub
