@@ -33,12 +33,18 @@ Partial Public Class JMulta
 
     Private Sub BtGravarMulta_Click(sender As Object, e As EventArgs) Handles BtGravarMulta.Click
 
-        ' An empty or unparsable entry leaves 0, parsed in the current culture.
+        ' An empty entry leaves 0; an unparsable one stops the save. Parsed in the current culture.
         Dim taxa As Decimal
-        Decimal.TryParse(txtMultaPercentagem.Text, taxa)
+        If Not Decimal.TryParse(txtMultaPercentagem.Text, taxa) AndAlso Not String.IsNullOrWhiteSpace(txtMultaPercentagem.Text) Then
+            MyMsg.W("Valor inválido.")
+            Return
+        End If
 
         Dim montante As Decimal
-        Decimal.TryParse(txtMultaCash.Text, montante)
+        If Not Decimal.TryParse(txtMultaCash.Text, montante) AndAlso Not String.IsNullOrWhiteSpace(txtMultaCash.Text) Then
+            MyMsg.W("Valor inválido.")
+            Return
+        End If
 
         Me.multa.DiaDe = upDe.Value
         Me.multa.DiaAte = upAte.Value
