@@ -174,7 +174,7 @@ Public Class JMultiproduto
             Dim lt As DTOs.LinhasAgendaTipoMultiProduto = row.Tag
             Dim linha = lt.LinhaAg
 
-            Dim valor As String = CStr(row.Cells(e.ColumnIndex).Value)
+            Dim valor As String = Convert.ToString(row.Cells(e.ColumnIndex).Value)
             Dim valor_UPPER As String = valor.ToUpper
 
             If e.ColumnIndex = dgtReferencia.Index Then
@@ -203,6 +203,7 @@ Public Class JMultiproduto
                     ' A discount outside 0 to 100 is set to 0, not clamped; 150 becomes 0.
                     If desc < 0 OrElse desc > 100 Then
                         desc = 0
+                        row.Cells(e.ColumnIndex).Value = desc
                     End If
                     If linha.Desconto <> desc Then
                         linha.Desconto = desc
