@@ -330,7 +330,7 @@ Public Class JNotasCredito
             Dim N = DGLinhasDoc.Rows.Add(L.NomeProd, L.Descricao, L.Iva, L.Valor.ToString("0.00") & " " & ApplicationHelper.GetMoeda(SessionHelper.NIFEscola))
             DGLinhasDoc.Rows(N).Tag = L
 
-            DGLinhasDoc.Rows(N).Cells(dgtIva.Index).ToolTipText = L.Descricao
+            DGLinhasDoc.Rows(N).Cells(dgTDescricao.Index).ToolTipText = L.Descricao
             DGLinhasDoc.Rows(N).Cells(dgtProduto.Index).ToolTipText = L.NomeProd
             DGLinhasDoc.Rows(N).Cells(dgImgEditar.Index).ToolTipText = "Editar linha"
             DGLinhasDoc.Rows(N).Cells(dgImgApagar.Index).ToolTipText = "Remover linha"
