@@ -267,6 +267,8 @@ Partial Public Class JOcoesImpressao
         If _dcIdDocEmail.ContainsKey(Documento.IDdoc) Then
             lstEmails = _dcIdDocEmail(Documento.IDdoc).Distinct.ToList
             TxtPara.Text = String.Join(vbCrLf, lstEmails)
+        Else
+            TxtPara.Text = String.Empty
         End If
 
         ' The box becomes multiline only for more than one email, and no empty line is appended,
@@ -289,9 +291,8 @@ Partial Public Class JOcoesImpressao
         TxtPara.Height = 42
         If adicionaLinhaVazia Then TxtPara.AppendText(vbCrLf)
 
-        ' The text is never empty here, because callers require non-empty text or at least two
-        ' emails, so the position is at least 0.
-        TxtPara.SelectionStart = TxtPara.Text.Length - 1
+        ' The caret goes after the last character; with no text that is position 0.
+        TxtPara.SelectionStart = TxtPara.Text.Length
         TxtPara.SelectionLength = 0
         ToolTip1.SetToolTip(TxtPara, "Indique os vários destinatários separados pela tecla ENTER ou utilize o botão adicionar")
 
