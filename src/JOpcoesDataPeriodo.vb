@@ -82,9 +82,6 @@ Public Class JOpcoesDataPeriodo
     End Sub
 
     Private Sub BtImprimir_Click(sender As Object, e As EventArgs) Handles BtImprimir.Click
-        Me.Close()
-        Me.Dispose()
-
         Dim mp As New List(Of String)
 
         Dim i As Integer
@@ -96,6 +93,9 @@ Public Class JOpcoesDataPeriodo
 
         ' .Date drops the time part, so the range is whole days.
         RaiseEvent Imprimir(Me.dpInicial.Value.Date, Me.dpFinal.Value.Date, Me.cmbUtilizador.SelectedValue.ToString(), mp, Me.ChkMostrarNumProcesso.Checked, Me.chkMostraDocumentos.Checked)
+
+        Me.Close()
+        Me.Dispose()
     End Sub
 
     Private Sub dpFinal_ValueChanged(sender As Object, e As EventArgs) Handles dpFinal.ValueChanged
