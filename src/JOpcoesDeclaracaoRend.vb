@@ -50,6 +50,8 @@ Public Class JOpcoesDeclaracaoRend
 
             'Vai buscar a Lista de Clientes ao Web Service
             Dim Lista As List(Of DadosCliente) = Ws.GetListaClientes(msgerro)
+            If Not String.IsNullOrEmpty(msgerro) Then MyMsg.W(msgerro)
+            If Lista Is Nothing Then Lista = New List(Of DadosCliente)
 
             If ApplicationHelper.IsNIF_NumProcessoCodigoCliente(SessionHelper.NIFEscola) Then
                 'Se for Propinas tem que mostrar só os clientes que têm o Número de Processo 
