@@ -65,6 +65,7 @@ Public Class JOpcoesDocsEmitidosAno
     End Sub
 
     Private Sub EscolheuCliente(Cliente As DadosCliente)
+        If Cliente Is Nothing Then Return
         ClienteEscolhido = Cliente
         ' A Nothing selection keeps the previous client and its name.
         If ClienteEscolhido Is Nothing = False Then
