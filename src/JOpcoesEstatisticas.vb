@@ -53,7 +53,7 @@ Public Class JOpcoesEstatisticas
         ' range, e.g. 05-03-2024 becomes 05-03-2024 23:59:59.
         Dim DataFinal As New Date(dpFinal.Value.Year, dpFinal.Value.Month, dpFinal.Value.Day, 23, 59, 59)
 
-        If DataFinal < DataInicial Then DataFinal = DataInicial
+        If DataFinal < DataInicial Then DataFinal = DataInicial.Add(New TimeSpan(23, 59, 59))
 
         Dim TiposDoc As New List(Of String)()
         Dim Count As Integer = Me.chkLstTiposDoc.Items.Count - 1
@@ -72,9 +72,12 @@ Public Class JOpcoesEstatisticas
         If TiposDoc.Count = 0 Then
             MyMsg.W("Indique os tipos de documento a considerar para o mapa")
         Else
+            Dim SelMapa As String = CStr(cmbMapa.SelectedValue)
+            Dim SelAnulados As Boolean = ckbImprimirAnulados.Checked
+            Dim SelExcel As Boolean = chkExcel.Checked
             Me.Close()
             Me.Dispose()
-            RaiseEvent Imprimir(DataInicial, DataFinal, CStr(cmbMapa.SelectedValue), ckbImprimirAnulados.Checked, TiposDoc, chkExcel.Checked)
+            RaiseEvent Imprimir(DataInicial, DataFinal, SelMapa, SelAnulados, TiposDoc, SelExcel)
         End If
     End Sub
 
