@@ -87,9 +87,10 @@ Public Class JOpcoesEstatisticasVendasLiquid
         ' With nothing selected the month defaults to January. A month is passed even when the
         ' panel is hidden.
         If CmbMes.SelectedItem IsNot Nothing Then MesSelecionado = CmbMes.SelectedValue
+        Dim MapaSelecionado As TipoMapa = cmbMapa.SelectedValue
         Me.Close()
         Me.Dispose()
-        RaiseEvent Imprimir(AnoSelecionado, MesSelecionado, cmbMapa.SelectedValue)
+        RaiseEvent Imprimir(AnoSelecionado, MesSelecionado, MapaSelecionado)
     End Sub
 
     Private Sub cmbMapa_SelectedValueChanged(sender As Object, e As EventArgs) Handles cmbMapa.SelectedIndexChanged
