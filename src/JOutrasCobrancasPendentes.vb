@@ -337,6 +337,7 @@ Public Class JOutrasCobrancasPendentes
             Avisos.AddRange(Erros.Split(vbCr).ToList)
             JAviso.PopulateForm(Avisos)
             JAviso.ShowDialog()
+            RemessaBanc = ListaRemessas(0)
             RemessaBanc.ReExportar = False
 
             PreencheRemessasBancarias(ListaRemessas)
