@@ -147,6 +147,7 @@ Partial Public Class JProcessarNotasCredito
         _lstDados = New List(Of Dados)
         For Each linha In _linhasAgenda
             If Not DcIdDocHistorico.ContainsKey(linha.IDdoc) Then Continue For
+            If DcIdDocsEstado.ContainsKey(linha.IDdoc) Then Continue For
             Dim doc = DcIdDocHistorico(linha.IDdoc)
 
             Dim perc As Double = 0
@@ -519,7 +520,7 @@ Partial Public Class JProcessarNotasCredito
                 ' A failed creation is recorded as a result and skipped, so its agenda lines are
                 ' neither marked nor saved.
                 If rdoc Is Nothing Then
-                    ListaResultados.Add(New ResultadosFaturacao("", "", False, ResultRdoc.Message, cliente.Nome, cliente.Nif, "", "", "", 0, "", cliente.Nif, "", False))
+                    ListaResultados.Add(New ResultadosFaturacao("", "", False, ResultRdoc.Message, cliente.Nome, cliente.Nif, "", "", "", 0, "", cliente.CodEntidade, "", False))
                     Continue For
                 End If
 
