@@ -47,18 +47,21 @@ Public Class JProdutosResponsavel
 
     Private Sub BtAplicar_Click(sender As Object, e As EventArgs) Handles BtAplicar.Click
         Dim lstIds As New List(Of Integer)
-        ' Only rows now in the grid are read, so the new list holds just the ticked products left
-        ' by the last filter.
+        Dim hashIdVisiveis As New HashSet(Of Integer)
+        ' Rows now in the grid are read from their tick cells; ticked products hidden by the last
+        ' filter are taken from _hashIdProdAplicados.
         For Each row As DataGridViewRow In DGProdutos.Rows()
+            Dim prod As Artigos
+            prod = row.Tag
+            hashIdVisiveis.Add(prod.Id)
             Dim Selected As Boolean
             Selected = row.Cells(dgChkSel.Index).Value
             If Selected Then
-                Dim prod As Artigos
-                prod = row.Tag
                 lstIds.Add(prod.Id)
             End If
 
         Next
+        lstIds.AddRange(_hashIdProdAplicados.Where(Function(id) Not hashIdVisiveis.Contains(id)))
         _resp.IdsProdutos = lstIds
 
         Me.Close()
@@ -71,8 +74,8 @@ Public Class JProdutosResponsavel
 #Region "FILTROS"
     Private Function Filtra() As Dictionary(Of Integer, Artigos)
         Dim s_filtroGenerico As String
-        ' Descricao is compared in upper case, but Referencia is compared as stored. Text "ab"
-        ' therefore finds "Caderno abc" but not reference "ab12". Empty text matches every
+        ' Descricao and Referencia are compared in upper case. Text "ab" therefore finds
+        ' "Caderno abc" and reference "ab12". Empty text matches every
         ' product.
         s_filtroGenerico = txtProcurar.Text.ToUpper
 
@@ -84,14 +87,14 @@ Public Class JProdutosResponsavel
             ' This uses the links _resp arrived with, not the ticks made in this window.
             qry = From x In DicIdProduto
                   Where (x.Value.Descricao.ToUpper.Contains(s_filtroGenerico) _
-                      OrElse x.Value.Referencia.StartsWith(s_filtroGenerico)) _
+                      OrElse x.Value.Referencia.ToUpper.StartsWith(s_filtroGenerico)) _
                           AndAlso _resp.IdsProdutos.Contains(x.Value.Id)
 
         Else
 
             qry = From x In DicIdProduto
                   Where x.Value.Descricao.ToUpper.Contains(s_filtroGenerico) _
-                      OrElse x.Value.Referencia.StartsWith(s_filtroGenerico)
+                      OrElse x.Value.Referencia.ToUpper.StartsWith(s_filtroGenerico)
         End If
 
         Dim idPlano As Integer
