@@ -320,6 +320,9 @@ Public Class JReciboPagamentoEmMassa
         DG.Rows.Clear()
         LPendendes.Clear()
         ApplicationHelper.EstaAGerarDocumentoAgenda = False
+        If _ErroBarraProgresso <> "" Then
+            MyMsg.W(_ErroBarraProgresso)
+        End If
         If ListaResultados.Count > 0 Then
             Dim F As New JResultadosFaturacao
             F.PopulateForm(ListaResultados, DadosAcesso)
@@ -420,10 +423,12 @@ Public Class JReciboPagamentoEmMassa
 
     End Sub
     ''' <summary>
-    ''' With cash-account access, an account must be chosen for every payment mode.
+    ''' With cash-account access, an account must be chosen for every payment mode, except modes
+    ''' outside _modoPagContaCaixa for Angola and FendaTo NIFs.
     ''' </summary>
     Private Function VerificaModoPagContaBancaria() As Boolean
         If Not _temAcessoContasCaixa Then Return True
+        If (ApplicationHelper.IsNIFAngola(SessionHelper.NIFEscola) OrElse ApplicationHelper.IsNIF_FendaTo(SessionHelper.NIFEscola)) AndAlso Not _modoPagContaCaixa.Contains(CStr(CmbModoPag.SelectedValue)) Then Return True
 
         If cmbConta.SelectedItem Is Nothing Then
             MyMsg.W("Indique a conta bancária")
