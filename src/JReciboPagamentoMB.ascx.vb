@@ -421,6 +421,9 @@ Partial Public Class JReciboPagamentoMB
 
     Private Sub ConcluirTarefa()
         ApplicationHelper.EstaAGerarDocumentoAgenda = False
+        If _ErroBarraProgresso <> "" Then
+            MyMsg.W(_ErroBarraProgresso)
+        End If
         If ListaResultados.Count > 0 Then
             Dim popup As New JResultadosFaturacao
             popup.PopulateForm(ListaResultados, DadosAcesso)
