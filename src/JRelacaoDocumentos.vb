@@ -57,6 +57,7 @@ Partial Public Class JRelacaoDocumentos
     Private IDUtilizador As String = ""
     Private _Utilizador As String = ""
     Private _erroBarraProgresso As String = ""
+    Private _erroEnvioEmail As String = ""
     Private _dataInicio As Date
     Private _dataFim As Date
     Private _listaDocsGrid As New List(Of InfoDocumentoAgenda)
@@ -623,6 +624,9 @@ Partial Public Class JRelacaoDocumentos
         Dim i As Integer = 0
         For Each periodo As PeriodoDatas In periodos
             Dim docs As List(Of ExtratoDocumentosContaCorrente) = ws.GetExtratoDocumentosContaCorrente(codEntidade, periodo.DataInicio, periodo.DataFim, ErrIntegr, False, True)
+            If ErrIntegr <> "" Then
+                _erroBarraProgresso = ErrIntegr
+            End If
             For Each d As ExtratoDocumentosContaCorrente In docs
                 ' The key is IdDoc plus the Anulado flag, so a document returned by two
                 ' overlapping periods is kept once. The same IdDoc returned once as cancelled and
@@ -860,16 +864,20 @@ Partial Public Class JRelacaoDocumentos
                 Dim cfgGerais As ExternalServices.Domain.ConfiguracoesGerais = srvCfgGerais.GetConfiguracoesGerais
 
                 ' Inovar users skip this rule. For everyone else, when PermitirAnularFASoNoMes is
-                ' set, the month of DataDoc must equal the current month.
+                ' set, the month and year of DataDoc must equal the current month and year.
                 If Not SessionHelper.TipoUtilizadorInovar AndAlso
-                   (cfgGerais.PermitirAnularFASoNoMes And Not (doc.DataDoc.Month = Now.Month)) Then
+                   (cfgGerais.PermitirAnularFASoNoMes And Not (doc.DataDoc.Month = Now.Month AndAlso doc.DataDoc.Year = Now.Year)) Then
                     MyMsg.W("Não é possivel Anular o Documento. Está fora do mês em que foi faturado")
                 Else
                     VerificaMensagemConfirmacaoAnular(InfoDoc)
                 End If
             End If
         ElseIf lstDocsTipoDocsCC.Contains(doc.TipoDoc) Then
-            MyMsg.YN("Deseja Anular o Documento " & doc.Documento & " ?", AddressOf AnularDocumentoHistorico, InfoDoc)
+            If Not podeAnularNL AndAlso dadosAcesso.TipoDocs.Exists(Function(x) x.TipoIdent = TipoDoc.Nota_de_Lançamento AndAlso x.CodTipoDoc = doc.TipoDoc) Then
+                MyMsg.W("Não tem permissões para anular este tipo de documento")
+            Else
+                MyMsg.YN("Deseja Anular o Documento " & doc.Documento & " ?", AddressOf AnularDocumentoHistorico, InfoDoc)
+            End If
         Else
             MyMsg.W("Neste momento não é possivel anular este tipo de documento (" & doc.TipoDoc & ")")
         End If
@@ -879,10 +887,11 @@ Partial Public Class JRelacaoDocumentos
         Dim doc As ExtratoDocumentosContaCorrente = InfoDoc.Documento
         Dim ws As New WsFaturacaoDocumentosV2(dadosAcesso)
         Dim respService As APIResponse(Of Boolean) = ws.DocumentoExportadoSAFT(doc.IdDoc)
-        ' Any failure other than NotFound ends silently with nothing cancelled. A NotFound
-        ' response goes on and uses Dados as the exported flag.
+        ' Any failure other than NotFound shows a warning and ends with nothing cancelled. A
+        ' NotFound response goes on and uses Dados as the exported flag.
         If respService.Success = False Then
             If respService.StatusCode <> Net.HttpStatusCode.NotFound Then
+                MyMsg.W("Não foi possivel verificar se o documento foi exportado para SAF-T. Por favor aguarde uns segundos e tente novamente.")
                 Return
             End If
         End If
@@ -1415,9 +1424,10 @@ Partial Public Class JRelacaoDocumentos
 
     Private Sub ExecutarEnvioEmails(idVia As Integer, formatoA5 As Boolean, comLogotipo As Boolean,
                                     cnnIdent As String, emailDe As String, assuntoEnvio As String, mensagemEnvio As String)
-        ' This is the same error field used by data loading; it is reset at the start of every
-        ' send.
-        _erroBarraProgresso = ""
+        ' This error field is used only by e-mail sending; it and the log are reset at the start
+        ' of every send.
+        _erroEnvioEmail = ""
+        dadosLog = New List(Of GenericLog(Of EnvioDeEmail))
         Dim erros As New List(Of String)
         Try
             Dim srvDoc As New DocumentosService
@@ -1429,10 +1439,10 @@ Partial Public Class JRelacaoDocumentos
             erros = resExec.Erros
             dadosLog = resExec.LogEmail
             If erros.Count > 0 Then
-                _erroBarraProgresso = String.Join(vbCrLf, erros)
+                _erroEnvioEmail = String.Join(vbCrLf, erros)
             End If
         Catch ex As Exception
-            _erroBarraProgresso = ex.ToString
+            _erroEnvioEmail = ex.ToString
         Finally
             ' Runs even after an exception, so the task is always marked finished.
             SetAsyncTaskAsFinished()
@@ -1445,9 +1455,9 @@ Partial Public Class JRelacaoDocumentos
             popupMsgProgress.Dispose()
         End If
 
-        If _erroBarraProgresso <> "" Then
+        If _erroEnvioEmail <> "" Then
             Dim janela As New JAvisos()
-            janela.PopulateForm(New List(Of String)(New String() {_erroBarraProgresso}))
+            janela.PopulateForm(New List(Of String)(New String() {_erroEnvioEmail}))
             janela.ShowDialog()
         End If
 
