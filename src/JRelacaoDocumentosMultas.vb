@@ -302,6 +302,10 @@ Public Class JRelacaoDocumentosMultas
         Dim lPassos As Integer = 0
         For Each periodo In listaPeriodos
             Dim docs = fat.GetExtratoDocumentosContaCorrente("", periodo.DataInicio, periodo.DataFim, msgErrListaDocsCab, True, False)
+            If msgErrListaDocsCab <> "" Then
+                _erroBarraProgresso &= periodo.DataInicio.ToString("dd-MM-yyyy") & " - " & periodo.DataFim.ToString("dd-MM-yyyy") & ": " & msgErrListaDocsCab & vbCrLf
+                msgErrListaDocsCab = ""
+            End If
             For Each d In docs
                 ' The same document can come back in more than one period, so it is deduplicated
                 ' by IdDoc plus Anulado. A document returned both cancelled and not cancelled is
