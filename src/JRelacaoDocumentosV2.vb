@@ -333,6 +333,10 @@ Public Class JRelacaoDocumentosV2
         objRecibo.Id = IdDoc
         objRecibo.TipoDoc = TipoDoc
         objRecibo.NifEntidade = NIF
+        If Drw IsNot Nothing Then
+            objRecibo.Serie = Drw.Serie
+            objRecibo.Numero = Drw.NumDoc
+        End If
 
         Dim serv As New WebServiceFaturacao.Documentos.WsFaturacaoDocumentosV2(Me.DadosAcesso)
         Dim pdf As Byte() = serv.ImprimirRecibo(objRecibo, PapelA5, ComLogotipo, IdVia)
@@ -410,6 +414,9 @@ Public Class JRelacaoDocumentosV2
         ' The service gets only the date range. NIF and type restrictions from the caller are
         ' applied afterwards on the returned list.
         ListaDocumentos = ServFat.GetDocumentosHistorico(ErrMessage, New DadosFiltro(New List(Of String), DpDataInicio.Value, DpDataFim.Value, True))
+        If ErrMessage <> "" Then
+            MyMsg.W("Erro ao carregar documentos: " & ErrMessage)
+        End If
 
         If _ListaNIFs.Count > 0 Then
             ' A document matches if either its NIF or its entity code is in the list.
@@ -572,6 +579,7 @@ Public Class JRelacaoDocumentosV2
             Javal.PopulateForm(New List(Of String)({_ErroBarraProgressoExcel}))
 
             Javal.ShowDialog()
+            Return
         End If
 
         ' DTExcel stays Nothing if CriaExcel failed before it created the table.
