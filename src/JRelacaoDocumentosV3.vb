@@ -322,6 +322,7 @@ Partial Public Class JRelacaoDocumentosV3
             Dim Av As New JAvisos
             Av.PopulateForm(New List(Of String)({_ErroBarraProgressoExcel}))
             Av.ShowDialog()
+            Exit Sub
         End If
         If DTExcel Is Nothing Then
             MyMsg.W("Não foi possivel exportar para excel")
