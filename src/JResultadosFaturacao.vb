@@ -26,10 +26,11 @@ Public Class JResultadosFaturacao
     Dim ListaResultados As List(Of ResultadosFaturacao)
     Dim DadosAcesso As AcessoServico
     ''' <summary>
-    ''' Error text shared by the batch print and the email send. Each run clears it at the start,
-    ''' and the completion handler shows it.
+    ''' Error text of the batch print. Each run clears it at the start, and the completion handler
+    ''' shows it.
     ''' </summary>
     Dim _ErroBarraProgresso As String = ""
+    Dim _ErroEnvioEmails As String = ""
     Dim TodosDocumentos As List(Of Documento) = New List(Of Documento)()
     ''' <summary>
     ''' Settings for batch printing are copied here before the progress run, because
@@ -460,7 +461,7 @@ Public Class JResultadosFaturacao
     ''' </summary>
     Private Function EmailsValidos(Dc As Dictionary(Of String, List(Of Documento))) As List(Of String)
         Dim LabelNifEnt = "Nif"
-        If ApplicationHelper.IsNIF_NumProcessoCodigoCliente(_NIFEscola) Then
+        If ApplicationHelper.IsNIF_NumProcessoCodigoCliente(SessionHelper.NIFEscola()) Then
             LabelNifEnt = ""
         End If
         Dim LstErros As List(Of String) = New List(Of String)
@@ -480,6 +481,7 @@ Public Class JResultadosFaturacao
         Dim LstErros As List(Of String) = New List(Of String)
         If Not Utils.IsValidEmail(txtDe.Text) Then
             LstErros.Add("O E-Mail do emissor não é válido. Email: " + txtDe.Text)
+            DcDocsCliente = New Dictionary(Of String, List(Of Documento))
             Return LstErros
         End If
         ' Rebuilt on each call from the checked rows. It is then read by the background send,
@@ -571,7 +573,8 @@ Public Class JResultadosFaturacao
     ''' </summary>
     Dim IdVia As Integer = 1
     Private Sub ExecutarEnvioEmails()
-        _ErroBarraProgresso = ""
+        _ErroEnvioEmails = ""
+        DadosLog = New List(Of GenericLog(Of EnvioDeEmail))
         Dim Erros As List(Of String) = New List(Of String)
         Try
             Dim Srv = New DocumentosService()
@@ -592,11 +595,11 @@ Public Class JResultadosFaturacao
             ' Per-client errors from the service are joined into one text. The send log is still
             ' shown.
             If Erros.Count > 0 Then
-                _ErroBarraProgresso = String.Join(vbNewLine, Erros)
+                _ErroEnvioEmails = String.Join(vbNewLine, Erros)
             End If
         Catch ex As Exception
             ' Full exception text here, unlike the print path, which keeps only the message.
-            _ErroBarraProgresso = ex.ToString
+            _ErroEnvioEmails = ex.ToString
         Finally
             ' Runs whether the send finished or threw.
             SetAsyncTaskAsFinished()
@@ -613,10 +616,10 @@ Public Class JResultadosFaturacao
             PopupMsgProgress.Close()
             PopupMsgProgress.Dispose()
         End If
-        If _ErroBarraProgresso <> "" Then
+        If _ErroEnvioEmails <> "" Then
             Dim oFrm As JAvisos = New JAvisos()
             oFrm.PopulateForm(New List(Of String) From {
-                   _ErroBarraProgresso
+                   _ErroEnvioEmails
                     })
             oFrm.ShowDialog()
         End If
@@ -679,6 +682,10 @@ Public Class JResultadosFaturacao
         Dim SrvDocs = New WsFaturacaoDocumentosV2(DadosAcesso)
         Dim ErroWS = ""
         Dim ListHist = SrvDocs.GetDocumentosHistorico(ErroWS, DadosFiltro)
+        If ErroWS <> "" Then
+            MyMsg.W("Erro ao obter o histórico dos documentos. Erro: " & ErroWS)
+            Exit Sub
+        End If
         Dim DocReferencias As JDocumentosReferMultibanco = New JDocumentosReferMultibanco()
         DocReferencias.PopulateForm(DadosAcesso, ListHist)
         DocReferencias.ShowDialog()
