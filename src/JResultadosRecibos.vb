@@ -93,8 +93,12 @@ Public Class JResultadosRecibos
             Dim documentosService As New WsFaturacaoDocumentosV2(_dadosAcesso)
             Dim msgErro As String = ""
             Dim lst = documentosService.GetDocumentosHistorico(msgErro, New DadosFiltro(New List(Of String) From {Id}))
+            If Not String.IsNullOrEmpty(msgErro) Then
+                MyMsg.W("Erro ao obter documento " & Environment.NewLine & msgErro)
+                Exit Sub
+            End If
             ' Nothing found in either source: warn and open no print dialog.
-            If lst.Count = 0 Then
+            If lst Is Nothing OrElse lst.Count = 0 Then
                 MyMsg.W("Documento não encontrado")
                 Exit Sub
             End If
