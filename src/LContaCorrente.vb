@@ -12,9 +12,10 @@ Public Class LContaCorrente
 
     Public Sub PopulateForm(Aluno As DadosAluno, Agenda As DBASE.Models.Agenda.Agenda, ListaCC2 As List(Of ContaCorrente), DadosAcesso As AcessoServico)
         _DadosAcesso = DadosAcesso
-        ' Without both objects the list is emptied, but ListaCC keeps its last value, so the
-        ' getters still return the previous load.
+        ' Without both objects the list is emptied, and ListaCC is emptied too, so the
+        ' getters return no entries.
         If Agenda Is Nothing Or Aluno Is Nothing Then
+            ListaCC = New List(Of ContaCorrente)
             LVLinhasCC.Items.Clear()
             Exit Sub
         End If
@@ -58,7 +59,11 @@ Public Class LContaCorrente
 
     Public Sub PreencheLContaCorrenteSemAgenda()
         Dim ListaLstIdsDoc As List(Of String)
-        If _ListaCC2 Is Nothing Then Exit Sub
+        If _ListaCC2 Is Nothing Then
+            ListaCC = New List(Of ContaCorrente)
+            LVLinhasCC.Items.Clear()
+            Exit Sub
+        End If
 
         ListaCC = _ListaCC2
         ListaLstIdsDoc = New List(Of String)
