@@ -163,8 +163,8 @@ Public Class LContaCorrenteGeral
         UController.Visible = False
 
         ' Placeholder agenda for the documents that belong to no school year, built from the
-        ' current agenda's student and the student's Nif.
-        Dim ag3 As New Agenda(-1, 0, Agenda.IdAluno, Aluno.Nif)
+        ' student's id and Nif.
+        Dim ag3 As New Agenda(-1, 0, Aluno.IdAluno, Aluno.Nif)
         UController.PopulateForm(Aluno, ag3, ListaCC, _DadosAcesso)
 
         litem = LVLinhasCCAnoLetivo.Items.Add(UController, " Sem Agenda")
@@ -280,12 +280,12 @@ Public Class LContaCorrenteGeral
         Dim listaClient = CCLancamentosAgendas.Select(Function(x) x.CodEntidade).ToList
 
         Dim ApiResp As New ResponsaveisFinanceiros(ApplicationHelper.GetCnnStrIdent)
-        Dim ListaResponsaveis = ApiResp.GetResponsaveisAluno(Agenda.IdAluno)
+        Dim ListaResponsaveis = ApiResp.GetResponsaveisAluno(Aluno.IdAluno)
 
         listaClient.AddRange(ListaResponsaveis.Select(Function(x) x.CodEntidade).ToList)
 
         Dim apiService As New AlunosService
-        Dim AlunoDados As DadosAluno = apiService.GetAluno(Agenda.IdAluno, SessionHelper.NIFEscola)
+        Dim AlunoDados As DadosAluno = apiService.GetAluno(Aluno.IdAluno, SessionHelper.NIFEscola)
 
         If AlunoDados IsNot Nothing Then
             If listaClient.Contains(AlunoDados.Nif) = False Then
@@ -314,6 +314,10 @@ Public Class LContaCorrenteGeral
         Dim emsg As String = ""
         Dim FiltroDados As New DadosFiltro(listaClient, False, _DadosAcesso.GetTiposDocs().ToList(), Nothing)
         Dim LstAlunoCC = docs_todos.GetContaCorrente(emsg, FiltroDados)
+        If Not String.IsNullOrEmpty(emsg) Then
+            MyMsg.W(emsg)
+            Return New List(Of ContaCorrente)
+        End If
         Dim LstAlunoCCx = ContaCorrenteEstruturadaV2.ToListaContaCorrente(LstAlunoCC)
 
         ' Drops every document already shown under a year, so the extra row only holds documents
