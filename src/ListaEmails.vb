@@ -40,7 +40,7 @@ Public Class ListaEmails
             DGRegistos.Rows.Add(log.Model.Data.To_ddmmyyyyhhmmss, log.Model.NomeCliente, log.Model.EmailPara, String.Join(",", docs), strIcon, Erro, ChkTodos.Checked)
 
             Dim row = DGRegistos.LastRow
-            row.Tag = log
+            row.Tag = log.Model
 
             ' Rows with no recipient or no document number cannot be re-sent, so their tick is
             ' locked off, overriding the ChkTodos value given at creation.
