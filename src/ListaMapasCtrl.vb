@@ -333,6 +333,7 @@ Public Class ListaMapasCtrl
 
     Private Sub ImprimirMapaEstatisticas(dataInicio As Date, dataFim As Date, mapa As String, incAnulados As Boolean, tiposDoc As List(Of String), nifEscola As String, formatoExcel As Boolean, pbar As TaskBarEx.FrmProgressBar)
         _ErroBarraProgresso = ""
+        BytesGerados = Nothing
         ' Two steps are used: step 1 is shown before the single service call and step 2 after it.
         Const nrPassos = 2
         pbar.SetMinMaxProgressBar(0, nrPassos)
