@@ -215,7 +215,7 @@ Public Class ListaPlanos
 
         End If
 
-        If e.ColumnIndex = dgtAlunosAssoc.Index Then
+        If e.ColumnIndex = dgtAlunosAssoc.Index AndAlso e.RowIndex >= 0 Then
             Dim Drow = dg.Rows(e.RowIndex)
             Dim SelecPlano = TryCast(Drow.Tag, PlanoPagamento)
             If SelecPlano Is Nothing Then Return
