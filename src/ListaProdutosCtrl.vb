@@ -63,7 +63,7 @@ Public Class ListaProdutosCtrl
         dgImgRemover.Image = StylerInit.ImgDeleteCellDG
         ' With external products, rows are neither editable nor removable here. The reference
         ' column takes the width of the two hidden image columns.
-        If UtilizaProdutosExternos Then
+        If UtilizaProdutosExternos AndAlso DGProdutos.Columns(dgImgRemover.Index).Visible Then
             DGProdutos.Columns(dgImgRemover.Index).Visible = False
             DGProdutos.Columns(dgTRef.Index).Width += DGProdutos.Columns(dgImgRemover.Index).Width
             DGProdutos.Columns(dgImgEditar.Index).Visible = False
