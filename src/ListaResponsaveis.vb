@@ -93,7 +93,7 @@ Public Class ListaResponsaveis
 
         AlteraNomesControlos()
         BtEditarMandatoAluno.Image = MyResources.GetIcon(MyResourcesIcons.Lista)
-        BtEditarMandatoAluno.Enabled = Aluno.IdAluno > 0
+        BtEditarMandatoAluno.Enabled = Me.Aluno.IdAluno > 0
 
         btProcurarPlano.Image = MyResources.GetIcon(MyResourcesIcons.Find)
 
@@ -157,6 +157,10 @@ Public Class ListaResponsaveis
 
         Dim MsgErro As String = ""
         Dim Cliente As DadosCliente = WsCliente.GetClienteNif(Aluno.Nif, MsgErro)
+        If Cliente Is Nothing AndAlso Not String.IsNullOrEmpty(MsgErro) Then
+            MyMsg.W(MsgErro)
+            Exit Sub
+        End If
         _cliente = Cliente
 
         Dim ClienteParaGuardar As DadosCliente = DadosAlunoUtils.ConvertParaCliente(Aluno, SessionHelper.NIFEscola, DadosAcesso, Cliente?.CodEntidade)
@@ -203,6 +207,7 @@ Public Class ListaResponsaveis
                 'add ao hash climentes criados!
                 AlunosService.HashIdAlunoClienteCriado(Aluno.IdAluno) = ClienteParaGuardar.CodEntidade
 
+                txtCodCliente.Text = ClienteParaGuardar.CodEntidade
                 CheckCorTxtCodigoCliente(ClienteParaGuardar.CodEntidade, Aluno.NumProcesso)
             End If
 
@@ -223,6 +228,7 @@ Public Class ListaResponsaveis
         Dim WsCliente As New WsFaturacaoClientes(DadosAcesso)
         Dim Msg As String = ""
         WsCliente.GuardarCliente(DadosCliente, Msg)
+        If Not String.IsNullOrEmpty(Msg) Then MyMsg.W(Msg)
 
     End Sub
     ''' <summary>
@@ -246,9 +252,9 @@ Public Class ListaResponsaveis
         ' If no agenda exists for the year, an empty one is created and saved. It is then read
         ' back so Agenda carries its stored ID.
         If Agenda Is Nothing Then
-            Agenda = New Faturacao.DBASE.Models.Agenda.Agenda(0, AnoLetivo, Aluno.IdAluno, Aluno.Nif)
+            Agenda = New Faturacao.DBASE.Models.Agenda.Agenda(0, CmbAnoLetivo.SelectedValue, Aluno.IdAluno, Aluno.Nif)
             ApiAgenda.SaveAgenda(Agenda, "MenuResponsaveis")
-            Agenda = ApiAgenda.GetAgenda(Aluno.IdAluno, AnoLetivo)
+            Agenda = ApiAgenda.GetAgenda(Aluno.IdAluno, CmbAnoLetivo.SelectedValue)
         End If
         TemAgenda = Not (Agenda Is Nothing)
         PreenchePlanos()
@@ -863,11 +869,12 @@ Public Class ListaResponsaveis
     End Sub
 
     ''' <summary>
-    ''' This updates the text box and _cliente only. The Shared code cache keeps the previous code.
+    ''' This updates the text box, _cliente and the Shared code cache with the new code.
     ''' </summary>
     Private Sub AlterouCodigoCliente(codigoAntigo As String, codigoNovo As String)
 
         txtCodCliente.Text = codigoNovo
+        AlunosService.HashIdAlunoClienteCriado(Aluno.IdAluno) = codigoNovo
 
         If Not _cliente Is Nothing Then
 
