@@ -58,17 +58,17 @@ Public Class LogsAvisosFaturacao
     Function FiltraDados() As List(Of AvisosFaturacaoEmail)
         Dim strProcurar = Me.txtProcurar.Text.ToUpper
         Dim lstValoresProcurar = strProcurar.Split(";")
-        Dim lstAux As New List(Of AvisosFaturacaoEmail)
+        Dim lstAux As List(Of AvisosFaturacaoEmail) = Nothing
         For Each valor In lstValoresProcurar
             Dim tmpProcurar = valor.Trim
             Dim tmpLstDados As List(Of AvisosFaturacaoEmail) = _lstDados
-            If lstAux.Count > 0 Then
+            If lstAux IsNot Nothing Then
                 tmpLstDados = lstAux
             End If
 
             ' The process number is matched by prefix: "12" finds 123 but not 512.
             lstAux = tmpLstDados.FindAll(Function(x) x.Detalhes.ToUpper.Contains(tmpProcurar) _
-                                             OrElse x.CriadoPor.Contains(tmpProcurar) _
+                                             OrElse x.CriadoPor.ToUpper.Contains(tmpProcurar) _
                                              OrElse x.NomeAluno.ToUpper.Contains(tmpProcurar) _
                                              OrElse x.Responsavel.ToUpper.Contains(tmpProcurar) _
                                              OrElse x.NumProcesso.ToString.StartsWith(tmpProcurar)
