@@ -39,7 +39,7 @@ Public Class MenuContasCorrentes
         }
         TabPageMultibanco.Hide()
 
-        If (SessionHelper.TipoUtilizadorInovar OrElse NifFacturaElectronica.Contains(SessionHelper.NIFEscola)) Then
+        If (_utilizadorInovar OrElse NifFacturaElectronica.Contains(SessionHelper.NIFEscola)) Then
             Me.TabPageMultibanco.Show()
         End If
 
@@ -66,6 +66,7 @@ Public Class MenuContasCorrentes
         EmailEscola = _emailEscola
         Me.utilizadorInovar = _utilizadorInovar
         AnoLetivo = _anoLetivo
+        _listaAnosLetivos = listaAnosLetivos
         OperacoesContaCorrente1.PopulateForm(EmailEscola)
 
         ' Runs after TipoUtilizadorInovar is assigned above, so it uses this call's user type.
