@@ -68,9 +68,10 @@ Public Class MultibancoAutoAppStart
 
                     Try
                         ' Nothing is logged when there is no response or no message. A failed save
-                        ' is swallowed, so the remaining payments are still processed.
+                        ' is traced and does not stop the loop, so the remaining payments are still processed.
                         If message <> "" Then logPagamentoMBService.Save(pagamento.Referencia, pagamento.DtHrPagamento, pagamento.Valor, message, "pagmtoAuto", documentoId, documentoResumo)
                     Catch ex As Exception
+                        Trace.TraceError($"Falha ao gravar o log do pagamento MB da referência {pagamento.Referencia} (documento '{documentoId}', {documentoResumo}), já marcada como paga: {ex}")
                     End Try
 
                 Next
