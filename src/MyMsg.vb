@@ -100,6 +100,7 @@ Friend Class MyMsg
         msg.Height = height
         msg.Width = width
         msg.ShowDialog()
+        msg.Dispose()
     End Sub
 
     Friend Shared Sub YN(body As String, showCloseButton As Boolean, yes As Action, no As Action)
@@ -156,6 +157,7 @@ Friend Class MyMsg
         If no IsNot Nothing Then AddHandler msg.BotaoNaoClicked, AddressOf no.Invoke
 
         msg.ShowDialog()
+        msg.Dispose()
     End Sub
 
 
@@ -211,6 +213,7 @@ Friend Class MyMsg
         If no IsNot Nothing Then AddHandler msg.BotaoNaoClicked, AddressOf InvokeNoMethod
 
         msg.ShowDialog()
+        msg.Dispose()
     End Sub
 
     ''' <summary>
