@@ -169,6 +169,7 @@ Partial Public Class NovoPendenteOutros
                 ' the grid and the list in step.
                 If LinhasDoc.Remove(Linha) = True Then
                     DGLinhasDoc.Rows.Remove(Row)
+                    Preenche()
                 End If
             End If
 
@@ -290,8 +291,10 @@ Partial Public Class NovoPendenteOutros
 
                 ListaResultados.Add(New ResultadosFaturacao("", "", False, obs, DCliente.Nome, DCliente.Nif, "", "", "", 0, "", DCliente.Nif, "", False))
 
-                If obs IsNot Nothing Then
+                If Not String.IsNullOrEmpty(obs) Then
                     _ErroBarraProgresso = obs
+                Else
+                    _ErroBarraProgresso = "Não foi possível criar o documento."
                 End If
 
                 Exit Sub
@@ -428,12 +431,18 @@ Partial Public Class NovoPendenteOutros
 
         Dim ListaClientes = _ServicoFat.GetClientesListaIds(campos, OBS)
 
+        If ListaClientes Is Nothing Then
+            MyMsg.W(If(String.IsNullOrEmpty(OBS), "Não foi possível verificar o cliente.", OBS))
+            Return False
+        End If
+
         Dim Lista As List(Of String) = ListaClientes.Select(Function(x) x.Nif).Distinct.ToList
 
         Dim TextoFinal As String = ""
 
         If Not Lista.Contains(Cliente.Nif) Then
             TextoFinal &= "O Cliente " & Cliente.Nome & ", " & TextoEntidade & " : " & Cliente.Nif & " não existe e não pode ser criado o documento" & vbNewLine
+            If Not String.IsNullOrEmpty(OBS) Then TextoFinal &= OBS & vbNewLine
             MyMsg.W(TextoFinal)
             Return False
         End If
