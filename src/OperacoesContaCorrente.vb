@@ -143,6 +143,8 @@ Partial Public Class OperacoesContaCorrente
         Dim ServDocs As New ExternalServices.WebServiceFaturacao.Documentos.WsFaturacaoDocumentosV2(DadosAcesso)
         Dim Erro As String = ""
         ListaModosPagamento = ServDocs.GetModosPagamento(Erro)
+        If Erro <> "" Then MyMsg.W(Erro)
+        If ListaModosPagamento Is Nothing Then ListaModosPagamento = New List(Of Domain.ModosPagamento)
     End Sub
 
     Private Sub PreencheComboModoPagamento(ByVal ListaModos As List(Of Domain.ModosPagamento))
@@ -208,6 +210,8 @@ Partial Public Class OperacoesContaCorrente
         Dim NovoServico As New ExternalServices.WebServiceFaturacao.Documentos.WsFaturacaoDocumentosV2(DadosAcesso)
         Dim Erro As String = ""
         Dim Lista As List(Of Domain.ContasBancarias) = NovoServico.GetContasBancarias(Erro)
+        If Erro <> "" Then MyMsg.W(Erro)
+        If Lista Is Nothing Then Lista = New List(Of Domain.ContasBancarias)
         For Each Item In Lista
             dt.Rows.Add(Item.GetId(DadosAcesso), Item.Conta & " - " & Item.Descr)
         Next
@@ -275,7 +279,7 @@ Partial Public Class OperacoesContaCorrente
 
             ' LstDoc always holds at least one item here, because CriarRecibo stops on an empty
             ' selection. Name and NIF are kept for the failure row.
-            Dim NomeCliente As String = LstDoc(0).Cliente.Nome
+            Dim NomeCliente As String = ClienteEscolhido.Nome
             Dim NifCliente As String = LstDoc(0).Cliente.Nif
 
             pbar.ReportProgress(1)
