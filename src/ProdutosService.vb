@@ -263,19 +263,25 @@ Public Class ProdutosService
                 lstPeriodos.Add(Tuple.Create(p.DataInicio.Month, p.DataInicio.Day, p.DataFim.Day))
             Else
                 'Cria o agrupamento mensal preenchendo com o máximo de todos os meses que não sejam o primeiro ou último.
-                For Mes As Integer = p.DataInicio.Month To p.DataFim.Month
-                    Dim DiasNoMes As Integer = DateTime.DaysInMonth(ano, Mes)
-                    Dim dataMes As New Date(ano, Mes, DiasNoMes)
-                    If Mes = p.DataFim.Month Then
+                Dim mesPrimeiro As New Date(p.DataInicio.Year, p.DataInicio.Month, 1)
+                Dim mesUltimo As New Date(p.DataFim.Year, p.DataFim.Month, 1)
+                Dim mesCursor As Date = mesPrimeiro
+                Do While mesCursor <= mesUltimo
+                    Dim Mes As Integer = mesCursor.Month
+                    Dim anoMes As Integer = ano + (mesCursor.Year - p.DataInicio.Year)
+                    Dim DiasNoMes As Integer = DateTime.DaysInMonth(anoMes, Mes)
+                    Dim dataMes As New Date(anoMes, Mes, DiasNoMes)
+                    If mesCursor = mesUltimo Then
                         ' Example: 15 October to 10 December gives (10, 15, 31), (11, 1, 30)
                         ' and (12, 1, 10).
                         lstPeriodos.Add(Tuple.Create(Mes, 1, p.DataFim.Day))
-                    ElseIf Mes = p.DataInicio.Month Then
+                    ElseIf mesCursor = mesPrimeiro Then
                         lstPeriodos.Add(Tuple.Create(Mes, p.DataInicio.Day, DiasNoMes))
                     Else
                         lstPeriodos.Add(Tuple.Create(Mes, 1, DiasNoMes))
                     End If
-                Next
+                    mesCursor = mesCursor.AddMonths(1)
+                Loop
             End If
         Else
             For Each m As Integer In lstMeses
@@ -780,7 +786,7 @@ Public Class ProdutosService
                     'Atualiza
                     Dim ultimaDataLancamento As Date = dcDataLancamento.Item(KeyDc)
                     Dim inovarDataLancamento As Date = ultimaDataLancamento.AddDays(1)
-                    If (inovarDataLancamento.Month > ultimaDataLancamento.Month) Then
+                    If (inovarDataLancamento.Month <> ultimaDataLancamento.Month) Then
                         inovarDataLancamento = ultimaDataLancamento
                     End If
                     itemLinha.DataFaturacaoEsperada = inovarDataLancamento
@@ -815,7 +821,7 @@ Public Class ProdutosService
             Dim ag As DBASE.Models.Agenda.Agenda = Dados.Ag
             Dim linha As DBASE.Models.Agenda.LinhaAgenda = Dados.Linha
             Try
-                BDagendas.AplicarLinhaAgenda(ag, linha, CnnIdent, linha.CreatedBy, False, Nothing, Acesso)
+                If linha IsNot Nothing Then BDagendas.AplicarLinhaAgenda(ag, linha, CnnIdent, linha.CreatedBy, False, Nothing, Acesso)
             Catch ex As Exception
                 Msg.Add("Erro ao aplicar produto na agenda do aluno " + Dados.NomeAluno + ", Processo: " & Dados.Processo & ", produto: " + linha.Descricao + ", Erro: " + ex.Message)
             End Try
