@@ -37,6 +37,7 @@ Public Class ResponsaveisCtrl
         BtExcel.Visible = True
 
 
+        _PodeEditar = PodeEditar
         PreencheLista()
 
         Dim ApiAcs As New AcessoAoServico(CnnIdent)
@@ -48,7 +49,6 @@ Public Class ResponsaveisCtrl
         DGResponsaveis.ScrollBars = ScrollBars.Both
 
 
-        _PodeEditar = PodeEditar
         dgImgEditar.Visible = PodeEditar
 
 
