@@ -708,6 +708,7 @@ Namespace Services
                     SQL.X(CnnIdent, Struct)
                 Next
             Catch ex As Exception
+                Throw
             End Try
 
         End Sub
@@ -1066,7 +1067,7 @@ Namespace Services
                 Case 5, 33, 34, 35
                     nivel = NivelEnsino.Secundario
                 Case 15
-
+                    nivel = NivelEnsino.Recorrente
             End Select
 
             Return nivel
