@@ -44,8 +44,8 @@ Namespace Services
             For Each rf As Responsavel In colRespFin
 
                 ' Several responsibles can share a NIF; only the first one listed is kept.
-                If ResDict.ContainsKey(rf.Nif) Then
-                    ' client already exists
+                If rf.Nif Is Nothing OrElse ResDict.ContainsKey(rf.Nif) Then
+                    ' client already exists or has no NIF
                 Else
                     Dim cli As New Faturacao.ExternalServices.Domain.DadosCliente
                     cli.Nif = rf.Nif
@@ -114,10 +114,10 @@ Namespace Services
                         Dim cliente As DadosCliente = DadosAlunoUtils.ConvertParaCliente(dadAl, NIFEscola, objAcessoWS, clienteJaExistePrimavera?.CodEntidade)
                         If clienteJaExistePrimavera Is Nothing Then
                             Dim msgInsert As String = ""
-                            ' The count rises once GuardarCliente returns; msgInsert is not read
-                            ' here.
+                            ' The count rises only when GuardarCliente returns with msgInsert
+                            ' empty.
                             wsFaturamento.GuardarCliente(cliente, msgInsert)
-                            nClientesCriados += 1
+                            If String.IsNullOrEmpty(msgInsert) Then nClientesCriados += 1
                         Else
                             nClientesJaCriados += 1
                         End If
