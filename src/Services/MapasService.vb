@@ -321,6 +321,9 @@ Namespace Services
             End If
 
             Dim dic = ImprimeExtratoContaCorrenteIndividual(ListaCabecalhoCC, MostraInfoResponsaveis)
+            If dic Is Nothing Then
+                Return Nothing
+            End If
             Dim ListaBytes As New List(Of Stream)
 
             For Each k In dic.Keys
@@ -895,6 +898,9 @@ Namespace Services
             Dim ListaAnaliseV = New List(Of AnaliseVendasLiq)
             Dim accService = New AcessoAoServico(ApplicationHelper.GetCnnStrIdent())
             Dim Acesso = accService.Get(1)
+            If Acesso Is Nothing Then
+                Return ListaAnaliseV
+            End If
             Dim ListaTipoDocNotaCredito = Acesso.GetTiposDocsNotaCredito()
             Dim FService = New FaturacaoService()
 
@@ -1086,7 +1092,7 @@ Namespace Services
             Dim ErrMsg = ""
             Dim ListaEstatisticas = WsMapas.GetEstatisticaReceitas(Ano, Mes, ErrMsg)
 
-            If referencias IsNot Nothing Then
+            If referencias IsNot Nothing AndAlso ListaEstatisticas IsNot Nothing Then
                 ListaEstatisticas = ListaEstatisticas.FindAll(Function(x) referencias.Contains(x.Referencia))
             End If
 
@@ -1787,8 +1793,8 @@ Namespace Services
 
             Next
 
-            ' NomeMes is text, so months are ordered by their names, not by calendar position.
-            ListaDadosrelatorio = ListaDadosrelatorio.OrderBy(Function(x) x.DescricaoGrupo).ThenBy(Function(y) y.NomeMes).ToList()
+            ' Months are ordered by their calendar position, found from their names.
+            ListaDadosrelatorio = ListaDadosrelatorio.OrderBy(Function(x) x.DescricaoGrupo).ThenBy(Function(y) Utils.DevolveMesNumero(y.NomeMes)).ToList()
 
             Dim report = New EstatisticaDeVendas(ListaDadosrelatorio)
 
