@@ -212,10 +212,10 @@ Namespace Services
 
 
             Catch
-
+                Throw
             End Try
 
-            ' If an exception occurs, the ids collected before it are still returned.
+            ' If an exception occurs, it is passed on to the caller.
             Return Lst
 
         End Function
@@ -314,8 +314,8 @@ Namespace Services
 
 
             Catch ex As Exception
-                ' A failure gives the same result as having no debt.
-                Return False
+                ' A failure is passed on to the caller.
+                Throw
             End Try
 
             Return False
@@ -367,10 +367,10 @@ Namespace Services
 
 
             Catch
-
+                Throw
             End Try
 
-            ' If an exception occurs, the mismatches found before it are still returned.
+            ' If an exception occurs, it is passed on to the caller.
             Return Lst
 
         End Function
