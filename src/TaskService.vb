@@ -30,16 +30,18 @@ Public Class TaskService
     Public Sub RunTask(ByVal NomeTarefa As String, ByVal Executar As System.Action, ByVal Terminar As System.Action, Optional ProgressValueChanged As System.Action(Of Integer, String) = Nothing)
 
 
-        If _LstTarefas Is Nothing Then _LstTarefas = New List(Of Tarefas)()
+        SyncLock _semaforo
+            If _LstTarefas Is Nothing Then _LstTarefas = New List(Of Tarefas)()
 
-        'Confirmar se a tarefa já esta a decorrer.
-        If IsRunning(NomeTarefa) Then Throw New Exception("A tarefa está a correr")
-        _ProgressValueChanged = ProgressValueChanged
+            'Confirmar se a tarefa já esta a decorrer.
+            If IsRunning(NomeTarefa) Then Throw New Exception("A tarefa está a correr")
+            _ProgressValueChanged = ProgressValueChanged
 
-        _NomeTarefa = NomeTarefa
-        _Taref = New Tarefas(_NomeTarefa)
-        _Taref.Task = Me
-        _LstTarefas.Add(_Taref)
+            _NomeTarefa = NomeTarefa
+            _Taref = New Tarefas(_NomeTarefa)
+            _Taref.Task = Me
+            _LstTarefas.Add(_Taref)
+        End SyncLock
 
         _AcTerminar = Terminar
 
@@ -72,12 +74,14 @@ Public Class TaskService
     ''' </summary>
     Public Shared Function IsRunning(ByVal NomeTarefa As String) As Boolean
 
-        If _LstTarefas Is Nothing Then
-            _LstTarefas = New List(Of Tarefas)()
-            Return False
-        End If
+        SyncLock _semaforo
+            If _LstTarefas Is Nothing Then
+                _LstTarefas = New List(Of Tarefas)()
+                Return False
+            End If
 
-        Return _LstTarefas.Exists(Function(x) x.GetNome = NomeTarefa)
+            Return _LstTarefas.Exists(Function(x) x.GetNome = NomeTarefa)
+        End SyncLock
 
     End Function
 
@@ -124,7 +128,9 @@ Public Class TaskService
                                                   Me._ExecutarTarefa = False
                                                   ' FecharTask removes it again, and that Remove then
                                                   ' finds nothing.
-                                                  If Me._Taref IsNot Nothing Then _LstTarefas.Remove(Me._Taref)
+                                                  SyncLock _semaforo
+                                                      If Me._Taref IsNot Nothing Then _LstTarefas.Remove(Me._Taref)
+                                                  End SyncLock
 
                                               End Sub, ct)
 
@@ -141,7 +147,9 @@ Public Class TaskService
     Public Shared Function GetCurentProgress(ByVal NomeTarefa As String) As Tarefas
         Dim t As Tarefas
         If IsRunning(NomeTarefa) = False Then Return Nothing
-        t = _LstTarefas.Find(Function(x) (x.GetNome() = NomeTarefa))
+        SyncLock _semaforo
+            t = _LstTarefas.Find(Function(x) (x.GetNome() = NomeTarefa))
+        End SyncLock
         Return t
     End Function
 
@@ -167,7 +175,9 @@ Public Class TaskService
         _Timer.Enabled = False
         RemoveHandler _Timer.Tick, AddressOf TimerTick
         _Timer.Dispose()
-        If _Taref IsNot Nothing Then _LstTarefas.Remove(_Taref)
+        SyncLock _semaforo
+            If _Taref IsNot Nothing Then _LstTarefas.Remove(_Taref)
+        End SyncLock
         tkSrc.Dispose()
     End Sub
 
