@@ -433,7 +433,7 @@ Public Class UCMarcarMultas
         Dim cls = New FaturacaoService()
 
         Dim sequenciado = cls.GetSeriePorDefeito(_dadosAcesso, tipoDoc0)
-        cmbSerie.SelectedItem = sequenciado
+        cmbSerie.SelectedValue = sequenciado
 
     End Sub
 
