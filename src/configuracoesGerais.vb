@@ -244,6 +244,8 @@ Public Class configuracoesGerais
 
         Dim SvcFacDoc2 = New Documentos.WsFaturacaoDocumentosV2(Acesso)
         _ListaModosPag = SvcFacDoc2.GetModosPagamento(msgerro, True)
+        If Not String.IsNullOrEmpty(msgerro) Then MyMsg.W("Não foi possivel obter os modos de pagamento. Causa: " & msgerro)
+        If _ListaModosPag Is Nothing Then _ListaModosPag = New List(Of ModosPagamento)
     End Sub
 
 #Region "Acesso"
