@@ -344,6 +344,7 @@ Public Class ConsultaNotasLancamento
     ''' </summary>
     Private Sub ExecutarEnvioEmails()
         ErroBarraProgresso = ""
+        DadosLog = New List(Of GenericLog(Of EnvioDeEmail))
         Dim erros As New List(Of String)
 
         Try
@@ -561,10 +562,8 @@ Public Class ConsultaNotasLancamento
                     hsDocsSemEvento.Add(idDoc)
                 End If
             Next
-            ' When no entry qualifies, the list is left as it was instead of being emptied.
-            If hsDocsSemEvento.Count > 0 Then
-                ListaFiltrada = ListaFiltrada.FindAll(Function(x) hsDocsSemEvento.Contains(x.ExternalIDdoc))
-            End If
+            ' When no entry qualifies, the list is emptied.
+            ListaFiltrada = ListaFiltrada.FindAll(Function(x) hsDocsSemEvento.Contains(x.ExternalIDdoc))
         End If
 
         PreencheDG(ListaFiltrada)
