@@ -544,4 +544,49 @@ Public Class DiversosTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub S5_NotasDeLancamentoFiltramPeloInicioDoNif()
+        Dim ano = Faturacao.Web.SessionHelper.AnoLetivoInteiro
+        Dim ag As New Faturacao.DBASE.Services.Agendas.AgendaService()
+        Dim criada As Faturacao.DBASE.Models.Agenda.Agenda = Nothing
+        If ag.GetAgenda(1, ano) Is Nothing Then criada = ag.SaveAgenda(New Faturacao.DBASE.Models.Agenda.Agenda(0, ano, 1, ""), "testes")
+        Dim agenda = ag.GetAgenda(1, ano)
+        Dim nif = ContasCorrentesTests.NovoNif()
+        Dim doc As New Faturacao.DBASE.Models.Documentos.DocumentoPendenteCC(0, "S5-" & nif, "C-S5", "Cliente S5", nif, "NL", "NL", "A", 1, Date.Today,
+                                                                           Date.Today, 10, False, "", "", "", "", Date.Now, Date.Now, agenda.ID)
+        Call New Faturacao.DBASE.Services.Documentos.DocumentosPendentesCCService().SaveDocumento(doc, "testes")
+        Try
+            ' The client filter is the start of the client's NIF.
+            Dim consulta As New Faturacao.Web.ConsultaNotasLancamento
+            _janela = New WF.Form With {.Width = 1280, .Height = 800}
+            consulta.Dock = WF.DockStyle.Fill
+            _janela.Controls.Add(consulta)
+            _janela.Show()
+            Avisos(Sub() consulta.PopulateForm(Faturacao.Web.ApplicationHelper.DadosAcesso(), New List(Of Faturacao.DBASE.Models.Agenda.Agenda) From {agenda},
+                                               New Dictionary(Of Integer, Faturacao.ExternalServices.Domain.Responsavel), nif.Substring(0, 6), Date.Today, Date.Today))
+            Dim grelha = CType(Campo(consulta, "DGDocumentos"), WF.DataGridView)
+            Assert.Contains(grelha.Rows.Cast(Of WF.DataGridViewRow)(), Function(r) CType(r.Tag, Faturacao.DBASE.Models.Documentos.DocumentoPendenteCC).ExternalIDdoc = "S5-" & nif)
+        Finally
+            Escalar("DELETE FROM documentospendentescc WHERE iddoc = @p0", "S5-" & nif)
+            If criada IsNot Nothing Then Escalar("DELETE FROM agendas WHERE id = @p0", criada.ID)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub S6_HistoricoDeAvisosDeFaturacaoProcuraPorTermos()
+        Dim lista As New List(Of Faturacao.Logs.Models.AvisosFaturacaoEmail) From {
+            New Faturacao.Logs.Models.AvisosFaturacaoEmail With {.CriadoEm = Date.Now, .CriadoPor = "Secretaria", .NomeAluno = "Ana Sofia Martins", .NumProcesso = "101", .Responsavel = "Pai", .Detalhes = "Aviso"},
+            New Faturacao.Logs.Models.AvisosFaturacaoEmail With {.CriadoEm = Date.Now, .CriadoPor = "Tesouraria", .NomeAluno = "Bruno Miguel Costa", .NumProcesso = "102", .Responsavel = "Mãe", .Detalhes = "Aviso"}}
+        Dim logs As New Faturacao.Web.LogsAvisosFaturacao
+        logs.PopulateForm(lista)
+        Dim procura = Function(texto As String)
+                          CType(Campo(logs, "txtProcurar"), WF.TextBox).Text = texto
+                          Return logs.FiltraDados()
+                      End Function
+        ' The user is found by name whatever the case typed.
+        Assert.Equal({"Secretaria"}, procura("secretaria").Select(Function(x) x.CriadoPor))
+        ' A term that matches nothing leaves nothing for the next one.
+        Assert.Empty(procura("Carlos; Bruno"))
+    End Sub
+
 End Class
