@@ -700,6 +700,7 @@ Partial Public Class JGestaoDocumentos
     Private Sub ExecutarEnvioEmails()
         ' Cleared so errors from an earlier run are not shown again.
         ErroBarraProgresso = ""
+        DadosLog = New List(Of GenericLog(Of EnvioDeEmail))
         Dim lstErros As New List(Of String)
         Try
             Dim service As New DocumentosService
@@ -708,8 +709,7 @@ Partial Public Class JGestaoDocumentos
             resultEnvio = service.ExecutarEnvioEmails(DadosAcesso, Me.FormatoA5, Me.ComLogotipo, Me.ConnIdent, Me.IdVia, Me.EmailDe, Me.AssuntoEnvio, Me.MensagemEnvio, dadosEmail, Me.DcDocsCliente, Me.IDUtilizador, _Utilizador, "JGestaoDocumentos ()=> ExecutarEnvioEmails", taxaCambio, TaskEmail)
 
             lstErros = resultEnvio.Erros
-            ' Assigned only when the service call returns. After an exception DadosLog keeps
-            ' whatever it held before.
+            ' Assigned only when the service call returns. After an exception DadosLog stays empty.
             DadosLog = resultEnvio.LogEmail
 
             If lstErros.Count > 0 Then
@@ -989,10 +989,8 @@ Partial Public Class JGestaoDocumentos
 
                 hashExIdDoc.Add(key)
             Next
-            ' When the set ends up empty, the list stays unfiltered rather than being emptied.
-            If hashExIdDoc.Count > 0 Then
-                LstFilter = LstFilter.FindAll(Function(x) hashExIdDoc.Contains(x.ExternalIDdoc))
-            End If
+            ' When the set ends up empty, the list is emptied.
+            LstFilter = LstFilter.FindAll(Function(x) hashExIdDoc.Contains(x.ExternalIDdoc))
         End If
 
         PreencheGrid(LstFilter)
