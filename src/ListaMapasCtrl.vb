@@ -361,6 +361,7 @@ Public Class ListaMapasCtrl
 
     Private Sub ImprimirMapaPendentesCliente(datafim As Date, pbar As TaskBarEx.FrmProgressBar)
         _ErroBarraProgresso = ""
+        BytesGerados = Nothing
         Const nrPassos = 2
         pbar.SetMinMaxProgressBar(0, nrPassos)
         ' Progress starts at 0 here and moves to 1 only once the email text has been chosen.
@@ -457,6 +458,7 @@ Public Class ListaMapasCtrl
 
     Private Sub ImprimirDocEmitidos(formatoExcel As Boolean, pbar As TaskBarEx.FrmProgressBar)
         _ErroBarraProgresso = ""
+        BytesGerados = Nothing
         Const nrPassos = 2
         pbar.SetMinMaxProgressBar(0, nrPassos)
         pbar.ReportProgress(1)
@@ -505,6 +507,7 @@ Public Class ListaMapasCtrl
 
     Private Sub ImprimeAnaliseLiqVendas(pbar As TaskBarEx.FrmProgressBar)
         _ErroBarraProgresso = ""
+        BytesGerados = Nothing
         Const nrPassos = 2
         pbar.SetMinMaxProgressBar(0, nrPassos)
         pbar.ReportProgress(1)
@@ -549,6 +552,7 @@ Public Class ListaMapasCtrl
 
     Private Sub ImprimeDocumentosEmitidosCC(formatoExcel As Boolean, pbar As TaskBarEx.FrmProgressBar)
         _ErroBarraProgresso = ""
+        BytesGerados = Nothing
         Const nrPassos = 2
         pbar.SetMinMaxProgressBar(0, nrPassos)
         pbar.ReportProgress(1)
@@ -613,6 +617,7 @@ Public Class ListaMapasCtrl
 
     Private Sub TaskImprimirRecebimentosModoPag(pbar As TaskBarEx.FrmProgressBar)
         _ErroBarraProgresso = ""
+        BytesGerados = Nothing
         Const nrPassos = 2
         pbar.SetMinMaxProgressBar(0, nrPassos)
         pbar.ReportProgress(1)
@@ -658,6 +663,7 @@ Public Class ListaMapasCtrl
 
     Private Sub TaskImprimirPlanosPorAluno(pbar As TaskBarEx.FrmProgressBar)
         _ErroBarraProgresso = ""
+        BytesGerados = Nothing
         Const nrPassos = 2
         pbar.SetMinMaxProgressBar(0, nrPassos)
         pbar.ReportProgress(1)
@@ -703,6 +709,7 @@ Public Class ListaMapasCtrl
 
     Private Sub TaskImprimirImprimirMapaIva(pbar As TaskBarEx.FrmProgressBar)
         _ErroBarraProgresso = ""
+        BytesGerados = Nothing
         Const nrPassos = 2
         pbar.SetMinMaxProgressBar(0, nrPassos)
         pbar.ReportProgress(1)
@@ -746,6 +753,7 @@ Public Class ListaMapasCtrl
 
     Private Sub TaskImprimirDeclaracaoRendimentos(dataInicio As Date, dataFim As Date, lstClientes As List(Of DadosCliente), pbar As TaskBarEx.FrmProgressBar)
         _ErroBarraProgresso = ""
+        BytesGerados = Nothing
         Const nrPassos = 2
         pbar.SetMinMaxProgressBar(0, nrPassos)
         pbar.ReportProgress(1)
