@@ -1155,4 +1155,40 @@ Public Class VendasTests
         Assert.Equal(1L, CLng(Valor("SELECT count(*) FROM ws_referencias_mb m JOIN ws_documentos d ON d.id_doc = m.id_doc WHERE d.tipo_doc = 'NP' AND d.nota_pagamento AND m.id_doc = @p AND NOT m.cancelada", ids(0))))
     End Sub
 
+    <Fact>
+    Public Sub AnaliseDeVendasSomaNasNotasDeCreditoOTotalDoDocumento()
+        Dim analise = Procura(Of Faturacao.Web.AnaliseVendasLiquidacao)(Consulta("TabEstatistica"))
+        Dim totalNC = Function() Decimal.Parse(Procura(Of WF.TextBox)(analise, "txtTotalNC").Text.Split(" "c)(0))
+        Procura(Of WF.DateTimePicker)(analise, "DpDataInicio").Value = Date.Today
+        Procura(Of WF.DateTimePicker)(analise, "DpDataFim").Value = Date.Today
+        Avisos(Sub() Clica(Procura(Of WF.Button)(analise, "BtAtualizarPesquisa")))
+        Dim antes = totalNC()
+        ' A credit note with two lines counts with its whole total, not with its first line.
+        Dim nif = ContasCorrentesTests.NovoNif()
+        Dim fa = Fatura(nif, "Rui Nunes", 12D)
+        Dim nc As New Documento With {.TipoDocumento = "NC", .Serie = "A", .DataDoc = Date.Today, .Cliente = fa.Cliente,
+                                      .LinhasDoc = New List(Of LinhasDocumento) From {New LinhasDocumento With {.Descricao = "Propina", .Valor = 5D, .Quantidade = 1, .IDDoc = fa.IDdoc},
+                                                                                      New LinhasDocumento With {.Descricao = "Propina", .Valor = 7D, .Quantidade = 1, .IDDoc = fa.IDdoc}}}
+        Assert.True(New WsFaturacaoDocumentosV3(Nothing).CriaDocumento(nc, "", "testes").Success)
+        Procura(Of WF.DateTimePicker)(analise, "DpDataFim").Value = Date.Today.AddDays(1)
+        Avisos(Sub() Clica(Procura(Of WF.Button)(analise, "BtAtualizarPesquisa")))
+        Assert.Equal(antes - 12D, totalNC())
+    End Sub
+
+    <Fact>
+    Public Sub AnaliseDeVendasAplicaOAnoAoAtualizarComAsMesmasDatas()
+        Dim doc = Fatura(ContasCorrentesTests.NovoNif(), "Rui Nunes", 41.5D)
+        Dim analise = Procura(Of Faturacao.Web.AnaliseVendasLiquidacao)(Consulta("TabEstatistica"))
+        Procura(Of WF.DateTimePicker)(analise, "DpDataInicio").Value = Date.Today
+        Procura(Of WF.DateTimePicker)(analise, "DpDataFim").Value = Date.Today
+        Dim grelha = Procura(Of WF.DataGridView)(analise, "DGDocumentos")
+        Dim listado = Function() grelha.Rows.Cast(Of WF.DataGridViewRow)().Any(Function(r) CStr(r.Cells("dgtDocumento").Value).EndsWith("/" & doc.Numero.ToString()))
+        Avisos(Sub() Clica(Procura(Of WF.Button)(analise, "BtAtualizarPesquisa")))
+        Assert.True(listado())
+        ' Only the school year changes: the list is filtered again without a new load. The client is no student.
+        Procura(Of WF.ComboBox)(analise, "CmbAno").SelectedIndex = 1
+        Avisos(Sub() Clica(Procura(Of WF.Button)(analise, "BtAtualizarPesquisa")))
+        Assert.False(listado())
+    End Sub
+
 End Class
