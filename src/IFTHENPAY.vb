@@ -127,6 +127,11 @@ Public Class IFTHENPAY
         End If
     End Sub
 
+    Private Sub DG_CellContentClick(ByVal sender As Object, ByVal e As Gizmox.WebGUI.Forms.DataGridViewCellEventArgs) Handles DG.CellContentClick
+        ' The tick holds its new value only once its content click is handled.
+        If e.ColumnIndex = dgcChecked.Index Then CalculaTotal()
+    End Sub
+
     Private Sub cbxSelectAll_CheckedChanged(sender As Object, e As EventArgs) Handles cbxSelectAll.CheckedChanged
         Dim chk As Boolean = cbxSelectAll.Checked
         Dim row As Gizmox.WebGUI.Forms.DataGridViewRow
