@@ -535,6 +535,7 @@ Partial Public Class JReciboPagamentoMB
         If FaturacaoService.UsaInovar_SAGE(SessionHelper.NIFEscola) Then
             Return True
         End If
+        If (_angola OrElse ApplicationHelper.IsNIF_FendaTo(SessionHelper.NIFEscola)) AndAlso Not _modoPagContaCaixa.Contains(CStr(CmbModoPag.SelectedValue)) Then Return True
 
         If cmbConta.SelectedItem Is Nothing Then
             MyMsg.W("Indique a conta bancária")
