@@ -618,4 +618,43 @@ Partial Public Class ContasCorrentesTests
         Assert.Contains(_textos, Function(t) t.Contains("Existem erros na validação dos débitos diretos.") AndAlso t.Contains("O NIF " & nif & " tem o IBAN inválido"))
     End Sub
 
+    <Fact>
+    Public Sub FiltroPorClienteTotalizaSoAsCobrancasListadas()
+        ' Two collections; the client filter lists only one, and the total is that one's.
+        Dim nif = NovoNif()
+        NovaCobranca(DebitoDirecto(), FaturaDD(NovoNif(), 40D))
+        Dim id = NovaCobranca(DebitoDirecto(), FaturaDD(nif, 23D))
+        Dim cb = DebitoDirecto()
+        Dim txt = Campo(Of WF.TextBox)(cb, "txtCliente")
+        txt.Text = "Cliente DD " & nif
+        GetType(WF.Control).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(txt, New Object() {New WF.KeyEventArgs(WF.Keys.Enter)})
+        Dim listadas = Campo(Of WF.ListView)(cb, "LVRemessa").Items.Cast(Of WF.ListViewItem)().Select(Function(i) TryCast(i.Tag, Faturacao.RemessaBancaria)).Where(Function(r) r IsNot Nothing).ToList()
+        Assert.Equal(id, listadas.Single().Id)
+        Assert.Equal(23D.ToString("F"), Campo(Of WF.TextBox)(cb, "TxtTotalRemessas").Text)
+    End Sub
+
+    <Fact>
+    Public Sub MarcarTodosNaoMarcaDocumentoComMandatoIncompleto()
+        ' Direct-debit invoice of a client whose active mandate has no BIC: its tick is read-only, and "all" leaves it unticked.
+        Dim nif = NovoNif()
+        Call New Faturacao.API.V2.MandatosCliente(Cnn).Save(New Mandatos With {.NIF = nif, .NomeCliente = "Cliente sem BIC " & nif, .IBAN = "PT50000201231234567890154", .BIC = "",
+                                    .AutorizacaoAtiva = True, .TipoCobranca = "FRST", .EstadoEnvio = "Aceite", .DataAssinatura = Date.Today.AddMonths(-1)})
+        Dim msg As String = ""
+        Dim cli = New WsFaturacaoClientes(Nothing).GuardarCliente(New DadosCliente With {.Nif = nif, .Nome = "Cliente sem BIC " & nif}, msg)
+        Dim fa = New WsFaturacaoDocumentosV3(Nothing).CriaDocumento(New Documento With {.TipoDocumento = "FA", .Serie = "A", .DataDoc = Date.Today, .Cliente = cli, .ModoPag = "DD", .NifResponsavel = nif,
+            .LinhasDoc = New List(Of LinhasDocumento) From {New LinhasDocumento With {.Descricao = "Propina", .Referencia = "PROP", .Valor = 19D, .Quantidade = 1, .Iva = 0}}}, "", "testes").Dados
+        Dim marcada As Object = "sem linha"
+        Janelas(Of Faturacao.Web.JCriarRemBancariaDocs)(
+            Sub(j)
+                Dim g = Campo(Of WF.DataGridView)(j, "DGListaDocumentos")
+                Dim linha = g.Rows.Cast(Of WF.DataGridViewRow)().FirstOrDefault(Function(x) CType(x.Tag, Documento).IDdoc = fa.IDdoc)
+                Dim chk = Campo(Of WF.CheckBox)(j, "ChkTodos")
+                j.Activate()
+                chk.Focus()
+                chk.Checked = True
+                If linha IsNot Nothing Then marcada = linha.Cells(Campo(Of WF.DataGridViewColumn)(j, "dgChkUsar").Index).Value
+            End Sub, Sub() Clica(Campo(Of WF.Control)(DebitoDirecto(), "btNovasCobrancas")))
+        Assert.False(CBool(marcada), String.Join(" | ", _textos))
+    End Sub
+
 End Class
