@@ -218,15 +218,15 @@ Public Class JAplicarPlanosProdutosAgendaAlunos
         ' exactly against the process number, so "123 456" lists processes 123 and 456.
         Dim LstFiltrada As List(Of DadosLista) = DcDados.Where(Function(x) (x.Value.Nome.ToUpper.Contains(Filtro) OrElse x.Value.NumProcesso.StartsWith(Filtro)) OrElse LstFiltros.Contains(x.Value.NumProcesso)).Select(Function(x) x.Value).ToList()
 
-        ' When any year, class or situation is ticked, the list is rebuilt from DcDados by process
-        ' number, so the name or process text filter is ignored.
+        ' When any year, class or situation is ticked, the text-filtered list is narrowed by process
+        ' number.
         If lstAnos.Any OrElse lstTurmas.Any() OrElse lstSituacao.Any() Then
             Dim LstDadosAlunos As IEnumerable(Of DadosAluno) = _DcIdAlunoDadosAnoLetivo.Values.Select(Function(x) x)
             If lstAnos.Any Then LstDadosAlunos = LstDadosAlunos.Where(Function(x) x.AnoEscolarDescricao.IsIn(lstAnos.ToArray()))
             If lstTurmas.Any Then LstDadosAlunos = LstDadosAlunos.Where(Function(x) x.Turma.IsIn(lstTurmas.ToArray()))
             If lstSituacao.Any Then LstDadosAlunos = LstDadosAlunos.Where(Function(x) x.SituacaoAbr.IsIn(lstSituacao.ToArray()))
             Dim LstProcessos As List(Of String) = LstDadosAlunos.Select(Function(x) x.NumProcesso.ToString()).Distinct().ToList()
-            LstFiltrada = DcDados.Where(Function(x) x.Value.NumProcesso.IsIn(LstProcessos.ToArray())).Select(Function(x) x.Value).ToList()
+            LstFiltrada = LstFiltrada.Where(Function(x) x.NumProcesso.IsIn(LstProcessos.ToArray())).ToList()
         End If
 
 
