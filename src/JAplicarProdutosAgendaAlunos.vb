@@ -390,7 +390,7 @@ Partial Public Class JAplicarProdutosAgendaAlunos
             Dim lstProc As List(Of String) = lstAno.Select(Function(x) x.NumProcesso.ToString).Distinct().ToList()
 
             Dim l As List(Of KeyValuePair(Of Integer, DadosLista))
-            l = DcDados.Where(Function(x) lstProc.Contains(x.Value.Agenda.NumProcesso)).ToList()
+            l = rows.Where(Function(x) lstProc.Contains(x.Value.Agenda.NumProcesso)).ToList()
 
             lst2 = l.Select(Function(x) x.Value).ToList()
         End If
@@ -414,7 +414,7 @@ Partial Public Class JAplicarProdutosAgendaAlunos
                     ' The sibling count must equal the chosen number exactly, and students with no
                     ' siblings are excluded.
                     If lstIrmaos.Count = 0 OrElse Not (Opr = lstIrmaos.Count) Then Continue For
-                    If itm.Situacao <> "X" Then Continue For
+                    If Not (itm.Situacao & " ").StartsWith("X ") Then Continue For
 
                     n1 = DGAlunos.Rows.Add(itm.NumProcesso, itm.Nif, itm.Nome, itm.Situacao)
 
