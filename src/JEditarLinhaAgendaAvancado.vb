@@ -380,9 +380,11 @@ Public Class JEditarLinhaAgendaAvancado
 
             GrpBoxDesconto.Visible = False
             PnlNC.Visible = True
-            TxtValorSemDesconto.Text = LinhaAgenda.PrSD.ToString("0.00")
+            If LinhaAgenda.PrSD > 0 Then
+                TxtValorSemDesconto.Text = LinhaAgenda.PrSD.ToString("0.00")
+            End If
 
-            TxtValor.Text = LinhaAgenda.PrSD.ToString("0.00")
+            TxtValor.Text = TxtValorSemDesconto.Text
             CalculaDescontoNotaCredito()
             TxtValor.Enabled = False
         Else
