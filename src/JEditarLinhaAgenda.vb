@@ -53,7 +53,7 @@ Public Class JEditarLinhaAgenda
         CmbProdutos.SelectedValue = LinhaAgenda.IdProduto
 
         TxtDataFaturacao.Text = System.DateTime.Now.ToString("dd-MM-yyyy")
-        If LinhaAgenda.DataFaturacaoEsperada.ToString("dd-MM-yyyy") <> "" Then TxtDataFaturacao.Text = LinhaAgenda.DataFaturacaoEsperada.ToString("dd-MM-yyyy")
+        If LinhaAgenda.DataFaturacaoEsperada <> Date.MinValue Then TxtDataFaturacao.Text = LinhaAgenda.DataFaturacaoEsperada.ToString("dd-MM-yyyy")
 
         TxtAplicavelAte.Text = LinhaAgenda.DataAplicavel.ToString("dd-MM-yyyy")
         TxtValor.Text = LinhaAgenda.Valor.ToString("0.00")
