@@ -57,7 +57,7 @@ Partial Public Class JEditarLinhaPlanoV2
         CmbProdutos.SelectedValue = LinhaPlano.IdProduto
 
         TxtDataFaturacao.Text = Date.Now.ToString("dd-MM-yyyy")
-        If LinhaPlano.DataFaturacaoEsperada.ToString("dd-MM-yyyy") <> "" Then
+        If LinhaPlano.DataFaturacaoEsperada <> Date.MinValue Then
             TxtDataFaturacao.Text = LinhaPlano.DataFaturacaoEsperada.ToString("dd-MM-yyyy")
         End If
 
