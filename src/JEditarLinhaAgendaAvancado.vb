@@ -54,7 +54,7 @@ Public Class JEditarLinhaAgendaAvancado
         CmbProdutos.SelectedValue = LinhaAgenda.IdProduto
 
         TxtDataFaturacao.Text = Date.Now.ToString("dd-MM-yyyy")
-        If LinhaAgenda.DataFaturacaoEsperada.ToString("dd-MM-yyyy") <> "" Then
+        If LinhaAgenda.DataFaturacaoEsperada <> Date.MinValue Then
             TxtDataFaturacao.Text = LinhaAgenda.DataFaturacaoEsperada.ToString("dd-MM-yyyy")
         End If
 
