@@ -648,4 +648,37 @@ Partial Public Class FaturacaoAlunoTests
         End Using
     End Sub
 
+    ' C17: "+" > JCriaLinhaAgenda by months with advance billing: September is billed in the August just before the
+    ' school year, not in the August at its end.
+    <Fact>
+    Public Sub C17_FaturacaoAntecipadaDeSetembroEmAgostoAntes()
+        Dim antes = MudaNifAluno(NifValido)
+        Try
+            Dim descr = "Mensalidade " & Guid.NewGuid().ToString("N").Substring(0, 6)
+            Dim apiArt As New Faturacao.API.V1.ArtigosServicos(Cnn)
+            Dim art = apiArt.Get().Find(Function(a) a.Referencia = "MENSTA")
+            If art Is Nothing Then
+                art = New Artigos(0, "MENSTA", "Mensalidade (testes)", 100, 0, "ISE", "UN", True, "", "", False, "M07", 1, "")
+                apiArt.Save(art)
+            End If
+            Using resp As New Respondedor()
+                resp.Acoes("JCriaLinhaAgenda") = Sub(f)
+                                                     CallByName(Ctl(f, "selecaoProduto"), "SetProdutoSelecionado", CallType.Method, art.Id)
+                                                     Ctl(f, "TxtDescricao").Text = descr
+                                                     CType(Ctl(f, "cbxCriarPorMeses"), WF.CheckBox).Checked = True
+                                                     CType(Ctl(f, "setembro"), WF.CheckBox).Checked = True
+                                                     CType(Ctl(f, "ckbFatAntecipada"), WF.CheckBox).Checked = True
+                                                     Clica(Ctl(f, "BtGravar"))
+                                                 End Sub
+                Dim lg = Ctl(AbreSeparador(AbreMenu(), 1), "LAgenda1")
+                Clica(Ctl(lg, "BtAdicionar"))
+                Espera()
+                Dim ln = LinhasComDescricao(descr & " (setembro)").Single()
+                Assert.True(New Date(Faturacao.Web.SessionHelper.AnoLetivoInteiro, 8, 1) = New Date(ln.DataFaturacaoEsperada.Year, ln.DataFaturacaoEsperada.Month, 1), String.Join(" / ", resp.Registo))
+            End Using
+        Finally
+            MudaNifAluno(antes)
+        End Try
+    End Sub
+
 End Class
