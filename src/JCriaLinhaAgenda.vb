@@ -16,6 +16,7 @@ Public Class JCriaLinhaAgenda
     Dim ApiAgenda As AgendaService = New AgendaService
     Private lMeses As New List(Of String)
     Private agendaDoAluno As Faturacao.DBASE.Models.Agenda.Agenda
+    Private GravouLinhas As Boolean = False
 
 
     Sub New()
@@ -309,6 +310,7 @@ Public Class JCriaLinhaAgenda
 
         ' The event is raised only after every check passes, and only after the form is closed and
         ' disposed. Handlers should rely on the list, not on this form's controls.
+        GravouLinhas = True
         Me.Close()
         Me.Dispose()
 
@@ -332,7 +334,7 @@ Public Class JCriaLinhaAgenda
     End Sub
 
     ''' <summary>
-    ''' The log is written before Gravar runs, so it is recorded even when Gravar later stops on a
+    ''' The log is written once Gravar completes, so nothing is recorded when Gravar stops on a
     ''' validation message.
     ''' </summary>
     Private Sub GravarComValidacaoDataProduto()
@@ -343,9 +345,11 @@ Public Class JCriaLinhaAgenda
         Dim logService = New LogsService
         Dim MessageLog As String = "Gravou produto(s) com data de faturação que não pertence ao ano letivo " & agendaDoAluno.AnoLetivo & " da agenda"
 
-        logService.GravaLogGravarProdutoComDataForaAnoLetivoAgenda(UtilizadorPKString, "JCriarLinhaAgenda ()=> GravarComValidacaoDataProduto", agendaDoAluno.ID, agendaDoAluno.GetType.Name, MessageLog, NomeUtilizador)
-
         Gravar()
+
+        If GravouLinhas Then
+            logService.GravaLogGravarProdutoComDataForaAnoLetivoAgenda(UtilizadorPKString, "JCriarLinhaAgenda ()=> GravarComValidacaoDataProduto", agendaDoAluno.ID, agendaDoAluno.GetType.Name, MessageLog, NomeUtilizador)
+        End If
     End Sub
 
     ''' <summary>
