@@ -14,6 +14,7 @@ Public Class JEditarLinhaAgenda
     Private LinhaAgenda As New LinhaAgenda
     Public Event GravouDados(Linha As LinhaAgenda, LinhasAgr As List(Of LinhaAgenda))
     Public Novo As Boolean = False
+    Private GravouLinha As Boolean = False
     Private ApiPlanos As Faturacao.API.V1.PlanosDePagamento
     Private ApiAgenda As AgendaService
     Private Agenda As DBASE.Models.Agenda.Agenda
@@ -285,6 +286,7 @@ Public Class JEditarLinhaAgenda
 
         ' The event is raised after Close and Dispose, so handlers should read the event
         ' arguments, not this form's controls.
+        GravouLinha = True
         Me.Close()
         Me.Dispose()
         RaiseEvent GravouDados(LinhaAgenda, LinhasAgendaAgrupadas)
@@ -309,8 +311,8 @@ Public Class JEditarLinhaAgenda
     End Sub
 
     ''' <summary>
-    ''' Reached only after the user accepts an out-of-year billing date. The log is written before
-    ''' Gravar, so it is kept even if Gravar then stops on validation.
+    ''' Reached only after the user accepts an out-of-year billing date. The log is written once
+    ''' Gravar completes, so nothing is kept if Gravar stops on validation.
     ''' </summary>
     Private Sub GravarComValidacaoDataProduto()
 
@@ -319,8 +321,8 @@ Public Class JEditarLinhaAgenda
 
         Dim service As New LogsService
         Dim msg As String = "Gravou produto(s) com data de faturação " & TxtDataFaturacao.Text & " que não pertence ao ano letivo " & Agenda.AnoLetivo & " da agenda"
-        service.GravaLogGravarProdutoComDataForaAnoLetivoAgenda(UserID, "JEditarLinhaAgenda ()=> GravarComValidacaoDataProduto", Agenda.ID, Agenda.GetType.Name, msg, NomeUser)
         Gravar()
+        If GravouLinha Then service.GravaLogGravarProdutoComDataForaAnoLetivoAgenda(UserID, "JEditarLinhaAgenda ()=> GravarComValidacaoDataProduto", Agenda.ID, Agenda.GetType.Name, msg, NomeUser)
     End Sub
     ''' <summary>
     ''' The school year starts in September: 15-03-2025 belongs to 2024 and 10-09-2025 to 2025.
