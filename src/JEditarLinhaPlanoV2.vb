@@ -12,6 +12,7 @@ Partial Public Class JEditarLinhaPlanoV2
     Private LinhaPlano As New LinhasPlano
 
     Public Novo As Boolean = False
+    Private GravouLinha As Boolean = False
 
     Public Event GravouDados()
 
@@ -305,6 +306,7 @@ Partial Public Class JEditarLinhaPlanoV2
 
 
         ApiPlanos.Save(Plano)
+        GravouLinha = True
         ' Raised only after a save, before the form closes.
         RaiseEvent GravouDados()
         Me.Close()
@@ -329,11 +331,11 @@ Partial Public Class JEditarLinhaPlanoV2
         Dim nomeDeUtilizador As String = Utils.DaNomeUtilizador()
         Dim logServico = New Faturacao.Logs.LogsService()
         Dim msg As String = "Gravou produto(s) com data de faturação " & TxtDataFaturacao.Text & " que não pertence ao ano letivo " & Plano.AnoLetivo & " do plano"
-        ' Logged before Gravar runs its checks, so the entry is written even when the save then
-        ' stops on a validation message.
-        logServico.GravaLogGravarProdutoComDataForaAnoLetivoAgenda(utilizadorId, "JEditarLinhaPlanoV2 ()=> GravarComValidacaoDataProduto", Plano.Id, Plano.[GetType]().Name, msg, nomeDeUtilizador)
-
+        ' Logged once Gravar has saved, so no entry is written when the save stops on a
+        ' validation message.
         Gravar()
+
+        If GravouLinha Then logServico.GravaLogGravarProdutoComDataForaAnoLetivoAgenda(utilizadorId, "JEditarLinhaPlanoV2 ()=> GravarComValidacaoDataProduto", Plano.Id, Plano.[GetType]().Name, msg, nomeDeUtilizador)
     End Sub
 
     ''' <summary>
