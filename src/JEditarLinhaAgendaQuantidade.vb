@@ -12,6 +12,7 @@ Public Class JEditarLinhaAgendaQuantidade
 
     Dim LinhaAgenda As New LinhaAgenda
     Public Novo As Boolean = False
+    Private GravouLinha As Boolean = False
 
     Dim ApiAgenda As AgendaService
     Dim Agenda As Agenda
@@ -210,6 +211,7 @@ Public Class JEditarLinhaAgendaQuantidade
         LinhaAgenda.Quantidade = CDbl(txtQuantidade.Text)
         LinhaAgenda.PrecoUnitario = PrecoUnit
         LinhaAgenda.QuantVariavel = True
+        GravouLinha = True
 
         Close()
 
@@ -234,8 +236,8 @@ Public Class JEditarLinhaAgendaQuantidade
         Dim Logs As New Logs.LogsService
 
         Dim Descricao As String = "Gravou produto(s) com data de faturação " & TxtDataFaturacao.Text & " que não pertence ao ano letivo " & Agenda.AnoLetivo & " da agenda"
-        Logs.GravaLogGravarProdutoComDataForaAnoLetivoAgenda(Utilizador, "JEditarLinhaAgendaQuantidade ()=> GravarComValidacaoDataProduto", Agenda.ID, Agenda.GetType().Name, Descricao, NomeUtilizador)
         Gravar()
+        If GravouLinha Then Logs.GravaLogGravarProdutoComDataForaAnoLetivoAgenda(Utilizador, "JEditarLinhaAgendaQuantidade ()=> GravarComValidacaoDataProduto", Agenda.ID, Agenda.GetType().Name, Descricao, NomeUtilizador)
     End Sub
 
     Private Sub VerificarDataAnoLetivo()
