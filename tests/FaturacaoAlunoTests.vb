@@ -952,4 +952,37 @@ Partial Public Class FaturacaoAlunoTests
 
 #End Region
 
+    ' B12: in JProdutosResponsavel, a product ticked and then hidden by a search is still saved with the guardian.
+    <Fact>
+    Public Sub B12_ProdutoMarcadoEscondidoPelaPesquisaFicaNoResponsavel()
+        Dim antes = MudaNifAluno(NifValido)
+        Try
+            SemResponsaveis()
+            PlanoDeTeste()
+            Dim r = NovoResponsavel("Sofia Martins", "287654320", 100)
+            Using resp As New Respondedor()
+                resp.RespostasYN.Enqueue(False) ' Do not regenerate the agenda now.
+                resp.Acoes("JProdutosResponsavel") = Sub(f)
+                                                         Dim g = CType(Ctl(f, "DGProdutos"), WF.DataGridView)
+                                                         ClicaIcone(g, 0, "dgChkSel")
+                                                         Ctl(f, "txtProcurar").Text = "NENHUM PRODUTO B12"
+                                                         Dispara(Ctl(f, "txtProcurar"), "OnKeyDown", New WF.KeyEventArgs(WF.Keys.Enter))
+                                                         resp.Registo.Add("linhas: " & g.Rows.Count)
+                                                         Clica(Ctl(f, "BtAplicar"))
+                                                     End Sub
+                resp.Acoes("JEditarResponsaveis") = Sub(f)
+                                                        Clica(Ctl(f, "btProdutos"))
+                                                        Clica(Ctl(f, "BtGravar"))
+                                                    End Sub
+                Dim lr = AbreFinanceiro()
+                ClicaIcone(Ctl(lr, "DGResponsaveis"), 0, "dgImgEditar")
+                Espera()
+                Assert.True(resp.Mostrou("linhas: 0"), String.Join(" / ", resp.Registo))
+            End Using
+            Assert.Equal(1, Responsaveis().Get(r.Id).IdsProdutos.Count)
+        Finally
+            MudaNifAluno(antes)
+        End Try
+    End Sub
+
 End Class
