@@ -245,6 +245,7 @@ Public Class JAplicarProdutosDescontosAlunos
             AcrescentaAlunosAgenda()
 
             DcDados = New Dictionary(Of Integer, DadosLista)
+            PreencheSel()
         End If
 
         DGAlunos.Rows.Clear()
