@@ -321,6 +321,7 @@ Partial Public Class JAplicarProdutosAgendaAlunos
             ' Only a full reload (Lst is Nothing) resets DcDados, clearing all ticks. Filter-only
             ' refreshes reuse it, so selections survive changes to the search or filters.
             DcDados = New Dictionary(Of Integer, DadosLista)()
+            PreencheSel()
         End If
 
         DGAlunos.Rows.Clear()
