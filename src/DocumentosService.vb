@@ -638,7 +638,7 @@ Public Class DocumentosService
             Dim RegDoc As Documento = resultApi.Dados
 
             If RegDoc Is Nothing Then
-                Dim ResultadoFaturacao As New ResultadosFaturacao("", "", False, resultApi.Message, reg.Cliente.Nome, reg.Cliente.Nif, "", "", "", 0, "", reg.Cliente.Nif, reg.TipoDocumento, False)
+                Dim ResultadoFaturacao As New ResultadosFaturacao("", "", False, resultApi.Message, reg.Cliente.Nome, reg.Cliente.Nif, "", "", "", 0, "", reg.Cliente.CodEntidade, reg.TipoDocumento, False)
                 ListaResultados.Add(ResultadoFaturacao)
                 ' These HTTP statuses stop the document loop. Any other failure records the
                 ' message and moves on to the next document. Even after this exit, the SEPA batch
@@ -831,7 +831,7 @@ Public Class DocumentosService
                 Dim RegDoc As Documento = ApiRes.Dados
 
                 If RegDoc Is Nothing Then
-                    ListaResultadosNC.Add(New ResultadosFaturacao("", "", False, ApiRes.Message, reg.Cliente.Nome, reg.Cliente.Nif, "", "", "", 0, "", reg.Cliente.Nif, reg.TipoDocExterno, False))
+                    ListaResultadosNC.Add(New ResultadosFaturacao("", "", False, ApiRes.Message, reg.Cliente.Nome, reg.Cliente.Nif, "", "", "", 0, "", reg.Cliente.CodEntidade, reg.TipoDocExterno, False))
                     ' A credit note the service refuses ends the loop. Later credit notes are
                     ' not created.
                     Exit For

@@ -289,7 +289,7 @@ Partial Public Class NovoPendenteOutros
             If NovoPendente Is Nothing Then
 
 
-                ListaResultados.Add(New ResultadosFaturacao("", "", False, obs, DCliente.Nome, DCliente.Nif, "", "", "", 0, "", DCliente.Nif, "", False))
+                ListaResultados.Add(New ResultadosFaturacao("", "", False, obs, DCliente.Nome, DCliente.Nif, "", "", "", 0, "", DCliente.CodEntidade, "", False))
 
                 If Not String.IsNullOrEmpty(obs) Then
                     _ErroBarraProgresso = obs
