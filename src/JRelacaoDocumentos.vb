@@ -394,8 +394,12 @@ Partial Public Class JRelacaoDocumentos
 
         Me.Cursor = Cursors.WaitCursor
         Dim emailSrv As New Faturacao.Web.EmailService(dadosEmail)
-        Dim Resultado As String = Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, "Documento.pdf", dadosAcesso, dadosEmail)
-        Me.Cursor = Cursors.Default
+        Dim Resultado As String
+        Try
+            Resultado = Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, "Documento.pdf", dadosAcesso, dadosEmail)
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
 
         ' An empty result means the e-mail was sent.
         If Resultado = "" Then

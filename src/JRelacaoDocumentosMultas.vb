@@ -215,9 +215,12 @@ Public Class JRelacaoDocumentosMultas
         Me.Cursor = Cursors.WaitCursor
 
         Dim servico As New EmailService(dadosEmail)
-        Dim Retornou = Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, "Documento.pdf", dadosAcesso, dadosEmail)
-
-        Me.Cursor = Cursors.Default
+        Dim Retornou As String
+        Try
+            Retornou = Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, "Documento.pdf", dadosAcesso, dadosEmail)
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
         If Retornou = "" Then
             MyMsg.W("Email Enviado")
         Else

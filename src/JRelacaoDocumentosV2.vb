@@ -269,9 +269,12 @@ Public Class JRelacaoDocumentosV2
 
         Dim ServEmail As New EmailService(dadosEmail)
 
-        Dim erro As String = Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, "Documento.pdf", DadosAcesso, dadosEmail)
-
-        Me.Cursor = Cursors.Default
+        Dim erro As String
+        Try
+            erro = Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, "Documento.pdf", DadosAcesso, dadosEmail)
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
 
         If erro = "" Then
             MyMsg.W("Email Enviado")

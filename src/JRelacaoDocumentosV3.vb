@@ -137,9 +137,12 @@ Partial Public Class JRelacaoDocumentosV3
         Me.Cursor = Gizmox.WebGUI.Forms.Cursors.WaitCursor
 
         Dim servEmail = New Faturacao.Web.EmailService(dadosEmail)
-        Dim erro As String = Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, "Documento.pdf", DadosAcesso, dadosEmail)
-
-        Me.Cursor = Gizmox.WebGUI.Forms.Cursors.Default
+        Dim erro As String
+        Try
+            erro = Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, "Documento.pdf", DadosAcesso, dadosEmail)
+        Finally
+            Me.Cursor = Gizmox.WebGUI.Forms.Cursors.Default
+        End Try
         If erro = "" Then
             MyMsg.W("Email Enviado")
         Else
