@@ -798,9 +798,9 @@ Partial Public Class JRelacaoDocumentos
             Dim janela As New JAvisos()
             janela.PopulateForm(msg)
             janela.ShowDialog()
+            Exit Sub
         End If
 
-        ' Errors are shown first; the file is still sent whenever dtExcel is set.
         If dtExcel Is Nothing Then
             MyMsg.W("Não foi possivel exportar para excel")
             Exit Sub
