@@ -99,9 +99,9 @@ Public Class JEscolherLinhas
         Dim ServDocs As New WsFaturacaoDocumentosV3(DadosAcesso)
         Dim R As APIResponse(Of List(Of LinhaPendentes)) = ServDocs.GetLinhasForamTranformadas(LstIdsDoc)
 
-        ' With no data, no line is treated as already used.
+        ' With no data the check failed, and Nothing is returned.
         If R.Dados Is Nothing Then
-            Return Res
+            Return Nothing
         End If
 
         For Each LinhaTrans In R.Dados
@@ -372,6 +372,10 @@ Public Class JEscolherLinhas
         Dim LstIdDoc As List(Of String) = LstLinhas.FindAll(Function(y) String.IsNullOrEmpty(y.IDdoc) = False).Select(Function(x) x.IDdoc).Distinct.ToList
 
         Dim DcLinhasTranfem As Dictionary(Of String, List(Of LinhaPendentes)) = GetDcLinhasTranformadas(LstIdDoc)
+        If DcLinhasTranfem Is Nothing Then
+            MyMsg.W("Não foi possível verificar se as linhas já foram utilizadas noutro documento")
+            Exit Sub
+        End If
 
         'Retirar as linhas que já foram utilizadas
         Dim LinhasJaCopiadas As New List(Of String)

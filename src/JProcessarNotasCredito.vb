@@ -96,9 +96,9 @@ Partial Public Class JProcessarNotasCredito
 
         Dim Pendentes As APIResponse(Of List(Of LinhaPendentes)) = Documentos.GetLinhasForamTranformadas(LstIdsDoc)
 
-        ' With no data returned, no line counts as already transformed.
+        ' With no data returned the check failed, and Nothing is returned.
         If Pendentes.Dados Is Nothing Then
-            Return DcCabDocPendentes
+            Return Nothing
         End If
 
         For Each linha In Pendentes.Dados
@@ -286,6 +286,10 @@ Partial Public Class JProcessarNotasCredito
 
         Dim LstSelectedIdsAgenda = Lst.FindAll(Function(y) Not String.IsNullOrEmpty(y.Linha.IDdoc)).Select(Function(x) x.Linha.IDdoc).Distinct.ToList
         Dim dcDocs As Dictionary(Of String, List(Of LinhaPendentes)) = GetDcLinhasTranformadas(LstSelectedIdsAgenda)
+        If dcDocs Is Nothing Then
+            MyMsg.W("Não foi possível verificar se as linhas já foram utilizadas noutro documento")
+            Return
+        End If
 
         Dim Erros As New List(Of String)
         Dim dcRespFinanceiro As New Dictionary(Of String, HashSet(Of Integer))
