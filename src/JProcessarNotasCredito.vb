@@ -66,8 +66,15 @@ Partial Public Class JProcessarNotasCredito
                 Dim lstQuebradaDocsCC = Faturacao.Helpers.Utils.GetSplittedList(Of String)(lstIdDocsCab, 1000)
                 For Each Lst As List(Of String) In lstQuebradaDocsCC
                     LstDocs.AddRange(WsDocs.GetDocsAnuladosOuTerminados(Lst, comMsg))
+                    If comMsg <> "" Then Exit For
                 Next
             End If
+        End If
+
+        If comMsg <> "" Then
+            MyMsg.W(comMsg)
+            _linhasAgenda = New List(Of LinhaAgenda)
+            Exit Sub
         End If
 
         DcIdDocsEstado = New Dictionary(Of String, EstadoDocumento)
