@@ -657,4 +657,27 @@ Partial Public Class ContasCorrentesTests
         Assert.False(CBool(marcada), String.Join(" | ", _textos))
     End Sub
 
+    <Fact>
+    Public Sub PendenteOutrosRemoverLinhaAtualizaOTotal()
+        Separador(Procura(Of WF.TabControl)(_menu, "TabControl1"), "TabUtilitarios")
+        Separador(Procura(Of WF.TabControl)(_menu, "TabControl2"), "TabPendentesOutros")
+        Dim np = Procura(Of Faturacao.Web.NovoPendenteOutros)(_menu)
+        For Each valor In {"15", "10"}
+            Janelas(Of Faturacao.Web.JEditarLinhaDocumentoPen)(
+                Sub(j)
+                    Campo(Of WF.Control)(j, "TxtDescricao").Text = "Linha de " & valor
+                    Campo(Of WF.Control)(j, "TxtValor").Text = valor
+                    Clica(Campo(Of WF.Control)(j, "BtGravar"))
+                End Sub, Sub() Clica(Campo(Of WF.Control)(np, "btAdicionar")))
+        Next
+        Dim g = Campo(Of WF.DataGridView)(np, "DGLinhasDoc")
+        Assert.Equal(2, g.Rows.Count)
+        ' The delete image of the first line: the total is the remaining line's.
+        Dim apagar = Campo(Of WF.DataGridViewColumn)(np, "dgImgApagar").Index
+        g.CurrentCell = g.Rows(0).Cells(apagar)
+        CarregaCelula(g, apagar, 0)
+        Assert.Equal(1, g.Rows.Count)
+        Assert.Equal(CStr(g.Rows(0).Cells(3).Value), Campo(Of WF.Control)(np, "TxtTotal").Text)
+    End Sub
+
 End Class

@@ -681,4 +681,29 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
+    ' C18: "NV" > JProcessarNotasCredito does not offer the line of an invoice already paid in full.
+    <Fact>
+    Public Sub C18_NotaDeCreditoDeValorNaoOfereceFaturaPaga()
+        Dim descr = "Natação " & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Using resp As New Respondedor()
+            Dim lg = LinhaFaturada(resp, descr)
+            Dim idFa = LinhasComDescricao(descr, 3).Single().IDdoc
+            Dim total = CDbl(MilaLia.Core.SQL.Q(Cnn, "SELECT total_documento FROM ws_documentos WHERE id_doc = @id", MilaLia.Core.SQL.Parameter("id", idFa)).Rows(0)(0))
+            Dim ws As New Faturacao.ExternalServices.WebServiceFaturacao.Documentos.WsFaturacaoDocumentosV2(New Faturacao.API.V1.AcessoAoServico(Cnn).Get(1))
+            Dim msg = ""
+            Assert.True(ws.CriaRecibo(New List(Of Documento) From {New Documento With {.IDdoc = idFa, .TotalDocumento = total}}, "NUM", "A", "REC", msg, "", Date.Today, "testes", "", "", "", "") IsNot Nothing, msg)
+            Dim linhas As List(Of String) = Nothing
+            resp.Acoes("JProcessarNotasCredito") = Sub(f)
+                                                       linhas = New List(Of String)
+                                                       For Each r As WF.DataGridViewRow In CType(Ctl(f, "DGLinhas"), WF.DataGridView).Rows
+                                                           linhas.Add(CStr(r.Cells("dgTDescricao").Value))
+                                                       Next
+                                                   End Sub
+            Clica(Ctl(lg, "BtNotasCreditoValor"))
+            Espera()
+            Assert.True(linhas IsNot Nothing, String.Join(" / ", resp.Registo))
+            Assert.DoesNotContain(descr, linhas)
+        End Using
+    End Sub
+
 End Class
