@@ -390,7 +390,7 @@ Public Class JEditarResponsaveis
 
             If Not Utils.CodigoPostalValido(MTxtCodPostal.Text) Then
                 Dim Msg = "O Codigo Postal é inválido. Tem que respeitar o formato "
-                If MTxtCodPostal.Mask.Length = 0 Then
+                If MTxtCodPostal.Mask.Length <= 4 Then
                     Msg = Msg & "0000"
                 Else
                     Msg = Msg & "0000-000"
@@ -404,7 +404,7 @@ Public Class JEditarResponsaveis
         If MTxtCodPostal.Text <> "" Then
             If Not Utils.CodigoPostalValido(MTxtCodPostal.Text) Then
                 Dim Msg = "O Codigo Postal é inválido. Tem que respeitar o formato "
-                If MTxtCodPostal.Mask.Length = 0 Then
+                If MTxtCodPostal.Mask.Length <= 4 Then
                     Msg = Msg & "0000"
                 Else
                     Msg = Msg & "0000-000"
