@@ -84,6 +84,7 @@ Public Partial Class JListaClientes
             Dim WsClientes As New ExternalServices.WebServiceFaturacao.Clientes.WsFaturacaoClientes(DadosAcesso)
             Dim Erro As String = ""
             Dim ListaClientes = WsClientes.GetListaClientes(Erro)
+            If Not String.IsNullOrEmpty(Erro) Then MyMsg.W(Erro)
             If IsNIF_NumProcessoCodigoCliente(SessionHelper.NIFEscola) Then
                 ListaClientes.RemoveAll(Function(x) String.IsNullOrEmpty(x.CodEntidade))
                 DcClientes = ListaClientes.ToDictionary(Function(x) x.CodEntidade, Function(y) y, StringComparer.OrdinalIgnoreCase)
@@ -207,6 +208,7 @@ Public Partial Class JListaClientes
         Dim WsClientes As New ExternalServices.WebServiceFaturacao.Clientes.WsFaturacaoClientes(DadosAcesso)
         Dim Erro As String = ""
         Dim ListaClientes = WsClientes.GetListaClientes(Erro)
+        If Not String.IsNullOrEmpty(Erro) Then MyMsg.W(Erro)
         ' In NIF mode keys are NIFs with no custom comparer, so a repeated NIF in the service list
         ' throws here.
         If IsNIF_NumProcessoCodigoCliente(SessionHelper.NIFEscola) Then
