@@ -153,7 +153,7 @@ Namespace Services
                         If clienteJaExistePrimavera Is Nothing Then
                             Dim msgInsert As String = ""
                             wsFaturamento.GuardarCliente(cliente, msgInsert)
-                            nResponsCriados += 1
+                            If String.IsNullOrEmpty(msgInsert) Then nResponsCriados += 1
                         Else
                             nResponsJaCriados += 1
                         End If
