@@ -985,4 +985,33 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
+    ' B13: a saved guardian who is not a client gets another NIF; once confirmed, a new guardian is saved and the old one stays.
+    <Fact>
+    Public Sub B13_NovoNifDeResponsavelSemClienteCriaNovoResponsavel()
+        Dim antes = MudaNifAluno(NifValido)
+        Try
+            SemResponsaveis()
+            Clientes().RemoveCliente("192837460", "")
+            Dim r As New Responsavel(0, IdAluno, "Sofia Martins", "287654320", 0, True, "Mãe", "", "", "", "", "", "Mãe", False, "287654320", "287654320")
+            r.Country = "PT" : r.Moeda = "EUR"
+            Responsaveis().Save(r, "testes")
+            Using resp As New Respondedor()
+                resp.RespostasYN.Enqueue(True) ' Create the new guardian.
+                resp.RespostasYN.Enqueue(False) ' Do not regenerate the agenda now.
+                resp.Acoes("JEditarResponsaveis") = Sub(f)
+                                                        Ctl(f, "TxtNIFCodigo").Text = "192837460"
+                                                        Clica(Ctl(f, "BtGravar"))
+                                                    End Sub
+                Dim lr = AbreFinanceiro()
+                ClicaIcone(Ctl(lr, "DGResponsaveis"), 0, "dgImgEditar")
+                Espera()
+                Assert.True(resp.Mostrou("YN: Alterou o NIF do Cliente."), String.Join(" / ", resp.Registo))
+            End Using
+            Dim nifs = Responsaveis().GetResponsaveisAluno(IdAluno).Select(Function(x) x.Nif).OrderBy(Function(x) x).ToList()
+            Assert.Equal(New List(Of String) From {"192837460", "287654320"}, nifs)
+        Finally
+            MudaNifAluno(antes)
+        End Try
+    End Sub
+
 End Class
