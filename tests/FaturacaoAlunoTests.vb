@@ -1014,4 +1014,24 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
+    ' B13: choosing another school year with no agenda creates and shows that year's agenda.
+    <Fact>
+    Public Sub B13_OutroAnoLetivoSemAgendaCriaAAgendaDesseAno()
+        Dim ano = Faturacao.Web.SessionHelper.AnoLetivoInteiro - 1
+        MilaLia.Core.SQL.X(Cnn, "DELETE FROM agendas WHERE idaluno = @a AND anoletivo = @ano AND NOT EXISTS (SELECT 1 FROM linhasagenda l WHERE l.idagenda = agendas.id)",
+                           MilaLia.Core.SQL.Parameter("a", IdAluno), MilaLia.Core.SQL.Parameter("ano", ano))
+        Dim ag As New Faturacao.DBASE.Services.Agendas.AgendaService()
+        Assert.Null(ag.GetAgenda(IdAluno, ano))
+        Using resp As New Respondedor()
+            Dim lr = AbreFinanceiro()
+            Dim cmb = CType(Ctl(lr, "CmbAnoLetivo"), WF.ComboBox)
+            cmb.Focus()
+            Espera()
+            Assert.True(cmb.Focused)
+            cmb.SelectedValue = ano
+            Espera()
+        End Using
+        Assert.NotNull(ag.GetAgenda(IdAluno, ano))
+    End Sub
+
 End Class
