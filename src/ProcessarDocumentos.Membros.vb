@@ -49,7 +49,11 @@ Partial Public Class ProcessarDocumentos
     ''' </summary>
     Private Sub VerAtribNifs()
         Dim AlServ As New Services.AlunosService
-        AlServ.AtribuiNifsAlunosAgendas(CnnIdent, _NIFEscola)
+        Try
+            AlServ.AtribuiNifsAlunosAgendas(CnnIdent, _NIFEscola)
+        Catch ex As Exception
+            MyMsg.W("Não foi possivel atribuir os NIFs às agendas. Causa: " & ex.Message)
+        End Try
     End Sub
 
     ''' <summary>
