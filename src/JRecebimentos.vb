@@ -166,6 +166,7 @@ Partial Public Class JRecebimentos
         Dim err As String = ""
         DcClientesServico = New Dictionary(Of String, DadosCliente)
         Dim Lclientes As List(Of DadosCliente) = ws.GetListaClientes(err)
+        If Not String.IsNullOrEmpty(err) Then MyMsg.W(err)
         ' Keyed by NIF. A repeated NIF overwrites the earlier entry instead of throwing.
         For Each cliente As DadosCliente In Lclientes
             DcClientesServico(cliente.Nif) = cliente
