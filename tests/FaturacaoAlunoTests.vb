@@ -1014,9 +1014,9 @@ Partial Public Class FaturacaoAlunoTests
         End Try
     End Sub
 
-    ' B13: choosing another school year with no agenda creates and shows that year's agenda.
+    ' B14: choosing another school year with no agenda creates and shows that year's agenda.
     <Fact>
-    Public Sub B13_OutroAnoLetivoSemAgendaCriaAAgendaDesseAno()
+    Public Sub B14_OutroAnoLetivoSemAgendaCriaAAgendaDesseAno()
         Dim ano = Faturacao.Web.SessionHelper.AnoLetivoInteiro - 1
         MilaLia.Core.SQL.X(Cnn, "DELETE FROM agendas WHERE idaluno = @a AND anoletivo = @ano AND NOT EXISTS (SELECT 1 FROM linhasagenda l WHERE l.idagenda = agendas.id)",
                            MilaLia.Core.SQL.Parameter("a", IdAluno), MilaLia.Core.SQL.Parameter("ano", ano))
