@@ -278,7 +278,7 @@ Public Class JReciboPagamentoEmMassa
                 Dim msg As String = ""
                 Dim recibo As ExternalServices.Domain.Documento = ws.CriaRecibo(lDocs, modopag, _SerieDoc, tipodoc, msg, contaBancaria, _DataDoc, Utilizador, "", numCheque, bancoCheque, idBanco)
                 If recibo Is Nothing Then
-                    ListaResultados.Add(New ResultadosFaturacao("", "", False, msg, docRecibo.Cliente.Nome, docRecibo.Cliente.Nif, "", "", "", 0, docRecibo.Serie, docRecibo.Cliente.Nif, "", False))
+                    ListaResultados.Add(New ResultadosFaturacao("", "", False, msg, docRecibo.Cliente.Nome, docRecibo.Cliente.Nif, "", "", "", 0, docRecibo.Serie, docRecibo.Cliente.CodEntidade, "", False))
                 Else
                     ' The success entry is added before the agenda check, so a receipt whose
                     ' document has no agenda still appears in the results.

@@ -354,7 +354,7 @@ Partial Public Class JReciboPagamentoMB
                     If doc Is Nothing Then
                         ' A failed receipt is still recorded, with msgErros and the customer, so
                         ' the results popup lists it. The remaining groups are still processed.
-                        ListaResultados.Add(New ResultadosFaturacao("", "", False, msgErros, docAssociadoAoPendido.Cliente.Nome, docAssociadoAoPendido.Cliente.Nif, "", "", "", 0, _SerieDoc, docAssociadoAoPendido.Cliente.Nif, "", False))
+                        ListaResultados.Add(New ResultadosFaturacao("", "", False, msgErros, docAssociadoAoPendido.Cliente.Nome, docAssociadoAoPendido.Cliente.Nif, "", "", "", 0, _SerieDoc, docAssociadoAoPendido.Cliente.CodEntidade, "", False))
                     Else
                         ListaResultados.Add(New ResultadosFaturacao("", "", True, msgErros, docAssociadoAoPendido.Cliente.Nome, docAssociadoAoPendido.Cliente.Nif, doc.TipoDocExterno & " " & doc.Serie & "/" & doc.Numero, doc.IDdoc, doc.TipoDocumento, doc.Numero, doc.Serie, doc.Cliente.CodEntidade, doc.TipoDocExterno, False))
                         doc.ModoPag = modopag
@@ -383,7 +383,7 @@ Partial Public Class JReciboPagamentoMB
                     Dim msgErros As String = ""
                     Dim docRecibo As Documento = wsFatDocsV2.CriaRecibo(lstDocs, modopag, _SerieDoc, tipodoc, msgErros, contaBancaria, _DataDoc, Utilizador, "", numCheque, bancoCheque, idBanco)
                     If docRecibo Is Nothing Then
-                        ListaResultados.Add(New ResultadosFaturacao("", "", False, msgErros, Doc.Cliente.Nome, Doc.Cliente.Nif, "", "", "", 0, _SerieDoc, Doc.Cliente.Nif, "", False))
+                        ListaResultados.Add(New ResultadosFaturacao("", "", False, msgErros, Doc.Cliente.Nome, Doc.Cliente.Nif, "", "", "", 0, _SerieDoc, Doc.Cliente.CodEntidade, "", False))
                     Else
                         ListaResultados.Add(New ResultadosFaturacao("", "", True, msgErros, Doc.Cliente.Nome, Doc.Cliente.Nif, docRecibo.TipoDocExterno & " " & docRecibo.Serie & "/" & docRecibo.Numero, docRecibo.IDdoc, docRecibo.TipoDocumento, docRecibo.Numero, docRecibo.Serie, docRecibo.Cliente.CodEntidade, docRecibo.TipoDocExterno, False))
                         docRecibo.ModoPag = modopag
