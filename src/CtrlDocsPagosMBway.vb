@@ -92,8 +92,12 @@ Public Class CtrlDocsPagosMBway
     Private Sub EnviaEmail(doc As Byte(), emailDe As String, emailPara As String, assunto As String, mensagem As String)
         Cursor = Cursors.WaitCursor
         Dim emailSrv As New EmailService(_dadosEmail)
-        Dim resp = Utils.EnviaEmail(doc, emailDe, emailPara, assunto, mensagem, "Documento.pdf", _dadosAcesso, _dadosEmail)
-        Cursor = Cursors.Default
+        Dim resp As String
+        Try
+            resp = Utils.EnviaEmail(doc, emailDe, emailPara, assunto, mensagem, "Documento.pdf", _dadosAcesso, _dadosEmail)
+        Finally
+            Cursor = Cursors.Default
+        End Try
         If resp = "" Then
             MyMsg.W("Email Enviado")
         Else

@@ -422,9 +422,12 @@ Partial Public Class GrelhaAnaliseVendasLiquidacao
 
         Dim DadosEmail = SessionHelper.DadosEmailAlunos
 
-        Dim erros As String = Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, "Documento.pdf", DadosAcesso, DadosEmail)
-
-        Me.Cursor = Cursors.Default
+        Dim erros As String
+        Try
+            erros = Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, "Documento.pdf", DadosAcesso, DadosEmail)
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
 
         ' An empty string from Utils.EnviaEmail means success. A message is shown for every
         ' recipient.

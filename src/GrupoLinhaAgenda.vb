@@ -373,8 +373,12 @@ Public Class GrupoLinhaAgenda
         Cursor = Gizmox.WebGUI.Forms.Cursors.WaitCursor
         Dim service = New EmailService(dadosEmail)
 
-        Dim MsgRet As String = Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, "Documento.pdf", Acesso, dadosEmail)
-        Cursor = Gizmox.WebGUI.Forms.Cursors.Default
+        Dim MsgRet As String
+        Try
+            MsgRet = Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, "Documento.pdf", Acesso, dadosEmail)
+        Finally
+            Cursor = Gizmox.WebGUI.Forms.Cursors.Default
+        End Try
 
         ' Utils.EnviaEmail returns an empty string on success and the error text otherwise.
         If MsgRet = "" Then

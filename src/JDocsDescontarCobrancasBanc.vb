@@ -184,8 +184,12 @@ Public Class JDocsDescontarCobrancasBanc
 
         Dim svc As New EmailService(_dadosEmail)
 
-        Dim Texto = Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, "Documento.pdf", _dadosAcesso, _dadosEmail)
-        Me.Cursor = Cursors.Default
+        Dim Texto As String
+        Try
+            Texto = Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, "Documento.pdf", _dadosAcesso, _dadosEmail)
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
         ' An empty text from Utils.EnviaEmail counts as sent. Any other text counts as a failure
         ' for that address.
         If Texto = "" Then

@@ -222,9 +222,12 @@ Public Class JDocumentosReferIZIpay
     Private Sub EnviaEmail(Doc() As Byte, EmailDe As String, EmailPara As String, Assunto As String, Mensagem As String)
         Me.Cursor = Cursors.WaitCursor
         Dim email As New Faturacao.Web.EmailService(_dadosEmail)
-        Dim erro As String = Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, "Documento.pdf", _dadosAcesso, _dadosEmail)
-
-        Me.Cursor = Cursors.Default
+        Dim erro As String
+        Try
+            erro = Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, "Documento.pdf", _dadosAcesso, _dadosEmail)
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
 
         ' An empty string from Utils.EnviaEmail means the mail was sent.
         If erro = "" Then

@@ -175,8 +175,12 @@ Public Class JDocumentosReferMultibanco
     Private Sub EnviaEmail(Doc As Byte(), EmailDe As String, EmailPara As String, Assunto As String, Mensagem As String)
         Me.Cursor = Cursors.WaitCursor
         Dim tmp = New Web.EmailService(_dadosEmail)
-        Dim res = Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, "Documento.pdf", _dadosAcesso, _dadosEmail)
-        Me.Cursor = Cursors.Default
+        Dim res As String
+        Try
+            res = Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, "Documento.pdf", _dadosAcesso, _dadosEmail)
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
         ' An empty result string means the email was sent.
         If res = "" Then
             MyMsg.W("Email Enviado")

@@ -556,9 +556,12 @@ Partial Public Class JGestaoDocumentos
         Me.Cursor = Cursors.WaitCursor
 
         Dim emailService As New Faturacao.Web.EmailService(dadosEmail)
-        Dim resposta As String = Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, "Documento.pdf", DadosAcesso, dadosEmail)
-
-        Me.Cursor = Cursors.Default
+        Dim resposta As String
+        Try
+            resposta = Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, "Documento.pdf", DadosAcesso, dadosEmail)
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
 
         ' An empty response means success. Any other text is the error shown to the user.
         If resposta = "" Then

@@ -194,8 +194,12 @@ Public Class JLiquidacoes
         Me.Cursor = Cursors.WaitCursor
 
         Dim WS As New Web.EmailService(dadosEmail)
-        Dim Resp = Web.Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, "Documento.pdf", DadosAcesso, dadosEmail)
-        Me.Cursor = Cursors.Default
+        Dim Resp As String
+        Try
+            Resp = Web.Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, "Documento.pdf", DadosAcesso, dadosEmail)
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
 
         ' An empty response means the email was sent.
         If Resp = "" Then

@@ -236,8 +236,12 @@ Public Class JResultadosFaturacao
     Private Sub EnviaEmail(Doc() As Byte, EmailDe As String, EmailPara As String, Assunto As String, Mensagem As String)
         Me.Cursor = Cursors.WaitCursor
         Dim srvEmail As EmailService = New EmailService(dadosEmail)
-        Dim Res As String = Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, "Documento.pdf", DadosAcesso, dadosEmail)
-        Me.Cursor = Cursors.Default
+        Dim Res As String
+        Try
+            Res = Utils.EnviaEmail(Doc, EmailDe, EmailPara, Assunto, Mensagem, "Documento.pdf", DadosAcesso, dadosEmail)
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
         If Res = "" Then
             MyMsg.W("Email Enviado")
         Else
