@@ -370,6 +370,7 @@ Public Class CtrlDocsPagosMBway
             Dim windowMessage = New JAvisos
             windowMessage.PopulateForm(New List(Of String)({_erroBarraProgresso}))
             windowMessage.ShowDialog()
+            Exit Sub
         End If
 
         ' If _dtExcel is Nothing, the export never built a table, so no file is sent.

@@ -499,6 +499,7 @@ Public Class JDocumentosReferIZIpay
             Dim avisos As New JAvisos()
             avisos.PopulateForm(New List(Of String)(New String() {_erroBarraProgressoExcel}))
             avisos.ShowDialog()
+            Exit Sub
         End If
 
         If _dtExcel Is Nothing Then

@@ -403,6 +403,7 @@ Public Class JDocumentosReferMultibanco
             Dim frm = New JAvisos
             frm.PopulateForm((New List(Of String)(New String() {_erroBarraProgressoExcel})))
             frm.ShowDialog()
+            Exit Sub
         End If
 
         If _dtExcel Is Nothing Then
