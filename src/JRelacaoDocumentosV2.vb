@@ -378,7 +378,7 @@ Public Class JRelacaoDocumentosV2
 
         ' Only the name is uppercased before comparing. NIF and ReferenciaMB are matched as stored
         ' against the uppercased text.
-        Dim ListaFiltrada = ListaDocumentos.FindAll(Function(x) x.NIF.StartsWith(Filtro) Or x.NomeEnt.ToUpper.StartsWith(Filtro) Or x.ReferenciaMB.StartsWith(Filtro))
+        Dim ListaFiltrada = ListaDocumentos.FindAll(Function(x) x.NIF.StartsWith(Filtro) Or x.NomeEnt.ToUpper.StartsWith(Filtro) Or If(x.ReferenciaMB, "").StartsWith(Filtro))
 
         If TipoVenda <> "T" Then
             Dim lista = DadosAcesso.TipoDocs.FindAll(Function(x) x.TipoIdent = TipoDoc.Fatura).Select(Function(x) x.CodTipoDoc).ToList
