@@ -105,6 +105,7 @@ Public Class JCriarFaturasAdiantamentoAgenda
         Dim dcNifNomesEntidades As Dictionary(Of String, String) = New Dictionary(Of String, String)
 
         Dim lst = wsFact.GetListaClientes(msg)
+        If Not String.IsNullOrEmpty(msg) Then MyMsg.W(msg)
 
         For Each entidade In lst
             ' When a NIF repeats, the last name returned wins.

@@ -107,6 +107,7 @@ Public Class JNotasCredito
         ' The service list supplies names for NIFs that come with an empty name, so it must load
         ' before PreencheComboClientes. On a repeated NIF the last entry wins.
         Dim ListaClientes = clientsService.GetListaClientes(received)
+        If Not String.IsNullOrEmpty(received) Then MyMsg.W(received)
         For Each cli In ListaClientes
             DcClientesServico(cli.Nif) = cli.Nome
         Next

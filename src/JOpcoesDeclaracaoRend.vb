@@ -111,6 +111,8 @@ Public Class JOpcoesDeclaracaoRend
 
             'Vai buscar a Lista de Clientes ao Web Service
             Dim Lista As List(Of DadosCliente) = Ws.GetListaClientes(msgerro)
+            If Not String.IsNullOrEmpty(msgerro) Then MyMsg.W(msgerro)
+            If Lista Is Nothing Then Lista = New List(Of DadosCliente)
             Me.DcClientes = Lista.ToDictionary(Of String, DadosCliente)(Function(x) x.Nif, _
                                                                         Function(y) y, _
                                                                         StringComparer.OrdinalIgnoreCase)
