@@ -134,7 +134,7 @@ Public Class CobrancasBancarias
     End Sub
 
     Private Sub AddRow(Linha As Faturacao.RemessaBancaria)
-        Dim Corboto = System.Drawing.Color.White
+        Dim CorBotao = System.Drawing.Color.White
         Dim TestLi(-1) As String
         Dim ItCabec = New Gizmox.WebGUI.Forms.ListViewItem(TestLi)
         Dim GrpLinha As New GrupoLinhaRemessa
@@ -165,7 +165,7 @@ Public Class CobrancasBancarias
         Dim BtSepa As New Gizmox.WebGUI.Forms.Button
         BtSepa.Width = 23
         ToolTip1.SetToolTip(BtSepa, "Descarregar SEPA DD XML")
-        BtSepa.BackColor = Corboto
+        BtSepa.BackColor = CorBotao
         BtSepa.Text = ""
         BtSepa.Image = MyResources.GetIcon(MyResourcesIcons.Arquivar)
         BtSepa.FlatStyle = Gizmox.WebGUI.Forms.FlatStyle.Flat
@@ -174,7 +174,7 @@ Public Class CobrancasBancarias
         Dim ChReExporta As New Gizmox.WebGUI.Forms.CheckBox
 
         ToolTip1.SetToolTip(ChReExporta, "Voltar a gerar ficheiro na próxima ordem de faturação")
-        ChReExporta.BackColor = Corboto
+        ChReExporta.BackColor = CorBotao
         ' The re-export box applies only when a file exists, the header says M002 or the
         ' collection is marked rejected, and it has not been re-exported.
         ChReExporta.Visible = Linha.IdFicheiro > 0 And (Linha.RespCodigoMsgCabecalho = "M002" Or Linha.TotalmenteRejeitada) And Not Linha.FoiReExportado
@@ -182,7 +182,7 @@ Public Class CobrancasBancarias
 
         Dim ChTotalmenteRejeitado As New Gizmox.WebGUI.Forms.CheckBox
         ToolTip1.SetToolTip(ChTotalmenteRejeitado, "Marcar cobrança como totalmente rejeitada")
-        ChTotalmenteRejeitado.BackColor = Corboto
+        ChTotalmenteRejeitado.BackColor = CorBotao
         ChTotalmenteRejeitado.CheckAlign = System.Drawing.ContentAlignment.MiddleCenter
         ' Manual rejection is offered only after a file exists, while no report header has
         ' arrived, and before any re-export.
@@ -210,7 +210,7 @@ Public Class CobrancasBancarias
         Dim BtSepaVerificar = New Gizmox.WebGUI.Forms.Button
         BtSepaVerificar.Width = 23
         ToolTip1.SetToolTip(BtSepaVerificar, "Gerar SEPA DD XML")
-        BtSepaVerificar.BackColor = Corboto
+        BtSepaVerificar.BackColor = CorBotao
         BtSepaVerificar.Text = "F"
         BtSepaVerificar.FlatStyle = Gizmox.WebGUI.Forms.FlatStyle.Flat
         BtSepaVerificar.FlatAppearance.BorderColor = System.Drawing.Color.White
@@ -225,7 +225,7 @@ Public Class CobrancasBancarias
         End If
         ItCabec.SubItems.Add(ChReExporta)
 
-        ItCabec.BackColor = Corboto
+        ItCabec.BackColor = CorBotao
         ItCabec.Font = New System.Drawing.Font(Me.Font, Drawing.FontStyle.Regular)
         ItCabec.Update()
         ItCabec.Tag = Linha
