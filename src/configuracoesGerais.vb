@@ -365,7 +365,7 @@ Public Class configuracoesGerais
     ''' Swaps the contents of the current row and its neighbour rather than moving row objects.
     ''' Direcao is -1 for up and +1 for down; the saved order is read back from row Tags.
     ''' </summary>
-    Private Sub MudaPosicaoMogoPag(ByVal Direcao As Integer)
+    Private Sub MudaPosicaoModoPag(ByVal Direcao As Integer)
         If DGOrdemModoPag.CurrentRow Is Nothing Then Exit Sub
 
         Dim rowAlterar = DGOrdemModoPag.CurrentRow
@@ -404,11 +404,11 @@ Public Class configuracoesGerais
     End Sub
 
     Private Sub btCima_Click(sender As Object, e As EventArgs) Handles btCima.Click
-        MudaPosicaoMogoPag(-1)
+        MudaPosicaoModoPag(-1)
     End Sub
 
     Private Sub btBaixo_Click(sender As Object, e As EventArgs) Handles btBaixo.Click
-        MudaPosicaoMogoPag(1)
+        MudaPosicaoModoPag(1)
     End Sub
 
     Private Sub DeterminaCasasDecimaisPrimavera()
