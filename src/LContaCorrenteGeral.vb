@@ -238,18 +238,18 @@ Public Class LContaCorrenteGeral
         ' Without a current agenda no row is preselected.
         If Agenda Is Nothing Then Return Nothing
 
-        Dim algol As ListViewItem = Nothing
+        Dim itemEncontrado As ListViewItem = Nothing
         For Each item As ListViewItem In LVLinhasCCAnoLetivo.Items
 
             Dim tagAgenda As Agenda = TryCast(item.Tag, Agenda)
             If tagAgenda Is Nothing Then Continue For
             ' The first row with the same school year wins.
             If tagAgenda.AnoLetivo = Agenda.AnoLetivo Then
-                algol = item : Exit For
+                itemEncontrado = item : Exit For
             End If
         Next
 
-        Return algol
+        Return itemEncontrado
     End Function
 
     ''' <summary>
