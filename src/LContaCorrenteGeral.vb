@@ -109,7 +109,7 @@ Public Class LContaCorrenteGeral
         ' Selects and expands the row whose year matches the current agenda. If none matches, all
         ' rows stay collapsed.
         If LVLinhasCCAnoLetivo.Items.Count > 0 Then
-            Dim item = ProcuraLVtemComAgendaDoAnoLetivoAtual()
+            Dim item = ProcuraLVItemComAgendaDoAnoLetivoAtual()
             If item IsNot Nothing Then
 
                 LVLinhasCCAnoLetivo.Items(item.Index).Selected = True
@@ -233,7 +233,7 @@ Public Class LContaCorrenteGeral
 
     End Sub
 
-    Private Function ProcuraLVtemComAgendaDoAnoLetivoAtual() As ListViewItem
+    Private Function ProcuraLVItemComAgendaDoAnoLetivoAtual() As ListViewItem
 
         ' Without a current agenda no row is preselected.
         If Agenda Is Nothing Then Return Nothing
