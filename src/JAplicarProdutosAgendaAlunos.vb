@@ -183,17 +183,17 @@ Partial Public Class JAplicarProdutosAgendaAlunos
 
     End Sub
 
-    Private Sub Produtos_SelectedValueChanged(fnoh As Artigos)
+    Private Sub Produtos_SelectedValueChanged(artigo As Artigos)
 
-        If fnoh Is Nothing Then
+        If artigo Is Nothing Then
             TxtValorFinal.Text = ""
             TxtDescricao.Text = ""
 
             TxtValorUnitario.Text = ""
         Else
-            TxtValorFinal.Text = fnoh.Preco.ToString("0.00")
-            TxtDescricao.Text = fnoh.Descricao
-            TxtValorUnitario.Text = fnoh.Preco.ToString("0.00")
+            TxtValorFinal.Text = artigo.Preco.ToString("0.00")
+            TxtDescricao.Text = artigo.Descricao
+            TxtValorUnitario.Text = artigo.Preco.ToString("0.00")
 
             ' Picking a product resets the quantity to 1, so the final value starts equal to the
             ' unit price. Clearing the product leaves the quantity as it is.
