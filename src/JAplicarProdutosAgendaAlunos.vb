@@ -700,7 +700,7 @@ Partial Public Class JAplicarProdutosAgendaAlunos
         Dim deltaMes As Integer = 0
         ' With advance billing, each line is dated one month before the chosen month.
         If ckbFatAntecipada.Checked Then deltaMes = -1
-        Dim ValidonaoSonhoLogMessage As New List(Of String)()
+        Dim MensagensValidacao As New List(Of String)()
         Dim CodAno As Integer = CInt(CmbAnoLetivo.SelectedValue)
         Dim produto As Artigos = ListaDeProdutos.FirstOrDefault(Function(x) x.Id = idProduto)
 
@@ -751,8 +751,8 @@ Partial Public Class JAplicarProdutosAgendaAlunos
             Result.Add(New LinhaAgenda(0, 0, 0, produto.Id, produto.Descricao, desca, produto.Referencia, produto.Iva, DataFat, valor, 0, dataAte, PerDesc, "", ValorUnitario, Quantidade, AlunoIsento, Valor_Aplicado, "", dataFim, False, "", "", MesFatu, False, "", "", "", Guid.NewGuid().ToString(), "", "", ValorUnitario, True))
         End If
 
-        If ValidonaoSonhoLogMessage.Any Then
-            MyMsg.W(String.Join(vbNewLine, ValidonaoSonhoLogMessage))
+        If MensagensValidacao.Any Then
+            MyMsg.W(String.Join(vbNewLine, MensagensValidacao))
             Return New List(Of LinhaAgenda)
         End If
 
