@@ -118,20 +118,20 @@ Public Class UCMarcarMultas
         dg.Rows.Clear()
         dg.Visible = False
 
-        Dim segragetDoc = listaDeMultas
+        Dim documentosFiltrados = listaDeMultas
         If pnlDatas.Visible Then
             ' The range is applied again here so that changing a date picker refilters the loaded
             ' list without going back to the service.
-            segragetDoc = segragetDoc.FindAll(Function(x) x.DataDoc >= dpDataInicio.Value AndAlso x.DataDoc <= dpDataFim.Value)
+            documentosFiltrados = documentosFiltrados.FindAll(Function(x) x.DataDoc >= dpDataInicio.Value AndAlso x.DataDoc <= dpDataFim.Value)
         End If
 
         If CStr(cbxOpcao.SelectedItem) = OPCAOSEMMULTA Then
-            segragetDoc = segragetDoc.Where(Function(x) x.TemMultaPendente = False).ToList()
+            documentosFiltrados = documentosFiltrados.Where(Function(x) x.TemMultaPendente = False).ToList()
         End If
 
         Dim filtr As String = txtFiltro.Text.Trim.ToLower
 
-        For Each Segred In segragetDoc
+        For Each Segred In documentosFiltrados
             Dim tenFiltro = Not String.IsNullOrEmpty(txtFiltro.Text.Trim)
             With Segred
 
