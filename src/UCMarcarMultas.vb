@@ -131,13 +131,13 @@ Public Class UCMarcarMultas
 
         Dim filtr As String = txtFiltro.Text.Trim.ToLower
 
-        For Each Segred In documentosFiltrados
+        For Each documento In documentosFiltrados
             Dim tenFiltro = Not String.IsNullOrEmpty(txtFiltro.Text.Trim)
-            With Segred
+            With documento
 
 
                 Dim vNumProcesso As Integer = 0
-                Integer.TryParse(Segred.Nif, vNumProcesso)
+                Integer.TryParse(documento.Nif, vNumProcesso)
 
                 ' Keys in cc are NIFs, but the lookup uses the parsed number. A non-numeric Nif
                 ' looks up "0", and leading zeros are lost ("00123" looks up "123").
@@ -146,7 +146,7 @@ Public Class UCMarcarMultas
                 If dadosaluno IsNot Nothing Then
                     ' This writes onto the objects held in listaDeMultas, so the student data
                     ' stays on them for later filtering and for the Excel export.
-                    Segred.NumProcesso = vNumProcesso
+                    documento.NumProcesso = vNumProcesso
                     .Turma = dadosaluno.Turma
                     .AnoCurricular = dadosaluno.AnoEscolarDescricao
                     .IdAluno = dadosaluno.IdAluno
@@ -181,7 +181,7 @@ Public Class UCMarcarMultas
 
                 ' btnGerar_Click and BtExcel_Click read the document back from the Tag and skip
                 ' rows without one.
-                dg.LastRow.Tag = CType(Segred, Object)
+                dg.LastRow.Tag = CType(documento, Object)
                 ' One line per pending product, with no space before the currency, e.g. "Descricao
                 ' - 12.5EUR".
                 Dim toolT = String.Join(Environment.NewLine, .LinhasPendentes.Select(Function(x) x.Descricao & " - " & x.ValorTotal & Modeda))
