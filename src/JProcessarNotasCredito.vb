@@ -397,15 +397,15 @@ Partial Public Class JProcessarNotasCredito
             Dim Items As List(Of Dados) = Lst.FindAll(Function(x) dcRespFinanceiro.ContainsKey(x.Doc.Entidade))
             For Each kvp In dcRespFinanceiro
                 If kvp.Value.Count > 1 Then
-                    Dim inesi = Items.FindAll(Function(x) x.Doc.Entidade = kvp.Key AndAlso kvp.Value.Contains(x.Linha.IdResponsavel))
+                    Dim itensEntidade = Items.FindAll(Function(x) x.Doc.Entidade = kvp.Key AndAlso kvp.Value.Contains(x.Linha.IdResponsavel))
 
                     Dim res As New HashSet(Of String)
                     ' The HashSet drops repeated description lines, and each entity starts with a
                     ' heading line.
                     res.Add("Entidade: " & kvp.Key)
 
-                    If inesi.Count > 0 Then
-                        For Each item In inesi
+                    If itensEntidade.Count > 0 Then
+                        For Each item In itensEntidade
                             res.Add("Ent." & item.Doc.Entidade & ", Doc. " & item.Doc.GetNomeDoc() & ", Resp." & item.NomeResp & ", Cli." & item.Doc.NomeEnt)
                         Next
                     End If
