@@ -1921,9 +1921,9 @@ Namespace Services
 
             If nomeEmpresa Is Nothing Then nomeEmpresa = ""
 
-            For Each alpri In dicResps.Keys
+            For Each idResp In dicResps.Keys
 
-                Dim r = dicResps(alpri)
+                Dim r = dicResps(idResp)
 
                 For Each Doc In r.ListaAlunosDoc
 
