@@ -1150,9 +1150,9 @@ Namespace Services
 
                 Else
 
-                    Dim tempead = dicTemp(key)
-                    AcrescentaValorColuna(tempead, CDec(x.ValorRecebido), Nivel)
-                    tempead.AtualizaTotalGeral()
+                    Dim grupo = dicTemp(key)
+                    AcrescentaValorColuna(grupo, CDec(x.ValorRecebido), Nivel)
+                    grupo.AtualizaTotalGeral()
 
                 End If
 
