@@ -597,11 +597,11 @@ Partial Public Class JDadosFaturar
         For Each item As Documento In LNC
             ' The total is the sum of the line values, for example 10.5 and 2 shown as "12.50"
             ' followed by the currency.
-            Dim COlSalgo As Double = item.LinhasDoc.Sum(Function(x) x.Valor)
+            Dim TotalNC As Double = item.LinhasDoc.Sum(Function(x) x.Valor)
             Dim Serie As String = item.Serie
 
             ' New rows start ticked or unticked according to chkSelNC.
-            Dim index As Integer = Me.DGNotasCredito.Rows.Add(item.Cliente.Nome, item.Cliente.Nif, Serie, item.DescricaoDoc, COlSalgo.ToString("0.00") & " " & ApplicationHelper.GetMoeda(SessionHelper.NIFEscola), chkSelNC.Checked)
+            Dim index As Integer = Me.DGNotasCredito.Rows.Add(item.Cliente.Nome, item.Cliente.Nif, Serie, item.DescricaoDoc, TotalNC.ToString("0.00") & " " & ApplicationHelper.GetMoeda(SessionHelper.NIFEscola), chkSelNC.Checked)
             Me.DGNotasCredito.Rows(index).Tag = item
             Me.DGNotasCredito.Rows(index).Cells(dgtEntidade.Index).ToolTipText = item.Cliente.Nome
         Next
