@@ -578,10 +578,10 @@ Public Class JRelacaoDocumentosV2
     Private Sub ConcluiuExportarExcel()
 
         If _ErroBarraProgressoExcel <> "" Then
-            Dim Javal As New JAvisos
-            Javal.PopulateForm(New List(Of String)({_ErroBarraProgressoExcel}))
+            Dim Jav As New JAvisos
+            Jav.PopulateForm(New List(Of String)({_ErroBarraProgressoExcel}))
 
-            Javal.ShowDialog()
+            Jav.ShowDialog()
             Return
         End If
 
