@@ -224,9 +224,9 @@ Public Class ListaPlanos
 
             ' The student list opens only when the plan has associated students.
             If AlAassoc IsNot Nothing Then
-                Dim JslunosAssociados = New JAlunosPlano
-                JslunosAssociados.PopulateForm(AlAassoc, _DcIdAlunoDadosAnoLetivo)
-                JslunosAssociados.ShowDialog()
+                Dim JAlunosAssociados = New JAlunosPlano
+                JAlunosAssociados.PopulateForm(AlAassoc, _DcIdAlunoDadosAnoLetivo)
+                JAlunosAssociados.ShowDialog()
             End If
 
         End If
