@@ -251,16 +251,16 @@ Public Class ConsultaDeLogsEmail
                         ' "FT A 12" in the log.
                         LstNumDoc.Add(New Tuple(Of String, String)(docemail.IDDoc, documento.TipoDocumento & " " & documento.Serie & " " & documento.Numero))
 
-                        Dim StrolgError As String = ""
+                        Dim StrErroImpressao As String = ""
                         ' After the first print failure no later document is printed.
                         ' ByteDocumento stays Nothing, so each later document gets an error with
                         ' the first StrMsgErro.
                         If possuimsgerro = False Then
-                            ByteDocumento = servicoFaturacao.ImprimirDocumentos(documento, _FormatoA5, _ComLogotipo, Iban, cnnstr, _IdViaSel, 0, StrolgError)
+                            ByteDocumento = servicoFaturacao.ImprimirDocumentos(documento, _FormatoA5, _ComLogotipo, Iban, cnnstr, _IdViaSel, 0, StrErroImpressao)
                         End If
 
                         If ByteDocumento Is Nothing Then
-                            If StrMsgErro = "" Then StrMsgErro = StrolgError
+                            If StrMsgErro = "" Then StrMsgErro = StrErroImpressao
                             Dim ErroImpDoc = "Erro ao processar envio do documento " & documento.DescricaoDoc & ". Por favor aguarde uns segundos e tente novamente. Detalhes:" & StrMsgErro
                             _LstErros.Add(ErroImpDoc)
                             LstDocsErro.Add(ErroImpDoc)
