@@ -382,7 +382,6 @@ Public Class JEditarLinhaAgendaQuantidade
         If IsNumeric(TxtDescontoPercent.Text) Then
             Desconto = CDec(TxtDescontoPercent.Text)
         End If
-        Dim CemporErcento As Decimal = 100
 
         ' Example: quantity 3 at 12.50 gives 37.50. A 10% discount is 3.75, leaving 33.75. Each
         ' step is rounded to two decimals.
