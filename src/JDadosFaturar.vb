@@ -818,8 +818,8 @@ Partial Public Class JDadosFaturar
             If cmbModoPag.SelectedItem Is Nothing Then
                 ' A payment mode is required only when the selected type has a module 1
                 ' configuration with TipoDocumento 1 or 2.
-                Dim PodeDD As Boolean = Me.DadosAcesso.TipoDocs.Exists(Function(x) x.CodTipoDoc = TipoDoc AndAlso x.Modulo = 1 AndAlso x.TipoDocumento = 1)
-                Dim PodeMB As Boolean = Me.DadosAcesso.TipoDocs.Exists(Function(x) x.CodTipoDoc = TipoDoc AndAlso x.Modulo = 1 AndAlso x.TipoDocumento = 2)
+                Dim PodeDD As Boolean = Me.DadosAcesso.TipoDocs.Exists(Function(x) x.CodTipoDoc = TipoDoc AndAlso x.Modulo = ModuloFaturacao.Venda AndAlso x.TipoDocumento = 1)
+                Dim PodeMB As Boolean = Me.DadosAcesso.TipoDocs.Exists(Function(x) x.CodTipoDoc = TipoDoc AndAlso x.Modulo = ModuloFaturacao.Venda AndAlso x.TipoDocumento = 2)
                 If (PodeDD OrElse PodeMB) Then
                     MyMsg.W("Indique o modo de pagamento")
                     Exit Sub
@@ -1063,8 +1063,8 @@ Partial Public Class JDadosFaturar
             End If
         Next
 
-        Dim PodeDD As Boolean = Me.DadosAcesso.TipoDocs.Exists(Function(x) x.CodTipoDoc = TipoDoc AndAlso x.Modulo = 1 AndAlso x.TipoDocumento = 1)
-        Dim PodeMB As Boolean = Me.DadosAcesso.TipoDocs.Exists(Function(x) x.CodTipoDoc = TipoDoc AndAlso x.Modulo = 1 AndAlso x.TipoDocumento = 2)
+        Dim PodeDD As Boolean = Me.DadosAcesso.TipoDocs.Exists(Function(x) x.CodTipoDoc = TipoDoc AndAlso x.Modulo = ModuloFaturacao.Venda AndAlso x.TipoDocumento = 1)
+        Dim PodeMB As Boolean = Me.DadosAcesso.TipoDocs.Exists(Function(x) x.CodTipoDoc = TipoDoc AndAlso x.Modulo = ModuloFaturacao.Venda AndAlso x.TipoDocumento = 2)
 
         Me.PanelModoPag.Visible = PodeDD OrElse PodeMB
 
