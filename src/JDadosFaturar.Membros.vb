@@ -33,7 +33,7 @@ Partial Public Class JDadosFaturar
                 If SerieDoc Is Nothing OrElse Not (DataDoc >= SerieDoc.DataInicial.Date AndAlso DataDoc <= SerieDoc.DataFinal.Date) Then
                     Msg = "A série '" & Serie & "' não é válida para o tipo de documento " & CodTipoDoc
                 Else
-                    Dim TipoIdentTipDoc As Global.Faturacao.ExternalServices.TipoDoc = 0
+                    Dim TipoIdentTipDoc As Global.Faturacao.ExternalServices.TipoDoc = Global.Faturacao.ExternalServices.TipoDoc.Nenhum
                     Dim CfgTipoDoc As ConfigTipoDoc = DadosAcesso.TipoDocs.FirstOrDefault(Function(x) x.CodTipoDoc = CodTipoDoc)
                     If CfgTipoDoc IsNot Nothing Then TipoIdentTipDoc = CfgTipoDoc.TipoIdent
                     If DataDoc.Year >= 2023 AndAlso ApplicationHelper.ComunicaSerie(SessionHelper.NIFEscola, TipoIdentTipDoc) AndAlso String.IsNullOrEmpty(SerieDoc.CodigoAT) Then

@@ -969,7 +969,7 @@ Public Class JNotasCredito
 
 
         ' An unknown type leaves TipoIdentTipDoc at 0, and that value is passed to ComunicaSerie.
-        Dim TipoIdentTipDoc As TipoDoc = 0
+        Dim TipoIdentTipDoc As TipoDoc = TipoDoc.Nenhum
         Dim cfgTipoDoc = acessoAtual.TipoDocs.FirstOrDefault(Function(x) x.CodTipoDoc = CodTipoDoc)
         If (cfgTipoDoc IsNot Nothing) Then
             TipoIdentTipDoc = cfgTipoDoc.TipoIdent
