@@ -1324,7 +1324,7 @@ Partial Public Class JDadosFaturar
   ''' <summary>
   ''' Steps run in order. Without cash-account access the panel is hidden. With no config for the
   ''' document type nothing changes. Next the bank account is preselected from MovsBanc or cleared.
-  ''' For Angola, modes outside _modoPagContaCaixaGalnozo hide and clear the account. Finally only
+  ''' For Angola, modes outside _modoPagContaCaixaTalatona hide and clear the account. Finally only
   ''' advance-payment types show the panel.
   ''' </summary>
   Private Sub MudaVisibilidadeConta()
@@ -1352,7 +1352,7 @@ Partial Public Class JDadosFaturar
     End If
 
     If NifAngola Then
-      If Not _modoPagContaCaixaGalnozo.Contains(modoPag) Then
+      If Not _modoPagContaCaixaTalatona.Contains(modoPag) Then
         pnlConta.Visible = False
         CmbConta.SelectedItem = Nothing
         Exit Sub
