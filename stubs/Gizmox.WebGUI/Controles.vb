@@ -543,6 +543,19 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
+        ''' <summary>The value, with a number typed in the box counted at once, as WebGUI sends it with the click
+        ''' (Mono's box only takes it when the box is validated).</summary>
+        Public Shadows Property Value As Decimal
+            Get
+                Dim v As Decimal
+                If Decimal.TryParse(Text, v) AndAlso v <> MyBase.Value Then MyBase.Value = Math.Min(Math.Max(v, Minimum), Maximum)
+                Return MyBase.Value
+            End Get
+            Set(v As Decimal)
+                MyBase.Value = v
+            End Set
+        End Property
+
         ''' <summary>Whether the value changed since it was last sent to the server (on the desktop it only keeps the given value).</summary>
         Public Property CurrentValueChanged As Boolean
     End Class
