@@ -175,20 +175,7 @@ Public Class JEditarMandatos
             Return
         End If
 
-        ' A saved mandate whose number already appears in a bank remittance is not edited in
-        ' place. Confirming saves a new mandate (Id 0) instead.
-        If Me.Mand.Id > 0 Then
-
-            Dim APIHistCobr As New API.V2.RemessasBanco(ApplicationHelper.GetCnnStrIdent)
-            Dim UltimaCobr = APIHistCobr.GetInformacaoMandatoUltimaCobranca(Mand.GetMandatoStr)
-            If UltimaCobr IsNot Nothing Then
-                MyMsg.YN("Esta nº de mandato já tem referências em débito direto. Se continuar será criado um novo mandato. Deseja continuar?", AddressOf CriarNovoMand)
-                Return
-            End If
-
-        End If
-
-        Guardar(False)
+        ContinuarGravacao()
 
     End Sub
 
@@ -330,6 +317,8 @@ Public Class JEditarMandatos
     End Sub
 
     Private Sub ContinuarGravacao()
+        ' A saved mandate whose number already appears in a bank remittance is not edited in
+        ' place. Confirming saves a new mandate (Id 0) instead.
         If Me.Mand.Id > 0 Then
             Dim APIHistCobr As New API.V2.RemessasBanco(ApplicationHelper.GetCnnStrIdent)
             Dim UltimaCobr = APIHistCobr.GetInformacaoMandatoUltimaCobranca(Mand.GetMandatoStr)
