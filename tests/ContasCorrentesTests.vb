@@ -155,8 +155,8 @@ Partial Public Class ContasCorrentesTests
     End Sub
 
     ''' <summary>Invoice to be paid by direct debit, with the client's active mandate (saved through the mandates API).</summary>
-    Private Shared Function FaturaDD(nif As String, valor As Decimal) As Documento
-        Dim m As New Mandatos With {.NIF = nif, .NomeCliente = "Cliente DD " & nif, .IBAN = "PT50000201231234567890154", .BIC = "CGDIPTPL",
+    Private Shared Function FaturaDD(nif As String, valor As Decimal, Optional bic As String = "CGDIPTPL") As Documento
+        Dim m As New Mandatos With {.NIF = nif, .NomeCliente = "Cliente DD " & nif, .IBAN = "PT50000201231234567890154", .BIC = bic,
                                     .AutorizacaoAtiva = True, .TipoCobranca = "FRST", .EstadoEnvio = "Aceite", .DataAssinatura = Date.Today.AddMonths(-1)}
         Dim api As New Faturacao.API.V2.MandatosCliente(Cnn)
         m = api.Save(m)
@@ -636,13 +636,7 @@ Partial Public Class ContasCorrentesTests
     <Fact>
     Public Sub MarcarTodosNaoMarcaDocumentoComMandatoIncompleto()
         ' Direct-debit invoice of a client whose active mandate has no BIC: its tick is read-only, and "all" leaves it unticked.
-        Dim nif = NovoNif()
-        Call New Faturacao.API.V2.MandatosCliente(Cnn).Save(New Mandatos With {.NIF = nif, .NomeCliente = "Cliente sem BIC " & nif, .IBAN = "PT50000201231234567890154", .BIC = "",
-                                    .AutorizacaoAtiva = True, .TipoCobranca = "FRST", .EstadoEnvio = "Aceite", .DataAssinatura = Date.Today.AddMonths(-1)})
-        Dim msg As String = ""
-        Dim cli = New WsFaturacaoClientes(Nothing).GuardarCliente(New DadosCliente With {.Nif = nif, .Nome = "Cliente sem BIC " & nif}, msg)
-        Dim fa = New WsFaturacaoDocumentosV3(Nothing).CriaDocumento(New Documento With {.TipoDocumento = "FA", .Serie = "A", .DataDoc = Date.Today, .Cliente = cli, .ModoPag = "DD", .NifResponsavel = nif,
-            .LinhasDoc = New List(Of LinhasDocumento) From {New LinhasDocumento With {.Descricao = "Propina", .Referencia = "PROP", .Valor = 19D, .Quantidade = 1, .Iva = 0}}}, "", "testes").Dados
+        Dim fa = FaturaDD(NovoNif(), 19D, "")
         Dim marcada As Object = "sem linha"
         Janelas(Of Faturacao.Web.JCriarRemBancariaDocs)(
             Sub(j)

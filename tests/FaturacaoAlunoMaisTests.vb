@@ -14,9 +14,8 @@ Partial Public Class FaturacaoAlunoTests
         Return ag.GetLinhasAgendas(agenda.ID).FindAll(Function(l) l.Descricao = descr)
     End Function
 
-    ''' <summary>Adds a line through the JCriaLinhaAgenda window (the Faturação tab's "+" button), with the discount percentage typed, if given,
-    ''' "Emitir NC" ticked at the rate taxaNC, if given, and the product novo (by default a product of 100,00 exempt of VAT).</summary>
-    Private Shared Sub CriaLinha(resp As Respondedor, lg As Object, descr As String, Optional percentagem As String = Nothing, Optional taxaNC As String = Nothing, Optional novo As Artigos = Nothing, Optional valorSemDesconto As String = Nothing)
+    ''' <summary>The product with novo's reference, saved as novo when missing (by default a product of 100,00 exempt of VAT).</summary>
+    Private Shared Function ArtigoDeTeste(Optional novo As Artigos = Nothing) As Artigos
         Dim apiArt As New Faturacao.API.V1.ArtigosServicos(Cnn)
         If novo Is Nothing Then novo = New Artigos(0, "MENSTA", "Mensalidade (testes)", 100, 0, "ISE", "UN", True, "", "", False, "M07", 1, "")
         Dim art = apiArt.Get().Find(Function(a) a.Referencia = novo.Referencia)
@@ -24,6 +23,13 @@ Partial Public Class FaturacaoAlunoTests
             art = novo
             apiArt.Save(art)
         End If
+        Return art
+    End Function
+
+    ''' <summary>Adds a line through the JCriaLinhaAgenda window (the Faturação tab's "+" button), with the discount percentage typed, if given,
+    ''' "Emitir NC" ticked at the rate taxaNC, if given, and the product novo (by default a product of 100,00 exempt of VAT).</summary>
+    Private Shared Sub CriaLinha(resp As Respondedor, lg As Object, descr As String, Optional percentagem As String = Nothing, Optional taxaNC As String = Nothing, Optional novo As Artigos = Nothing, Optional valorSemDesconto As String = Nothing)
+        Dim art = ArtigoDeTeste(novo)
         resp.Acoes("JCriaLinhaAgenda") = Sub(f)
                                              CallByName(Ctl(f, "selecaoProduto"), "SetProdutoSelecionado", CallType.Method, art.Id)
                                              Ctl(f, "TxtDescricao").Text = descr
@@ -655,12 +661,7 @@ Partial Public Class FaturacaoAlunoTests
         Dim antes = MudaNifAluno(NifValido)
         Try
             Dim descr = "Mensalidade " & Guid.NewGuid().ToString("N").Substring(0, 6)
-            Dim apiArt As New Faturacao.API.V1.ArtigosServicos(Cnn)
-            Dim art = apiArt.Get().Find(Function(a) a.Referencia = "MENSTA")
-            If art Is Nothing Then
-                art = New Artigos(0, "MENSTA", "Mensalidade (testes)", 100, 0, "ISE", "UN", True, "", "", False, "M07", 1, "")
-                apiArt.Save(art)
-            End If
+            Dim art = ArtigoDeTeste()
             Using resp As New Respondedor()
                 resp.Acoes("JCriaLinhaAgenda") = Sub(f)
                                                      CallByName(Ctl(f, "selecaoProduto"), "SetProdutoSelecionado", CallType.Method, art.Id)

@@ -164,12 +164,7 @@ Partial Public Class FaturacaoAlunoTests
         Dim ano = Faturacao.Web.SessionHelper.AnoLetivoInteiro
         Dim pl = apiPl.GetAnoLetivo(ano).Find(Function(p) p.Nome = "Plano testes aluno")
         If pl IsNot Nothing Then Return pl
-        Dim apiArt As New Faturacao.API.V1.ArtigosServicos(Cnn)
-        Dim art = apiArt.Get().Find(Function(a) a.Referencia = "MENSTA")
-        If art Is Nothing Then
-            art = New Artigos(0, "MENSTA", "Mensalidade (testes)", 100, 0, "ISE", "UN", True, "", "", False, "M07", 1, "")
-            apiArt.Save(art)
-        End If
+        Dim art = ArtigoDeTeste()
         pl = New Faturacao.DBASE.Models.Planos.PlanoPagamento(0, "Plano testes aluno", ano, New List(Of Faturacao.DBASE.Models.Planos.LinhasPlano))
         For m = 0 To 2
             Dim d = New Date(ano, 9, 1).AddMonths(m)
