@@ -353,6 +353,17 @@ Partial Public Class FaturacaoAlunoTests
     ' B5: in JEditarResponsaveis, "Produtos" > JProdutosResponsavel picks the products the guardian pays; they are saved with it.
     <Fact>
     Public Sub B5_EscolheOsProdutosDoResponsavel()
+        Dim r = EditaProdutosDoResponsavel(Sub(f, resp)
+                                               CType(Ctl(f, "DGProdutos"), WF.DataGridView).Rows(0).Cells("dgChkSel").Value = True
+                                               Clica(Ctl(f, "BtAplicar"))
+                                           End Sub,
+                                           Sub(resp) Assert.True(resp.Mostrou("botão: Produtos (1)"), String.Join(" / ", resp.Registo)))
+        Assert.Equal(1, Responsaveis().Get(r.Id).IdsProdutos.Count)
+    End Sub
+
+    ''' <summary>A new guardian of the student is edited: "Produtos" opens JProdutosResponsavel, where escolhe runs, and the guardian
+    ''' is saved; confere then checks what was shown. Returns the guardian.</summary>
+    Private Function EditaProdutosDoResponsavel(escolhe As Action(Of WF.Form, Respondedor), confere As Action(Of Respondedor)) As Responsavel
         Dim antes = MudaNifAluno(NifValido)
         Try
             SemResponsaveis()
@@ -360,10 +371,7 @@ Partial Public Class FaturacaoAlunoTests
             Dim r = NovoResponsavel("Sofia Martins", "287654320", 100)
             Using resp As New Respondedor()
                 resp.RespostasYN.Enqueue(False) ' Do not regenerate the agenda now.
-                resp.Acoes("JProdutosResponsavel") = Sub(f)
-                                                         CType(Ctl(f, "DGProdutos"), WF.DataGridView).Rows(0).Cells("dgChkSel").Value = True
-                                                         Clica(Ctl(f, "BtAplicar"))
-                                                     End Sub
+                resp.Acoes("JProdutosResponsavel") = Sub(f) escolhe(f, resp)
                 resp.Acoes("JEditarResponsaveis") = Sub(f)
                                                         Clica(Ctl(f, "btProdutos"))
                                                         resp.Registo.Add("botão: " & Ctl(f, "btProdutos").Text)
@@ -372,13 +380,13 @@ Partial Public Class FaturacaoAlunoTests
                 Dim lr = AbreFinanceiro()
                 ClicaIcone(Ctl(lr, "DGResponsaveis"), 0, "dgImgEditar")
                 Espera()
-                Assert.True(resp.Mostrou("botão: Produtos (1)"), String.Join(" / ", resp.Registo))
+                confere(resp)
             End Using
-            Assert.Equal(1, Responsaveis().Get(r.Id).IdsProdutos.Count)
+            Return r
         Finally
             MudaNifAluno(antes)
         End Try
-    End Sub
+    End Function
 
     ' B8: in JEditarResponsaveis, the mandates button > JEditarMandatos saves the SEPA mandate (an invalid IBAN is refused) and prints it.
     <Fact>
@@ -950,34 +958,16 @@ Partial Public Class FaturacaoAlunoTests
     ' B12: in JProdutosResponsavel, a product ticked and then hidden by a search is still saved with the guardian.
     <Fact>
     Public Sub B12_ProdutoMarcadoEscondidoPelaPesquisaFicaNoResponsavel()
-        Dim antes = MudaNifAluno(NifValido)
-        Try
-            SemResponsaveis()
-            PlanoDeTeste()
-            Dim r = NovoResponsavel("Sofia Martins", "287654320", 100)
-            Using resp As New Respondedor()
-                resp.RespostasYN.Enqueue(False) ' Do not regenerate the agenda now.
-                resp.Acoes("JProdutosResponsavel") = Sub(f)
-                                                         Dim g = CType(Ctl(f, "DGProdutos"), WF.DataGridView)
-                                                         ClicaIcone(g, 0, "dgChkSel")
-                                                         Ctl(f, "txtProcurar").Text = "NENHUM PRODUTO B12"
-                                                         Dispara(Ctl(f, "txtProcurar"), "OnKeyDown", New WF.KeyEventArgs(WF.Keys.Enter))
-                                                         resp.Registo.Add("linhas: " & g.Rows.Count)
-                                                         Clica(Ctl(f, "BtAplicar"))
-                                                     End Sub
-                resp.Acoes("JEditarResponsaveis") = Sub(f)
-                                                        Clica(Ctl(f, "btProdutos"))
-                                                        Clica(Ctl(f, "BtGravar"))
-                                                    End Sub
-                Dim lr = AbreFinanceiro()
-                ClicaIcone(Ctl(lr, "DGResponsaveis"), 0, "dgImgEditar")
-                Espera()
-                Assert.True(resp.Mostrou("linhas: 0"), String.Join(" / ", resp.Registo))
-            End Using
-            Assert.Equal(1, Responsaveis().Get(r.Id).IdsProdutos.Count)
-        Finally
-            MudaNifAluno(antes)
-        End Try
+        Dim r = EditaProdutosDoResponsavel(Sub(f, resp)
+                                               Dim g = CType(Ctl(f, "DGProdutos"), WF.DataGridView)
+                                               ClicaIcone(g, 0, "dgChkSel")
+                                               Ctl(f, "txtProcurar").Text = "NENHUM PRODUTO B12"
+                                               Dispara(Ctl(f, "txtProcurar"), "OnKeyDown", New WF.KeyEventArgs(WF.Keys.Enter))
+                                               resp.Registo.Add("linhas: " & g.Rows.Count)
+                                               Clica(Ctl(f, "BtAplicar"))
+                                           End Sub,
+                                           Sub(resp) Assert.True(resp.Mostrou("linhas: 0"), String.Join(" / ", resp.Registo)))
+        Assert.Equal(1, Responsaveis().Get(r.Id).IdsProdutos.Count)
     End Sub
 
     ' B13: a saved guardian who is not a client gets another NIF; once confirmed, a new guardian is saved and the old one stays.
