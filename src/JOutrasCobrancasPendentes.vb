@@ -25,7 +25,7 @@ Public Class JOutrasCobrancasPendentes
     Dim ApiAgenda As Faturacao.API.V1.AgendasDePagamentos
     Dim ApiRemessa As Faturacao.API.V2.RemessasBanco
 
-    Private RemessaBanc As RemessaBancaria
+    Private RemessaBanc As New RemessaBancaria
     Private RemessaEscolhida As New RemessaBancaria
     Private ItemEscolhidoAtual As New ListViewItem
     Dim IdRemessaEscolhida As Integer
@@ -247,7 +247,8 @@ Public Class JOutrasCobrancasPendentes
     End Sub
 
     ''' <summary>
-    ''' RemessaBanc is only built when at least one rejected document exists.
+    ''' RemessaBanc is only built when at least one rejected document exists; otherwise it stays
+    ''' the empty remittance it starts as.
     ''' </summary>
     Private Sub GetDocsTotalmenteRejeitadosParaNovaCobranca()
 

@@ -674,4 +674,16 @@ Partial Public Class ContasCorrentesTests
         Assert.Equal(CStr(g.Rows(0).Cells(3).Value), Campo(Of WF.Control)(np, "TxtTotal").Text)
     End Sub
 
+    <Fact>
+    Public Sub OutrasCobrancasPendentesSemDocumentosRejeitados()
+        ' No fully rejected collection is due by the date: the pop-up still opens and saving hands back its remittance.
+        Dim frm As New Faturacao.Web.JOutrasCobrancasPendentes
+        Dim devolvida As Faturacao.RemessaBancaria = Nothing
+        AddHandler frm.GravouDados, Sub(docs, remessa) devolvida = remessa
+        frm.PopulateForm(New List(Of Documento), New Date(2000, 1, 1), False)
+        Clica(Campo(Of WF.Control)(frm, "BtGravar"))
+        Assert.NotNull(devolvida)
+        Assert.False(devolvida.ReExportar)
+    End Sub
+
 End Class
