@@ -664,7 +664,7 @@ Partial Public Class ConsultaLiquidacoes
         ' The checks run in order: fatura-recibo types, then receipts that produced a reversal,
         ' then receipts that are themselves reversals. Only a receipt that passes all three gets
         ' the confirmation prompt.
-        Dim cc As HashSet(Of String) = DadosAcesso.GetTiposDocs({TipoDoc.REC}.ToList)
+        Dim cc As HashSet(Of String) = DadosAcesso.GetTiposDocs({TipoDoc.FR}.ToList)
         If cc.Contains(dadosDoc.TipoDoc) Then
             MyMsg.W("Não é possivel anular este tipo de documento porque se refere a uma fatura-recibo")
             Exit Sub
@@ -725,9 +725,9 @@ Partial Public Class ConsultaLiquidacoes
             ' The receipt is kept in a field because ConfirmouEstornar runs later from the Yes/No
             ' callback and takes no argument.
             _ReciboSelecionado = dados
-            ' Receipt types registered as REC only show the service error; only other types are
+            ' Simplified receipt types only show the service error; only other types are
             ' offered a reversal.
-            Dim cc As HashSet(Of String) = DadosAcesso.GetTiposDocs({TipoDoc.REC}.ToList)
+            Dim cc As HashSet(Of String) = DadosAcesso.GetTiposDocs({TipoDoc.ReciboSimplificado}.ToList)
             If cc.Contains(_ReciboSelecionado.TipoDocumento) Then
                 MyMsg.W(Err)
             Else
