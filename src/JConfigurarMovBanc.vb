@@ -42,6 +42,8 @@ Public Class JConfigurarMovBanc
         Dim WsDocs As New ExternalServices.WebServiceFaturacao.Documentos.WsFaturacaoDocumentosV2(_dadosAcesso)
         Dim erro As String = ""
         _listaModosPagamento = WsDocs.GetModosPagamento(erro, True)
+        ' Saving rebuilds every mapping from the grid, so it stays off when the list was not read.
+        If erro <> "" Then MyMsg.W(erro) : BtGravar.Enabled = False
     End Sub
 
     Private Sub PreencheComboContaBancaria()
@@ -54,6 +56,8 @@ Public Class JConfigurarMovBanc
         Dim WsDocs As New ExternalServices.WebServiceFaturacao.Documentos.WsFaturacaoDocumentosV2(_dadosAcesso)
         Dim erro As String = ""
         _lstBancos = WsDocs.GetContasBancarias(erro)
+        ' Without the accounts every saved one would show empty and the next save would drop it.
+        If erro <> "" Then MyMsg.W(erro) : BtGravar.Enabled = False
 
         ' The blank first entry makes an empty value valid in the combo; empty means the generic
         ' account is used.

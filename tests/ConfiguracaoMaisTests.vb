@@ -808,4 +808,43 @@ Public Class ConfiguracaoMaisTests
         End Try
     End Sub
 
+    ''' <summary>Opens the bank mapping screen with the service's table renamed (its call fails) and saves if the screen lets the user.</summary>
+    Private Sub AbreMovBancComFalhaEm(tabela As String)
+        RepoeConfGerais(
+            Sub()
+                Dim ctrl = Separador("TabconfiguracoesGerais").Controls(0)
+                Janelas("JConfigurarMovBanc",
+                        Sub(f)
+                            Dim combo As Object = Campo(f, "dgCmbBanco")
+                            Dim contas As DataTable = combo.DataSource
+                            Procura(Of WF.DataGridView)(f, "DGDados").Rows(0).Cells(CInt(combo.Index)).Value = contas.Rows(contas.Rows.Count - 1)("ID")
+                            Avisos(Sub() Clica(Procura(Of WF.Button)(f, "BtGravar")))
+                        End Sub,
+                        Sub() Clica(Procura(Of WF.Button)(ctrl, "btConfContasBancos")))
+                Escalar("ALTER TABLE " & tabela & " RENAME TO " & tabela & "_falha")
+                Try
+                    Janelas("JConfigurarMovBanc",
+                            Sub(f)
+                                Dim gravar = Procura(Of WF.Button)(f, "BtGravar")
+                                If gravar.Enabled Then Avisos(Sub() Clica(gravar))
+                            End Sub,
+                            Sub() Clica(Procura(Of WF.Button)(ctrl, "btConfContasBancos")))
+                Finally
+                    Escalar("ALTER TABLE " & tabela & "_falha RENAME TO " & tabela)
+                End Try
+                Assert.Equal(1L, CLng(Escalar("SELECT json_array_length(dados::json->'MovsBanc') FROM configuracoes_gerais WHERE id = 1")))
+                Assert.Contains(_textos, Function(t) t.Contains(tabela))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub J38_FalhaDosModosDePagamentoNaoApagaAsContas()
+        AbreMovBancComFalhaEm("ws_modos_pagamento")
+    End Sub
+
+    <Fact>
+    Public Sub J39_FalhaDasContasBancariasNaoApagaAsContas()
+        AbreMovBancComFalhaEm("ws_contas_bancarias")
+    End Sub
+
 End Class
