@@ -205,20 +205,26 @@ Public Partial Class JListaClientes
             Exit Sub
         End If
 
-        Dim WsClientes As New ExternalServices.WebServiceFaturacao.Clientes.WsFaturacaoClientes(DadosAcesso)
-        Dim Erro As String = ""
-        Dim ListaClientes = WsClientes.GetListaClientes(Erro)
-        If Not String.IsNullOrEmpty(Erro) Then MyMsg.W(Erro)
-        ' In NIF mode keys are NIFs with no custom comparer, so a repeated NIF in the service list
-        ' throws here.
-        If IsNIF_NumProcessoCodigoCliente(SessionHelper.NIFEscola) Then
-            ListaClientes.RemoveAll(Function(x) String.IsNullOrEmpty(x.CodEntidade))
-            DcClientes = ListaClientes.ToDictionary(Function(x) x.CodEntidade, Function(y) y, StringComparer.OrdinalIgnoreCase)
+        ' The list is reloaded from the source the form was populated from.
+        If CarregarNoProgramaExterno Then
+            Dim WsClientes As New ExternalServices.WebServiceFaturacao.Clientes.WsFaturacaoClientes(DadosAcesso)
+            Dim Erro As String = ""
+            Dim ListaClientes = WsClientes.GetListaClientes(Erro)
+            If Not String.IsNullOrEmpty(Erro) Then MyMsg.W(Erro)
+            ' In NIF mode keys are NIFs with no custom comparer, so a repeated NIF in the service list
+            ' throws here.
+            If IsNIF_NumProcessoCodigoCliente(SessionHelper.NIFEscola) Then
+                ListaClientes.RemoveAll(Function(x) String.IsNullOrEmpty(x.CodEntidade))
+                DcClientes = ListaClientes.ToDictionary(Function(x) x.CodEntidade, Function(y) y, StringComparer.OrdinalIgnoreCase)
+            Else
+                DcClientes = ListaClientes.ToDictionary(Function(x) x.Nif, Function(y) y)
+            End If
         Else
-            DcClientes = ListaClientes.ToDictionary(Function(x) x.Nif, Function(y) y)
+            DcClientes = New ClientesService().GetDcNIFSClientes(GetCnnStrIdent, SessionHelper.NIFEscola)
         End If
 
-        ' The search box is set to the new client's NIF so the refreshed list shows that client.
+        ' The search box is set to the new client's NIF so the refreshed list shows that client, if
+        ' the source holds it.
         txtCliente.Text = DadosCli.Nif
         Dim Texto As String = txtCliente.Text.ToUpper
         Dim DcNovos As Dictionary(Of String, DadosCliente) = DcClientes.Where(Function(x) (x.Value.Nome.ToUpper.StartsWith(Texto) Or x.Value.Nif.StartsWith(Texto))) _

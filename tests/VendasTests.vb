@@ -1191,4 +1191,33 @@ Public Class VendasTests
         Assert.False(listado())
     End Sub
 
+    <Fact>
+    Public Sub ProcuraDoAlunoRecarregaDaBaseLocalDepoisDeCriarCliente()
+        Dim ag As New Faturacao.DBASE.Services.Agendas.AgendaService()
+        If ag.GetAgenda(1, Date.Today.Year) Is Nothing Then ag.SaveAgenda(New Faturacao.DBASE.Models.Agenda.Agenda With {.IdAluno = 1, .AnoLetivo = Date.Today.Year, .NIF = "245831720"}, "testes")
+        Dim nif = ContasCorrentesTests.NovoNif()
+        Ao(Of Faturacao.Web.JDadosCliente)(
+            Sub(d)
+                Procura(Of WF.TextBox)(d, "txtCodCli").Text = "CLI-" & nif
+                Procura(Of WF.TextBox)(d, "txtNome").Text = "Cliente Externo"
+                Dim pais = Procura(Of WF.ComboBox)(d, "cmbCodigoPais")
+                pais.SelectedIndex = pais.FindString("PT - ")
+                Procura(Of WF.TextBox)(d, "txtNIF").Text = nif
+                Clica(Procura(Of WF.Button)(d, "btGravar"))
+            End Sub)
+        Dim nifs As New List(Of String)
+        Ao(Of Faturacao.Web.JListaClientes)(
+            Sub(l)
+                Clica(Procura(Of WF.Button)(l, "btAdicionarCliente"))
+                ' The search box cleared: the whole list, which is still the students' (local) one.
+                Dim txt = Procura(Of WF.TextBox)(l, "txtCliente")
+                txt.Text = ""
+                Dispara(txt, "OnKeyDown", New WF.KeyEventArgs(WF.Keys.Enter))
+                nifs.AddRange(Procura(Of WF.DataGridView)(l, "DGClientes").Rows.Cast(Of WF.DataGridViewRow)().Select(Function(r) Campo(Of String)(r.Tag, "Nif")))
+            End Sub)
+        Mapa(Of Faturacao.Web.JOpcoesClienteAno)("Planos de pagamento por aluno", Sub(j) Clica(Procura(Of WF.Button)(j, "btProcurar")))
+        Assert.Contains("245831720", nifs)
+        Assert.DoesNotContain(nif, nifs)
+    End Sub
+
 End Class
