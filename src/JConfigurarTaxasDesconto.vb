@@ -112,10 +112,8 @@ Public Class JConfigurarTaxasDesconto
         End If
 
         ' Gravar os valores da grid que ainda não estejam gravados
-        If _lstDados.Exists(Function(x) x.ID = 0) Then
-            ' The whole list is saved, but only when some tier has ID 0.
-            _serv.SaveTipoTaxaDesconto(_lstDados, DaNomeUtilizador())
-        End If
+        ' The whole list is saved, so rates edited on stored tiers also reach the apply dialog, which reads them from the database.
+        _serv.SaveTipoTaxaDesconto(_lstDados, DaNomeUtilizador())
 
         Dim srvArtigos As New API.V1.ArtigosServicos(ApplicationHelper.GetCnnStrIdent)
         Dim lstArtigos = srvArtigos.Get(False)

@@ -847,4 +847,36 @@ Public Class ConfiguracaoMaisTests
         AbreMovBancComFalhaEm("ws_contas_bancarias")
     End Sub
 
+    <Fact>
+    Public Sub J35_AplicaDescontoGravaATaxaEditada()
+        ' A stored tier's rate edited in the grid reaches the bulk apply without pressing Gravar first.
+        Dim maximo = CLng(Escalar("SELECT coalesce(max(id), 0) FROM tipostaxasdesconto"))
+        Dim servico As New Global.Faturacao.DBASE.Services.ProdutosGeralService()
+        servico.SaveTipoTaxaDesconto(New List(Of Global.Faturacao.DBASE.Models.TipoTaxaDesconto) From {New Global.Faturacao.DBASE.Models.TipoTaxaDesconto(0, 5, 5, True, 2026)}, "testes")
+        Dim descontos As New List(Of String)
+        Try
+            RepoeAcesso(
+                Sub()
+                    Escalar("UPDATE acessoservico SET dados = jsonb_set(dados::jsonb, '{DescAplicAnosLetivos}', '""2026=2""')::text WHERE id = 1")
+                    Dim ctrl = Separador("TabconfiguracoesGerais").Controls(0)
+                    Janelas(New Dictionary(Of String, Action(Of WF.Form)) From {
+                                {"JConfigurarTaxasDesconto",
+                                 Sub(f)
+                                     Dim grelha = Procura(Of WF.DataGridView)(f, "DGDados")
+                                     Dim linha = grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.ID > maximo)
+                                     linha.Cells(CInt(Campo(f, "dgtAlimentacao").Index)).Value = "30"
+                                     GetType(WF.DataGridView).GetMethod("OnCellValidated", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grelha, New Object() {New WF.DataGridViewCellEventArgs(CInt(Campo(f, "dgtAlimentacao").Index), linha.Index)})
+                                     Clica(Procura(Of WF.Button)(f, "btAplicarDescontos"))
+                                 End Sub},
+                                {"JAplicarProdutosDescontosAlunos",
+                                 Sub(f) descontos.AddRange(Procura(Of WF.ComboBox)(f, "cmbDesconto").Items.Cast(Of System.Data.DataRowView)().Select(Function(i) CStr(i("Descricao"))))}},
+                            Sub() Clica(Procura(Of WF.Button)(ctrl, "btConfigDescontos")))
+                End Sub)
+            Assert.Contains("Alimentação 30% / Mensalidade 5%", descontos)
+            Assert.Equal(30D, CDec(Escalar("SELECT (dados::json->>'TaxaAlimentacao')::numeric FROM tipostaxasdesconto WHERE id > @p0", maximo)))
+        Finally
+            Escalar("DELETE FROM tipostaxasdesconto WHERE id > @p0", maximo)
+        End Try
+    End Sub
+
 End Class
