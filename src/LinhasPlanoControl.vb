@@ -171,7 +171,7 @@ Public Class LinhasPlanoControl : Inherits UserControlBase
         If (Row Is Nothing) Then Exit Sub
         Dim Lpl = TryCast(Row.Tag, LinhasPlano)
         If (Lpl Is Nothing) Then Exit Sub
-        ApiPlanos.DeleteLinhasPlano(Plano.Id)
+        ApiPlanos.DeleteLinhaPlano(Lpl.ID)
         Plano.LinhasPlano.Remove(Lpl)
         DGLinhasPlano.Rows.Remove(Row)
         dirtyWarning.IsInEditMode = True

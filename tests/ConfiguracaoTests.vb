@@ -765,4 +765,30 @@ Public Class ConfiguracaoTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub J13_RemoveSoALinhaEscolhidaDoPlano()
+        ' Removing one line deletes that stored line only, even when the plan is closed without Gravar.
+        Dim nome = "Plano R " & DateTime.Now.ToString("HHmmssfff")
+        Dim ref = "TR" & DateTime.Now.ToString("HHmmssfff")
+        Try
+            Dim lista = CriaPlanoComLinhas(nome, ref)
+            Dim grelha = Procura(Of WF.DataGridView)(lista, "DGPlanos")
+            Dim linha = grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.Nome = nome)
+            grelha.CurrentCell = linha.Cells(1)
+            Janelas("JLinhasPlano",
+                    Sub(f)
+                        Dim ctl = Procura(Of Faturacao.Web.LinhasPlanoControl)(f)
+                        Dim dg = Procura(Of WF.DataGridView)(ctl, "DGLinhasPlano")
+                        dg.CurrentCell = dg.Rows(0).Cells(1)
+                        ClicaCelula(dg, 0, CInt(Campo(ctl, "dgImgRemover").Index))
+                    End Sub,
+                    Sub() ClicaCelula(grelha, linha.Index, CInt(Campo(lista, "dgImgLinhas").Index)))
+            Assert.Contains(_textos, Function(t) t.Contains("Deseja remover esta linha do plano?"))
+            Dim idPlano = CInt(Escalar("SELECT id FROM planospagamento WHERE nome = @p0", nome))
+            Assert.Equal(1L, CLng(Escalar("SELECT count(*) FROM linhasplano WHERE idplano = @p0", idPlano)))
+        Finally
+            ApagaPlanoComLinhas(nome, ref)
+        End Try
+    End Sub
+
 End Class

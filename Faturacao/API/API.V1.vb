@@ -267,6 +267,11 @@ Namespace API
                 Bd.X(CnnStr, "DELETE FROM linhasplano WHERE idplano = @id", "id", idPlano)
             End Sub
 
+            ''' <summary>Deletes one stored line of a plan (a line not yet stored has ID 0 and deletes nothing).</summary>
+            Public Sub DeleteLinhaPlano(idLinha As Integer)
+                Bd.X(CnnStr, "DELETE FROM linhasplano WHERE id = @id", "id", idLinha)
+            End Sub
+
             Public Sub Delete(plano As PlanoPagamento)
                 If plano Is Nothing Then Exit Sub
                 DeleteLinhasPlano(plano.Id)
