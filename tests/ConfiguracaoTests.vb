@@ -581,10 +581,24 @@ Public Class ConfiguracaoTests
         Dim nome = "Plano K " & DateTime.Now.ToString("HHmmssfff")
         Dim ref = "TK" & DateTime.Now.ToString("HHmmssfff")
         Try
-            CriaPlanoComLinhas(nome, ref)
+            Dim lista = CriaPlanoComLinhas(nome, ref)
             Assert.Contains(_textos, Function(t) t.Contains("Alterou os detalhes do plano."))
             Dim idPlano = CInt(Escalar("SELECT id FROM planospagamento WHERE nome = @p0", nome))
             Assert.Equal(2L, CLng(Escalar("SELECT count(*) FROM linhasplano WHERE idplano = @p0", idPlano)))
+            ' Removing one line deletes that stored line only, even when the plan is closed without Gravar.
+            Dim grelha = Procura(Of WF.DataGridView)(lista, "DGPlanos")
+            Dim linha = grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.Nome = nome)
+            grelha.CurrentCell = linha.Cells(1)
+            Janelas("JLinhasPlano",
+                    Sub(f)
+                        Dim ctl = Procura(Of Faturacao.Web.LinhasPlanoControl)(f)
+                        Dim dg = Procura(Of WF.DataGridView)(ctl, "DGLinhasPlano")
+                        dg.CurrentCell = dg.Rows(0).Cells(1)
+                        ClicaCelula(dg, 0, CInt(Campo(ctl, "dgImgRemover").Index))
+                    End Sub,
+                    Sub() ClicaCelula(grelha, linha.Index, CInt(Campo(lista, "dgImgLinhas").Index)))
+            Assert.Contains(_textos, Function(t) t.Contains("Deseja remover esta linha do plano?"))
+            Assert.Equal(1L, CLng(Escalar("SELECT count(*) FROM linhasplano WHERE idplano = @p0", idPlano)))
         Finally
             ApagaPlanoComLinhas(nome, ref)
         End Try
@@ -762,32 +776,6 @@ Public Class ConfiguracaoTests
             ' The plans' series go back to what they were.
             Escalar("UPDATE planospagamento p SET dados = x.value->>1 FROM json_array_elements(@p0::json) x WHERE p.id = (x.value->>0)::int", planos)
             Faturacao.Web.ApplicationHelper.SetDadosAcesso()
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub J13_RemoveSoALinhaEscolhidaDoPlano()
-        ' Removing one line deletes that stored line only, even when the plan is closed without Gravar.
-        Dim nome = "Plano R " & DateTime.Now.ToString("HHmmssfff")
-        Dim ref = "TR" & DateTime.Now.ToString("HHmmssfff")
-        Try
-            Dim lista = CriaPlanoComLinhas(nome, ref)
-            Dim grelha = Procura(Of WF.DataGridView)(lista, "DGPlanos")
-            Dim linha = grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) r.Tag.Nome = nome)
-            grelha.CurrentCell = linha.Cells(1)
-            Janelas("JLinhasPlano",
-                    Sub(f)
-                        Dim ctl = Procura(Of Faturacao.Web.LinhasPlanoControl)(f)
-                        Dim dg = Procura(Of WF.DataGridView)(ctl, "DGLinhasPlano")
-                        dg.CurrentCell = dg.Rows(0).Cells(1)
-                        ClicaCelula(dg, 0, CInt(Campo(ctl, "dgImgRemover").Index))
-                    End Sub,
-                    Sub() ClicaCelula(grelha, linha.Index, CInt(Campo(lista, "dgImgLinhas").Index)))
-            Assert.Contains(_textos, Function(t) t.Contains("Deseja remover esta linha do plano?"))
-            Dim idPlano = CInt(Escalar("SELECT id FROM planospagamento WHERE nome = @p0", nome))
-            Assert.Equal(1L, CLng(Escalar("SELECT count(*) FROM linhasplano WHERE idplano = @p0", idPlano)))
-        Finally
-            ApagaPlanoComLinhas(nome, ref)
         End Try
     End Sub
 

@@ -307,10 +307,8 @@ Public Class DiversosTests
 
     <Fact>
     Public Sub S4_AgendaAbreGestaoDeDocumentos()
-        Dim ano = Faturacao.Web.SessionHelper.AnoLetivoInteiro
-        Dim ag As New Faturacao.DBASE.Services.Agendas.AgendaService()
         Dim criada As Faturacao.DBASE.Models.Agenda.Agenda = Nothing
-        If ag.GetAgenda(1, ano) Is Nothing Then criada = ag.SaveAgenda(New Faturacao.DBASE.Models.Agenda.Agenda(0, ano, 1, ""), "testes")
+        AgendaDoAluno1(criada)
         ' Payment notes show only to Inovar users (or Mozambique schools).
         Try
             Dim menu = Host.Programa.AbreEntrada(New String() {"MenuFaturacao", "1", "inovar"})
@@ -546,11 +544,8 @@ Public Class DiversosTests
 
     <Fact>
     Public Sub S5_NotasDeLancamentoFiltramPeloInicioDoNif()
-        Dim ano = Faturacao.Web.SessionHelper.AnoLetivoInteiro
-        Dim ag As New Faturacao.DBASE.Services.Agendas.AgendaService()
         Dim criada As Faturacao.DBASE.Models.Agenda.Agenda = Nothing
-        If ag.GetAgenda(1, ano) Is Nothing Then criada = ag.SaveAgenda(New Faturacao.DBASE.Models.Agenda.Agenda(0, ano, 1, ""), "testes")
-        Dim agenda = ag.GetAgenda(1, ano)
+        Dim agenda = AgendaDoAluno1(criada)
         Dim nif = ContasCorrentesTests.NovoNif()
         Dim doc As New Faturacao.DBASE.Models.Documentos.DocumentoPendenteCC(0, "S5-" & nif, "C-S5", "Cliente S5", nif, "NL", "NL", "A", 1, Date.Today,
                                                                            Date.Today, 10, False, "", "", "", "", Date.Now, Date.Now, agenda.ID)
@@ -589,22 +584,33 @@ Public Class DiversosTests
         Assert.Empty(procura("Carlos; Bruno"))
     End Sub
 
-    <Fact>
-    Public Sub S7_LiquidacoesAnulaUmReciboSimples()
+    ''' <summary>Student 1's agenda for the school year; created (and handed back in criada, for the test to delete) when missing.</summary>
+    Private Shared Function AgendaDoAluno1(ByRef criada As Faturacao.DBASE.Models.Agenda.Agenda) As Faturacao.DBASE.Models.Agenda.Agenda
         Dim ano = Faturacao.Web.SessionHelper.AnoLetivoInteiro
         Dim ag As New Faturacao.DBASE.Services.Agendas.AgendaService()
-        Dim criada As Faturacao.DBASE.Models.Agenda.Agenda = Nothing
         If ag.GetAgenda(1, ano) Is Nothing Then criada = ag.SaveAgenda(New Faturacao.DBASE.Models.Agenda.Agenda(0, ano, 1, ""), "testes")
-        Dim agenda = ag.GetAgenda(1, ano)
+        Return ag.GetAgenda(1, ano)
+    End Function
+
+    ''' <summary>
+    ''' Issues a plain receipt (REC) for a new invoice of one client per value, stores the first on student 1's agenda,
+    ''' opens ConsultaLiquidacoes with that receipt selected and runs anula with the receipt's id; removes what it stored.
+    ''' </summary>
+    Private Sub AnulaNasLiquidacoes(valores As Decimal(), anula As Action(Of Faturacao.Web.ConsultaLiquidacoes, String))
+        Dim criada As Faturacao.DBASE.Models.Agenda.Agenda = Nothing
+        Dim agenda = AgendaDoAluno1(criada)
         Dim nif = ContasCorrentesTests.NovoNif()
-        Dim fa = ContasCorrentesTests.Fatura(nif, "Cliente S7", 20D)
+        Dim ws As New Faturacao.ExternalServices.WebServiceFaturacao.Documentos.WsFaturacaoDocumentosV3(Nothing)
         Dim msg As String = ""
-        Dim rec = New Faturacao.ExternalServices.WebServiceFaturacao.Documentos.WsFaturacaoDocumentosV3(Nothing).CriaRecibo(
-            New List(Of Faturacao.ExternalServices.Domain.Documento) From {New Faturacao.ExternalServices.Domain.Documento With {.IDdoc = fa.IDdoc, .TotalDocumento = 20}}, "NUM", "A", "REC", msg, "", Date.Today, "testes", "", "", "", "")
-        Assert.True(rec IsNot Nothing, msg)
+        Dim recibos As New List(Of Faturacao.ExternalServices.Domain.Documento)
+        For Each v In valores
+            Dim fa = ContasCorrentesTests.Fatura(nif, "Cliente Liquidações", v)
+            recibos.Add(ws.CriaRecibo(New List(Of Faturacao.ExternalServices.Domain.Documento) From {New Faturacao.ExternalServices.Domain.Documento With {.IDdoc = fa.IDdoc, .TotalDocumento = v}}, "NUM", "A", "REC", msg, "", Date.Today, "testes", "", "", "", ""))
+            Assert.True(recibos.Last() IsNot Nothing, msg)
+        Next
+        Dim rec = recibos.First()
         Call New Faturacao.DBASE.Services.Documentos.DocumentosLiquidacaoService().GravaReciboLinhas(rec, agenda.ID, False, Faturacao.Web.ApplicationHelper.DadosAcesso(), "testes")
         Try
-            ' A plain receipt (type REC), the last of its series, is annulled from the receipts tab.
             Dim consulta As New Faturacao.Web.ConsultaLiquidacoes
             _janela = New WF.Form With {.Width = 1280, .Height = 800}
             consulta.Dock = WF.DockStyle.Fill
@@ -615,9 +621,7 @@ Public Class DiversosTests
             Dim grelha = CType(Campo(consulta, "DGDocumentos"), WF.DataGridView)
             Dim linha = grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) CType(r.Tag, Faturacao.DBASE.Models.Documentos.DocumentoDeLiquidacao).ExternalIDRecibo = rec.IDdoc)
             grelha.CurrentCell = linha.Cells.Cast(Of WF.DataGridViewCell)().First(Function(c) c.Visible)
-            Avisos(Sub() Clica(Campo(consulta, "btnAnular")))
-            Assert.DoesNotContain(_textos, Function(t) t.Contains("fatura-recibo"))
-            Assert.True(CBool(Escalar("SELECT anulado FROM ws_documentos WHERE id_doc = @p0", rec.IDdoc)), String.Join(" | ", _textos))
+            anula(consulta, rec.IDdoc)
         Finally
             Escalar("DELETE FROM linhasdocliquidacao WHERE iddocliquidacao IN (SELECT id FROM documentosliquidacao WHERE iddoc = @p0)", rec.IDdoc)
             Escalar("DELETE FROM documentosliquidacao WHERE iddoc = @p0", rec.IDdoc)
@@ -626,43 +630,25 @@ Public Class DiversosTests
     End Sub
 
     <Fact>
+    Public Sub S7_LiquidacoesAnulaUmReciboSimples()
+        ' A plain receipt (type REC), the last of its series, is annulled from the receipts tab.
+        AnulaNasLiquidacoes({20D},
+                            Sub(consulta, idRecibo)
+                                Avisos(Sub() Clica(Campo(consulta, "btnAnular")))
+                                Assert.DoesNotContain(_textos, Function(t) t.Contains("fatura-recibo"))
+                                Assert.True(CBool(Escalar("SELECT anulado FROM ws_documentos WHERE id_doc = @p0", idRecibo)), String.Join(" | ", _textos))
+                            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub S8_LiquidacoesOfereceEstornoDoReciboQueNaoEOUltimo()
-        Dim ano = Faturacao.Web.SessionHelper.AnoLetivoInteiro
-        Dim ag As New Faturacao.DBASE.Services.Agendas.AgendaService()
-        Dim criada As Faturacao.DBASE.Models.Agenda.Agenda = Nothing
-        If ag.GetAgenda(1, ano) Is Nothing Then criada = ag.SaveAgenda(New Faturacao.DBASE.Models.Agenda.Agenda(0, ano, 1, ""), "testes")
-        Dim agenda = ag.GetAgenda(1, ano)
-        Dim nif = ContasCorrentesTests.NovoNif()
-        Dim ws As New Faturacao.ExternalServices.WebServiceFaturacao.Documentos.WsFaturacaoDocumentosV3(Nothing)
-        Dim msg As String = ""
-        Dim recibos As New List(Of Faturacao.ExternalServices.Domain.Documento)
-        For Each v In {15D, 5D}
-            Dim fa = ContasCorrentesTests.Fatura(nif, "Cliente S8", v)
-            recibos.Add(ws.CriaRecibo(New List(Of Faturacao.ExternalServices.Domain.Documento) From {New Faturacao.ExternalServices.Domain.Documento With {.IDdoc = fa.IDdoc, .TotalDocumento = v}}, "NUM", "A", "REC", msg, "", Date.Today, "testes", "", "", "", ""))
-            Assert.True(recibos.Last() IsNot Nothing, msg)
-        Next
-        Dim rec = recibos.First()
-        Call New Faturacao.DBASE.Services.Documentos.DocumentosLiquidacaoService().GravaReciboLinhas(rec, agenda.ID, False, Faturacao.Web.ApplicationHelper.DadosAcesso(), "testes")
-        Try
-            ' A plain receipt that is no longer the last of its series cannot be annulled: the reversal is offered.
-            Dim consulta As New Faturacao.Web.ConsultaLiquidacoes
-            _janela = New WF.Form With {.Width = 1280, .Height = 800}
-            consulta.Dock = WF.DockStyle.Fill
-            _janela.Controls.Add(consulta)
-            _janela.Show()
-            Avisos(Sub() consulta.PopulateForm(Faturacao.Web.ApplicationHelper.DadosAcesso(), New List(Of Faturacao.DBASE.Models.Agenda.Agenda) From {agenda},
-                                               New Dictionary(Of Integer, Faturacao.ExternalServices.Domain.Responsavel), nif, Date.Today, Date.Today))
-            Dim grelha = CType(Campo(consulta, "DGDocumentos"), WF.DataGridView)
-            Dim linha = grelha.Rows.Cast(Of WF.DataGridViewRow)().First(Function(r) CType(r.Tag, Faturacao.DBASE.Models.Documentos.DocumentoDeLiquidacao).ExternalIDRecibo = rec.IDdoc)
-            grelha.CurrentCell = linha.Cells.Cast(Of WF.DataGridViewCell)().First(Function(c) c.Visible)
-            Dim estorno = False
-            Janelas(New Dictionary(Of String, Action(Of WF.Form)) From {{"JEstornoRecibos", Sub(f) estorno = True}}, Sub() Clica(Campo(consulta, "btnAnular")))
-            Assert.True(estorno, String.Join(" | ", _textos))
-        Finally
-            Escalar("DELETE FROM linhasdocliquidacao WHERE iddocliquidacao IN (SELECT id FROM documentosliquidacao WHERE iddoc = @p0)", rec.IDdoc)
-            Escalar("DELETE FROM documentosliquidacao WHERE iddoc = @p0", rec.IDdoc)
-            If criada IsNot Nothing Then Escalar("DELETE FROM agendas WHERE id = @p0", criada.ID)
-        End Try
+        ' A plain receipt that is no longer the last of its series cannot be annulled: the reversal is offered.
+        AnulaNasLiquidacoes({15D, 5D},
+                            Sub(consulta, idRecibo)
+                                Dim estorno = False
+                                Janelas(New Dictionary(Of String, Action(Of WF.Form)) From {{"JEstornoRecibos", Sub(f) estorno = True}}, Sub() Clica(Campo(consulta, "btnAnular")))
+                                Assert.True(estorno, String.Join(" | ", _textos))
+                            End Sub)
     End Sub
 
 End Class
